@@ -1,0 +1,4 @@
+Partial Class MDIParent1
+    Inherits Telerik.WinControls.UI.RadForm
+
+End Class

@@ -1,0 +1,49 @@
+Imports MySqlConnector
+Imports System.IO
+Imports System.Net
+Imports System.Text
+Imports System.Web
+
+Module ModelElektra
+
+    ''' <summary>
+    ''' Reports nothing back: every error is caught here, so the caller cannot tell whether the
+    ''' marketplace accepted the call.
+    ''' </summary>
+    Sub _EK_starthandling(ByVal reference_order_number As String, ByVal token As String)
+
+        Dim decodedDoc As String
+        Dim myCmd As New MySqlCommand
+        myCmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_EK_ORDERS';"
+        Dim ENDPOINT_TINY As String = _execScalar(myCmd)
+
+        ' The order number is appended unescaped to the configured endpoint, so the stored value
+        ' must end where the order segment begins.
+        Dim myReq As HttpWebRequest = WebRequest.Create(ENDPOINT_TINY & reference_order_number & "/start-handling")
+        Try
+            myReq.Headers("Authorization") = "Bearer " & token
+            myReq.Headers("cache-control") = "no-cache"
+
+            myReq.Method = "POST"
+            myReq.ContentType = "application/json"
+            Dim strParams = ""
+
+            Dim myWriter As Stream = myReq.GetRequestStream
+            myWriter.Write(Encoding.UTF8.GetBytes(strParams), 0, Encoding.UTF8.GetBytes(strParams).Count)
+
+            Dim myRes As HttpWebResponse = myReq.GetResponse()
+            Dim stReader As IO.StreamReader = New StreamReader(myRes.GetResponseStream)
+            Dim data As String = stReader.ReadToEnd
+
+            decodedDoc = data
+
+
+        Catch ex As Exception
+            decodedDoc = ex.Message
+
+        End Try
+
+
+    End Sub
+
+End Module

@@ -1,0 +1,37 @@
+Public Class WarehouseEmbarqueRetailBoxes
+    Private Sub WarehouseEmbarqueRetailBoxes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        CartonQuantityTxt.Select()
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim CodebarText As String
+        Dim CartonQuantity As Integer
+        Dim MasterCartonQuantity As Integer
+        Dim CantidadLineaOrden As Integer
+        Dim CantidadLineaOrdenRegistrada As Integer
+        Dim CantidadMaxima As Integer
+
+        CodebarText = CodebarLbl.Text
+        ' Implicit conversion; empty or non-numeric text throws InvalidCastException.
+        CartonQuantity = CartonQuantityTxt.Text
+        MasterCartonQuantity = MasterCartonQuantityTxt.Text
+
+        CantidadLineaOrden = TotalQuantityRequestedLbl.Text
+        CantidadLineaOrdenRegistrada = ScannedQuantityLbl.Text
+
+        CantidadMaxima = CartonQuantity * MasterCartonQuantity
+
+        ' Example: 3 boxes of 12 pieces is 36; with 10 already scanned, 46 must not exceed the
+        ' requested quantity.
+        If CantidadMaxima + CantidadLineaOrdenRegistrada > CantidadLineaOrden Then
+            MsgBox("La cantidad es mayor a la solicitada")
+            Exit Sub
+        End If
+
+        ' Adds one grid row per box, each with the per-box piece count.
+        For index = 1 To CartonQuantity
+            WarehouseEmbarqueRetail._AddItemsToGrid(CodebarText, MasterCartonQuantity)
+        Next
+        Me.Dispose()
+    End Sub
+End Class

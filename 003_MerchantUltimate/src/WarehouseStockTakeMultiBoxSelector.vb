@@ -1,0 +1,19 @@
+Public Class WarehouseStockTakeMultiBoxSelector
+
+    Private Sub WarehouseStockTakeMultiBoxSelector_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' The caller sets the box count in this hidden label before showing the form; the default
+        ' 0 leaves the list empty.
+        Dim MaxQuantity As Integer = CInt(BoxQuantityMaxLbl.Text)
+        BoxQuantitySelectorCB.Items.Clear()
+        For BoxQuantitySelect As Integer = 1 To MaxQuantity
+            BoxQuantitySelectorCB.Items.Add(BoxQuantitySelect)
+        Next
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim BoxQuantitySelect As String = CStr(BoxQuantitySelectorCB.SelectedItem)
+        ' The choice goes back through the default instance of the stock-count form.
+        My.Forms.WarehouseStockTake.BoxQuantitySelectedLbl.Text = BoxQuantitySelect
+        Dispose()
+    End Sub
+End Class

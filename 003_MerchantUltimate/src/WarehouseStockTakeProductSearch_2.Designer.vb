@@ -1,0 +1,160 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class WarehouseStockTakeProductSearch_2
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(WarehouseStockTakeProductSearch_2))
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.GridRowIndexLbl = New System.Windows.Forms.Label()
+        Me.OfflineModeAlertLBL = New System.Windows.Forms.Label()
+        Me.SearchTxt = New System.Windows.Forms.TextBox()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.SourceFormLbl = New System.Windows.Forms.Label()
+        Me.GroupBox2.SuspendLayout()
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.DataGridView1)
+        Me.GroupBox2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GroupBox2.Location = New System.Drawing.Point(0, 68)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(800, 382)
+        Me.GroupBox2.TabIndex = 3
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "Resultados"
+        '
+        'DataGridView1
+        '
+        Me.DataGridView1.AllowUserToAddRows = False
+        Me.DataGridView1.AllowUserToDeleteRows = False
+        Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DataGridView1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DataGridView1.Location = New System.Drawing.Point(3, 16)
+        Me.DataGridView1.Name = "DataGridView1"
+        Me.DataGridView1.ReadOnly = True
+        Me.DataGridView1.Size = New System.Drawing.Size(794, 363)
+        Me.DataGridView1.TabIndex = 0
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.SourceFormLbl)
+        Me.GroupBox1.Controls.Add(Me.GridRowIndexLbl)
+        Me.GroupBox1.Controls.Add(Me.OfflineModeAlertLBL)
+        Me.GroupBox1.Controls.Add(Me.SearchTxt)
+        Me.GroupBox1.Controls.Add(Me.Button1)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GroupBox1.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(800, 68)
+        Me.GroupBox1.TabIndex = 2
+        Me.GroupBox1.TabStop = False
+        '
+        'GridRowIndexLbl
+        '
+        Me.GridRowIndexLbl.AutoSize = True
+        Me.GridRowIndexLbl.Location = New System.Drawing.Point(453, 31)
+        Me.GridRowIndexLbl.Name = "GridRowIndexLbl"
+        Me.GridRowIndexLbl.Size = New System.Drawing.Size(12, 13)
+        Me.GridRowIndexLbl.TabIndex = 5
+        Me.GridRowIndexLbl.Text = "x"
+        '
+        'OfflineModeAlertLBL
+        '
+        Me.OfflineModeAlertLBL.AutoSize = True
+        Me.OfflineModeAlertLBL.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.OfflineModeAlertLBL.ForeColor = System.Drawing.Color.Red
+        Me.OfflineModeAlertLBL.Location = New System.Drawing.Point(58, 48)
+        Me.OfflineModeAlertLBL.Name = "OfflineModeAlertLBL"
+        Me.OfflineModeAlertLBL.Size = New System.Drawing.Size(146, 17)
+        Me.OfflineModeAlertLBL.TabIndex = 4
+        Me.OfflineModeAlertLBL.Text = "Modo Offline Activado"
+        Me.OfflineModeAlertLBL.Visible = False
+        '
+        'SearchTxt
+        '
+        Me.SearchTxt.Location = New System.Drawing.Point(61, 25)
+        Me.SearchTxt.Name = "SearchTxt"
+        Me.SearchTxt.Size = New System.Drawing.Size(235, 20)
+        Me.SearchTxt.TabIndex = 3
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(302, 25)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(75, 23)
+        Me.Button1.TabIndex = 2
+        Me.Button1.Text = "Buscar"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(12, 28)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(43, 13)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Buscar:"
+        '
+        'SourceFormLbl
+        '
+        Me.SourceFormLbl.AutoSize = True
+        Me.SourceFormLbl.Location = New System.Drawing.Point(590, 30)
+        Me.SourceFormLbl.Name = "SourceFormLbl"
+        Me.SourceFormLbl.Size = New System.Drawing.Size(12, 13)
+        Me.SourceFormLbl.TabIndex = 6
+        Me.SourceFormLbl.Text = "x"
+        '
+        'WarehouseStockTakeProductSearch_2
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(800, 450)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "WarehouseStockTakeProductSearch_2"
+        Me.Text = "Busqueda de Productos"
+        Me.GroupBox2.ResumeLayout(False)
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents DataGridView1 As DataGridView
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents OfflineModeAlertLBL As Label
+    Friend WithEvents SearchTxt As TextBox
+    Friend WithEvents Button1 As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents GridRowIndexLbl As Label
+    Friend WithEvents SourceFormLbl As Label
+End Class
