@@ -23,7 +23,7 @@ namespace MerchantBLLWPF.Services
     public class RequestWM
     {
         [JsonProperty("shipments")]
-        public List<Shipment> shipments { get; set; }
+        public List<Shipment_> shipments { get; set; }
     }
 
     /// <summary>
@@ -33,7 +33,7 @@ namespace MerchantBLLWPF.Services
     public class Shipment_
     {
         [JsonProperty("shipmentLines")]
-        public List<ShipmentLine> shipmentLines { get; set; }
+        public List<ShipmentLine_> shipmentLines { get; set; }
 
         [JsonProperty("trackingNumber")]
         public string trackingNumber { get; set; }
