@@ -45,8 +45,8 @@ namespace MerchantBLLWPF.Modelos
 
         /// <summary>
         /// Para resultados de procedimientos (CALL ...): la tabla se llena dentro de un DataSet con
-        /// EnforceConstraints = false y sin llaves ni restricciones, así filas repetidas o nulos en
-        /// columnas NOT NULL de origen no impiden cargarla.
+        /// EnforceConstraints = false, sin llaves ni restricciones (filas repetidas o nulos no
+        /// impiden cargarla ni copiarla).
         /// </summary>
         public DataTable TraeDataTableWithoutConstraints(string sql, MySqlParameter[] parametros, CommandType tipo)
         {
@@ -55,11 +55,7 @@ namespace MerchantBLLWPF.Modelos
             DataTable dt = ds.Tables.Add();
             using (MySqlConnection cn = new MySqlConnection(cadena))
             using (MySqlDataAdapter da = new MySqlDataAdapter(Comando(cn, sql, parametros, tipo)))
-            {
-                da.MissingSchemaAction = MissingSchemaAction.Add;
                 da.Fill(dt);
-            }
-            dt.Constraints.Clear();
             return dt;
         }
 
