@@ -124,6 +124,14 @@ namespace ApiServer
             lock (Gate) return Orders.TryGetValue(service + "|" + orderId, out var o) ? (JObject)o.DeepClone() : null;
         }
 
+        /// <summary>Copies of every order stored for a service.</summary>
+        public static List<JObject> OrdersOf(string service)
+        {
+            lock (Gate)
+                return Orders.Where(kv => kv.Key.StartsWith(service + "|", StringComparison.OrdinalIgnoreCase))
+                    .Select(kv => (JObject)kv.Value.DeepClone()).ToList();
+        }
+
         // ---- numbers -----------------------------------------------------------------------------
 
         static readonly HashSet<string> Issued = new HashSet<string>();
