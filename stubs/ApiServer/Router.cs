@@ -30,21 +30,8 @@ namespace ApiServer
         public byte[] BodyBytes = new byte[0];
         public Dictionary<string, string> Route = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
 
-        /// <summary>The body as text. A body sent as one JSON string literal (a client that
-        /// serialized an already serialized JSON text) is unwrapped to the text it holds.</summary>
-        public string Body
-        {
-            get
-            {
-                var text = Encoding.UTF8.GetString(BodyBytes);
-                var t = text.Trim();
-                if (t.Length > 1 && t[0] == '"')
-                {
-                    try { return JsonConvert.DeserializeObject<string>(t); } catch { }
-                }
-                return text;
-            }
-        }
+        /// <summary>The body as text (UTF-8).</summary>
+        public string Body => Encoding.UTF8.GetString(BodyBytes);
 
         public string Header(string name) => Headers[name];
 
