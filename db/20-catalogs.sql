@@ -55,7 +55,6 @@ CREATE TABLE location (
   location_name VARCHAR(100) NOT NULL,
   location_type_id INT NOT NULL DEFAULT 1,
   barcode VARCHAR(50) NULL,
-  reference VARCHAR(100) NULL,
   pasillo VARCHAR(20) NULL,
   x INT NULL,
   y INT NULL,
