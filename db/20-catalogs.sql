@@ -257,6 +257,15 @@ CREATE TABLE `99Minutos_deliveryType` (
   serviceType_status TINYINT NOT NULL DEFAULT 1
 );
 
+-- Credentials and endpoints of each carrier's API (SP_Creator_GetCarrierCredentials returns
+-- the title/value pairs of one carrier).
+CREATE TABLE carrier_credentials (
+  carrier_name VARCHAR(50) NOT NULL,
+  title VARCHAR(50) NOT NULL,
+  value VARCHAR(500) NOT NULL,
+  PRIMARY KEY (carrier_name, title)
+);
+
 CREATE TABLE sr_envios_providers (
   provider VARCHAR(100) NOT NULL PRIMARY KEY
 );

@@ -418,7 +418,7 @@ CREATE TABLE sale_order_folio_listo (
   invoice_type_id INT NOT NULL,
   estatus TINYINT NOT NULL DEFAULT 1,
   date_created DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
-  UNIQUE KEY uq_folio (serie, folio, id_customer, invoice_type_id)
+  UNIQUE KEY uq_folio (serie, folio)
 );
 
 -- Marketplace data the program reads.
@@ -534,8 +534,6 @@ CREATE TABLE balance_header_new (
   id INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   channel_suffix VARCHAR(10) NOT NULL,
   customer_id INT NULL,
-  period_start DATE NULL,
-  period_end DATE NULL,
   charges DECIMAL(14,2) NOT NULL DEFAULT 0,
   payments DECIMAL(14,2) NOT NULL DEFAULT 0,
   balance DECIMAL(14,2) NOT NULL DEFAULT 0,

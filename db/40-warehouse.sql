@@ -538,3 +538,13 @@ CREATE TABLE merchantdao.extraction (
   user_id INT NULL,
   date_created DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP
 );
+
+-- Archived stock moves of orders (January-August 2022), read for the assignment date.
+CREATE TABLE stock_move_bitacora_ventas_enero_agosto_2022 (
+  id INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  sale_order_id INT NOT NULL,
+  product_id INT NULL,
+  quantity INT NOT NULL DEFAULT 0,
+  date_created DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  KEY ix_smbv_so (sale_order_id)
+);
