@@ -19,8 +19,9 @@ Partial Module ModelWarehouse
         mlAccount = "TOML"
         cmd.CommandText = "select `value` from m_configuration where `name` = 'MLM_ACCESS_TOKEN_" & mlAccount & "'"
         access_token = _execScalar(cmd)
+        cmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_ML_GETLABEL';"
         Try
-            endpoint_url = "https://api.mercadolibre.com/shipment_labels?shipment_ids=" & shipment_id & "&response_type=pdf&access_token=" & access_token
+            endpoint_url = _execScalar(cmd) & "?shipment_ids=" & shipment_id & "&response_type=pdf&access_token=" & access_token
             Dim myClient_I As New System.Net.WebClient
             myClient_I.DownloadFile(endpoint_url, folder_path + "\" + label_pdf)
             System.Threading.Thread.Sleep(250)
