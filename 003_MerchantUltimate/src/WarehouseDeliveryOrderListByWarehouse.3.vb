@@ -21,7 +21,7 @@ Imports Telerik.WinControls.Export
 Partial Public Class WarehouseDeliveryOrderListByWarehouse
     Inherits Telerik.WinControls.UI.RadForm
 
-    Private Sub DataGridView1_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
+    Private Sub DataGridView1_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
         If e.RowIndex >= 0 Then
 
             ' All colouring runs only when column 1 formats, yet it styles cells across the
@@ -183,7 +183,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         End Try
 
     End Function
-    Private Sub Button5_Click(sender As Object, e As EventArgs)
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim CurrentDate As DateTime = DateTime.Now
         Dim Path As String = "C:\MerchantExport"
         If Not IO.Directory.Exists(Path) Then
@@ -242,7 +242,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         Process.Start("C:\MerchantExport")
 
     End Sub
-    Private Sub DataGridView1_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
 
         ' Column indexes 2, 6, 11 and 12 choose the window to open, so reordering grid columns
         ' changes which cell opens what.
@@ -352,7 +352,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         End If
     End Sub
 
-    Private Sub SearchTxt_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub SearchTxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SearchTxt.KeyPress
         ' Enter runs the search; other keys pass through unchanged.
         If e.KeyChar = Convert.ToChar(ChrW(Keys.Return)) Then
             _SearchWarehouseDeliveryOrderList()
@@ -361,28 +361,28 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
 
 
 
-    Private Sub ActionMerchantCB_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ActionMerchantCB_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ActionMerchantCB.SelectedIndexChanged
     End Sub
 
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
         For i As Integer = 0 To DataGridView1.Rows.Count - 1
             DataGridView1.Rows.Item(i).Cells("chk").Value = True
         Next
     End Sub
 
 
-    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
 
     End Sub
 
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
         For i As Integer = 0 To DataGridView1.Rows.Count - 1
             DataGridView1.Rows.Item(i).Cells("chk").Value = False
         Next
     End Sub
 
 
-    Private Function ContMultiguia(cont As Integer, sale_order_id As String, carrier_name As String) As String
+    Friend Function ContMultiguia(cont As Integer, sale_order_id As String, carrier_name As String) As String
         Dim FilePDF As String
 
         ' Only orders with more than one package are merged. "CODIGO ENVIO" uses its own merge

@@ -11,7 +11,7 @@ Imports MerchantBLLWPF
 
 Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
     Inherits RadForm
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         If (RadMessageBox.Show("¿Al imprimir estos pedidos generará un picking list, desea continuar?", "Aviso", MessageBoxButtons.YesNo, RadMessageIcon.Question) = DialogResult.No) Then
             Return
         End If
