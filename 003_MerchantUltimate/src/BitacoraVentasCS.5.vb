@@ -34,7 +34,7 @@ Partial Public Class BitacoraVentasCS
         Dim lineas As String
         Dim iserviceResponse As String
         Dim wb As New System.Net.WebClient
-        Dim dr As Data.DataRow
+        Dim dr As System.Data.DataRow
         Dim strReference, strOrderID, strCustomerName, strCategory, strPre, pre, cant, strCustomerID, strItemName As String
         Dim intcustomerID As Integer
         Dim mensaje As Integer = RadMessageBox.Show("¿Esta a punto de hacer un cambio masivo en MERCHANT, desea continuar?", "Aviso", MessageBoxButtons.YesNo, RadMessageIcon.Question)

@@ -85,20 +85,20 @@ Public Class InventoryPrintLocation
             pdfTabl2.SetWidthPercentage({80.0F, 100.0F, 280.0F, 60.0F}, PageSize.A4.Rotate)
 
             Dim Hcell2 As New PdfPCell(New Phrase("Id_Ubic", FontFactory.GetFont("Arial", 12, True, 10, 1, BaseColor.BLACK)))
-            Hcell2.BackgroundColor = BaseColor.LIGHT_GRAY
+            Hcell2.BackgroundColor = BaseColor.LightGray
             Hcell2.HorizontalAlignment = 1
             pdfTabl2.AddCell(Hcell2)
             Hcell2 = New PdfPCell(New Phrase("UBICACION", FontFactory.GetFont("Arial", 12, True, 10, 1, BaseColor.BLACK)))
-            Hcell2.BackgroundColor = BaseColor.LIGHT_GRAY
+            Hcell2.BackgroundColor = BaseColor.LightGray
             Hcell2.HorizontalAlignment = 1
             pdfTabl2.AddCell(Hcell2)
             Hcell2 = New PdfPCell(New Phrase("CODIGO/SKU/DESCRIPCION", FontFactory.GetFont("Arial", 12, True, 10, 1, BaseColor.BLACK)))
             Hcell2.HorizontalAlignment = 1
-            Hcell2.BackgroundColor = BaseColor.LIGHT_GRAY
+            Hcell2.BackgroundColor = BaseColor.LightGray
             pdfTabl2.AddCell(Hcell2)
             Hcell2 = New PdfPCell(New Phrase("CANT.", FontFactory.GetFont("Arial", 12, True, 10, 1, BaseColor.BLACK)))
             Hcell2.HorizontalAlignment = 1
-            Hcell2.BackgroundColor = BaseColor.LIGHT_GRAY
+            Hcell2.BackgroundColor = BaseColor.LightGray
             pdfTabl2.AddCell(Hcell2)
             pdfTabl2.WidthPercentage = 100
             doc.Add(pdfTabl2)
@@ -360,16 +360,16 @@ Public Class InventoryPrintLocation
             pdfTabl2.SetWidthPercentage({120.0F, 320.0F, 70.0F}, PageSize.A4.Rotate)
 
             Dim Hcell2 As New PdfPCell(New Phrase("UBICACION", FontFactory.GetFont("Arial", 12, True, 10, 1, BaseColor.BLACK)))
-            Hcell2.BackgroundColor = BaseColor.LIGHT_GRAY
+            Hcell2.BackgroundColor = BaseColor.LightGray
             Hcell2.HorizontalAlignment = 1
             pdfTabl2.AddCell(Hcell2)
             Hcell2 = New PdfPCell(New Phrase("CODIGO/SKU/DESCRIPCION", FontFactory.GetFont("Arial", 12, True, 10, 1, BaseColor.BLACK)))
             Hcell2.HorizontalAlignment = 1
-            Hcell2.BackgroundColor = BaseColor.LIGHT_GRAY
+            Hcell2.BackgroundColor = BaseColor.LightGray
             pdfTabl2.AddCell(Hcell2)
             Hcell2 = New PdfPCell(New Phrase("CANT.", FontFactory.GetFont("Arial", 12, True, 10, 1, BaseColor.BLACK)))
             Hcell2.HorizontalAlignment = 1
-            Hcell2.BackgroundColor = BaseColor.LIGHT_GRAY
+            Hcell2.BackgroundColor = BaseColor.LightGray
             pdfTabl2.AddCell(Hcell2)
             pdfTabl2.WidthPercentage = 95
             doc.Add(pdfTabl2)

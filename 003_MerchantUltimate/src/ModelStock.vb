@@ -109,7 +109,7 @@ Module ModelStock
             queryDataset3.Parameters.AddWithValue("@product_id", product_id)
             _InsertUpdateData(queryDataset3)
 
-            _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, 2, move_type_id, source, promertyQuantity, comments)
+            _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, 2, move_type_id, source, promertyQuantity, comments)
 
             Return True
         Catch ex As Exception
@@ -168,7 +168,7 @@ Module ModelStock
                 _InsertUpdateData(queryDataset4)
                 Dim sumQuantity As Integer
                 sumQuantity = CInt(quantity)
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
 
             ElseIf move_type = 2 Then
 
@@ -182,7 +182,7 @@ Module ModelStock
                 Dim sumQuantity As Integer
                 sumQuantity = CInt(quantity * -1)
                 ' Guardamos el movimiento de Stock para Origen
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
 
                 ' El balance de destino
                 ' GET LAST BALANCE on location
@@ -210,7 +210,7 @@ Module ModelStock
 
                 ' Guardamos el movimiento de Stock para Destino
                 sumQuantity = CInt(quantity)
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, destination_location_id, source_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, destination_location_id, source_location_id, user_id, move_type, source_id, sumQuantity, comments)
 
             ElseIf move_type = 3 Then
 
@@ -242,7 +242,7 @@ Module ModelStock
                 ' Guardamos el movimiento de Stock para Origen
                 Dim sumQuantity As Integer
                 sumQuantity = CInt(quantity * -1)
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
 
 
             ElseIf move_type = 4 Or move_type = 9 Then ' Ajustar Stock
@@ -279,7 +279,7 @@ Module ModelStock
                 ' Omitimos guardar alguna traza si es 3 a 3
                 If source_location_id = 3 And destination_location_id = 3 Then
                 Else
-                    _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                    _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
                 End If
 
             ElseIf move_type = 5 Then ' Entrada de new existencias al stock
@@ -308,7 +308,7 @@ Module ModelStock
                 ' Guardamos el movimiento de Stock para Destino
                 Dim sumQuantity As Integer
                 sumQuantity = CInt(quantity)
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
 
 
             ElseIf move_type = 6 Then ' Transferencia entre ubicaciones
@@ -322,7 +322,7 @@ Module ModelStock
                 ' Guardamos el movimiento de Stock para Origen
                 Dim sumQuantity As Integer
                 sumQuantity = CInt(quantity * -1)
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
 
                 ' El balance de destino
 
@@ -351,7 +351,7 @@ Module ModelStock
 
                 ' Guardamos el movimiento de Stock para Destino
                 sumQuantity = CInt(quantity)
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, destination_location_id, source_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, destination_location_id, source_location_id, user_id, move_type, source_id, sumQuantity, comments)
 
             ElseIf move_type = 7 Then ' Entrada de nuevas existencias al stock por regreso de compra
 
@@ -364,7 +364,7 @@ Module ModelStock
                 ' Guardamos el movimiento de Stock para Origen
                 Dim sumQuantity As Integer
                 sumQuantity = CInt(quantity * -1)
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
 
                 ' El balance de destino
 
@@ -393,7 +393,7 @@ Module ModelStock
 
                 ' Guardamos el movimiento de Stock para Destino
                 sumQuantity = CInt(quantity)
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, destination_location_id, source_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, destination_location_id, source_location_id, user_id, move_type, source_id, sumQuantity, comments)
             ElseIf move_type = 8 Then ' Regresar al baance
 
                 ' GET LAST BALANCE on location
@@ -422,7 +422,7 @@ Module ModelStock
                 ' Guardamos el movimiento de Stock para Origen
                 Dim sumQuantity As Integer
                 sumQuantity = CInt(quantity * -1)
-                _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
+                _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, user_id, move_type, source_id, sumQuantity, comments)
             End If
 
             ' Success
@@ -556,7 +556,7 @@ Module ModelStock
 
         _InsertUpdateData(queryDataset4)
 
-        _AddStockMove(MerchantUltimate.MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, status_id, move_type, sale_order_id, quantity, comments)
+        _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, status_id, move_type, sale_order_id, quantity, comments)
 
     End Sub
     Public Sub _CleanFreeColumn()

@@ -432,7 +432,7 @@ Public Class WareHouseControlCancelados
             End If
             pk_header = piaspiras.SaveHeader(_Header)
         Catch ex As Exception
-            System.Windows.MessageBox.Show(errorMsg)
+            System.Windows.Forms.MessageBox.Show(errorMsg)
             Return 0
         End Try
         Return pk_header
@@ -518,10 +518,10 @@ Public Class WareHouseControlCancelados
                         myDataSet.Tables("Detalle").Rows.Add(Detail_row)
                     Next
 
-                    System.Windows.MessageBox.Show("La información se guardo correctammente.",
+                    System.Windows.Forms.MessageBox.Show("La información se guardo correctammente.",
                                                    "Información",
-                                                   System.Windows.MessageBoxButton.OK,
-                                                   System.Windows.MessageBoxImage.Information)
+                                                   System.Windows.Forms.MessageBoxButtons.OK,
+                                                   System.Windows.Forms.MessageBoxIcon.Information)
                     ' The PDF is built from the grid, not from the Detalle table filled above, and
                     ' only after the success message is closed.
                     cn.ExportPDF(batch, dgvControlcancelados, pallet_Header.UserName_Recibe, status)
@@ -534,7 +534,7 @@ Public Class WareHouseControlCancelados
             End If
 
         Catch ex As Exception
-            System.Windows.MessageBox.Show(ex.Message, "Error", System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Error)
+            System.Windows.Forms.MessageBox.Show(ex.Message, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
         ' Def_msg is non-empty only when the grid had no rows. Other failures are shown in a
         ' message box, and "" is still returned.
@@ -690,7 +690,7 @@ Public Class WareHouseControlCancelados
 
                 ErrorLbl.Text = String.Empty
                 If ItemTxt.Text = "" Then
-                    System.Windows.MessageBox.Show("escanee o digite un código.", caption)
+                    System.Windows.Forms.MessageBox.Show("escanee o digite un código.", caption)
                     ItemTxt.Text = ""
                     Exit Sub
                 End If
@@ -735,7 +735,7 @@ Public Class WareHouseControlCancelados
                 End If
             End If
         Catch ex As Exception
-            System.Windows.MessageBox.Show(ex.Message, caption)
+            System.Windows.Forms.MessageBox.Show(ex.Message, caption)
             ItemTxt.Text = String.Empty
             ItemTxt.Focus()
         End Try
@@ -759,7 +759,7 @@ Public Class WareHouseControlCancelados
         ' tracking input.
         If dgvBatchCancelados.Rows.Count <= 0 Then
 
-            result = System.Windows.MessageBox.Show(message, caption, buttons)
+            result = System.Windows.Forms.MessageBox.Show(message, caption, buttons)
             If result = DialogResult.Yes Then
                 ItemTxt.Enabled = False
                 TrackingNumberTXT.Focus()
