@@ -2,17 +2,16 @@ Module ModelPurchase
     ''' <summary>
     ''' Creates a purchase order header in status 1 (new) and returns its id, or 0 when it could not
     ''' be saved (the callers test the id as a Boolean). An empty appointment date is stored as
-    ''' NULL.
+    ''' NULL. Only the total with tax is kept; the views work the net total out of the lines.
     ''' </summary>
     Public Function _addPurchaseOderHeader(company_id, total_tax_inc, total_tax_exc, supplier_id, reference, comments, purchase_type_id, payment_form, appointment_date, appointment_contact) As Integer
         Dim queryDataset As New MySqlConnector.MySqlCommand
         Try
-            queryDataset.CommandText = "INSERT INTO `purchase_order_header` (`company_id`, `purchase_order_status_id`, `user_id`, `supplier_id`, `total_tax_inc`, `total_tax_exc`, `reference`, `comments`, `purchase_type_id`, `payment_form`, `appointment_date`, `appointment_contact`, `date_add`) VALUES (@company_id, 1, @user_id, @supplier_id, @total_tax_inc, @total_tax_exc, @reference, @comments, @purchase_type_id, @payment_form, @appointment_date, @appointment_contact, NOW());SELECT LAST_INSERT_ID()"
+            queryDataset.CommandText = "INSERT INTO `purchase_order_header` (`company_id`, `purchase_order_status_id`, `user_id`, `supplier_id`, `total_tax_inc`, `reference`, `comments`, `purchase_type_id`, `payment_form`, `appointment_date`, `appointment_contact`, `date_add`) VALUES (@company_id, 1, @user_id, @supplier_id, @total_tax_inc, @reference, @comments, @purchase_type_id, @payment_form, @appointment_date, @appointment_contact, NOW());SELECT LAST_INSERT_ID()"
             queryDataset.Parameters.AddWithValue("@company_id", company_id)
             queryDataset.Parameters.AddWithValue("@user_id", MDIParent1.UserID_lbl.Text)
             queryDataset.Parameters.AddWithValue("@supplier_id", supplier_id)
             queryDataset.Parameters.AddWithValue("@total_tax_inc", total_tax_inc)
-            queryDataset.Parameters.AddWithValue("@total_tax_exc", total_tax_exc)
             queryDataset.Parameters.AddWithValue("@reference", reference)
             queryDataset.Parameters.AddWithValue("@comments", comments)
             queryDataset.Parameters.AddWithValue("@purchase_type_id", purchase_type_id)
@@ -25,13 +24,14 @@ Module ModelPurchase
         End Try
     End Function
     ''' <summary>
-    ''' Adds a line to a purchase order. reference_order_number is the sale order the line is
-    ''' bought for and location_id where it is to be received (31 for kits). The order's type is
-    ''' kept on the header.
+    ''' Adds a line to a purchase order in status purchase_order_status_id (1, new). The sale line
+    ''' it is bought for keeps the link (_updSaleRowtoPurchase), the order's type is on the header
+    ''' and the location is chosen at reception, so reference, comments and location are not kept
+    ''' on the line.
     ''' </summary>
     Public Function _addPurchaseOrderRow(quantity, unit_cost_tax_inc, unit_cost_tax_exc, purchase_type_id, purchase_order_id, product_id, discount, reference_order_number, comments, location_id, purchase_order_status_id) As Boolean
         Dim queryDataset As New MySqlConnector.MySqlCommand
-        queryDataset.CommandText = "INSERT INTO `purchase_order_detail` (`purchase_order_id`, `product_id`, `quantity`, `unit_cost_tax_inc`, `unit_cost_tax_exc`, `discount`, `purchase_order_status_id`, `reference_order_number`, `comments`, `location_id`, `user_id`, `date_add`) VALUES (@purchase_order_id, @product_id, @quantity, @unit_cost_tax_inc, @unit_cost_tax_exc, @discount, @purchase_order_status_id, @reference_order_number, @comments, @location_id, @user_id, NOW());"
+        queryDataset.CommandText = "INSERT INTO `purchase_order_detail` (`purchase_order_id`, `product_id`, `quantity`, `unit_cost_tax_inc`, `unit_cost_tax_exc`, `discount`, `purchase_order_status_id`) VALUES (@purchase_order_id, @product_id, @quantity, @unit_cost_tax_inc, @unit_cost_tax_exc, @discount, @purchase_order_status_id);"
         queryDataset.Parameters.AddWithValue("@purchase_order_id", purchase_order_id)
         queryDataset.Parameters.AddWithValue("@product_id", product_id)
         queryDataset.Parameters.AddWithValue("@quantity", quantity)
@@ -39,22 +39,16 @@ Module ModelPurchase
         queryDataset.Parameters.AddWithValue("@unit_cost_tax_exc", unit_cost_tax_exc)
         queryDataset.Parameters.AddWithValue("@discount", discount)
         queryDataset.Parameters.AddWithValue("@purchase_order_status_id", purchase_order_status_id)
-        queryDataset.Parameters.AddWithValue("@reference_order_number", reference_order_number)
-        queryDataset.Parameters.AddWithValue("@comments", comments)
-        queryDataset.Parameters.AddWithValue("@location_id", location_id)
-        queryDataset.Parameters.AddWithValue("@user_id", MDIParent1.UserID_lbl.Text)
         Return _InsertUpdateData(queryDataset)
     End Function
     ' UPDATE AN EXISTING LINE (purchase_order_detail_id) OF THE PURCHASE ORDER
     Public Function _updPurchaseOrderRow(quantity, unit_cost_tax_inc, unit_cost_tax_exc, purchase_type_id, purchase_order_id, product_id, purchase_order_detail_id, location_id, reference_order_number) As Boolean
         Dim queryDataset As New MySqlConnector.MySqlCommand
-        queryDataset.CommandText = "UPDATE `purchase_order_detail` SET `product_id` = @product_id, `quantity` = @quantity, `unit_cost_tax_inc` = @unit_cost_tax_inc, `unit_cost_tax_exc` = @unit_cost_tax_exc, `location_id` = @location_id, `reference_order_number` = @reference_order_number WHERE purchase_order_detail_id = @purchase_order_detail_id AND purchase_order_id = @purchase_order_id"
+        queryDataset.CommandText = "UPDATE `purchase_order_detail` SET `product_id` = @product_id, `quantity` = @quantity, `unit_cost_tax_inc` = @unit_cost_tax_inc, `unit_cost_tax_exc` = @unit_cost_tax_exc WHERE purchase_order_detail_id = @purchase_order_detail_id AND purchase_order_id = @purchase_order_id"
         queryDataset.Parameters.AddWithValue("@product_id", product_id)
         queryDataset.Parameters.AddWithValue("@quantity", quantity)
         queryDataset.Parameters.AddWithValue("@unit_cost_tax_inc", unit_cost_tax_inc)
         queryDataset.Parameters.AddWithValue("@unit_cost_tax_exc", unit_cost_tax_exc)
-        queryDataset.Parameters.AddWithValue("@location_id", location_id)
-        queryDataset.Parameters.AddWithValue("@reference_order_number", reference_order_number)
         queryDataset.Parameters.AddWithValue("@purchase_order_detail_id", purchase_order_detail_id)
         queryDataset.Parameters.AddWithValue("@purchase_order_id", purchase_order_id)
         Return _InsertUpdateData(queryDataset)

@@ -45,13 +45,12 @@ Partial Module ModelWarehouse
     ' ONE LINE OF THE TRANSFER (mu_v_transferdetailinfo LISTS THEM, line_id IS ITS KEY)
     Public Sub _addTransferDetailRow(transfer_id, product_id, quantity, source_location_id, destination_location_id)
         Dim queryDataset As New MySqlConnector.MySqlCommand
-        queryDataset.CommandText = "INSERT INTO `transfer_detail` (`transfer_id`, `product_id`, `quantity`, `source_location_id`, `destination_location_id`, `user_id`, `date_created`) VALUES (@transfer_id, @product_id, @quantity, @source_location_id, @destination_location_id, @user_id, NOW());"
+        queryDataset.CommandText = "INSERT INTO `transfer_detail` (`transfer_id`, `product_id`, `quantity`, `source_location_id`, `destination_location_id`) VALUES (@transfer_id, @product_id, @quantity, @source_location_id, @destination_location_id);"
         queryDataset.Parameters.AddWithValue("@transfer_id", transfer_id)
         queryDataset.Parameters.AddWithValue("@product_id", product_id)
         queryDataset.Parameters.AddWithValue("@quantity", quantity)
         queryDataset.Parameters.AddWithValue("@source_location_id", source_location_id)
         queryDataset.Parameters.AddWithValue("@destination_location_id", destination_location_id)
-        queryDataset.Parameters.AddWithValue("@user_id", MDIParent1.UserID_lbl.Text)
         _InsertUpdateData(queryDataset)
     End Sub
 
