@@ -17,6 +17,7 @@ CREATE TABLE `user` (
   warehouse_returns INT NOT NULL DEFAULT 0,
   product_publication_actions INT NOT NULL DEFAULT 0,
   api_fedex_createlabel INT NOT NULL DEFAULT 0,
+  warehouse_cancel INT NOT NULL DEFAULT 0,
   printer1 VARCHAR(150) NULL,
   printer2 VARCHAR(150) NULL,
   date_add DATETIME NULL,

@@ -620,3 +620,25 @@ CREATE TABLE QuoteSKU (
   CP VARCHAR(10) NOT NULL,
   seller_sku VARCHAR(100) NOT NULL
 );
+
+-- Shipping-info changes made from the order form (ModelSales._insertPcgModificShippingInfo).
+CREATE TABLE pcg_modific_shipping_info (
+  pcg_modific_shipping_info_id INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  sale_order_id INT NOT NULL,
+  shipping_recipient VARCHAR(200) NULL,
+  shipping_address1 VARCHAR(255) NULL,
+  shipping_address2 VARCHAR(255) NULL,
+  shipping_city VARCHAR(100) NULL,
+  shipping_zipcode VARCHAR(10) NULL,
+  shipping_phone VARCHAR(50) NULL,
+  shipping_state VARCHAR(100) NULL,
+  shipping_neighborhood VARCHAR(150) NULL,
+  shipping_statecode VARCHAR(10) NULL,
+  product_id INT NULL,
+  weight DECIMAL(10,2) NULL,
+  height DECIMAL(10,2) NULL,
+  length DECIMAL(10,2) NULL,
+  width DECIMAL(10,2) NULL,
+  user_id INT NULL,
+  date_created DATETIME NULL
+);

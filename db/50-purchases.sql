@@ -50,6 +50,7 @@ CREATE TABLE purchase_order_detail (
   purchase_order_id INT NOT NULL,
   product_id INT NOT NULL,
   purchase_order_status_id INT NOT NULL DEFAULT 1,
+  purchase_order_substatus_id INT NULL,
   quantity INT NOT NULL DEFAULT 0,
   quantity_received INT NOT NULL DEFAULT 0,
   unit_cost_tax_inc DECIMAL(14,4) NOT NULL DEFAULT 0,

@@ -7,10 +7,10 @@ SET NAMES utf8mb4;
 -- Users (login: admin@merchant.mx / merchant).
 INSERT INTO `user` (user_id, user_name, user_fullname, email, password, active, warehouse_id, sales_reinvoicing,
                     warehouse_changestock, warehouse_returns, product_publication_actions, api_fedex_createlabel,
-                    printer1, printer2, date_add) VALUES
- (1, 'admin', 'Administrador Merchant', 'admin@merchant.mx', 'merchant', 1, 0, 1, 1, 1, 1, 1, 'ZEBRA', 'LASER', NOW()),
- (2, 'almacen', 'Operador Almacen CTI', 'almacen@merchant.mx', 'merchant', 1, 34, 0, 1, 1, 0, 0, 'ZEBRA', 'LASER', NOW()),
- (187, 'recibo', 'Recibo Devoluciones', 'recibo@merchant.mx', 'merchant', 1, 34, 0, 0, 1, 0, 0, 'ZEBRA', 'LASER', NOW());
+                    printer1, printer2, date_add, warehouse_cancel) VALUES
+ (1, 'admin', 'Administrador Merchant', 'admin@merchant.mx', 'merchant', 1, 0, 1, 1, 1, 1, 1, 'ZEBRA', 'LASER', NOW(), 1),
+ (2, 'almacen', 'Operador Almacen CTI', 'almacen@merchant.mx', 'merchant', 1, 34, 0, 1, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0),
+ (187, 'recibo', 'Recibo Devoluciones', 'recibo@merchant.mx', 'merchant', 1, 34, 0, 0, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0);
 
 -- Warehouses (1 own, 11 Sydarex, 28 showroom, 34 CTI Vallejo, 51 Sydarex 2; type 3 = dropship supplier).
 INSERT INTO warehouse (warehouse_id, warehouse_name, reference, warehouse_type_id, active, company, address_1, address_2,
@@ -163,7 +163,7 @@ INSERT INTO transfer_status (transfer_status_id, status_name) VALUES (1, 'Abiert
 INSERT INTO purchase_order_status (purchase_order_status_id, status_name) VALUES
  (1, 'Nueva'), (2, 'Completa'), (3, 'Incompleta'), (4, 'Cancelada'), (6, 'En transito');
 INSERT INTO purchase_order_substatus (purchase_order_substatus_id, substatus_name) VALUES (1, 'Por confirmar'), (2, 'Confirmada');
-INSERT INTO purchase_type (id_purchase_type, purchase_type_name) VALUES (1, 'Nacional'), (2, 'Importacion');
+INSERT INTO purchase_type (id_purchase_type, purchase_type_name) VALUES (1, 'Nacional'), (2, 'Importacion'), (3, 'Venta'), (10, 'Dropshipping');
 INSERT INTO purchase_payment_status (purchase_payment_status_id, purchase_payment_status_name) VALUES (1, 'Pendiente'), (2, 'Pagada');
 
 -- Actions per form (list contents).
@@ -468,3 +468,12 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('ENDPOINT_FEDEX_RATES', 'http://127.0.0.1:8089/fedex/rate/v1/rates/quotes', NOW()),
  ('ENDPOINT_CTIGROUP_CARGOWISE', 'http://127.0.0.1:8089/cti/CTIService.svc/', NOW()),
  ('ENDPOINT_LABELARY', 'http://127.0.0.1:8089/labelary/v1/printers/8dpmm/labels/4x6/0/', NOW());
+
+-- Settings read by ModelMeli and ModelZoho.
+INSERT INTO m_configuration (name, value, date_upd) VALUES
+ ('ENDPOINT_MELI_API', 'http://127.0.0.1:8089/mercadolibre', NOW()),
+ ('TOKEN-URL-ZOHO', 'http://127.0.0.1:8089/zoho/oauth/v2/token', NOW()),
+ ('client_id_zoho', 'zoho-client-local', NOW()),
+ ('client_secret_zoho', 'zoho-secret-local', NOW()),
+ ('refresh_token_zoho', 'zoho-refresh-local', NOW()),
+ ('TOKEN-REFRESH-ZOHO', 'zoho-access-expired', NOW());
