@@ -30,9 +30,9 @@ Partial Module ModelWarehouse
                 ' The stamp sits 170 points from the right edge (at the left edge on narrow labels).
                 Dim x As Integer = Math.Max(10, CInt(pagePDF.Width.Point) - 170)
                 gfx.DrawImage(PdfEdit.Drawing.XImage.FromFile("C:\MerchantExport\barcodes\bc_0" & sale_order_id & ".jpg"), New Point(x, 10))
-                gfx.DrawString("SKU: " & product_id, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 55))
-                gfx.DrawString("SELLER_SKU: " & seller_sku, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 65))
-                gfx.DrawString("QTY: " & quantity, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 75))
+                gfx.DrawString("SKU: " & product_id, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 62))
+                gfx.DrawString("SELLER_SKU: " & seller_sku, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 72))
+                gfx.DrawString("QTY: " & quantity, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 82))
                 gfx.Dispose()
             Next
             pdfDoc.SetLicenseInfo("companyName", "licenseKey")
@@ -93,7 +93,9 @@ Partial Module ModelWarehouse
                 Next
                 g.DrawString(CStr(code), New Font("Arial", 7), Brushes.Black, 10, 32)
             End Using
-            bmp.Save(barcode_path & "\bc_" & code & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            Using archivo As New System.IO.FileStream(barcode_path & "\bc_" & code & ".jpg", System.IO.FileMode.Create)
+                bmp.Save(archivo, System.Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
         End Using
     End Sub
 

@@ -92,7 +92,7 @@ Partial Public Class WarehouseDeliveryOrderList
                 End If
 
                 ' Color - PreVenta
-                If row.Cells("shipping_type").Value = "PreVenta" Then
+                If row.Cells("shipping_type").Value.ToString() = "PreVenta" Then
                     row.Cells("sale_order_id").Style.ForeColor = Color.Green
                 End If
 

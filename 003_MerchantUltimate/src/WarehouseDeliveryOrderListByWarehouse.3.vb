@@ -36,7 +36,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
                 ' or the lookup by name fails.
                 If DataGridView1.Columns.Item("mediation_status") Is Nothing Then
                 Else
-                    status = DataGridView1.Rows.Item(e.RowIndex).Cells("mediation_status").Value
+                    status = DataGridView1.Rows.Item(e.RowIndex).Cells("mediation_status").Value.ToString()
                     If status = "claim_opened" Or status = "dispute_opened" Then
                         DataGridView1.Rows.Item(e.RowIndex).Cells("sale_order_id").Style.BackColor = Color.IndianRed
                     ElseIf status = "claim_closed" Or status = "dispute_closed" Then

@@ -1,0 +1,179 @@
+' ModelWarehouse's labels, picking lists and shipment manifest (#12) and the delivery-order lists'
+' Load and Aplicar (#17), as the warehouse forms call them, against the MariaDB and stand-in server
+' that .ci/run started. Each test makes its own order under a fresh id.
+Public Class WarehouseTests
+
+    Private Shared ReadOnly Rnd As New Random()
+    Private ReadOnly so As Integer = 800000000 + Rnd.Next(100000000)
+
+    Public Sub New()
+        Global.MerchantUltimate.My.MyProject.Forms.MDIParent1.UserID_lbl.Text = "1"
+        ' The user's row as the login leaves it (user 1: every warehouse, printer1 ZEBRA, printer2 LASER).
+        ModelUser.ds_userinfo = ModelMain._GetDataSet(New MySqlCommand("SELECT * FROM `user` WHERE user_id = 1"), "ds_userinfo")
+        ' Under Mono, MONO_IOMAP maps the program's C:\MerchantExport\... file paths onto C:/MerchantExport/...
+        ' in the working directory, but Directory.CreateDirectory does not: the folders are made here.
+        For Each folder As String In {"guias", "ptk", "barcodes", "picking"}
+            IO.Directory.CreateDirectory(IO.Path.Combine("C:", "MerchantExport", folder))
+        Next
+    End Sub
+
+    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
+        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            cn.Open()
+            Using cmd As New MySqlCommand(text, cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Return Convert.ToString(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    ' One order line (so) of product 1001 / LIC-001, assigned (6) today, of the customer given.
+    Private Sub NewOrder(customer_id As Integer, shipping_id_number As String)
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, shipping_id_number, reference_order_number, tracking_number, shipment_provider) VALUES (@p0, @p1, @p2, @p3, @p4, 'FEDEX')", so, customer_id, shipping_id_number, "REF" & so, "TRK" & so)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, sale_order_status_id, quantity) VALUES (@p0, @p0, 1001, 6, 2)", so)
+        Sql("INSERT INTO sale_order_tracking (sale_order_id, sale_order_detail_id, sale_order_status_id, user_id) VALUES (@p0, @p0, 6, 1)", so)
+    End Sub
+
+    Private Shared Function PdfLabel(text As String) As String
+        Using ms As New IO.MemoryStream
+            Dim doc As New iTextSharp.text.Document(New iTextSharp.text.Rectangle(288, 432))
+            iTextSharp.text.pdf.PdfWriter.GetInstance(doc, ms)
+            doc.Open()
+            doc.Add(New iTextSharp.text.Paragraph(text))
+            doc.Close()
+            Return Convert.ToBase64String(ms.ToArray())
+        End Using
+    End Function
+
+    Private Shared Function PdfText(pdf As Byte(), page As Integer) As String
+        Return iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(New iTextSharp.text.pdf.PdfReader(pdf), page, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy())
+    End Function
+
+    ' The file the print stand-in copied for a document name, the newest one.
+    Private Shared Function Printed(name As String) As String
+        Dim dir As String = Environment.GetEnvironmentVariable("MERCHANT_PRINT_DIR")
+        If String.IsNullOrEmpty(dir) Then dir = IO.Path.Combine(Environment.CurrentDirectory, "print")
+        Return IO.Directory.GetFiles(dir, "*_" & name).OrderBy(Function(f) IO.File.GetLastWriteTime(f)).Last()
+    End Function
+
+    ' Runs a form action answering Yes/OK to the message boxes it shows.
+    Private Shared Sub Answering(action As Action)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If f.Modal Then f.DialogResult = DialogResult.Yes
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MercadoLibreLabelIsStampedWrittenAndReadBackAsBase64()
+        NewOrder(27, CStr(10000000 + Rnd.Next(89999999)))
+        Dim shipment As String = Sql("SELECT shipping_id_number FROM sale_order_header WHERE sale_order_id = @p0", so)
+
+        Dim label As String = ModelWarehouse._downloadB64_MLLabel_BETA(so, shipment, 1001, "LIC-001", 2, "MEL Distribution")
+
+        Assert.StartsWith("JVBER", label)
+        Assert.Equal(label, Convert.ToBase64String(IO.File.ReadAllBytes("C:\MerchantExport\guias\" & so & ".pdf")))
+        Dim text As String = PdfText(Convert.FromBase64String(label), 1)
+        Assert.Contains(shipment, text)
+        Assert.Contains("SELLER_SKU: LIC-001", text)
+        ModelWarehouse._printLabel_Laser(so, 1, "x-x", False)
+        Assert.StartsWith("LASER_", IO.Path.GetFileName(Printed(so & ".pdf")))
+    End Sub
+
+    <Fact>
+    Public Sub MultiguiaLabelsAreMergedOldestFirst()
+        NewOrder(81, "")
+        Sql("INSERT INTO sale_order_tracking_number (sale_order_id, tracking_number, tracking_base64, label_type) VALUES (@p0, 'A', @p1, 1), (@p0, 'B', @p2, 1), (@p0, 'W', @p3, 3)", so, PdfLabel("GUIA A"), PdfLabel("GUIA B"), PdfLabel("GARANTIA"))
+
+        Assert.Equal(2, ModelWarehouse._isMultiguia(so, 1))
+        Dim merged As Byte() = Convert.FromBase64String(ModelWarehouse._mergeTrackingLabelBase4(so, 2, 1, "FEDEX"))
+        Assert.Equal(2, New iTextSharp.text.pdf.PdfReader(merged).NumberOfPages)
+        Assert.Contains("GUIA A", PdfText(merged, 1))
+        Assert.Contains("GUIA B", PdfText(merged, 2))
+        ' More labels than the order keeps: no merge.
+        Assert.Equal("0", ModelWarehouse._mergeTrackingLabelBase4(so, 3, 1, "FEDEX"))
+        Assert.Contains("GARANTIA", PdfText(Convert.FromBase64String(ModelWarehouse._getTrackingNumberBase64(so, 3, False)), 1))
+    End Sub
+
+    <Fact>
+    Public Sub PickingListTakesAnOrderOnceAndIsPrinted()
+        NewOrder(23, "")
+        Dim batch As String = "T" & so
+
+        Assert.Null(ModelWarehouse._CanAddPickingListNew(New String() {CStr(so)}))
+        ModelWarehouse._addPickingListNew(New String() {CStr(so)}, batch, 1)
+        Assert.False(ModelWarehouse._CanAddPickingList(so))
+        Dim enOtro As DataSet = ModelWarehouse._CanAddPickingListNew(New String() {CStr(so), CStr(so + 1)})
+        Assert.Equal(CStr(so), enOtro.Tables(0).Rows.Cast(Of DataRow)().Single()("sale_order_id").ToString())
+
+        Assert.True(ModelWarehouse._CanPrintPickingList(batch))
+        ModelWarehouse._printPickingListNew(batch)
+        Dim text As String = PdfText(IO.File.ReadAllBytes(Printed("picking_" & batch & ".pdf")), 1)
+        Assert.Contains(CStr(so), text)
+        Assert.Contains("LIC-001", text)
+    End Sub
+
+    <Fact>
+    Public Sub ShipmentManifestIsAddedAndPrintedForItsOperator()
+        Dim batch As String = "M" & so
+        ModelWarehouse._addShipmentManifest("TRK" & so, 1, 1, batch, "Juan Operador", "ABC123")
+        ' The manifest query of WarehouseEmbarque's "Cerrar".
+        Dim ds As DataSet = ModelMain._GetDataSet(New MySqlCommand("SELECT a.tracking_number, a.carrier_id, b.carrier_name, a.batch, c.reference, d.user_name, a.date_created, a.date_printed FROM shipment_manifest AS a INNER JOIN carrier AS b ON a.carrier_id = b.carrier_id INNER JOIN warehouse AS c ON a.warehouse_id = c.warehouse_id INNER JOIN `user` AS d ON a.user_id = d.user_id WHERE a.batch = '" & batch & "';"), "batch_ds")
+
+        ModelWarehouse._printShipmentManifest("FEDEX", batch, ds)
+
+        Dim text As String = PdfText(IO.File.ReadAllBytes(Printed("manifiesto_" & batch & ".pdf")), 1)
+        Assert.Contains("TRK" & so, text)
+        Assert.Contains("Juan Operador", text)
+        Assert.Contains("Total: 1", text)
+    End Sub
+
+    ' WarehouseDeliveryOrderListByWarehouseNew as the older version's copy: its Load fills its own
+    ' lists, Enter in its search box fills its grid, and its Aplicar ships the ticked line.
+    <Fact>
+    Public Sub DeliveryOrdersByWarehouseNewSearchesAndShipsTheTickedLine()
+        NewOrder(23, "")
+        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
+        f.Show()
+        Assert.Equal("--Todos--", f.CustomerIdLB.Text)
+        f.SearchTxt.Text = CStr(so)
+        Answering(Sub() f._SearchWarehouseDeliveryOrderList())
+        Dim row As DataGridViewRow = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so))
+        row.Cells("chk").Value = True
+        f.ActionMerchantCB.SelectedValue = "Embarcado"
+
+        Answering(Sub() f.Button2.PerformClick())
+
+        Assert.Equal("11", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AplicarWritesTheResultOfTheTickedRowToTheLog()
+        NewOrder(23, "")
+        Dim f As New WarehouseDeliveryOrderList
+        f.Show()
+        f.SearchTxt.Text = CStr(so)
+        Answering(Sub() f.Button3.PerformClick())
+        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
+        f.ActionMerchantCB.SelectedValue = "Embarcado"
+
+        Answering(Sub() f.Button2.PerformClick())
+
+        Dim log As DataGridViewRow = Global.MerchantUltimate.My.MyProject.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows(0)
+        Assert.Equal({CStr(so), "OK", "Embarcado"}, {CStr(log.Cells(0).Value), CStr(log.Cells(1).Value), CStr(log.Cells(2).Value)})
+        Assert.Equal("11", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
+        f.Close()
+    End Sub
+
+End Class
