@@ -355,7 +355,7 @@ Partial Public Class AMPM
             Return False
         End Try
     End Function
-    Public Sub GenerateRequestShipment() Implements IGeneralCarrier.GenerateRequestShipment
+    Public Sub GenerateRequestShipment()
         Try
             ''''''''''''''''multiguia '''''''''''''''''''''''''
 
@@ -447,7 +447,7 @@ Partial Public Class AMPM
             _requestShipment = Nothing
         End Try
     End Sub
-    Public Function SendRequestShipment() As ResponseNewShipment Implements IGeneralCarrier.SendRequestShipment
+    Public Function SendRequestShipment() As ResponseNewShipment
         Dim ok As Object = Nothing
         Try
             Dim rNewShipment As RestSharp.IRestResponse = _ApiHandler(ApiCredentials("UrlShipments"), Method.POST, New Dictionary(Of String, String) From {
@@ -494,7 +494,7 @@ Partial Public Class AMPM
     End Function
 
     Public Function SplitZplNConvertBase64(labelZpl As String, Optional width As Single = 102,
-                                           Optional ByVal height As Single = 153) As Dictionary(Of String, String) Implements IGeneralCarrier.SplitZplNConvertBase64
+                                           Optional ByVal height As Single = 153) As Dictionary(Of String, String)
 
         Try
 
@@ -691,7 +691,7 @@ Partial Public Class AMPM
     ''' Same checks and filtering as QuoteList. Each row also carries the current multipack item
     ''' and, for a zip quote, the zip code used.
     ''' </summary>
-    Public Async Function QuoteListAsync() As Task(Of List(Of String()))
+    Public Async Function QuoteListAsync() As Task(Of List(Of String())) Implements IGeneralCarrier.QuoteListAsync
 
         Dim lstRates As New List(Of String())
 
@@ -762,7 +762,7 @@ Partial Public Class AMPM
     End Function
 
 #Region "GetTrackingStatus"
-    Public Async Function GetTrackingStatus() As Task(Of Object)
+    Public Async Function GetTrackingStatus() As Task(Of Object) Implements IGeneralCarrier.GetTrackingStatus
         Try
 
             _requestTracking = New List(Of RequestTracking)

@@ -125,18 +125,18 @@ Module ModelFedex
     ''' </summary>
     Public Function GetFedexRateByZip(allData As Dictionary(Of String, String), service_type As String) As String()
         Try
-            Dim request = New Fedex.Quotes.AtributosRequestQuoteByZipFedex With {
-                    .accountNumber = New Fedex.Quotes.AccountNumber With {
+            Dim request = New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.RequestRates With {
+                    .accountNumber = New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.AccountNumber With {
                         .value = ConfigurationManager.AppSettings("AccountNumber")
-                    }, .requestedShipment = New Fedex.Quotes.RequestedShipment With {
-                        .shipper = New Fedex.Quotes.Shipper With {
-                            .address = New Fedex.Quotes.Address With {
+                    }, .requestedShipment = New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.RequestedShipment With {
+                        .shipper = New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.Shipper With {
+                            .address = New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.Address With {
                                 .postalCode = allData("FromPostalcode"),
                                 .countryCode = "MX"
                             }
                         },
-                        .recipient = New Fedex.Quotes.Recipient With {
-                            .address = New Fedex.Quotes.Address With {
+                        .recipient = New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.Recipient With {
+                            .address = New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.Address With {
                                 .postalCode = allData("ToPostalcode"),
                                 .countryCode = "MX"
                             }
@@ -148,14 +148,14 @@ Module ModelFedex
                         .pickupType = "USE_SCHEDULED_PICKUP",
                         .packagingType = "YOUR_PACKAGING",
                         .totalWeight = Double.Parse(allData("Weight")),
-                        .requestedPackageLineItems = New List(Of Fedex.Quotes.RequestedPackageLineItem)() From {
-                            New Fedex.Quotes.RequestedPackageLineItem With {
+                        .requestedPackageLineItems = New List(Of Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.RequestedPackageLineItem)() From {
+                            New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.RequestedPackageLineItem With {
                                 .groupPackageCount = 1,
-                                .weight = New Fedex.Quotes.Weight With {
+                                .weight = New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.Weight With {
                                     .units = "KG",
                                     .value = Double.Parse(allData("Weight"))
                                 },
-                                .dimensions = New Fedex.Quotes.Dimensions With {
+                                .dimensions = New Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.Dimensions With {
                                     .length = Double.Parse(allData("Length")),
                                     .width = Double.Parse(allData("Width")),
                                     .height = Double.Parse(allData("Height")),
@@ -179,7 +179,8 @@ Module ModelFedex
                 Dim token As String = ModelMain._execScalar(_cmdParams)
 
                 ' Configuramos la URL y los encabezados
-                Dim client = New RestClient("https://apis.fedex.com/rate/v1/rates/quotes")
+                _cmdParams.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_FEDEX_RATES'"
+                Dim client = New RestClient(ModelMain._execScalar(_cmdParams))
                 Dim request2 = New RestRequest("", Method.POST, DataFormat.Json)
                 request2.AddHeader("Authorization", "Bearer " & token)
                 request2.AddHeader("Content-Type", "application/json")
@@ -192,7 +193,7 @@ Module ModelFedex
                 Select Case response.StatusCode
                     Case HttpStatusCode.OK
 
-                        Dim result = JsonConvert.DeserializeObject(Of Fedex.Quotes.ResponseRates)(response.Content)
+                        Dim result = JsonConvert.DeserializeObject(Of Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.ResponseRates)(response.Content)
                         ' Only the first rate reply and its first rated shipment are read. The
                         ' array is carrier name, service type, "5", then total net charge as text.
                         Dim allDataFedex As String() = {"Fedex", result.output.rateReplyDetails(0).serviceType, "5", result.output.rateReplyDetails(0).ratedShipmentDetails(0).totalNetCharge.ToString()}
@@ -248,7 +249,7 @@ Module ModelFedex
             Dim response As IRestResponse = client.Execute(request2)
 
             If response.StatusCode = HttpStatusCode.OK Then
-                Dim result_token = JsonConvert.DeserializeObject(Of Fedex.Token.ResponseToken)(response.Content)
+                Dim result_token = JsonConvert.DeserializeObject(Of Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Token.ResponseToken)(response.Content)
                 ' date_upd keeps just the day (yyyy-MM-dd), not the time.
                 functions.EjecutaConsulta("UPDATE m_configuration SET value = @value, date_upd = @date_upd where name= 'TOKEN-REFRESH-FEDEX'", {New MySqlConnector.MySqlParameter("@value", result_token.access_token), New MySqlConnector.MySqlParameter("@date_upd", Date.Now.ToString("yyyy-MM-dd"))}, CommandType.Text)
             End If

@@ -49,7 +49,7 @@ Module ModelSrEnvios
             Dim cmd As New MySqlConnector.MySqlCommand
             cmd.CommandText = "select value from m_configuration where name = 'ENDPOINT_SRENVIOS'"
             Dim espoint As String = _execScalar(cmd)
-            Dim myRequest As RestClient = New RestClient("https://api.skydropx.com/v1/quotations")
+            Dim myRequest As RestClient = New RestClient(espoint)
             Dim myRestRequest As RestRequest = New RestRequest(String.Empty, Method.POST, DataFormat.Json)
             myRestRequest.AddHeader("Authorization", "Bearer " & "YOUR_API_TOKEN")
             myRestRequest.AddHeader("Content-Type", "application/json")

@@ -526,7 +526,7 @@ Public Class Sendex
     End Sub
 
 
-    Public Async Function QuoteListAsync() As Task(Of List(Of String()))
+    Public Async Function QuoteListAsync() As Task(Of List(Of String())) Implements IGeneralCarrier.QuoteListAsync
         Dim Quotes = New List(Of String())
         Try
             If Not Me.CarrierIsActive("ACTIVE_CUSTOMERS_SENDEX_MERCH", Me.Order.customer_id) And Not Me.Order.QuoteByZip Then
@@ -605,7 +605,7 @@ Public Class Sendex
     ''' Returns the parsed JObject. A body that is not a JSON object throws, and the result is
     ''' Nothing. A 401 is not retried.
     ''' </summary>
-    Public Async Function GetTrackingStatus() As Task(Of Object)
+    Public Async Function GetTrackingStatus() As Task(Of Object) Implements IGeneralCarrier.GetTrackingStatus
         Try
             Me._requestTracking = New MerchantUltimate.Models.Sendex.Tracking.RequestTracking() With {
                 .parcel_id = 6,

@@ -144,7 +144,7 @@ Public Class ShippmentQuoteSKU
             'srenvios
             Dim listRates As List(Of String()) = ModelSrEnvios.QuoteByZip(dictFedex)
             If Not IsNothing(listRates) Then
-                For Each rate In listRates
+                For Each rate As String() In listRates
                     ShippmentQuoteDataGridView.Rows.Add({seller_sku, oOrder.shipping_zipcode, rate(0).ToString(), rate(1).ToString(), rate(2).ToString(), rate(3).ToString()})
                 Next
             End If
@@ -171,7 +171,7 @@ Public Class ShippmentQuoteSKU
             UpdateProps(oT1Envios, oOrder, oWarehouse)
             Dim rateList = oT1Envios.QuoteList()
             If Not IsNothing(rateList) Then
-                For Each rate In rateList
+                For Each rate As String() In rateList
                     ' T1 and AMPM rate arrays are read from index 1 to 4 for carrier, service,
                     ' days and price, while every other carrier fills indexes 0 to 3.
                     ShippmentQuoteDataGridView.Rows.Add({seller_sku, oOrder.shipping_zipcode, rate(1).ToString(), rate(2).ToString(), rate(3).ToString(), rate(4).ToString()})
@@ -182,7 +182,7 @@ Public Class ShippmentQuoteSKU
             Dim ratesList4 = oAMPM.QuoteList()
             If Not IsNothing(ratesList4) Then
 
-                For Each rate In ratesList4
+                For Each rate As String() In ratesList4
                     ShippmentQuoteDataGridView.Rows.Add({seller_sku, oOrder.shipping_zipcode, rate(1).ToString(), rate(2).ToString(), rate(3).ToString(), rate(4).ToString()})
                 Next
             End If

@@ -6,11 +6,6 @@ Imports Telerik.WinControls.UI
 Partial Public Class ShippmentReturnList
     Inherits Telerik.WinControls.UI.RadForm
 
-    Public Property Ancho As Integer
-    Public Property Alto As Integer
-    Public Property Largo As Integer
-    Public Property Peso As Integer
-
 
     Private Sub ShippmentReturnList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         DataGridViewSrEnvios.Rows.Clear()

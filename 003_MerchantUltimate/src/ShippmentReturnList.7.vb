@@ -50,7 +50,7 @@ Partial Public Class ShippmentReturnList
 
         quotes.Clear()
 
-        For Each _quote In results
+        For Each _quote As List(Of String()) In results
 
             ' Carriers that return Nothing or an empty list add no rows.
             If _quote IsNot Nothing Then
@@ -104,6 +104,14 @@ Partial Public Class ShippmentReturnList
         Button1.Enabled = True
         btnCreateLabel.Enabled = True
 
+    End Sub
+
+    ''' <summary>
+    ''' Una fila de cotizacion en el orden de las columnas: chk, provider, service_level_name,
+    ''' days, total_pricing, id_rate; los valores que sobran no tienen columna.
+    ''' </summary>
+    Private Sub fillDataGridView(_quote As String())
+        DataGridViewSrEnvios.Rows.Add(_quote)
     End Sub
 
 End Class

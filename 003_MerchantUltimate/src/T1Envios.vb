@@ -270,7 +270,7 @@ Public Class T1Envios
     '''     Controller entre la generación y el llamado a la API
     ''' </summary>
     ''' <returns></returns>
-    Public Function CreateLabel() As Boolean
+    Public Function CreateLabel() As Boolean Implements IGeneralCarrier.CreateLabel
         Try
             ' With multipack items, the loop count is Order.quantity parsed as an integer;
             ' otherwise it is Order.Guides. A non-numeric quantity throws and ends in the catch
@@ -646,7 +646,7 @@ Public Class T1Envios
         End Try
     End Sub
 
-    Public Async Function QuoteListAsync() As Task(Of List(Of String()))
+    Public Async Function QuoteListAsync() As Task(Of List(Of String())) Implements IGeneralCarrier.QuoteListAsync
         Dim data As New List(Of String())
 
         Try
@@ -730,7 +730,7 @@ Public Class T1Envios
         End Try
     End Function
 
-    Public Async Function GetTrackingStatus() As Task(Of Object)
+    Public Async Function GetTrackingStatus() As Task(Of Object) Implements IGeneralCarrier.GetTrackingStatus
         Try
         Catch ex As Exception
             Return Nothing

@@ -58,9 +58,9 @@ Public Class _99Minutos
                 Tuple.Create(25000.0, 900000.0, "xl")
             }
 
-    Public Property ApiCredentials As Dictionary(Of String, String)
-    Public Property Order As RequiredCarriersProps
-    Public Property Sender As TableWarehouse
+    Public Property ApiCredentials As Dictionary(Of String, String) Implements IGeneralCarrier.ApiCredentials
+    Public Property Order As RequiredCarriersProps Implements IGeneralCarrier.Order
+    Public Property Sender As TableWarehouse Implements IGeneralCarrier.Sender
 
     ''' <summary>
     ''' This constructor does not call Login, so delivery types and error texts are not read from
@@ -130,7 +130,7 @@ Public Class _99Minutos
             If jsonRspQuoted?.Message Is Nothing OrElse jsonRspQuoted.Message.Count <= 0 Then Return Nothing
 
             'Filtrar solo los que estan en la _transientDt
-            Dim filteredServices As List(Of Message) = jsonRspQuoted.Message.Where(Function(msg) ActiveServices.Contains(msg.DeliveryType.Description.ToString())).ToList()
+            Dim filteredServices As List(Of Global.MerchantUltimate.MerchantUltimate.Models._99Minutos.Quotes.Message) = jsonRspQuoted.Message.Where(Function(msg) ActiveServices.Contains(msg.DeliveryType.Description.ToString())).ToList()
             If filteredServices Is Nothing OrElse filteredServices.Count <= 0 Then Return Nothing
 
             For Each item In filteredServices
@@ -644,7 +644,8 @@ Public Class _99Minutos
         Try
             Dim conector As New MySqlConnector.MySqlCommand
 
-            Dim url As String = "https://delivery.99minutos.com/api/v1/"
+            conector.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_99MINUTOS';"
+            Dim url As String = _execScalar(conector)
             conector.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_99MINUTOS_APIKEY';"
 
             Dim credencial As String = _execScalar(conector)
@@ -851,7 +852,7 @@ Public Class _99Minutos
             If jsonRspQuoted?.Message Is Nothing OrElse jsonRspQuoted.Message.Count <= 0 Then Return Nothing
 
             'Filtrar solo los que estan en la _transientDt
-            Dim filteredServices As List(Of Message) = jsonRspQuoted.Message.Where(Function(msg) ActiveServices.Contains(msg.DeliveryType.Description.ToString())).ToList()
+            Dim filteredServices As List(Of Global.MerchantUltimate.MerchantUltimate.Models._99Minutos.Quotes.Message) = jsonRspQuoted.Message.Where(Function(msg) ActiveServices.Contains(msg.DeliveryType.Description.ToString())).ToList()
             If filteredServices Is Nothing OrElse filteredServices.Count <= 0 Then Return Nothing
 
             For Each item In filteredServices
@@ -919,7 +920,7 @@ Public Class _99Minutos
     ''' Returns the first element of the tracking array; an empty array or a non-array body makes
     ''' this return Nothing.
     ''' </summary>
-    Public Async Function GetTrackingStatus() As Task(Of Object)
+    Public Async Function GetTrackingStatus() As Task(Of Object) Implements IGeneralCarrier.GetTrackingStatus
         Try
             ' Diccionario para los encabezados de la solicitud HTTP
             Dim headers As Dictionary(Of String, String) = New Dictionary(Of String, String)

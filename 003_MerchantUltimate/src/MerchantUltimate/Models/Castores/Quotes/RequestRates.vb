@@ -1,7 +1,7 @@
 Namespace MerchantUltimate.Models.Castores.Quotes
 Public Class RequestRates
-    Public Property origin As Origin
-    Public Property destination As Destination
+    Public Property origin As From
+    Public Property destination As [To]
     ''' <summary>
     ''' A single Packages object, not a list.
     ''' </summary>

@@ -10,7 +10,7 @@ Public Class Package
     Public Property [type] As Double
     Public Property quantity As Integer
     Public Property weight As Double
-    Public Property dimensions As Dimensions
+    Public Property dimensions As Quotes.Dimensions
 End Class
 
 

@@ -64,12 +64,12 @@ Namespace MerchantUltimate.Models.Fedex.Quotes
         ''' <summary>
         ''' Property Code: freightDiscounts
         ''' </summary>
-        Public Property freightDiscounts As List(Of FreightDiscount)
+        Public Property freightDiscounts As List(Of Shipment.FreightDiscount)
 
         ''' <summary>
         ''' Property Code: surcharges
         ''' </summary>
-        Public Property surcharges As List(Of SurCharge)
+        Public Property surcharges As List(Of Shipment.Surcharge)
 
         ''' <summary>
         ''' Property Code: currency

@@ -9,6 +9,6 @@ Public Class RateReplyDetail
     Public Property ratedShipmentDetails As List(Of RatedShipmentDetail)
     Public Property operationalDetail As OperationalDetail
     Public Property signatureOptionType As String
-    Public Property serviceDescription As ServiceDescription
+    Public Property serviceDescription As Shipment.ServiceDescription
 End Class
 End Namespace

@@ -8,12 +8,12 @@ Public Class ShipmentRateDetail
     Public Property fuelSurchargePercent As Double
     Public Property totalSurcharges As Double
     Public Property totalFreightDiscount As Double
-    Public Property freightDiscount As List(Of FreightDiscount)
+    Public Property freightDiscount As List(Of Shipment.FreightDiscount)
     ''' <summary>
     ''' Lists stay null, not empty, when the reply omits them.
     ''' </summary>
-    Public Property surCharges As List(Of SurCharge)
-    Public Property taxes As List(Of Taxis)
+    Public Property surCharges As List(Of Shipment.Surcharge)
+    Public Property taxes As List(Of Shipment.Taxis)
     Public Property pricingCode As String
     Public Property totalBillingWeight As TotalBillingWeight
     Public Property dimDivisorType As String
