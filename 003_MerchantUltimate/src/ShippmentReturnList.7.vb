@@ -106,12 +106,4 @@ Partial Public Class ShippmentReturnList
 
     End Sub
 
-    ''' <summary>
-    ''' Una fila de cotizacion en el orden de las columnas: chk, provider, service_level_name,
-    ''' days, total_pricing, id_rate; los valores que sobran no tienen columna.
-    ''' </summary>
-    Private Sub fillDataGridView(_quote As String())
-        DataGridViewSrEnvios.Rows.Add(_quote)
-    End Sub
-
 End Class

@@ -235,6 +235,50 @@ Public Class GeneralCarrier
     End Function
 
     ''' <summary>
+    ''' Registra las guias que una paqueteria acaba de crear (numero de guia → etiqueta en base64),
+    ''' como lo hace AMPM al final de CreateLabel: una llamada a SP_Creator_RegisterGuides por guia
+    ''' con el costo cotizado repartido entre ellas; con la primera guia, la devolucion (LabelType 2)
+    ''' o la garantia (LabelType 3); la marca de multiguia cuando son dos o mas y se actualiza el
+    ''' encabezado; y la primera guia en SaleOrderDetailForm.
+    ''' </summary>
+    Public Sub RegisterGuides(order As DB.RequiredCarriersProps, carrierName As String, carrierId As String, labels As Dictionary(Of String, String))
+        For Each label As KeyValuePair(Of String, String) In labels
+            Dim registerCmd As New MySqlCommand("CALL SP_Creator_RegisterGuides(@saleOrderId, @trackingNumber, @carrierName, @carrierId, @serviceType, @amount, @labelType, @userId, @label, @updateHeader)")
+            registerCmd.Parameters.AddWithValue("@saleOrderId", order.sale_order_id)
+            registerCmd.Parameters.AddWithValue("@trackingNumber", label.Key)
+            registerCmd.Parameters.AddWithValue("@carrierName", carrierName)
+            registerCmd.Parameters.AddWithValue("@carrierId", carrierId)
+            registerCmd.Parameters.AddWithValue("@serviceType", order.ServiceType)
+            registerCmd.Parameters.AddWithValue("@amount", order.AmountQuote / labels.Count)
+            registerCmd.Parameters.AddWithValue("@labelType", order.LabelType)
+            registerCmd.Parameters.AddWithValue("@userId", MDIParent1.UserID_lbl.Text)
+            registerCmd.Parameters.AddWithValue("@label", label.Value)
+            registerCmd.Parameters.AddWithValue("@updateHeader", order.UpdateHeader)
+            ModelMain._InsertUpdateData(registerCmd)
+        Next
+
+        Select Case order.LabelType
+            Case 2
+                CreaDevolucion(order.sale_order_id, 1, 8, CInt(carrierId), SaleOrderDetailForm.ProductIdTXT.Text,
+                               labels.Keys.First(), "", CInt(order.quantity))
+            Case 3
+                Dim warrantyCmd As New MySqlCommand("UPDATE sale_order_warranty SET tracking_number = @trackingNumber WHERE sale_order_id = @saleOrderId")
+                warrantyCmd.Parameters.AddWithValue("@trackingNumber", labels.Keys.First())
+                warrantyCmd.Parameters.AddWithValue("@saleOrderId", order.sale_order_id)
+                ModelMain._InsertUpdateData(warrantyCmd)
+        End Select
+
+        If labels.Count >= 2 And order.UpdateHeader = 1 Then
+            Dim multiguiaCmd As New MySqlCommand("UPDATE sale_order_header SET multiguia_flag = @multiguia WHERE sale_order_id= @saleOrderId")
+            multiguiaCmd.Parameters.AddWithValue("@multiguia", labels.Count)
+            multiguiaCmd.Parameters.AddWithValue("@saleOrderId", order.sale_order_id)
+            ModelMain._InsertUpdateData(multiguiaCmd)
+        End If
+
+        SaleOrderDetailForm.TrackingNumberTxt.Text = labels.Keys.First()
+    End Sub
+
+    ''' <summary>
     ''' True only when all three parse and none exceeds 70. For example, 70, 40, 70 passes but 70,
     ''' 40, 71 fails. Parsing follows the current culture, and text that does not parse gives False.
     ''' </summary>
