@@ -299,7 +299,7 @@ Partial Public Class ShippmentReturnList
                 SaleOrderDetailForm.TrackingNumberTxt.Text = strGuide
 
 
-                CreaDevolucion(sale_order_id, 1, 8, 1, SaleOrderDetailForm.ProductIdTXT.Text, strGuide, "", 1)
+                _Fedex.CreaDevolucion(sale_order_id, 1, 8, 1, SaleOrderDetailForm.ProductIdTXT.Text, strGuide, "", 1)
 
                 _addRequestTrack(requestJson, Newtonsoft.Json.JsonConvert.SerializeObject(vGuia), "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch RedPack")
 
@@ -393,7 +393,7 @@ Partial Public Class ShippmentReturnList
 
                 SaleOrderDetailForm.TrackingNumberTxt.Text = strGuide
 
-                CreaDevolucion(sale_order_id, 1, 8, 1, SaleOrderDetailForm.ProductIdTXT.Text, strGuide, "", 1)
+                _Fedex.CreaDevolucion(sale_order_id, 1, 8, 1, SaleOrderDetailForm.ProductIdTXT.Text, strGuide, "", 1)
 
                 _addRequestTrack(requestJson, Newtonsoft.Json.JsonConvert.SerializeObject(vGuia), "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch RedPack 2")
 

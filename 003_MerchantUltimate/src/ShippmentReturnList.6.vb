@@ -519,7 +519,7 @@ Partial Public Class ShippmentReturnList
                 SaleOrderDetailForm.TrackingNumberTxt.Text = trackingNumber
 
                 '### CREAMOS UNA DEVOLUCION TAMBIEN
-                CreaDevolucion(sale_order_id, 1, 8, 19, SaleOrderDetailForm.ProductIdTXT.Text, trackingNumber, "", quantity)
+                _99Minutos.CreaDevolucion(sale_order_id, 1, 8, 19, SaleOrderDetailForm.ProductIdTXT.Text, trackingNumber, "", quantity)
 
                 _99Minutos_Create_CartaPorte_Return(ds2, ds3, peso, Alto, Ancho, Largo, addressOrigin, sale_order_id, price, trackingNumber, quantity, category)
 
