@@ -127,8 +127,8 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub EnviosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnviosToolStripMenuItem.Click
-        ShippmentQuote.Show()
-        ShippmentQuote.MdiParent = Me
+        ShippmentQuoteSKU.Show()
+        ShippmentQuoteSKU.MdiParent = Me
     End Sub
 
     Private Sub RecepcionPaquetesToolStripMenuItem_Click(sender As Object, e As EventArgs)

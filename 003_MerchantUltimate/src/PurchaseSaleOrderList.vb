@@ -523,7 +523,8 @@ Public Class PurchaseSaleOrderList
         ' SelectedItem is Nothing until an action is picked, and reading .Text then throws.
         Dim _MerchantAction As String = ActionMerchantCB.SelectedItem.Text
         If _MerchantAction = "Dropshipping" Then
-            DropshippingWarehouseList.ShowDialog()
+            WarehouseDeliveryOrderListDropshippingWarehouseList.ShowDialog()
+            warehouse_id = WarehouseDeliveryOrderList.dropshipping_warehouse_id
             If warehouse_id = 0 Then
                 MsgBox("No se selecciono ningun almacen", MsgBoxStyle.Critical, "Error")
                 Exit Sub
