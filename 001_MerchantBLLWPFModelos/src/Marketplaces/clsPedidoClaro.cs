@@ -8,10 +8,10 @@ namespace MerchantBLLWPF.Modelos
     /// </summary>
     public class clsPedidoClaro
     {
-        public EstatusPedido estatuspedido { get; set; }
+        public DatosEstatus estatuspedido { get; set; }
         public List<Producto> productos { get; set; }
 
-        public class EstatusPedido
+        public class DatosEstatus
         {
             public string nopedido { get; set; }
             public string estatus { get; set; }
