@@ -218,7 +218,7 @@ namespace MerchantBLLWinForm
             //save the table to a PDF file
             using (FileStream fs = new FileStream(dir + Tipo + "_" + Pallet + ".pdf", FileMode.Create))
             {
-                Document doc = new Document(PageSize.LETTER.Rotate(), 30f, 20f, 50f, 40f);
+                Document doc = new Document(PageSize.Letter.Rotate(), 30f, 20f, 50f, 40f);
                 PdfWriter writer = PdfWriter.GetInstance(doc, fs);
 
                 // The header and footer are drawn per page by the page event. This variant also
@@ -291,7 +291,7 @@ namespace MerchantBLLWinForm
             //save the table to a PDF file
             using (FileStream fs = new FileStream(dir + Tipo + "_" + Pallet + ".pdf", FileMode.Create))
             {
-                Document doc = new Document(PageSize.LETTER.Rotate(), 30f, 20f, 50f, 40f);
+                Document doc = new Document(PageSize.Letter.Rotate(), 30f, 20f, 50f, 40f);
                 PdfWriter writer = PdfWriter.GetInstance(doc, fs);
 
                 writer.PageEvent = new HeaderFoter(Pallet, UserName, namerecibe, Tipo);
