@@ -16,6 +16,7 @@ namespace MerchantBLLWinForm
         /// </summary>
         public bool GeneraExcel(DataTable dt, string ruta)
         {
+            if (dt == null) return false;
             try
             {
                 using (XLWorkbook libro = new XLWorkbook())
