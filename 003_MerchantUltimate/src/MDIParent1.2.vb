@@ -403,7 +403,7 @@ Partial Public Class MDIParent1
 
     Private Sub ControlDePIASYPIRASToolStripMenuItem_Click(sender As Object, e As EventArgs)
 
-        Dim NewForm As New ControlPiasPiras
+        Dim NewForm As New WareHouseControlCancelados
 
         NewForm.MdiParent = Me
         NewForm.StartPosition = FormStartPosition.CenterParent
@@ -421,7 +421,7 @@ Partial Public Class MDIParent1
         ' ListadoPallets receives the profile data twice, once through its constructor and again
         ' through ds_userinfo below. Both times it is the same ModelUser.ds_userinfo, so the
         ' constructor already has it before any property is set.
-        Dim NewForm As New ListadoPallets(ModelUser.ds_userinfo)
+        Dim NewForm As New WarehouseListPalletsCancelled
 
         NewForm.MdiParent = Me
         NewForm.StartPosition = FormStartPosition.CenterParent
