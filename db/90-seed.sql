@@ -35,8 +35,12 @@ INSERT INTO location (location_id, warehouse_id, location_name, location_type_id
  (389, 1, 'DEFAULT', 1, 'LOC0389', 'Z', 1, 1, 1),
  (398, 34, 'GENERAL', 1, 'LOC0398', 'B', 1, 1, 1),
  (405, 34, 'AMAZON', 1, 'LOC0405', 'B', 2, 1, 1),
+ (412, 34, 'CANCELADOS SYDAREX', 9, 'LOC0412', 'X', 2, 1, 1),
+ (413, 34, 'CANCELADOS CTI', 9, 'LOC0413', 'X', 3, 1, 1),
  (414, 34, 'DEVOLUCIONES', 9, 'LOC0414', 'D', 1, 1, 1),
+ (416, 34, 'PIRAS SYDAREX', 9, 'LOC0416', 'X', 4, 1, 1),
  (430, 51, 'GENERAL', 1, 'LOC0430', 'C', 1, 1, 1),
+ (436, 34, 'PIRAS CTI', 9, 'LOC0436', 'X', 5, 1, 1),
  (443, 34, 'CANCELADOS', 9, 'LOC0443', 'X', 1, 1, 1);
 
 INSERT INTO warehouse_location (warehouse_id, zone_id, pasillo, x, y, z, external_id, enable) VALUES

@@ -115,8 +115,8 @@ Public Class WarehouseListPalletsCancelled
             dtPalletDetail = palletdetail.GetPalletDetail(Batch)
 
             If dtPalletDetail IsNot Nothing AndAlso dtPalletDetail.Rows.Count > 0 Then
-                Dim newDetail As WarehousePalletCancelledDetail
-                newDetail = New WarehousePalletCancelledDetail(dtPalletDetail, Batch, tipo)
+                Dim newDetail As MerchantBLLWinForm.DetallePallet
+                newDetail = New MerchantBLLWinForm.DetallePallet(dtPalletDetail, Batch, tipo)
                 newDetail.Show()
                 newDetail.StartPosition = FormStartPosition.CenterParent
             Else
