@@ -1,0 +1,268 @@
+' The sales, product, purchase and catalogue forms (#13), created as the program creates them (the
+' My.Forms default instance or New), against the MariaDB that .ci/run loaded. Each test makes its own
+' rows under fresh ids; the forms' message boxes are answered by MessageBoxes.
+Public Class SalesFormsTests
+
+    Private Shared ReadOnly Rnd As New Random()
+    Private ReadOnly n As Integer = 700000000 + Rnd.Next(100000000)
+
+    Public Sub New()
+        Global.MerchantUltimate.My.MyProject.Forms.MDIParent1.UserID_lbl.Text = "1"
+    End Sub
+
+    Private Shared ReadOnly Property Forms As Global.MerchantUltimate.My.MyProject.MyForms
+        Get
+            Return Global.MerchantUltimate.My.MyProject.Forms
+        End Get
+    End Property
+
+    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
+        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            cn.Open()
+            Using cmd As New MySqlCommand(text, cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Return Convert.ToString(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    ' A private handler of a form, called as its control's event would call it.
+    Private Shared Sub Raise(form As Object, handler As String, ParamArray args() As Object)
+        form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, args)
+    End Sub
+
+    ' Closes the message boxes the forms show (under Mono a message box is a form) and keeps
+    ' their texts.
+    Private NotInheritable Class MessageBoxes
+        Implements IDisposable
+        Public ReadOnly Shown As New List(Of String)
+        Private WithEvents Tick As New Timer With {.Interval = 100, .Enabled = True}
+        Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.GetType().Name.Contains("MessageBox") Then
+                    Shown.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Tick.Dispose()
+        End Sub
+    End Class
+
+    Private Function NewProduct(Optional supplier_id As Integer = 1) As Integer
+        Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, cost_tax_inc, cost_tax_exc, default_price, box_weight) VALUES (@p0, @p1, 'Silla', CONCAT('S-', @p0), 116, 100, 250, 7.5)", n, supplier_id)
+        Return n
+    End Function
+
+    <Fact>
+    Public Sub SupplierSearchListsTheMatchingSuppliers()
+        Sql("INSERT INTO supplier (supplier_id, supplier_name, supplier_tax_id) VALUES (@p0, CONCAT('Prov ', @p0), 'XAXX010101000')", n)
+        Dim form = Forms.SupplierListfrm
+        form.Show()
+        form.SearchTxt.Text = "Prov " & n
+        form.Button1.PerformClick()
+        Assert.Equal(1, form.DataGridView1.Rows.Count)
+        Assert.Equal(n.ToString(), form.DataGridView1.Rows(0).Cells("ID").Value.ToString())
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub WarehouseSearchListsTheMatchingWarehouses()
+        Sql("INSERT INTO warehouse (warehouse_id, warehouse_name, reference, city) VALUES (@p0, 'Bodega', CONCAT('B', @p0), 'Culiacan')", n)
+        Dim form = Forms.WarehouseListfrm
+        form.Show()
+        form.SearchTxt.Text = "B" & n
+        form.Button1.PerformClick()
+        Assert.Equal(1, form.DataGridView1.Rows.Count)
+        Assert.Equal("Culiacan", form.DataGridView1.Rows(0).Cells("Ciudad").Value)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LocationSearchListsOnlyTheChosenWarehouse()
+        Sql("INSERT INTO warehouse (warehouse_id, warehouse_name, reference) VALUES (@p0, 'Bodega', CONCAT('B', @p0))", n)
+        Sql("INSERT INTO location (location_id, warehouse_id, location_name, barcode) VALUES (@p0, @p0, 'A-1', 'X1'), (@p0 + 1, @p0, 'A-2', 'X2'), (@p0 + 2, 1, 'A-1', 'X3')", n)
+        Dim form = Forms.LocationListfrm
+        form.Show()
+        form.WarehouseIdCB.SelectedValue = n
+        form.SearchTxt.Text = "A-"
+        form.Button1.PerformClick()
+        Assert.Equal({"A-1", "A-2"}, form.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Ubicacion").Value)).ToArray())
+        form.Close()
+    End Sub
+
+    ' Only lines still pending (status 1) count.
+    <Fact>
+    Public Sub PendingOrdersSumOnlyPendingLinesPerProduct()
+        Dim product = NewProduct()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id) VALUES (@p0, 27), (@p0 + 1, 27)", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, sale_order_status_id, quantity) VALUES (@p0, @p0, 1, 2), (@p0 + 1, @p0, 1, 1), (@p0 + 1, @p0, 6, 5)", n)
+        Dim form = Forms.CatPendingOrders
+        form.Show()
+        form.SearchTxt.Text = "S-" & product
+        form.Button1.PerformClick()
+        Assert.Equal(1, form.DataGridView1.Rows.Count)
+        Assert.Equal("2|3", form.DataGridView1.Rows(0).Cells("Pedidos").Value.ToString() & "|" & form.DataGridView1.Rows(0).Cells("PiezasPendientes").Value.ToString())
+        form.Close()
+    End Sub
+
+    ' Menu Catalogo > Nuevo producto.
+    <Fact>
+    Public Sub NewProductIsSaved()
+        Using boxes As New MessageBoxes
+            Dim form As New Global.MerchantUltimate.ProductFormfrm
+            form.TXTProductID.Text = "0"
+            form.EsNuevo = True
+            form.Show()
+            form.ProductNameTxt.Text = "Mesa " & n
+            form.SellerSkuTxt.Text = "M-" & n
+            form.SupplierIdCB.SelectedValue = 1
+            form.CostTaxIncTxt.Text = "232"
+            form.WeightTxt.Text = "4.5"
+            form.BtnSave.PerformClick()
+            Assert.True(form.IsDisposed)
+        End Using
+        Assert.Equal("Mesa " & n & "|1|232.0000|200.0000|4.500|1", Sql("SELECT CONCAT(product_name, '|', supplier_id, '|', cost_tax_inc, '|', cost_tax_exc, '|', weight, '|', active) FROM product WHERE seller_sku = @p0", "M-" & n))
+    End Sub
+
+    ' Opened from a list: the product is loaded, and saving keeps what the card does not show.
+    <Fact>
+    Public Sub ProductOpenedFromAListIsUpdated()
+        Dim product = NewProduct()
+        Using boxes As New MessageBoxes
+            Forms.ProductFormfrm.TXTProductID.Text = product
+            Dim form = Forms.ProductFormfrm
+            form.Show()
+            Assert.Equal("Silla|1", form.ProductNameTxt.Text & "|" & CStr(form.SupplierIdCB.SelectedValue))
+            form.ProductNameTxt.Text = "Silla alta"
+            form.BtnSave.PerformClick()
+        End Using
+        Assert.Equal("Silla alta|250.0000|7.500", Sql("SELECT CONCAT(product_name, '|', default_price, '|', box_weight) FROM product WHERE product_id = @p0", product))
+    End Sub
+
+    ' Menu Ventas > Nueva: header and lines, each line pending and tracked.
+    <Fact>
+    Public Sub NewSaleOrderIsSavedWithItsLines()
+        Dim product = NewProduct()
+        Using boxes As New MessageBoxes
+            Forms.SaleOrderFormfrm.TxtSaleOrderId.Text = 0
+            Dim form = Forms.SaleOrderFormfrm
+            form.Show()
+            form.CustomerIdCB.SelectedValue = 27
+            form.ReferenceOrderTxt.Text = "REF-" & n
+            form.ZipCodeTxt.Text = "80000"
+            form.TxtSearchSellerSku.Text = "S-" & product
+            Raise(form, "TxtSearchSellerSku_KeyDown", form.TxtSearchSellerSku, New KeyEventArgs(Keys.Enter))
+            form.DataGridView1.Rows(0).Cells("quantity").Value = 2
+            form.BtnSave.PerformClick()
+        End Using
+        Dim so = Sql("SELECT sale_order_id FROM sale_order_header WHERE reference_order_number = @p0", "REF-" & n)
+        Assert.Equal("27|80000|500.00|1|2|250.0000|116.0000|1",
+                     Sql("SELECT CONCAT(h.customer_id, '|', h.shipping_zipcode, '|', h.total_cost_tax_inc, '|', h.user_id, '|', d.quantity, '|', d.unit_price_tax_inc, '|', d.unit_cost_tax_inc, '|', d.sale_order_status_id) FROM sale_order_header h JOIN sale_order_detail d ON d.sale_order_id = h.sale_order_id WHERE h.sale_order_id = @p0", so))
+        Assert.Equal("1", Sql("SELECT GROUP_CONCAT(sale_order_status_id) FROM sale_order_tracking WHERE sale_order_id = @p0", so))
+    End Sub
+
+    ' Menu Compras > Nueva.
+    <Fact>
+    Public Sub NewPurchaseOrderIsSavedWithItsLines()
+        Dim product = NewProduct(2)
+        Using boxes As New MessageBoxes
+            Forms.PurchaseOrderForm.PurchaseOrderIdTXT.Text = 0
+            Dim form = Forms.PurchaseOrderForm
+            form.Show()
+            form.SupplierIdCB.SelectedValue = 2
+            form.ReferenceTxt.Text = "OC-" & n
+            form.TxtSearchSellerSku.Text = "S-" & product
+            Raise(form, "TxtSearchSellerSku_KeyDown", form.TxtSearchSellerSku, New KeyEventArgs(Keys.Enter))
+            form.DataGridView1.Rows(0).Cells("quantity").Value = 3
+            form.BtnSave.PerformClick()
+        End Using
+        Assert.Equal("2|1|348.00|3|116.0000|1", Sql("SELECT CONCAT(h.supplier_id, '|', h.purchase_order_status_id, '|', h.total_tax_inc, '|', d.quantity, '|', d.unit_cost_tax_inc, '|', d.purchase_order_status_id) FROM purchase_order_header h JOIN purchase_order_detail d ON d.purchase_order_id = h.purchase_order_id WHERE h.reference = @p0", "OC-" & n))
+    End Sub
+
+    ' PurchaseOrderList: a cancelled purchase order opens read-only.
+    <Fact>
+    Public Sub CancelledPurchaseOrderCannotBeSaved()
+        Sql("INSERT INTO purchase_order_header (purchase_order_id, supplier_id, purchase_order_status_id) VALUES (@p0, 1, 4)", n)
+        Forms.PurchaseOrderForm.PurchaseOrderIdTXT.Text = n
+        Dim form = Forms.PurchaseOrderForm
+        form.Show()
+        Assert.False(form.BtnSave.Enabled)
+        Assert.Equal("Cancelada", form.StatusLbl.Text)
+        form.Close()
+    End Sub
+
+    ' PurchaseOrderList "Cancelar" reads the type and reason the dialog leaves.
+    <Fact>
+    Public Sub CancelReasonGoesBackToThePurchaseOrderList()
+        Forms.PurchaseOrderList.ex_cancel_type_id = 9
+        Dim form = Forms.PurchaseOrderCancelList
+        form.Show()
+        Assert.Equal(0, Forms.PurchaseOrderList.ex_cancel_type_id)
+        form.CancelTypeCB.SelectedValue = 3
+        form.Button1.PerformClick()
+        Assert.Equal("3|Venta cancelada", Forms.PurchaseOrderList.ex_cancel_type_id & "|" & Forms.PurchaseOrderList.ex_cancel_reason)
+    End Sub
+
+    ' SaleOrderDetailForm "Forma de pago": the payments come back in dtPagos.
+    <Fact>
+    Public Sub AddedPaymentIsReturned()
+        Dim pagos As New DataTable()
+        pagos.Columns.Add("payment_name", GetType(String))
+        pagos.Columns.Add("mount", GetType(Double))
+        pagos.Columns.Add("FormaPago", GetType(Integer))
+        Dim form As New Global.MerchantUltimate.SaleOrderPays()
+        form.SaleOrderID = n
+        form.Total = 0
+        form.UserId = "1"
+        form.dtPagos = pagos
+        form.Show()
+        form.PaymentIdCB.SelectedValue = 1
+        form.MountTxt.Text = "150.50"
+        form.BtnAgregar.PerformClick()
+        form.BtnAceptar.PerformClick()
+        Assert.True(form.PagosAgregados)
+        Assert.Equal("150.5|1", form.dtPagos.Rows(0)("mount") & "|" & form.dtPagos.Rows(0)("FormaPago"))
+    End Sub
+
+    ' BitacoraVentas: the order's invoices or its credit notes, by the folio's invoice type.
+    <Fact>
+    Public Sub InvoiceListShowsInvoicesOrCreditNotes()
+        Dim serie As String = "T" & n
+        Sql("INSERT INTO sale_order_folio_listo (serie, folio, id_customer, invoice_type_id) VALUES (@p0, 1, 27, 1), (@p0, 2, 27, 1), (@p0, 3, 27, 7)", serie)
+        Sql("INSERT INTO listo_request (sale_order_id, serie, folio, user_id) VALUES (@p0, @p1, 1, 1), (@p0, @p1, 2, 1), (@p0, @p1, 3, 1)", n, serie)
+        For Each tipo In {Global.MerchantUltimate.BitacoraVentas_ListaFacturas.Tipo.Factura, Global.MerchantUltimate.BitacoraVentas_ListaFacturas.Tipo.Notas}
+            Forms.BitacoraVentas_ListaFacturas.sale_order_id = n
+            Forms.BitacoraVentas_ListaFacturas.customer_id = "27"
+            Forms.BitacoraVentas_ListaFacturas._Tipo = tipo
+            Dim form = Forms.BitacoraVentas_ListaFacturas
+            form.Show()
+            Dim folios = String.Join(",", form.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Folio").Value)).OrderBy(Function(f) f))
+            Assert.Equal(If(tipo = Global.MerchantUltimate.BitacoraVentas_ListaFacturas.Tipo.Factura, "1,2", "3"), folios)
+            form.Close()
+        Next
+    End Sub
+
+    ' ReturnList "Eliminar": only an alpha-level login unlocks it.
+    <Fact>
+    Public Sub OnlyAnAlphaLevelLoginUnlocks()
+        Sql("INSERT INTO `user` (user_id, user_name, email, password, alpha_level) VALUES (@p0, 'a', CONCAT('a', @p0, '@m.mx'), 'pw', 1), (@p0 + 1, 'b', CONCAT('b', @p0, '@m.mx'), 'pw', 0)", n)
+        Using boxes As New MessageBoxes
+            Dim form = Forms.LoginAlphaLevel
+            form.Show()
+            form.EmailTxt.Text = "b" & n & "@m.mx"
+            form.PasswordTxt.Text = "pw"
+            form.Button1.PerformClick()
+            Assert.Equal("0", Forms.MDIParent1.AlphaLevelLBL.Text)
+            form.EmailTxt.Text = "a" & n & "@m.mx"
+            form.PasswordTxt.Text = "pw"
+            form.Button1.PerformClick()
+            Assert.Equal(n.ToString(), Forms.MDIParent1.AlphaLevelLBL.Text)
+            Assert.Single(boxes.Shown)
+        End Using
+    End Sub
+
+End Class
