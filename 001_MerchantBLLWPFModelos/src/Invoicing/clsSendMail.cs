@@ -14,7 +14,7 @@ namespace MerchantBLLWPF.Modelos
     /// Servidor, puerto, remitente y cuenta salen de m_configuration (SMTP_HOST, SMTP_PORT,
     /// SMTP_FROM, SMTP_USER y SMTP_PASSWORD; sin usuario no se autentica) y los destinatarios de
     /// MAIL_MANIFIESTO_TO (separados por "|"); el usuario que cierra el batch va con copia.
-    /// El cuerpo lista las guías del batch y se adjunta C:\MerchantExport\manifiesto_batch.csv si existe.
+    /// El cuerpo lista las guías del batch y se adjunta C:\MerchantExport\manifiesto_batch.csv si se puede leer.
     /// </summary>
     public class clsSendMail
     {
@@ -48,9 +48,13 @@ namespace MerchantBLLWPF.Modelos
                     cuerpo.AppendLine(r["tracking_number"] + "\t" + r["carrier_name"] + "\t" + r["reference"] + "\t" + r["date_created"]);
                 mensaje.Body = cuerpo.ToString();
 
-                string csv = "C:\\MerchantExport\\manifiesto_" + batch + ".csv";
-                if (File.Exists(csv))
-                    mensaje.Attachments.Add(new Attachment(csv));
+                try
+                {
+                    mensaje.Attachments.Add(new Attachment("C:\\MerchantExport\\manifiesto_" + batch + ".csv"));
+                }
+                catch (IOException)
+                {
+                }
 
                 using (SmtpClient smtp = new SmtpClient(clsConfiguracion.Valor("SMTP_HOST"), int.Parse(clsConfiguracion.Valor("SMTP_PORT"))))
                 {
