@@ -481,3 +481,19 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('client_secret_zoho', 'zoho-secret-local', NOW()),
  ('refresh_token_zoho', 'zoho-refresh-local', NOW()),
  ('TOKEN-REFRESH-ZOHO', 'zoho-access-expired', NOW());
+
+-- Mail (clsSendMail: the stand-in SMTP receiver) and the balances SSH host (clsConexionSSH: a local sshd).
+INSERT INTO m_configuration (name, value, date_upd) VALUES
+ ('SMTP_HOST', '127.0.0.1', NOW()),
+ ('SMTP_PORT', '2525', NOW()),
+ ('SMTP_FROM', 'merchant@merchant.mx', NOW()),
+ ('SMTP_USER', '', NOW()),
+ ('SMTP_PASSWORD', '', NOW()),
+ ('MAIL_MANIFIESTO_TO', 'almacen@merchant.mx|admin@merchant.mx', NOW()),
+ ('SSH_BALANCES_HOST', '127.0.0.1', NOW()),
+ ('SSH_BALANCES_PORT', '2222', NOW()),
+ ('SSH_BALANCES_USER', 'balances', NOW()),
+ ('SSH_BALANCES_PASSWORD', 'balances', NOW()),
+ ('SSH_BALANCES_RUTA', '/home/balances/entrada', NOW()),
+ ('SSH_BALANCES_CMD_LIMPIAR', 'rm -f /home/balances/entrada/*.xlsx', NOW()),
+ ('SSH_BALANCES_CMD_PROCESAR', 'ls -l /home/balances/entrada', NOW());
