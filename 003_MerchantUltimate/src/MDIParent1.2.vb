@@ -212,8 +212,8 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub EmpaqueBetaToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles EmpaqueBetaMenuItem1.Click
-        WarehouseEmpaqueBeta.Show()
-        WarehouseEmpaqueBeta.MdiParent = Me
+        WarehouseEmpaque.Show()
+        WarehouseEmpaque.MdiParent = Me
     End Sub
 
     Private Sub RecibirToolStripMenuItem_Click(sender As Object, e As EventArgs)
