@@ -136,12 +136,12 @@ Public Class RetailPreOrdersList
 			Dim preorderid As Integer = DataGridView1.CurrentRow.Cells("pre_order_id").Value
 			Dim customername As String = DataGridView1.CurrentRow.Cells("customer_name").Value
 
-			RetailPreOrderDetail.PreOrderIDTxt.Text = preorderid
-			RetailPreOrderDetail.CustomerNameTxt.Text = customername
+			WarehouseRetailPreOrdersDetail.PreOrderIDTxt.Text = preorderid
+			WarehouseRetailPreOrdersDetail.CustomerNameTxt.Text = customername
 
 			' The detail window opens inside the same MDI parent as this list.
-			RetailPreOrderDetail.MdiParent = Me.MdiParent
-			Call RetailPreOrderDetail.Show()
+			WarehouseRetailPreOrdersDetail.MdiParent = Me.MdiParent
+			Call WarehouseRetailPreOrdersDetail.Show()
 		End If
 	End Sub
 End Class
