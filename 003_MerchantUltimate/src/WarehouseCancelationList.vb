@@ -1,5 +1,3 @@
-Imports MySqlConnector
-
 ''' <summary>
 ''' Selection dialog. With EsCancelacion = True it lists the cancellation reasons and returns the
 ''' chosen reason's text in Cancel_Reason; with EsCancelacion = False it lists the active carriers
@@ -14,7 +12,7 @@ Public Class WarehouseCancelationList
     Private Sub WarehouseCancelationList_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
         If Not Me.Visible Then Exit Sub
         Cancel_Reason = ""
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         If EsCancelacion Then
             Me.Text = "Motivo de Cancelacion"
             Label1.Text = "Motivo:"

@@ -1,6 +1,3 @@
-Imports System.IO
-Imports MySqlConnector
-
 ''' <summary>
 ''' The shipment batches (manifests) scanned in WarehouseEmbarque, one row per batch of
 ''' shipment_manifest, with the export of the ticked rows and the reprint of a batch's manifest.
@@ -8,7 +5,7 @@ Imports MySqlConnector
 Public Class WarehouseEmbarqueList
 
     Private Sub WarehouseEmbarqueList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim sqlCmd As New MySqlCommand
+        Dim sqlCmd As New MySqlConnector.MySqlCommand
         sqlCmd.CommandText = "SELECT 0 AS carrier_id, '--Todos--' AS carrier_name UNION SELECT carrier_id, carrier_name FROM carrier WHERE active = 1;"
         With CarrierListCB
             .DataSource = ModelMain._GetDataSet(sqlCmd, "ds_carrier_list").Tables(0)
@@ -38,7 +35,7 @@ Public Class WarehouseEmbarqueList
     End Sub
 
     Public Sub _Search()
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         Dim inicio As String = String.Format("{0:yyyy-MM-dd}", DateTimePicker1.Value)
         Dim final As String = String.Format("{0:yyyy-MM-dd}", DateTimePicker2.Value)
 
@@ -143,7 +140,7 @@ Public Class WarehouseEmbarqueList
         End If
 
         Dim n As Integer = DataGridView1.Columns.Count - 1
-        Using objStreamWriter As StreamWriter = File.CreateText(dir & "\embarques_" & strDate.Month & strDate.Day & strDate.Minute & ".txt")
+        Using objStreamWriter As System.IO.StreamWriter = System.IO.File.CreateText(dir & "\embarques_" & strDate.Month & strDate.Day & strDate.Minute & ".txt")
             Dim s_row As String = ""
             For i As Integer = 0 To n
                 s_row += Replace(DataGridView1.Columns(i).Name, ";", "") & IIf(i < n, ";", "")
@@ -174,7 +171,7 @@ Public Class WarehouseEmbarqueList
     End Sub
 
     Sub _printManifest(batch As String, carrier_name As String)
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         ' The columns WarehouseEmbarque prints when it closes a batch.
         cmd.CommandText = "SELECT
             a.tracking_number,

@@ -1,5 +1,3 @@
-Imports MySqlConnector
-
 ''' <summary>
 ''' Shipping of a retail order in boxes. The order is found by its reference (or its SO), each
 ''' scanned product asks WarehouseEmbarqueRetailBoxes for boxes and pieces per box, which come back
@@ -26,7 +24,7 @@ Public Class WarehouseEmbarqueRetail
     End Sub
 
     Sub _LoadOrder()
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         DataGridView1.Rows.Clear()
         DataGridView2.Rows.Clear()
         _saleOrderId = ""
@@ -118,7 +116,7 @@ Public Class WarehouseEmbarqueRetail
 
     Sub _CloseShipment()
         For Each box As DataGridViewRow In DataGridView2.Rows
-            Dim cmd As New MySqlCommand
+            Dim cmd As New MySqlConnector.MySqlCommand
             cmd.CommandText = "INSERT INTO retail_shipment_box (batch, sale_order_id, reference_order_number, box_number, product_id, codebar, quantity, user_id, date_created) VALUES (@batch, @sale_order_id, @reference, @box_number, @product_id, @codebar, @quantity, @user_id, NOW());"
             cmd.Parameters.AddWithValue("@batch", BatchTxt.Text)
             cmd.Parameters.AddWithValue("@sale_order_id", _saleOrderId)

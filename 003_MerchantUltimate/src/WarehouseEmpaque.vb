@@ -1,5 +1,3 @@
-Imports MySqlConnector
-
 ''' <summary>
 ''' Packing station. The label of a printed order (status 7) is scanned, its products are listed
 ''' (kits by their components) and each piece is scanned into the box. When every piece is in,
@@ -35,7 +33,7 @@ Public Class WarehouseEmpaque
         _clearOrder()
         Try
             If tracking_number = "" Then Throw New Exception("Guia invalida")
-            Dim cmd As New MySqlCommand
+            Dim cmd As New MySqlConnector.MySqlCommand
             cmd.CommandText = "SELECT
                                     sod.sale_order_id,
                                     sod.sale_order_detail_id,
@@ -154,7 +152,7 @@ Public Class WarehouseEmpaque
             ModelSales._updSaleOrderStatus(sale_order_id, sale_order_detail_id, 2)
         Next
         For Each row As DataGridViewRow In DataGridView1.Rows
-            Dim cmd As New MySqlCommand
+            Dim cmd As New MySqlConnector.MySqlCommand
             cmd.CommandText = "INSERT INTO packing_validator(`key`,batch,sale_order_id,product_id,seller_sku,quantity,tracking_number,pickinglist_batch,merch_status,mkp_status,date_created,user_id) 
                                 VALUES(NULL,@batch,@sale_order_id,@product_id,@seller_sku,@quantity,@tracking_number,@pickinglist_batch,'Empacado',@mkp_status,NOW(),@user_id)"
             cmd.Parameters.AddWithValue("@batch", BatchTxt.Text)

@@ -1,5 +1,3 @@
-Imports MySqlConnector
-
 ''' <summary>
 ''' One fiscal destruction (IDDFTxt, set by WarehouseFiscalDestructionList before Show): its pallets,
 ''' the pallets added through WarehouseFiscalDestrucionAddPallet, and its status and references,
@@ -8,7 +6,7 @@ Imports MySqlConnector
 Public Class WarehouseFiscalDestructionDetail
 
     Private Sub WarehouseFiscalDestructionDetail_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "CALL SP_SelectEstatusDF();"
         With StatusCB
             .DataSource = _GetDataSet(cmd, "ds_df_status").Tables(0)
@@ -24,7 +22,7 @@ Public Class WarehouseFiscalDestructionDetail
     End Sub
 
     Sub _LoadDestruction()
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "SELECT status_id, referencia_interna, referencia_externa FROM destruccion_fiscal_header WHERE id_df = @id_df;"
         cmd.Parameters.AddWithValue("@id_df", IDDFTxt.Text)
         Dim header As DataTable = _GetDataTable(cmd)
@@ -36,7 +34,7 @@ Public Class WarehouseFiscalDestructionDetail
     End Sub
 
     Sub _LoadPallets()
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "SELECT
                                 dfd.id_pallet,
                                 ph.batch,
@@ -66,7 +64,7 @@ Public Class WarehouseFiscalDestructionDetail
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "UPDATE destruccion_fiscal_header SET status_id = @status_id, referencia_interna = @referencia_interna, referencia_externa = @referencia_externa, date_adjusted = NOW() WHERE id_df = @id_df;"
         cmd.Parameters.AddWithValue("@status_id", StatusCB.SelectedValue)
         cmd.Parameters.AddWithValue("@referencia_interna", RefInternaTxt.Text)

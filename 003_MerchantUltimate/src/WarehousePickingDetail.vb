@@ -1,5 +1,3 @@
-Imports MySqlConnector
-
 ''' <summary>
 ''' The orders and lines of one picking batch (MerchBatchTxt, set by WarehousePickingList before
 ''' Show) with their current status, and their export.
@@ -16,7 +14,7 @@ Public Class WarehousePickingDetail
     End Sub
 
     Sub _LoadGrid()
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         DataGridView1.Columns.Clear()
         DataGridView1.DataSource = Nothing
 

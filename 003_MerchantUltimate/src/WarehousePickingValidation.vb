@@ -1,5 +1,3 @@
-Imports MySqlConnector
-
 ''' <summary>
 ''' Picking check of one batch: lists the products of the batch's orders (SearchBatchTxt matches
 ''' the Merch batch or the additional CW batch), counts each scanned code against them and saves
@@ -26,7 +24,7 @@ Public Class WarehousePickingValidation
     End Sub
 
     Sub _LoadBatch()
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         DataGridView1.Rows.Clear()
         BatchMerchLbl.Text = ""
         ErrorLbl.Text = ""
@@ -105,7 +103,7 @@ Public Class WarehousePickingValidation
             Dim scanned As Integer = CInt(row.Cells("scanned_qty").Value)
             missing += CInt(row.Cells("quantity").Value) - scanned
             If scanned > 0 Then
-                Dim cmd As New MySqlCommand
+                Dim cmd As New MySqlConnector.MySqlCommand
                 cmd.CommandText = "INSERT INTO picking_list_validation (batch, product_id, scanned_qty, user_id, date_created) VALUES (@batch, @product_id, @scanned_qty, @user_id, NOW());"
                 cmd.Parameters.AddWithValue("@batch", BatchMerchLbl.Text)
                 cmd.Parameters.AddWithValue("@product_id", row.Cells("product_id").Value)

@@ -1,5 +1,3 @@
-Imports MySqlConnector
-
 ''' <summary>
 ''' One retail pre-order (PreOrderIDTxt, set by the pre-order lists before Show): its lines, and
 ''' its status and comments, saved back to retail_pre_order_header.
@@ -7,7 +5,7 @@ Imports MySqlConnector
 Public Class WarehouseRetailPreOrdersDetail
 
     Private Sub WarehouseRetailPreOrdersDetail_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "SELECT pre_order_status_id, pre_order_status_name FROM retail_pre_order_status ORDER BY pre_order_status_id;"
         With StatusIdCB
             .DataSource = _GetDataSet(cmd, "ds_status").Tables(0)
@@ -23,7 +21,7 @@ Public Class WarehouseRetailPreOrdersDetail
     End Sub
 
     Sub _LoadPreOrder()
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "SELECT c.customer_name, roh.pre_order_status_id, roh.comments
                             FROM retail_pre_order_header AS roh
                             LEFT JOIN customer AS c ON c.customer_id = roh.customer_id
@@ -35,7 +33,7 @@ Public Class WarehouseRetailPreOrdersDetail
         CommentsTxt.Text = header.Rows(0).Item("comments").ToString
         StatusIdCB.SelectedValue = header.Rows(0).Item("pre_order_status_id")
 
-        Dim lines As New MySqlCommand
+        Dim lines As New MySqlConnector.MySqlCommand
         lines.CommandText = "SELECT rod.product_id, p.seller_sku, p.product_name, p.codebar, rod.quantity_requested
                             FROM retail_pre_order_detail AS rod
                             LEFT JOIN product AS p ON p.product_id = rod.product_id
@@ -53,7 +51,7 @@ Public Class WarehouseRetailPreOrdersDetail
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim cmd As New MySqlCommand
+        Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "UPDATE retail_pre_order_header SET pre_order_status_id = @status, comments = @comments WHERE pre_order_id = @pre_order_id;"
         cmd.Parameters.AddWithValue("@status", StatusIdCB.SelectedValue)
         cmd.Parameters.AddWithValue("@comments", CommentsTxt.Text)
