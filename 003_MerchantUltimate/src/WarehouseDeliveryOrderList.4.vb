@@ -100,7 +100,7 @@ Partial Public Class WarehouseDeliveryOrderList
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs)
-        WarehouseFedexCrawler.ShowDialog()
+        Warehouse_Outs_ShipmentMonitor.ShowDialog()
     End Sub
 
     Private Sub LinkSelectAll_LinkClicked_1(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
