@@ -50,7 +50,7 @@ Partial Public Class ShippmentReturnList
 
         quotes.Clear()
 
-        For Each _quote In results
+        For Each _quote As List(Of String()) In results
 
             ' Carriers that return Nothing or an empty list add no rows.
             If _quote IsNot Nothing Then
