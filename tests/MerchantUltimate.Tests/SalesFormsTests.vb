@@ -265,4 +265,50 @@ Public Class SalesFormsTests
         End Using
     End Sub
 
+    ' An order to ship: one line of a 2 kg box to Culiacan (80000).
+    Private Sub NewOrderToShip()
+        NewProduct()
+        Sql("UPDATE product SET weight = 2, height = 20, width = 30, length = 40 WHERE product_id = @p0", n)
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, reference_order_number, shipping_recipient, shipping_address1, shipping_address2, shipping_city, shipping_state, shippinig_statecode, shipping_zipcode, shipping_phone) " &
+            "VALUES (@p0, 27, CONCAT('REF-', @p0), 'Juan Perez', 'Calle 1 100', 'Centro', 'Culiacan', 'Sinaloa', 'SIN', '80000', '6671234567')", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity) VALUES (@p0, @p0, @p0, 1)", n)
+    End Sub
+
+    ' SaleOrderDetailForm (Info.Envio): forward label quoted and created with the 99Minutos rate
+    ' (stand-in server); then the delivery-order list's "EstatusPaqueteria" asks the carrier for its
+    ' status.
+    <Fact>
+    Public Sub ForwardLabelIsCreatedAndItsCarrierStatusRead()
+        NewOrderToShip()
+        Dim user As New DataSet
+        user.Tables.Add(New DataTable)
+        user.Tables(0).Columns.Add("api_fedex_createlabel", GetType(Integer))
+        user.Tables(0).Rows.Add(1)
+        Global.MerchantUltimate.ModelUser.ds_userinfo = user
+        Forms.SaleOrderDetailForm.SaleOrderIdTxt.Text = n
+
+        Using boxes As New MessageBoxes
+            Forms.ShippmentList.SaleOrderIdLbl.Text = n
+            Forms.ShippmentList.ProductIdLbl.Text = n
+            Dim form = Forms.ShippmentList
+            form.Show()
+            form.Button1.PerformClick()
+            Dim until = Now.AddSeconds(60)
+            Do Until form.Button1.Enabled OrElse Now > until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+            Dim rate = form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_rate").Value) = "19")
+            rate.Cells("chk").Value = True
+            form.btnCreateLabel.PerformClick()
+            Assert.True(form.IsDisposed)
+        End Using
+        Dim tracking = Sql("SELECT tracking_number FROM shipping_label_info WHERE sale_order_id = @p0 AND shipment_type = 1", n)
+        Assert.Equal(tracking & "|19", Sql("SELECT CONCAT(tracking_number, '|', carrier_id) FROM sale_order_header WHERE sale_order_id = @p0", n))
+
+        Dim status As String = New Global.MerchantUltimate.TemplatePaqueteras()._Paqueteras("99MINUTOS", tracking, n)
+        Assert.False(String.IsNullOrEmpty(status))
+        Assert.Equal(status, Sql("SELECT carrier_shipping_status FROM sale_order_header WHERE sale_order_id = @p0", n))
+    End Sub
+
 End Class
