@@ -280,10 +280,11 @@ Public Class SalesFormsTests
     <Fact>
     Public Sub ForwardLabelIsCreatedAndItsCarrierStatusRead()
         NewOrderToShip()
+        ' The logged-in user's row, as the login keeps it (admin may create labels).
         Dim user As New DataSet
-        user.Tables.Add(New DataTable)
-        user.Tables(0).Columns.Add("api_fedex_createlabel", GetType(Integer))
-        user.Tables(0).Rows.Add(1)
+        Using da As New MySqlDataAdapter("SELECT * FROM `user` WHERE user_id = 1", System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            da.Fill(user)
+        End Using
         Global.MerchantUltimate.ModelUser.ds_userinfo = user
         Forms.SaleOrderDetailForm.SaleOrderIdTxt.Text = n
 
