@@ -18,6 +18,8 @@ CREATE TABLE `user` (
   product_publication_actions INT NOT NULL DEFAULT 0,
   api_fedex_createlabel INT NOT NULL DEFAULT 0,
   warehouse_cancel INT NOT NULL DEFAULT 0,
+  -- LoginAlphaLevel: users whose login unlocks the actions that ask for "nivel alfa" (ReturnList "Eliminar").
+  alpha_level TINYINT NOT NULL DEFAULT 0,
   printer1 VARCHAR(150) NULL,
   printer2 VARCHAR(150) NULL,
   date_add DATETIME NULL,

@@ -1,9 +1,5 @@
 -- Sales forms (#13): what the new forms read that no table held yet.
 
--- LoginAlphaLevel: users whose login unlocks the actions that ask for "nivel alfa"
--- (ReturnList "Eliminar").
-ALTER TABLE `user` ADD COLUMN alpha_level TINYINT NOT NULL DEFAULT 0;
-
 -- PurchaseOrderCancelList: the reasons a purchase order is cancelled; action_order is the
 -- cancel type kept in purchase_order_header.cancel_type.
 INSERT INTO merchant_action (action_form, action_name, action_active, action_order) VALUES

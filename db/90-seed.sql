@@ -7,10 +7,10 @@ SET NAMES utf8mb4;
 -- Users (login: admin@merchant.mx / merchant).
 INSERT INTO `user` (user_id, user_name, user_fullname, email, password, active, warehouse_id, sales_reinvoicing,
                     warehouse_changestock, warehouse_returns, product_publication_actions, api_fedex_createlabel,
-                    printer1, printer2, date_add, warehouse_cancel) VALUES
- (1, 'admin', 'Administrador Merchant', 'admin@merchant.mx', 'merchant', 1, 0, 1, 1, 1, 1, 1, 'ZEBRA', 'LASER', NOW(), 1),
- (2, 'almacen', 'Operador Almacen CTI', 'almacen@merchant.mx', 'merchant', 1, 34, 0, 1, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0),
- (187, 'recibo', 'Recibo Devoluciones', 'recibo@merchant.mx', 'merchant', 1, 34, 0, 0, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0);
+                    printer1, printer2, date_add, warehouse_cancel, alpha_level) VALUES
+ (1, 'admin', 'Administrador Merchant', 'admin@merchant.mx', 'merchant', 1, 0, 1, 1, 1, 1, 1, 'ZEBRA', 'LASER', NOW(), 1, 1),
+ (2, 'almacen', 'Operador Almacen CTI', 'almacen@merchant.mx', 'merchant', 1, 34, 0, 1, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0, 0),
+ (187, 'recibo', 'Recibo Devoluciones', 'recibo@merchant.mx', 'merchant', 1, 34, 0, 0, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0, 0);
 
 -- Warehouses (1 own, 11 Sydarex, 28 showroom, 34 CTI Vallejo, 51 Sydarex 2; type 3 = dropship supplier).
 INSERT INTO warehouse (warehouse_id, warehouse_name, reference, warehouse_type_id, active, company, address_1, address_2,
