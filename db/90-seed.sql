@@ -7,10 +7,10 @@ SET NAMES utf8mb4;
 -- Users (login: admin@merchant.mx / merchant).
 INSERT INTO `user` (user_id, user_name, user_fullname, email, password, active, warehouse_id, sales_reinvoicing,
                     warehouse_changestock, warehouse_returns, product_publication_actions, api_fedex_createlabel,
-                    printer1, printer2, date_add, warehouse_cancel) VALUES
- (1, 'admin', 'Administrador Merchant', 'admin@merchant.mx', 'merchant', 1, 0, 1, 1, 1, 1, 1, 'ZEBRA', 'LASER', NOW(), 1),
- (2, 'almacen', 'Operador Almacen CTI', 'almacen@merchant.mx', 'merchant', 1, 34, 0, 1, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0),
- (187, 'recibo', 'Recibo Devoluciones', 'recibo@merchant.mx', 'merchant', 1, 34, 0, 0, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0);
+                    printer1, printer2, date_add, warehouse_cancel, alpha_level) VALUES
+ (1, 'admin', 'Administrador Merchant', 'admin@merchant.mx', 'merchant', 1, 0, 1, 1, 1, 1, 1, 'ZEBRA', 'LASER', NOW(), 1, 1),
+ (2, 'almacen', 'Operador Almacen CTI', 'almacen@merchant.mx', 'merchant', 1, 34, 0, 1, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0, 0),
+ (187, 'recibo', 'Recibo Devoluciones', 'recibo@merchant.mx', 'merchant', 1, 34, 0, 0, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0, 0);
 
 -- Warehouses (1 own, 11 Sydarex, 28 showroom, 34 CTI Vallejo, 51 Sydarex 2; type 3 = dropship supplier).
 INSERT INTO warehouse (warehouse_id, warehouse_name, reference, warehouse_type_id, active, company, address_1, address_2,
@@ -35,8 +35,12 @@ INSERT INTO location (location_id, warehouse_id, location_name, location_type_id
  (389, 1, 'DEFAULT', 1, 'LOC0389', 'Z', 1, 1, 1),
  (398, 34, 'GENERAL', 1, 'LOC0398', 'B', 1, 1, 1),
  (405, 34, 'AMAZON', 1, 'LOC0405', 'B', 2, 1, 1),
+ (412, 34, 'CANCELADOS SYDAREX', 9, 'LOC0412', 'X', 2, 1, 1),
+ (413, 34, 'CANCELADOS CTI', 9, 'LOC0413', 'X', 3, 1, 1),
  (414, 34, 'DEVOLUCIONES', 9, 'LOC0414', 'D', 1, 1, 1),
+ (416, 34, 'PIRAS SYDAREX', 9, 'LOC0416', 'X', 4, 1, 1),
  (430, 51, 'GENERAL', 1, 'LOC0430', 'C', 1, 1, 1),
+ (436, 34, 'PIRAS CTI', 9, 'LOC0436', 'X', 5, 1, 1),
  (443, 34, 'CANCELADOS', 9, 'LOC0443', 'X', 1, 1, 1);
 
 INSERT INTO warehouse_location (warehouse_id, zone_id, pasillo, x, y, z, external_id, enable) VALUES
@@ -477,3 +481,19 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('client_secret_zoho', 'zoho-secret-local', NOW()),
  ('refresh_token_zoho', 'zoho-refresh-local', NOW()),
  ('TOKEN-REFRESH-ZOHO', 'zoho-access-expired', NOW());
+
+-- Mail (clsSendMail: the stand-in SMTP receiver) and the balances SSH host (clsConexionSSH: a local sshd).
+INSERT INTO m_configuration (name, value, date_upd) VALUES
+ ('SMTP_HOST', '127.0.0.1', NOW()),
+ ('SMTP_PORT', '2525', NOW()),
+ ('SMTP_FROM', 'merchant@merchant.mx', NOW()),
+ ('SMTP_USER', '', NOW()),
+ ('SMTP_PASSWORD', '', NOW()),
+ ('MAIL_MANIFIESTO_TO', 'almacen@merchant.mx|admin@merchant.mx', NOW()),
+ ('SSH_BALANCES_HOST', '127.0.0.1', NOW()),
+ ('SSH_BALANCES_PORT', '2222', NOW()),
+ ('SSH_BALANCES_USER', 'balances', NOW()),
+ ('SSH_BALANCES_PASSWORD', 'balances', NOW()),
+ ('SSH_BALANCES_RUTA', '/home/balances/entrada', NOW()),
+ ('SSH_BALANCES_CMD_LIMPIAR', 'rm -f /home/balances/entrada/*.xlsx', NOW()),
+ ('SSH_BALANCES_CMD_PROCESAR', 'ls -l /home/balances/entrada', NOW());
