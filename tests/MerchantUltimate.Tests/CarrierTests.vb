@@ -2,6 +2,7 @@
 ' ShippmentQuoteSKU and ShipmentMonitorService (tracking) use them, against the stand-in server.
 ' Each test makes its own order and writes the carrier's credentials pointing at the server.
 Public Class CarrierTests
+    Implements IDisposable
 
     Private Const Api As String = "http://127.0.0.1:8089"
     Private Shared ReadOnly Rnd As New Random()
@@ -13,6 +14,10 @@ Public Class CarrierTests
         WindowsFormsSynchronizationContext.AutoInstall = False
         ' The carriers take the current user from the main window's label.
         Global.MerchantUltimate.My.MyProject.Forms.MDIParent1.UserID_lbl.Text = "1"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        WindowsFormsSynchronizationContext.AutoInstall = True
     End Sub
 
     Private Shared Function Sql(text As String, ParamArray values() As Object) As String
