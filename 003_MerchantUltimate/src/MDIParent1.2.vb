@@ -217,13 +217,11 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub RecibirToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        WarehousePackageReception.Show()
-        WarehousePackageReception.MdiParent = Me
+        RecepciónDePaquetesToolStripMenuItem_Click(sender, e)
     End Sub
 
     Private Sub ListadoToolStripMenuItem2_Click(sender As Object, e As EventArgs)
-        WarehousePackageReceptionList.Show()
-        WarehousePackageReceptionList.MdiParent = Me
+        mnuListadoDevolucionesBeta_Click(sender, e)
     End Sub
 
     Private Sub PickingListToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PickingListToolStripMenuItem.Click
