@@ -1,0 +1,186 @@
+' The inventory forms of #14 as the program opens them (My.Forms default instances), against the
+' MariaDB that .ci/run loaded. Each test makes its own product, stock and documents under fresh ids.
+Public Class InventoryFormsTests
+    Implements IDisposable
+
+    Private Shared ReadOnly Rnd As New Random()
+    Private ReadOnly id As Integer = 800000000 + Rnd.Next(100000000)
+    Private ReadOnly sku As String
+    Private shown As Form
+
+    Private Shared ReadOnly Property Forms As Global.MerchantUltimate.My.MyProject.MyForms
+        Get
+            Return Global.MerchantUltimate.My.MyProject.Forms
+        End Get
+    End Property
+
+    Public Sub New()
+        sku = "T14-" & id
+        Forms.MDIParent1.UserID_lbl.Text = "1"
+        ModelUser.ds_userinfo = New DataSet()
+        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            Dim da As New MySqlDataAdapter("SELECT * FROM `user` WHERE user_id = 1", cn)
+            da.Fill(ModelUser.ds_userinfo)
+        End Using
+        Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, codebar) VALUES (@p0, 1, 'Producto prueba', @p1, @p1)", id, sku)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If shown IsNot Nothing AndAlso Not shown.IsDisposed Then shown.Dispose()
+    End Sub
+
+    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
+        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            cn.Open()
+            Using cmd As New MySqlCommand(text, cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Return Convert.ToString(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    Private Function Open(Of T As Form)(f As T) As T
+        shown = f
+        f.Show()
+        Return f
+    End Function
+
+    Private Shared Function Cell(grid As DataGridView, row As Integer, column As String) As String
+        Return Convert.ToString(grid.Rows(row).Cells(column).Value)
+    End Function
+
+    ' Location 4 (SYDAREX/GENERAL) holds 5, 398 (CTI/GENERAL) holds 3.
+    Private Sub Stock()
+        Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 4, 5), (@p0, 398, 3)", id)
+    End Sub
+
+    <Fact>
+    Public Sub InventoryListShowsStockOnHandOfTheProductsWithStock()
+        Stock()
+        Dim f = Open(Forms.WarehouseInventoryList)
+        f.SearchTxt.Text = sku
+        f.Inventory1RB.Checked = True
+        f._Search()
+        Assert.Equal(1, f.DataGridView1.Rows.Count)
+        Assert.Equal("8", Cell(f.DataGridView1, 0, "qty_onhand"))
+    End Sub
+
+    <Fact>
+    Public Sub InventoryByLocationListsOnlyTheChosenLocation()
+        Stock()
+        Dim f = Open(Forms.WarehouseInventoryListByLocation)
+        f.LocationCB.SelectedValue = 398
+        f.SearchTxt.Text = sku
+        f._Search()
+        Assert.Equal(1, f.DataGridView1.Rows.Count)
+        Assert.Equal("CTI/GENERAL|3", Cell(f.DataGridView1, 0, "location_reference") & "|" & Cell(f.DataGridView1, 0, "quantity"))
+    End Sub
+
+    <Fact>
+    Public Sub StockLocationDialogListsEveryLocationOfTheProduct()
+        Stock()
+        Forms.WarehouseInventoryListStockLocation.product_id = id
+        Dim f = Open(Forms.WarehouseInventoryListStockLocation)
+        Assert.Equal(2, f.DataGridView1.Rows.Count)
+        Assert.Equal("Total: 8", f.TotalLbl.Text)
+    End Sub
+
+    ' A transfer of 2 from 4 to 398 as ModelStock writes it: -2 at the source, +2 at the destination.
+    <Fact>
+    Public Sub StockMovesListTheMovesOfTheProductNewestFirst()
+        ModelStock._ProductStockUpdate(id, 2, 2, "TR" & id, "prueba", 4, 398)
+        Dim f = Open(Forms.WarehouseStockMoves)
+        f.SearchTxt.Text = sku
+        f._Search()
+        Assert.Equal(2, f.DataGridView1.Rows.Count)
+        Assert.Equal("2", Cell(f.DataGridView1, 0, "quantity"))
+        Assert.Equal("-2", Cell(f.DataGridView1, 1, "quantity"))
+    End Sub
+
+    <Fact>
+    Public Sub KardexSplitsEntriesAndExitsWithTheBalanceAndItsValue()
+        Sql("INSERT INTO stock_move (product_id, move_type_id, source, quantity, balance, c1, date_created) VALUES (@p0, 1, 'OC1', 5, 5, 10, NOW() - INTERVAL 1 HOUR), (@p0, 3, 'SO1', -2, 3, 10, NOW())", id)
+        Dim f = Open(Forms.WarehouseKardex)
+        f.SearchTxt.Text = sku
+        f._Search()
+        Assert.Equal(2, f.DataGridView1.Rows.Count)
+        Assert.Equal("5|0|5", Cell(f.DataGridView1, 0, "entrada") & "|" & Cell(f.DataGridView1, 0, "salida") & "|" & Cell(f.DataGridView1, 0, "existencia"))
+        Assert.Equal("0|2|3|30.00", Cell(f.DataGridView1, 1, "entrada") & "|" & Cell(f.DataGridView1, 1, "salida") & "|" & Cell(f.DataGridView1, 1, "existencia") & "|" & Convert.ToDecimal(f.DataGridView1.Rows(1).Cells("valor").Value).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+    End Sub
+
+    <Fact>
+    Public Sub BinTransferMovesTheStockAndKeepsADoneTransfer()
+        Stock()
+        Dim f = Open(Forms.WarehouseBinTransfer)
+        Dim t As Integer = f._doBinTransfer(id, 4, 4, 398, "rack 2")
+        Assert.Equal("1|7", Sql("SELECT CONCAT(SUM(IF(location_id = 4, quantity, 0)), '|', SUM(IF(location_id = 398, quantity, 0))) FROM product_location WHERE product_id = @p0", id))
+        Assert.Equal("2|1|4", Sql("SELECT CONCAT(current_status, '|', total_items, '|', total_qty) FROM mu_v_transferheaderinfo WHERE transfer_id = @p0", t))
+        Assert.Equal("2", Sql("SELECT COUNT(*) FROM stock_move WHERE product_id = @p0 AND source = @p1", id, t))
+    End Sub
+
+    ' What InventoryList reads back for the folio.
+    <Fact>
+    Public Sub NewCaptureIsSavedUnderItsFolio()
+        Sql("INSERT INTO inventories_locations_sydarex (location) VALUES (@p0)", "U-" & id)
+        Dim f = Forms.CaptureInventoriesForm
+        f.lblIdCaptura.Text = 0
+        Open(f)
+        f.TexFolio.Text = "F" & id
+        f.TexUbicacion.Text = "U-" & id
+        f.TexProducto.Text = sku
+        f.TexCantidad.Text = "7"
+        Assert.True(f._addLine())
+        Dim capture As Integer = f._saveCapture()
+        Assert.Equal(CStr(capture), f.lblIdCaptura.Text)
+        Assert.Equal("U-" & id & "|" & sku & "|7", Sql("select CONCAT(c.location, '|', seller_sku, '|', b.total) from inventories_capture_header as a left join inventories_capture_detail as b on a.Capture_ID=b.Capture_ID left join inventories_locations_sydarex as c on b.inventories_location_id=c.inventoriers_locations_Id left join product as d on d.product_id=b.product_id where a.folio = @p0 and a.warehouse_id = 11", "F" & id))
+    End Sub
+
+    <Fact>
+    Public Sub CaptureReportSumsTheCountsOfTheSkuPerLocation()
+        Dim loc As String = Sql("INSERT INTO inventories_locations_sydarex (location) VALUES (@p0); SELECT LAST_INSERT_ID()", "U-" & id)
+        Dim h1 As String = Sql("INSERT INTO inventories_capture_header (folio, warehouse_id, user_id) VALUES ('A', 11, 1); SELECT LAST_INSERT_ID()")
+        Dim h2 As String = Sql("INSERT INTO inventories_capture_header (folio, warehouse_id, user_id) VALUES ('B', 11, 1); SELECT LAST_INSERT_ID()")
+        Sql("INSERT INTO inventories_capture_detail (Capture_ID, inventories_location_id, product_id, total) VALUES (@p0, @p2, @p3, 4), (@p1, @p2, @p3, 6)", h1, h2, loc, id)
+        Dim f = Open(Forms.InventoryReportSku)
+        f.TexSku.Text = sku
+        f._Search()
+        Assert.Equal(1, f.DataGridView1.Rows.Count)
+        Assert.Equal("10", f.TexTotal.Text)
+        Assert.Equal("2", Cell(f.DataGridView1, 0, "folios"))
+    End Sub
+
+    ' WarehousePurchaseOrderList opens the order; 3 of 5 received now, the rest later.
+    <Fact>
+    Public Sub PartialReceptionEntersStockAndLeavesTheOrderIncomplete()
+        Dim po As Integer = ModelPurchase._addPurchaseOderHeader(1, 580D, 500D, 1, "REF" & id, "", 1, "", "", "")
+        ModelPurchase._addPurchaseOrderRow(5, 116D, 100D, 1, po, id, 0, "", "", 0, 1)
+        Dim f = Forms.WarehousePurchaseOrderForm
+        f.SourceLBL.Text = 0
+        f.PurchaseOrderIdTXT.Text = po
+        Open(f)
+        Assert.Equal(1, f.DataGridView1.Rows.Count)
+        f.DataGridView1.Rows(0).Cells("recibir").Value = 3
+        f.location_id = 4
+        f._receivePurchaseOrder()
+        Assert.Equal("3", Sql("SELECT quantity FROM product_location WHERE product_id = @p0 AND location_id = 4", id))
+        Assert.Equal("3|3|3", Sql("SELECT CONCAT(d.quantity_received, '|', d.purchase_order_status_id, '|', h.purchase_order_status_id) FROM purchase_order_detail d JOIN purchase_order_header h ON h.purchase_order_id = d.purchase_order_id WHERE d.purchase_order_id = @p0", po))
+    End Sub
+
+    ' WarehouseShippingPlanList opens the plan; the new date is what it flags as 'Changed'.
+    <Fact>
+    Public Sub ShippingPlanDetailSavesTheNewAppointmentDate()
+        Dim plan As String = Sql("INSERT INTO shipping_plan_header (shipment_id, source_location_id, destination_location_id, date_appointment, user_id) VALUES (@p0, 398, 414, '2030-01-10 09:30:00', 1); SELECT LAST_INSERT_ID()", "FBA" & id)
+        Sql("INSERT INTO shipping_plan_detail (shipping_plan_id, product_id, product_external_reference, quantity_shipped) VALUES (@p0, @p1, @p2, 12)", plan, id, sku)
+        Dim f = Forms.WarehouseShippingPlanDetail
+        f.ShippingPlanIDLbl.Text = plan
+        Open(f)
+        Assert.Equal(1, f.DataGridView1.Rows.Count)
+        f.DateTimePicker1.Value = New Date(2030, 1, 12)
+        f.ExternalReferenceTxt.Text = "EXT-1"
+        f._saveShippingPlan()
+        Assert.Equal("2030-01-12 09:30:00|EXT-1|-2", Sql("SELECT CONCAT(DATE_FORMAT(date_appointment_change, '%Y-%m-%d %H:%i:%s'), '|', external_reference, '|', DATEDIFF(date_appointment, date_appointment_change)) FROM shipping_plan_header WHERE shipping_plan_id = @p0", plan))
+    End Sub
+
+End Class
