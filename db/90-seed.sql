@@ -497,3 +497,6 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('SSH_BALANCES_RUTA', '/home/balances/entrada', NOW()),
  ('SSH_BALANCES_CMD_LIMPIAR', 'rm -f /home/balances/entrada/*.xlsx', NOW()),
  ('SSH_BALANCES_CMD_PROCESAR', 'ls -l /home/balances/entrada', NOW());
+
+-- Locations of the inventory captures (CaptureInventoriesForm scans them).
+INSERT INTO inventories_locations_sydarex (location) VALUES ('SYD-A-01'), ('SYD-A-02'), ('SYD-B-01');
