@@ -66,11 +66,16 @@ INSERT INTO carrier (carrier_id, carrier_name, tracking_url, active) VALUES
  (3, 'DHL', 'https://www.dhl.com/mx-es/home/rastreo.html?tracking-id=#tracking', 1),
  (6, 'REDPACK', 'https://www.redpack.com.mx/es/rastreo/?guias=#tracking', 1),
  (10, 'SENDEX', 'https://sendex.mx/rastreo/#tracking', 1),
+ (13, 'ESTAFETA SR', 'https://www.skydropx.com/rastreo/#tracking', 1),
  (19, '99MINUTOS', 'https://tracking.99minutos.com/search/#tracking', 1),
  (24, 'MERCADOENVIOS', 'https://www.mercadolibre.com.mx/envios/#tracking', 1),
  (35, 'PAQUETEXPRESS', 'https://www.paquetexpress.com.mx/rastreo/#tracking', 1),
  (47, 'AMPM', 'https://ampm.mx/rastreo/#tracking', 1),
- (48, 'T1ENVIOS', 'https://t1envios.com/rastreo/#tracking', 1);
+ (48, 'T1ENVIOS', 'https://t1envios.com/rastreo/#tracking', 1),
+ (54, 'CODIGO ENVIO', 'https://codigoenvio.mx/rastreo/#tracking', 1),
+ (55, 'CASTORES', 'https://www.castores.com.mx/rastreo/#tracking', 1),
+ (56, '3 GUERRAS', 'https://www.tresguerras.com.mx/rastreo/#tracking', 1),
+ (61, 'ENVIOCLICK', 'https://www.envioclick.com/rastreo/#tracking', 1);
 
 INSERT INTO carrier_credentials (carrier_name, title, value) VALUES
  ('AMPM', 'ApiAccount', '1001'),
@@ -90,7 +95,37 @@ INSERT INTO carrier_credentials (carrier_name, title, value) VALUES
  ('SENDEX', 'UrlQuotes', 'http://127.0.0.1:8089/sendex/api/quotes'),
  ('SENDEX', 'UrlShipments', 'http://127.0.0.1:8089/sendex/api/shipments'),
  ('SENDEX', 'UrlLabels', 'http://127.0.0.1:8089/sendex/api/labels'),
- ('SENDEX', 'UrlTracking', 'http://127.0.0.1:8089/sendex/api/tracking');
+ ('SENDEX', 'UrlTracking', 'http://127.0.0.1:8089/sendex/api/tracking'),
+ ('FEDEX', 'ApiAccount', '000123456'),
+ ('FEDEX', 'UrlQuotes', 'http://127.0.0.1:8089/fedex/rate/v1/rates/quotes'),
+ ('FEDEX', 'UrlShipments', 'http://127.0.0.1:8089/fedex/ship/v1/shipments'),
+ ('FEDEX', 'UrlTracking', 'http://127.0.0.1:8089/fedex/track/v1/trackingnumbers'),
+ ('SRENVIOS', 'ApiToken', 'skydropx-token-local'),
+ ('SRENVIOS', 'UrlQuotes', 'http://127.0.0.1:8089/skydropx/v1/quotations'),
+ ('SRENVIOS', 'UrlShipments', 'http://127.0.0.1:8089/skydropx/v1/shipments'),
+ ('SRENVIOS', 'UrlLabels', 'http://127.0.0.1:8089/skydropx/v1/labels'),
+ ('SRENVIOS', 'UrlTracking', 'http://127.0.0.1:8089/skydropx/v1/tracking/#trackingNumber'),
+ ('CASTORES', 'ApiUser', 'merchant'),
+ ('CASTORES', 'ApiPassword', 'castores-local'),
+ ('CASTORES', 'UrlToken', 'http://127.0.0.1:8089/castores/api/token'),
+ ('CASTORES', 'UrlQuotes', 'http://127.0.0.1:8089/castores/api/quotes'),
+ ('CASTORES', 'UrlShipments', 'http://127.0.0.1:8089/castores/api/shipments'),
+ ('CASTORES', 'UrlTracking', 'http://127.0.0.1:8089/castores/api/tracking'),
+ ('ENVIOCLICK', 'ApiToken', 'envioclick-token-local'),
+ ('ENVIOCLICK', 'UrlQuotes', 'http://127.0.0.1:8089/envioclick/api/v1/quotation'),
+ ('ENVIOCLICK', 'UrlShipments', 'http://127.0.0.1:8089/envioclick/api/v1/shipment/request'),
+ ('ENVIOCLICK', 'UrlTracking', 'http://127.0.0.1:8089/envioclick/api/v1/track'),
+ ('ENVIOCLICK', 'UrlTrackingDHL', 'http://127.0.0.1:8089/envioclick/api/v1/track/dhl'),
+ ('TRESGUERRAS', 'ApiUser', 'merchant'),
+ ('TRESGUERRAS', 'ApiPassword', 'tresguerras-local'),
+ ('TRESGUERRAS', 'UrlQuotes', 'http://127.0.0.1:8089/tresguerras/api/cotizar'),
+ ('TRESGUERRAS', 'UrlShipments', 'http://127.0.0.1:8089/tresguerras/api/documentar'),
+ ('TRESGUERRAS', 'UrlTracking', 'http://127.0.0.1:8089/tresguerras/api/rastreo'),
+ ('CODIGOENVIO', 'ApiToken', 'codigoenvio-token-local'),
+ ('CODIGOENVIO', 'UrlQuotes', 'http://127.0.0.1:8089/codigoenvio/b2b/budgets'),
+ ('CODIGOENVIO', 'UrlShipments', 'http://127.0.0.1:8089/codigoenvio/b2b/shippings'),
+ ('CODIGOENVIO', 'UrlLabels', 'http://127.0.0.1:8089/codigoenvio/b2b/shippings/#id/label'),
+ ('CODIGOENVIO', 'UrlTracking', 'http://127.0.0.1:8089/codigoenvio/b2b/shippings/#id');
 
 INSERT INTO delivery_type (id_provider, service_type, title, serviceType_status) VALUES
  (47, '1', 'Estandar AMPM', 1), (47, '2', 'Express AMPM', 1),
@@ -107,7 +142,17 @@ INSERT INTO normalized_api_errors (api_source_id, keyword_error, normalized_erro
  (47, 'cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
  (47, 'token', 'Credenciales invalidas', 'E002', 'FATAL'),
  (48, 'cotizacion', 'Cotizacion no disponible', 'E003', 'WARNING'),
- (10, 'peso', 'Peso fuera de rango', 'E004', 'WARNING');
+ (10, 'peso', 'Peso fuera de rango', 'E004', 'WARNING'),
+ (1, 'no es válido', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
+ (1, 'credentials were not valid', 'Credenciales invalidas', 'E002', 'FATAL'),
+ (13, 'is invalid', 'Tarifa invalida', 'E005', 'FATAL'),
+ (54, 'sin cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
+ (54, 'excede el tamaño', 'Paquete fuera de rango', 'E004', 'FATAL'),
+ (55, 'sin cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
+ (55, 'excede el maximo', 'Peso fuera de rango', 'E004', 'FATAL'),
+ (56, 'sin cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
+ (61, 'Sin tarifas', 'Paquete fuera de rango', 'E004', 'FATAL'),
+ (61, 'AuthorizationKey invalido', 'Credenciales invalidas', 'E002', 'FATAL');
 
 INSERT INTO product_Block (product_id, carrier_id, activo) VALUES (1004, 10, 1);
 
@@ -391,6 +436,12 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('ACTIVE_CUSTOMERS_99MINUTOS_MERCH', '20|23|27|53|80|81|96|100', NOW()),
  ('ACTIVE_CUSTOMERS_T1ENVIOS_MERCH', '20|23|27|53|80|81|96|100', NOW()),
  ('ACTIVE_CUSTOMERS_SENDEX_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_FEDEX_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_SRENVIOS_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_CASTORES_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_ENVIOCLICK_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_TRESGUERRAS_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_CODIGOENVIO_MERCH', '20|23|27|53|80|81|96|100', NOW()),
  -- marketplaces
  ('MLM_ACCESS_TOKEN_TOML', 'ml-token-local', NOW()),
  ('ENDPOINT_LN_GETLABEL', 'http://127.0.0.1:8089/linio/label', NOW()),

@@ -9,7 +9,7 @@
 //   TOKEN-REFRESH-FEDEX             -> any text to start with; only a token this server issued is
 //                                      accepted, any other gets 401 and RefreshToken runs.
 //   ENDPOINT_FEDEX_TRACKING         -> http://127.0.0.1:8089/fedex/track/v1/trackingnumbers
-//   (GetFedexRateByZip's fixed URL, ModelFedex.vb:182; a row such as ENDPOINT_FEDEX_RATES)
+//   ENDPOINT_FEDEX_RATES (GetFedexRateByZip, ModelFedex.vb)
 //                                   -> http://127.0.0.1:8089/fedex/rate/v1/rates/quotes
 //   (Fedex carrier, ship API)        -> http://127.0.0.1:8089/fedex/ship/v1/shipments
 //   ENDPOINT_FEDEXRATESERVICE       -> http://127.0.0.1:8089/fedex/proxy/rate
