@@ -101,6 +101,7 @@ Partial Class MDIParent1
         Me.WarehouseTransferenciasMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TransferenciasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BinTransferToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TransferenciasPendientesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.LogisticaInversaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RecepciónDePaquetesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DetalleDeRecepciónesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -115,7 +116,6 @@ Partial Class MDIParent1
         Me.RetailToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.PreOrdenesListadoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
-        Me.TransferenciasPendientesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AddendasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.EmbarqueRetailToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GuiasDeRetailToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -616,7 +616,7 @@ Partial Class MDIParent1
         '
         'WarehouseTransferenciasMenuItem
         '
-        Me.WarehouseTransferenciasMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TransferenciasToolStripMenuItem, Me.BinTransferToolStripMenuItem})
+        Me.WarehouseTransferenciasMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TransferenciasToolStripMenuItem, Me.BinTransferToolStripMenuItem, Me.TransferenciasPendientesToolStripMenuItem})
         Me.WarehouseTransferenciasMenuItem.Name = "WarehouseTransferenciasMenuItem"
         Me.WarehouseTransferenciasMenuItem.Text = "Transferencias"
         '
@@ -629,6 +629,11 @@ Partial Class MDIParent1
         '
         Me.BinTransferToolStripMenuItem.Name = "BinTransferToolStripMenuItem"
         Me.BinTransferToolStripMenuItem.Text = "Bin Transfer"
+        '
+        'TransferenciasPendientesToolStripMenuItem
+        '
+        Me.TransferenciasPendientesToolStripMenuItem.Name = "TransferenciasPendientesToolStripMenuItem"
+        Me.TransferenciasPendientesToolStripMenuItem.Text = "Transferencias Pendientes"
         '
         'LogisticaInversaToolStripMenuItem
         '
@@ -689,7 +694,7 @@ Partial Class MDIParent1
         '
         'RetailToolStripMenuItem1
         '
-        Me.RetailToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PreOrdenesListadoToolStripMenuItem, Me.ToolStripSeparator4, Me.TransferenciasPendientesToolStripMenuItem, Me.AddendasToolStripMenuItem, Me.EmbarqueRetailToolStripMenuItem, Me.GuiasDeRetailToolStripMenuItem, Me.GarantiasRetailToolStripMenuItem})
+        Me.RetailToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PreOrdenesListadoToolStripMenuItem, Me.ToolStripSeparator4, Me.AddendasToolStripMenuItem, Me.EmbarqueRetailToolStripMenuItem, Me.GuiasDeRetailToolStripMenuItem, Me.GarantiasRetailToolStripMenuItem})
         Me.RetailToolStripMenuItem1.Name = "RetailToolStripMenuItem1"
         Me.RetailToolStripMenuItem1.Text = "Retail"
         '
@@ -701,11 +706,6 @@ Partial Class MDIParent1
         'ToolStripSeparator4
         '
         Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
-        '
-        'TransferenciasPendientesToolStripMenuItem
-        '
-        Me.TransferenciasPendientesToolStripMenuItem.Name = "TransferenciasPendientesToolStripMenuItem"
-        Me.TransferenciasPendientesToolStripMenuItem.Text = "Transferencias Pendientes"
         '
         'AddendasToolStripMenuItem
         '

@@ -103,7 +103,7 @@ Partial Public Class MDIParent1
         BitacoraVentasCS.MdiParent = Me
     End Sub
 
-    Private Sub ListadoDevolucionesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoDevolucionesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ListadoDeDevolucionesToolStripMenuItem.Click
         ReturnList.Show()
         ReturnList.MdiParent = Me
     End Sub
@@ -145,8 +145,9 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub CotizadorEnvioPorSKUToolStripMenuItem_Click(sender As Object, e As EventArgs)
-
+    Private Sub CotizadorEnvioPorSKUToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CotizadorPorSKUToolStripMenuItem.Click
+        ShippmentQuoteSKU.Show()
+        ShippmentQuoteSKU.MdiParent = Me
     End Sub
 
     Private Sub FacturasProveedorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FacturasProveedorToolStripMenuItem.Click
@@ -221,7 +222,7 @@ Partial Public Class MDIParent1
         WarehousePackageReception.MdiParent = Me
     End Sub
 
-    Private Sub ListadoToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles DetalleDeRecepciónesToolStripMenuItem.Click
         WarehousePackageReceptionList.Show()
         WarehousePackageReceptionList.MdiParent = Me
     End Sub
@@ -241,7 +242,7 @@ Partial Public Class MDIParent1
         Refund_List.MdiParent = Me
     End Sub
 
-    Private Sub mnuListadoDevolucionesBeta_Click(sender As Object, e As EventArgs)
+    Private Sub mnuListadoDevolucionesBeta_Click(sender As Object, e As EventArgs) Handles mnuListadoDevolucionesBeta.Click
 
         ' A new instance is created on every click, so several copies of this screen can be open
         ' at once, each with its own state. None of them is the default instance.
@@ -258,7 +259,7 @@ Partial Public Class MDIParent1
     End Sub
 
 
-    Private Sub mnuRecepcionDevolucionesBeta_Click(sender As Object, e As EventArgs)
+    Private Sub mnuRecepcionDevolucionesBeta_Click(sender As Object, e As EventArgs) Handles mnuRecepcionDevolucionesBeta.Click
 
         Dim NewBeta As New ReturnsSync
 
@@ -280,7 +281,7 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub mnuNuevoRecepcionDevolucionesBeta_Click(sender As Object, e As EventArgs)
+    Private Sub mnuNuevoRecepcionDevolucionesBeta_Click(sender As Object, e As EventArgs) Handles mnuNuevoRecepcionDevolucionesBeta.Click
 
         Dim NewBeta As New RecepcionPaquete
 
@@ -291,7 +292,7 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub ConciliaciónFacturaciónToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ConciliaciónFacturaciónToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConciliaciónFacturaciónToolStripMenuItem.Click
 
         Dim NewForm As New ConciliacionFacturacion
         NewForm.MdiParent = Me
@@ -300,36 +301,36 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub BitacoraCierreVentasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BitacoraCierreVentasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BitacoraCierreVentasToolStripMenuItem.Click
         BitacoraCierreVentas.Show()
         BitacoraCierreVentas.MdiParent = Me
     End Sub
 
-    Private Sub BitacoraFacturaciónListoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BitacoraFacturaciónListoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BitacoraFacturaciónListoToolStripMenuItem.Click
         BitacoraFacturacionListo.Show()
         BitacoraFacturacionListo.MdiParent = Me
     End Sub
 
-    Private Sub BitacoraFinanzasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BitacoraFinanzasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BitacoraFinanzasToolStripMenuItem.Click
         BitacoraFinanzas.Show()
         BitacoraFinanzas.MdiParent = Me
     End Sub
 
-    Private Sub LogDetalleToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub LogDetalleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LogDetalleToolStripMenuItem.Click
         TrackingLog.Show()
         TrackingLog.MdiParent = Me
     End Sub
 
-    Private Sub LogResumenToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub LogResumenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LogResumenToolStripMenuItem.Click
         Log.Show()
         Log.MdiParent = Me
     End Sub
 
-    Private Sub CapturaInventarioToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CapturaInventarioToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CapturaInventarioToolStripMenuItem.Click
 
     End Sub
 
-    Private Sub NuevoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub NuevoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NuevoToolStripMenuItem.Click
         CaptureInventoriesForm.MdiParent = Me
         ' The Integer 0 becomes the text "0" through implicit conversion, which compiles only with
         ' Option Strict Off. Because the default instance is reused, this also overwrites the
@@ -341,18 +342,18 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub ListadoToolStripMenuItem3_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ListadoToolStripMenuItem3.Click
         InventoryList.Show()
         InventoryList.MdiParent = Me
         InventoryList.StartPosition = FormStartPosition.CenterParent
     End Sub
 
-    Private Sub ReportesToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub ReportesToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ReportesToolStripMenuItem1.Click
         InventoryReportConciliation_vb.Show()
         InventoryReportConciliation_vb.MdiParent = Me
     End Sub
 
-    Private Sub ImpresiónUbicacionesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ImpresiónUbicacionesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImpresiónUbicacionesToolStripMenuItem.Click
         InventoryPrintLocation.Show()
         InventoryPrintLocation.MdiParent = Me
     End Sub
@@ -361,37 +362,37 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub ReportePorSKUToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ReportePorSKUToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReportePorSKUToolStripMenuItem.Click
         InventoryReportSku.Show()
         InventoryReportSku.MdiParent = Me
     End Sub
 
-    Private Sub BitacoraTrazabilidadToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BitacoraTrazabilidadToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BitacoraTrazabilidadToolStripMenuItem.Click
         WarehouseStockMoves.Show()
         WarehouseStockMoves.MdiParent = Me
     End Sub
 
-    Private Sub FoliosRedpackToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub FoliosRedpackToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FoliosRedpackToolStripMenuItem.Click
         RedPack.Show()
         RedPack.MdiParent = Me
     End Sub
 
-    Private Sub ValidadorToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ValidadorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ValidadorToolStripMenuItem.Click
         WarehouseOldOrders.Show()
         WarehouseOldOrders.MdiParent = Me
     End Sub
 
-    Private Sub KPIsToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub KPIsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KPIsToolStripMenuItem.Click
         FrmKpis.Show()
         FrmKpis.MdiParent = Me
     End Sub
 
-    Private Sub PorMarketplaceToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PorMarketplaceToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorMarketplaceToolStripMenuItem.Click
         BalancesMK.Show()
         BalancesMK.MdiParent = Me
     End Sub
 
-    Private Sub GeneradorCodigoBarrasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub GeneradorCodigoBarrasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GeneradorCodigoBarrasToolStripMenuItem.Click
         Dim NewForm As New GeneradorCodigoBarras
 
         NewForm.MdiParent = Me
@@ -401,7 +402,7 @@ Partial Public Class MDIParent1
         NewForm.Show()
     End Sub
 
-    Private Sub ControlDePIASYPIRASToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ControlDePIASYPIRASToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ControlDePIASYPIRASToolStripMenuItem.Click
 
         Dim NewForm As New WareHouseControlCancelados
 
@@ -417,7 +418,7 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub ListadoDePalletsToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoDePalletsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ListadoDePalletsToolStripMenuItem.Click
         ' ListadoPallets receives the profile data twice, once through its constructor and again
         ' through ds_userinfo below. Both times it is the same ModelUser.ds_userinfo, so the
         ' constructor already has it before any property is set.
@@ -431,14 +432,14 @@ Partial Public Class MDIParent1
         NewForm.Show()
     End Sub
 
-    Private Sub ControlDeCanceladosToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ControlDeCanceladosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ControlDeCanceladosToolStripMenuItem.Click
         ' MdiParent is set before Show on this default instance, so the window never appears
         ' outside the main window on first open.
         WarehouseCanceledOrdersvb.MdiParent = Me
         WarehouseCanceledOrdersvb.Show()
     End Sub
 
-    Private Sub ControlDeScrapToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ControlDeScrapToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ControlDeScrapToolStripMenuItem.Click
         Dim NewForm As New Scrap
 
         NewForm.MdiParent = Me
@@ -449,12 +450,12 @@ Partial Public Class MDIParent1
         NewForm.Show()
     End Sub
 
-    Private Sub DestruccionFiscalToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DestruccionFiscalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DestruccionFiscalToolStripMenuItem.Click
         WarehouseFiscalDestructionList.MdiParent = Me
         WarehouseFiscalDestructionList.Show()
     End Sub
 
-    Private Sub BusquedaMasivaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BusquedaMasivaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BusquedaMasivaToolStripMenuItem.Click
         Dim dt As New DataTable
 
         ' FormBusquedaMasiva also receives ModelUser.ds_userinfo in its constructor and again
@@ -467,27 +468,27 @@ Partial Public Class MDIParent1
         NewForm.Show()
     End Sub
 
-    Private Sub ValidacionPickingToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ValidacionPickingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ValidacionPickingToolStripMenuItem.Click
         WarehousePickingValidation.MdiParent = Me
         WarehousePickingValidation.Show()
     End Sub
 
-    Private Sub NuevoConteoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub NuevoConteoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NuevoConteoToolStripMenuItem.Click
         WarehouseCycleInventory.MdiParent = Me
         WarehouseCycleInventory.Show()
     End Sub
 
-    Private Sub ListadoDeInventariosToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoDeInventariosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ListadoDeInventariosToolStripMenuItem.Click
         WarehouseCycleInventoryList.MdiParent = Me
         WarehouseCycleInventoryList.Show()
     End Sub
 
-    Private Sub IndicenciasDevolucionesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub IndicenciasDevolucionesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IndicenciasDevolucionesToolStripMenuItem.Click
         ReturnsIncidents.MdiParent = Me
         ReturnsIncidents.Show()
     End Sub
 
-    Private Sub ListadoToolStripMenuItem4_Click(sender As Object, e As EventArgs)
+    Private Sub ListadoToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ListadoToolStripMenuItem4.Click
         WarehouseStockTakeList.MdiParent = Me
         WarehouseStockTakeList.Show()
     End Sub
@@ -500,5 +501,75 @@ Partial Public Class MDIParent1
     Private Sub ConciliacionToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConciliacionToolStripMenuItem.Click
         WarehouseStockTakeConciliation.MdiParent = Me
         WarehouseStockTakeConciliation.Show()
+    End Sub
+
+    Private Sub CambioDeSkuToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CambioDeSkuToolStripMenuItem.Click
+        WarehouseProductChange.Show()
+        WarehouseProductChange.MdiParent = Me
+    End Sub
+
+    Private Sub DetalleDeConteosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DetalleDeConteosToolStripMenuItem.Click
+        WarehouseStockTakeDetailByCounting.MdiParent = Me
+        WarehouseStockTakeDetailByCounting.Show()
+    End Sub
+
+    Private Sub ValidarEmpacadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ValidarEmpacadoToolStripMenuItem.Click
+        WarehouseValidaEmpacado.Show()
+        WarehouseValidaEmpacado.MdiParent = Me
+    End Sub
+
+    Private Sub ReportePlaneacionToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReportePlaneacionToolStripMenuItem.Click
+        WarehouseShippingPlanningReport.Show()
+        WarehouseShippingPlanningReport.MdiParent = Me
+    End Sub
+
+    Private Sub NuevoPlanDeEnvioToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NuevoPlanDeEnvioToolStripMenuItem.Click
+        WarehouseShippingPlanForm.Show()
+        WarehouseShippingPlanForm.MdiParent = Me
+    End Sub
+
+    Private Sub ListaPlanDeEnviosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ListaPlanDeEnviosToolStripMenuItem.Click
+        WarehouseShippingPlanList.Show()
+        WarehouseShippingPlanList.MdiParent = Me
+    End Sub
+
+    Private Sub ReporteExtraccionesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReporteExtraccionesToolStripMenuItem.Click
+        WarehouseWeeklyDemandExctractionsReport.Show()
+        WarehouseWeeklyDemandExctractionsReport.MdiParent = Me
+    End Sub
+
+    Private Sub ListadoPreOrdenesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ListadoPreOrdenesToolStripMenuItem.Click
+        RetailPreOrdersList.Show()
+        RetailPreOrdersList.MdiParent = Me
+    End Sub
+
+    Private Sub PreOrdenesListadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PreOrdenesListadoToolStripMenuItem.Click
+        WarehouseRetailPreOrdersList.Show()
+        WarehouseRetailPreOrdersList.MdiParent = Me
+    End Sub
+
+    Private Sub TransferenciasPendientesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TransferenciasPendientesToolStripMenuItem.Click
+        WarehouseTransferList.Show()
+        WarehouseTransferList.MdiParent = Me
+    End Sub
+
+    Private Sub EmbarqueRetailToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EmbarqueRetailToolStripMenuItem.Click
+        WarehouseEmbarqueRetail.Show()
+        WarehouseEmbarqueRetail.MdiParent = Me
+    End Sub
+
+    Private Sub MonitorDePaquetesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MonitorDePaquetesToolStripMenuItem.Click
+        ' A new window each time: Salidas opens the default instance as a dialog.
+        Dim NewForm As New Warehouse_Outs_ShipmentMonitor
+        NewForm.MdiParent = Me
+        NewForm.Show()
+    End Sub
+
+    ''' <summary>
+    ''' Pre-Ordenes, Planeacion Envios, Garantias Retail and Cotizador only hold the items under them,
+    ''' and no form of the program serves Addendas, Nueva Reparacion or Prevalidacion: their Click
+    ''' opens nothing.
+    ''' </summary>
+    Private Sub MenuSinForma_Click(sender As Object, e As EventArgs) Handles PreOrdenesToolStripMenuItem.Click, PlaneacionEnviosToolStripMenuItem.Click, GarantiasRetailToolStripMenuItem.Click, CotizadorToolStripMenuItem.Click, AddendasToolStripMenuItem.Click, NuevaReparacionToolStripMenuItem.Click, PrevalidacionToolStripMenuItem.Click
     End Sub
 End Class

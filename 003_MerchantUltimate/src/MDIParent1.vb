@@ -8,7 +8,7 @@ Partial Public Class MDIParent1
     ''' Applies the theme and the es-MX culture, labels the window with the version and asks for a
     ''' login. If no positive user id is present afterwards, the window closes.
     ''' </summary>
-    Private Sub MDIParent1_Load(sender As Object, e As EventArgs)
+    Private Sub MDIParent1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Creating the theme object registers Office2010Blue with Telerik, so it must come before
         ' the theme name is set below.
         Dim theme1 As New Office2010BlueTheme()
@@ -96,7 +96,8 @@ Partial Public Class MDIParent1
         LocationListfrm.MdiParent = Me
     End Sub
 
-    Private Sub ListaOrdenesDeVentaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    ' The Ventas menu opens the sale order list as it drops down its items.
+    Private Sub ListaOrdenesDeVentaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VentasMenuItem.Click
         SaleOrderListfrm.Show()
         SaleOrderListfrm.MdiParent = Me
     End Sub
