@@ -65,8 +65,8 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub AccountingNotasDePagoMenu_Click(sender As Object, e As EventArgs)
-        AccountingPayNotesList.Show()
-        AccountingPayNotesList.MdiParent = Me
+        AccountingPaynoteList.Show()
+        AccountingPaynoteList.MdiParent = Me
     End Sub
 
     Private Sub TransferenciasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TransferenciasToolStripMenuItem.Click

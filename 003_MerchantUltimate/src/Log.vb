@@ -1,0 +1,115 @@
+''' <summary>
+''' Request log summary: per day and origin, how many requests the program logged in
+''' pcg_request (ModelMain._addRequestTrack), for how many orders and users. A double-click opens
+''' that day's requests of that origin in TrackingLog.
+''' </summary>
+Public Class Log
+
+    Private Sub Log_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+
+        Dim _sqlCmd As New MySqlConnector.MySqlCommand
+        _sqlCmd.CommandText = "SELECT '--Todos--' AS 'source' UNION SELECT DISTINCT source FROM pcg_request WHERE source IS NOT NULL ORDER BY 1"
+        Dim ds As DataSet = _GetDataSet(_sqlCmd, "ds_source_list")
+
+        With SourceCB
+            .DataSource = ds.Tables(0)
+            .DisplayMember = "source"
+            .ValueMember = "source"
+            .SelectedIndex = 0
+        End With
+
+        DateTimePicker1.Value = DateTime.Now.AddDays(0)
+        DateTimePicker2.Value = DateTime.Now.AddDays(0)
+
+    End Sub
+
+    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
+        _Search()
+    End Sub
+
+    Public Sub _Search()
+
+        If DateTimePicker1.Value.Date > DateTimePicker2.Value.Date Then
+            MsgBox("La fecha final debe ser posterior a la inicial.")
+            Exit Sub
+        End If
+
+        Dim _sqlCmd As New MySqlConnector.MySqlCommand
+        _sqlCmd.CommandText = "SELECT DATE(date_created) AS fecha, source, COUNT(*) AS peticiones, COUNT(DISTINCT sale_order_id) AS pedidos, COUNT(DISTINCT user_id) AS usuarios, MIN(date_created) AS primera, MAX(date_created) AS ultima " &
+            "FROM pcg_request WHERE date_created >= @fecha1 AND date_created < @fecha2 + INTERVAL 1 DAY"
+        _sqlCmd.Parameters.AddWithValue("@fecha1", DateTimePicker1.Value.Date)
+        _sqlCmd.Parameters.AddWithValue("@fecha2", DateTimePicker2.Value.Date)
+
+        If SourceCB.SelectedIndex > 0 Then
+            _sqlCmd.CommandText = _sqlCmd.CommandText & " AND source = @source"
+            _sqlCmd.Parameters.AddWithValue("@source", SourceCB.SelectedValue)
+        End If
+
+        _sqlCmd.CommandText = _sqlCmd.CommandText & " GROUP BY DATE(date_created), source ORDER BY 1 DESC, 3 DESC"
+
+        DataGridView1.Columns.Clear()
+        DataGridView1.DataSource = Nothing
+        Dim ds As DataSet = _GetDataSet(_sqlCmd, "ds_log")
+
+        If ds.Tables(0).Rows.Count <= 0 Then
+            GroupBox2.Text = "Resultado: 0"
+            MsgBox("Sin resultados en la busqueda", vbCritical, "Sin resultados")
+            Exit Sub
+        End If
+        GroupBox2.Text = "Resultado: " & ds.Tables(0).Rows.Count & " registros"
+
+        DataGridView1.DataSource = ds.Tables(0)
+        DataGridView1.Columns.Insert(0, New DataGridViewCheckBoxColumn With {.Name = "chk", .HeaderText = "", .Width = 25})
+        For Each column As DataGridViewColumn In DataGridView1.Columns
+            column.ReadOnly = column.Name <> "chk"
+        Next
+
+    End Sub
+
+    Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
+        Dim _fecha As Date = DataGridView1.CurrentRow.Cells("fecha").Value
+        TrackingLog.MdiParent = Me.MdiParent
+        TrackingLog.Show()
+        TrackingLog.SearchTxt.Text = ""
+        TrackingLog.SourceCB.SelectedValue = DataGridView1.CurrentRow.Cells("source").Value
+        TrackingLog.chb_FilterByDate.Checked = True
+        TrackingLog.DateTimePicker1.Value = _fecha
+        TrackingLog.DateTimePicker2.Value = _fecha
+        TrackingLog._Search()
+    End Sub
+
+    Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
+        Dim _fecha As DateTime = DateTime.Now
+        Dim pathCustomFolder As String = "C:\MerchantExport"
+        If Not System.IO.Directory.Exists(pathCustomFolder) Then
+            System.IO.Directory.CreateDirectory(pathCustomFolder)
+        End If
+
+        Dim delimiter As String = ";"
+        Dim SW As System.IO.StreamWriter = System.IO.File.CreateText(pathCustomFolder & "\" & "log_resumen_" & _fecha.Month & _fecha.Day & _fecha.Minute & ".txt")
+        SW.WriteLine(String.Join(delimiter, DataGridView1.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name.Replace(delimiter, ""))))
+        For Each row As DataGridViewRow In DataGridView1.Rows
+            If row.Cells(0).Value Then
+                SW.WriteLine(String.Join(delimiter, row.Cells.Cast(Of DataGridViewCell).Select(Function(c) If(c.Value, "").ToString.Replace(delimiter, "").Replace(vbCr, "").Replace(vbLf, ""))))
+            End If
+        Next
+        SW.Close()
+
+        MsgBox("Se exporto correctamente")
+        Process.Start("C:\MerchantExport")
+    End Sub
+
+    Private Sub LinkSelectAll_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
+        For i As Integer = 0 To DataGridView1.Rows.Count - 1
+            DataGridView1.Rows(i).Cells("chk").Value = True
+        Next
+    End Sub
+
+    Private Sub LinkUnselectAll_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
+        For i As Integer = 0 To DataGridView1.Rows.Count - 1
+            DataGridView1.Rows(i).Cells("chk").Value = False
+        Next
+    End Sub
+
+End Class
