@@ -32,8 +32,10 @@ Public Class Warehouse_Outs_ShipmentMonitor
 
     Public Sub _Search()
         Dim results As DataTable = _service.Search()
+        ' The service answers Nothing for no rows as well as for an error.
         If results Is Nothing Then
-            MsgBox("Ocurrio un error al buscar los pedidos", MsgBoxStyle.Critical, "Error")
+            GBX_results.Text = "Resultado: 0"
+            MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
             Exit Sub
         End If
         _service.FillGrid(results)

@@ -1,0 +1,253 @@
+' The outbound forms of #15 (picking, packing, shipping, pre-orders, fiscal destruction, result log,
+' selection dialog, shipment monitor), created as the program creates them and driven through their
+' controls and handlers, against the MariaDB that .ci/run loaded. Each test makes its own rows.
+Public Class OutboundFormsTests
+
+    Private Shared ReadOnly Rnd As New Random()
+    Private ReadOnly so As Integer = 800000000 + Rnd.Next(100000000)
+    Private ReadOnly tag As String = "T" & Rnd.Next(100000000)
+
+    Public Sub New()
+        Forms.MDIParent1.UserID_lbl.Text = "1"
+        ' The logged-in user's row as Loginfrm leaves it: warehouse 0 sees every warehouse.
+        Dim user As New DataTable()
+        user.Columns.Add("warehouse_id", GetType(Integer))
+        user.Rows.Add(0)
+        ModelUser.ds_userinfo = New DataSet()
+        ModelUser.ds_userinfo.Tables.Add(user)
+    End Sub
+
+    Private Shared ReadOnly Property Forms As Global.MerchantUltimate.My.MyProject.MyForms
+        Get
+            Return Global.MerchantUltimate.My.MyProject.Forms
+        End Get
+    End Property
+
+    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
+        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            cn.Open()
+            Using cmd As New MySqlCommand(text, cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Return Convert.ToString(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    ' While the code under test waits in a modal dialog, answer it: handler gets each open modal
+    ' form and returns True once it has dealt with it. Message boxes are answered with their first
+    ' button (OK / Yes).
+    Private Shared Function Answering(Optional handler As Func(Of Form, Boolean) = Nothing) As Timer
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not f.Modal Then Continue For
+                    If handler IsNot Nothing AndAlso handler(f) Then Exit For
+                    If f.GetType().Name.Contains("MessageBox") Then
+                        Dim first = f.Controls.OfType(Of Button)().OrderBy(Function(b) b.Left).FirstOrDefault()
+                        If first IsNot Nothing Then first.PerformClick() Else f.Close()
+                        Exit For
+                    End If
+                Next
+            End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' An order (so) of two lines: 1001 x2 and 1003 x1, in the given status, with a tracking number.
+    Private Sub NewOrder(status As Integer)
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, sale_order_type_id, reference_order_number, shipping_id_number, tracking_number, date_add) VALUES (@p0, 27, 1, 1, @p1, '', @p1, NOW())", so, tag)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, sale_order_status_id, quantity, date_add) VALUES (@p0, @p0, 1001, @p1, 2, NOW()), (@p0 + 1, @p0, 1003, @p1, 1, NOW())", so, status)
+    End Sub
+
+    <Fact>
+    Public Sub ResultLogListsTheRowsOfABulkAction()
+        Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Clear()
+        Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(New String() {"123", "ERROR", "No se pudo imprimir guia"})
+        Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add({"124", "OK", "Guia impresa correctamente"})
+        Forms.WarehouseDeliveryOrderListLog.Show()
+        Dim grid = Forms.WarehouseDeliveryOrderListLog.DataGridView1
+        Assert.Equal(2, grid.Rows.Count)
+        Assert.Equal("123|ERROR|No se pudo imprimir guia", String.Join("|", grid.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value)))
+        Forms.WarehouseDeliveryOrderListLog.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CancelationListReturnsTheChosenReasonOrCarrier()
+        Dim pick = Answering(Function(f)
+                                 Dim dialog = TryCast(f, WarehouseCancelationList)
+                                 If dialog Is Nothing OrElse dialog.ListBox1.Items.Count < 2 Then Return False
+                                 dialog.ListBox1.SelectedIndex = 1
+                                 dialog.Button1.PerformClick()
+                                 Return True
+                             End Function)
+        Try
+            Forms.WarehouseCancelationList.EsCancelacion = True
+            Assert.Equal(DialogResult.OK, Forms.WarehouseCancelationList.ShowDialog())
+            Assert.Equal("Cancelado por el cliente", Forms.WarehouseCancelationList.Cancel_Reason)
+
+            Dim carriers As New WarehouseCancelationList()
+            carriers.EsCancelacion = False
+            Assert.Equal(DialogResult.OK, carriers.ShowDialog())
+            Assert.Equal(Sql("SELECT carrier_id FROM carrier WHERE active = 1 ORDER BY carrier_name LIMIT 1, 1"), carriers.Cancel_Reason)
+        Finally
+            pick.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PickingValidationSavesTheScannedPiecesUnderTheMerchBatch()
+        NewOrder(6)
+        Sql("INSERT INTO picking_list (batch, adittional_batch, sale_order_id, warehouse_id, user_id) VALUES (@p0, @p1, @p2, 1, 1)", tag, tag & "CW", so)
+        Dim validation As New WarehousePickingValidation
+        validation.SearchBatchTxt.Text = tag & "CW"
+        validation.Show()
+        Assert.Equal(2, validation.DataGridView1.Rows.Count)
+
+        validation._Scan("7501000000011")
+        validation._Scan("LIC-001")
+        validation._Scan("LIC-001")
+        Assert.Equal("Cantidad completa: LIC-001", validation.ErrorLbl.Text)
+        validation._Scan("7501000000042")
+        Assert.StartsWith("El producto no pertenece al batch", validation.ErrorLbl.Text)
+
+        Dim ok = Answering()
+        Try
+            validation.Button2.PerformClick()
+        Finally
+            ok.Stop()
+        End Try
+        Assert.Equal("1001:2:1", Sql("SELECT GROUP_CONCAT(CONCAT(product_id, ':', scanned_qty, ':', user_id)) FROM picking_list_validation WHERE batch = @p0", tag))
+        validation.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PickingDetailListsTheLinesOfTheBatch()
+        NewOrder(7)
+        Sql("INSERT INTO picking_list (batch, sale_order_id, warehouse_id, user_id) VALUES (@p0, @p1, 1, 1)", tag, so)
+        Forms.WarehousePickingDetail.MerchBatchTxt.Text = tag
+        Forms.WarehousePickingDetail.Show()
+        Dim grid = Forms.WarehousePickingDetail.DataGridView1
+        Assert.Equal(2, grid.Rows.Count)
+        Assert.Equal("LIC-001|Impresa", grid.Rows(0).Cells("seller_sku").Value & "|" & grid.Rows(0).Cells("status_name").Value)
+        Forms.WarehousePickingDetail.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PackingAPrintedOrderMarksItPackedAndRecordsIt()
+        NewOrder(7)
+        Dim station = Forms.WarehouseEmpaque
+        station.Show()
+        station._LoadOrder(tag)
+        Assert.Equal(so.ToString(), station.SaleOrderIdTxt.Text)
+        station._Scan("7501000000011")
+        station._Scan("7501000000011")
+        Assert.Equal("7", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_detail_id = @p0", so))
+        station._Scan("SAB-003")
+
+        Assert.Equal("2,2", Sql("SELECT GROUP_CONCAT(sale_order_status_id) FROM sale_order_detail WHERE sale_order_id = @p0", so))
+        Assert.Equal("2", Sql("SELECT COUNT(*) FROM sale_order_tracking WHERE sale_order_id = @p0 AND sale_order_status_id = 2", so))
+        Assert.Equal("1001:2:Empacado,1003:1:Empacado", Sql("SELECT GROUP_CONCAT(CONCAT(product_id, ':', quantity, ':', merch_status) ORDER BY product_id) FROM packing_validator WHERE sale_order_id = @p0 AND batch = @p1", so, station.BatchTxt.Text))
+        Assert.Equal("1", station.TotalCountTXT.Text)
+        station.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PackingRefusesACancelledOrder()
+        NewOrder(5)
+        Dim station As New WarehouseEmpaque
+        station.Show()
+        station._LoadOrder(tag)
+        Assert.Equal("Pedido Cancelado", station.ErrorLbl.Text)
+        Assert.Equal(0, station.DataGridView1.Rows.Count)
+        station.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ShipmentListGroupsTheManifestByBatch()
+        Sql("INSERT INTO shipment_manifest (tracking_number, carrier_id, warehouse_id, batch, user_id, date_created) VALUES (@p0, 1, 1, @p1, 1, NOW()), (@p2, 1, 1, @p1, 1, NOW())", tag & "A", tag, tag & "B")
+        Dim list = Forms.WarehouseEmbarqueList
+        list.Show()
+        list.SearchTxt.Text = tag & "B"
+        list._Search()
+        Assert.Equal(1, list.DataGridView1.Rows.Count)
+        Assert.Equal(tag & "|FEDEX|2", list.DataGridView1.Rows(0).Cells("batch").Value & "|" & list.DataGridView1.Rows(0).Cells("carrier_name").Value & "|" & list.DataGridView1.Rows(0).Cells("guias").Value)
+        list.Close()
+    End Sub
+
+    <Fact>
+    Public Sub RetailShipmentStoresTheBoxesAndShipsTheBoxedLines()
+        NewOrder(7)
+        Dim boxes = Answering(Function(f)
+                                  Dim dialog = TryCast(f, WarehouseEmbarqueRetailBoxes)
+                                  If dialog Is Nothing Then Return False
+                                  dialog.CartonQuantityTxt.Text = "2"
+                                  dialog.MasterCartonQuantityTxt.Text = "1"
+                                  dialog.Button1.PerformClick()
+                                  Return True
+                              End Function)
+        Try
+            Dim shipment = Forms.WarehouseEmbarqueRetail
+            shipment.Show()
+            shipment.ReferenceOrderNumberTxt.Text = tag
+            shipment._LoadOrder()
+            Assert.Equal(2, shipment.DataGridView1.Rows.Count)
+            shipment._Scan("7501000000011")
+            Assert.Equal(2, shipment.DataGridView2.Rows.Count)
+            Dim batch As String = shipment.BatchTxt.Text
+            ' Cerrar Embarque after its confirmation. (Under Mono a dialog that disposes itself, as
+            ' the boxes dialog does, leaves its owner disabled, so the button cannot be clicked here.)
+            shipment._CloseShipment()
+
+            Assert.Equal("1:1001:1,2:1001:1", Sql("SELECT GROUP_CONCAT(CONCAT(box_number, ':', product_id, ':', quantity) ORDER BY box_number) FROM retail_shipment_box WHERE batch = @p0 AND sale_order_id = @p1", batch, so))
+            Assert.Equal("11,7", Sql("SELECT GROUP_CONCAT(sale_order_status_id ORDER BY sale_order_detail_id) FROM sale_order_detail WHERE sale_order_id = @p0", so))
+            shipment.Close()
+        Finally
+            boxes.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PreOrderDetailSavesStatusAndComments()
+        Dim id As String = Sql("INSERT INTO retail_pre_order_header (customer_id, pre_order_status_id, user_id, comments) VALUES (20, 1, 1, 'nueva'); SELECT LAST_INSERT_ID();")
+        Sql("INSERT INTO retail_pre_order_detail (pre_order_id, product_id, quantity_requested) VALUES (@p0, 1002, 12)", id)
+        Dim detail = Forms.WarehouseRetailPreOrdersDetail
+        detail.PreOrderIDTxt.Text = id
+        detail.Show()
+        Assert.Equal("BAT-002", detail.DataGridView1.Rows(0).Cells("seller_sku").Value)
+        detail.CommentsTxt.Text = "surtida completa"
+        detail.StatusIdCB.SelectedValue = 2
+        Dim ok = Answering()
+        Try
+            detail.Button1.PerformClick()
+        Finally
+            ok.Stop()
+        End Try
+        Assert.Equal("2|surtida completa", Sql("SELECT CONCAT(pre_order_status_id, '|', comments) FROM retail_pre_order_header WHERE pre_order_id = @p0", id))
+    End Sub
+
+    <Fact>
+    Public Sub FiscalDestructionDetailListsItsPalletsAndSaves()
+        Dim id As String = Sql("INSERT INTO destruccion_fiscal_header (status_id, referencia_interna, user_id) VALUES (1, @p0, 1); SELECT LAST_INSERT_ID();", tag)
+        Dim pallet As String = Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, id_df, destruccion_fiscal) VALUES (4, @p0, NOW(), @p1, 1); SELECT LAST_INSERT_ID();", tag, id)
+        Sql("INSERT INTO pallet_detail (id_pallet_header, cantidad, costo_total) VALUES (@p0, 3, 30), (@p0, 2, 20)", pallet)
+        Sql("INSERT INTO destruccion_fiscal_detail (id_df, id_pallet) VALUES (@p0, @p1)", id, pallet)
+
+        Dim detail = Forms.WarehouseFiscalDestructionDetail
+        detail.IDDFTxt.Text = id
+        detail.Show()
+        Assert.Equal(1, detail.DataGridView1.Rows.Count)
+        Assert.Equal("5", detail.DataGridView1.Rows(0).Cells("piezas").Value.ToString())
+        detail.RefExternaTxt.Text = "ACTA-" & tag
+        detail.StatusCB.SelectedValue = 3
+        Dim ok = Answering()
+        Try
+            detail.Button1.PerformClick()
+        Finally
+            ok.Stop()
+        End Try
+        Assert.Equal("3|ACTA-" & tag & "|1", Sql("SELECT CONCAT(status_id, '|', referencia_externa, '|', date_adjusted IS NOT NULL) FROM destruccion_fiscal_header WHERE id_df = @p0", id))
+    End Sub
+End Class
