@@ -2,6 +2,7 @@
 ' selection dialog, shipment monitor), created as the program creates them and driven through their
 ' controls and handlers, against the MariaDB that .ci/run loaded. Each test makes its own rows.
 Public Class OutboundFormsTests
+    Implements IDisposable
 
     Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly so As Integer = 800000000 + Rnd.Next(100000000)
@@ -15,6 +16,11 @@ Public Class OutboundFormsTests
         user.Rows.Add(0)
         ModelUser.ds_userinfo = New DataSet()
         ModelUser.ds_userinfo.Tables.Add(user)
+        answers = Answering()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        answers.Stop()
     End Sub
 
     Private Shared ReadOnly Property Forms As Global.MerchantUltimate.My.MyProject.MyForms
@@ -35,17 +41,22 @@ Public Class OutboundFormsTests
         End Using
     End Function
 
-    ' While the code under test waits in a modal dialog, answer it: handler gets each open modal
+    ' While the code under test waits in a modal dialog, answer it: dialogs gets each open modal
     ' form and returns True once it has dealt with it. Message boxes are answered with their first
-    ' button (OK / Yes).
-    Private Shared Function Answering(Optional handler As Func(Of Form, Boolean) = Nothing) As Timer
+    ' button (OK / Yes) and their text is kept in shown.
+    Private ReadOnly answers As Timer
+    Private dialogs As Func(Of Form, Boolean)
+    Private ReadOnly shown As New List(Of String)
+
+    Private Function Answering() As Timer
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     If Not f.Modal Then Continue For
-                    If handler IsNot Nothing AndAlso handler(f) Then Exit For
+                    If dialogs IsNot Nothing AndAlso dialogs(f) Then Exit For
                     If f.GetType().Name.Contains("MessageBox") Then
+                        shown.Add(String.Join(" ", f.Controls.Cast(Of Control)().Where(Function(c) TypeOf c IsNot Button).Select(Function(c) c.Text)) & f.Text)
                         Dim first = f.Controls.OfType(Of Button)().OrderBy(Function(b) b.Left).FirstOrDefault()
                         If first IsNot Nothing Then first.PerformClick() Else f.Close()
                         Exit For
@@ -76,25 +87,21 @@ Public Class OutboundFormsTests
 
     <Fact>
     Public Sub CancelationListReturnsTheChosenReasonOrCarrier()
-        Dim pick = Answering(Function(f)
-                                 Dim dialog = TryCast(f, WarehouseCancelationList)
-                                 If dialog Is Nothing OrElse dialog.ListBox1.Items.Count < 2 Then Return False
-                                 dialog.ListBox1.SelectedIndex = 1
-                                 dialog.Button1.PerformClick()
-                                 Return True
-                             End Function)
-        Try
-            Forms.WarehouseCancelationList.EsCancelacion = True
-            Assert.Equal(DialogResult.OK, Forms.WarehouseCancelationList.ShowDialog())
-            Assert.Equal("Cancelado por el cliente", Forms.WarehouseCancelationList.Cancel_Reason)
+        dialogs = Function(f)
+                      Dim dialog = TryCast(f, WarehouseCancelationList)
+                      If dialog Is Nothing OrElse dialog.ListBox1.Items.Count < 2 Then Return False
+                      dialog.ListBox1.SelectedIndex = 1
+                      dialog.Button1.PerformClick()
+                      Return True
+                  End Function
+        Forms.WarehouseCancelationList.EsCancelacion = True
+        Assert.Equal(DialogResult.OK, Forms.WarehouseCancelationList.ShowDialog())
+        Assert.Equal("Cancelado por el cliente", Forms.WarehouseCancelationList.Cancel_Reason)
 
-            Dim carriers As New WarehouseCancelationList()
-            carriers.EsCancelacion = False
-            Assert.Equal(DialogResult.OK, carriers.ShowDialog())
-            Assert.Equal(Sql("SELECT carrier_id FROM carrier WHERE active = 1 ORDER BY carrier_name LIMIT 1, 1"), carriers.Cancel_Reason)
-        Finally
-            pick.Stop()
-        End Try
+        Dim carriers As New WarehouseCancelationList()
+        carriers.EsCancelacion = False
+        Assert.Equal(DialogResult.OK, carriers.ShowDialog())
+        Assert.Equal(Sql("SELECT carrier_id FROM carrier WHERE active = 1 ORDER BY carrier_name LIMIT 1, 1"), carriers.Cancel_Reason)
     End Sub
 
     <Fact>
@@ -113,12 +120,7 @@ Public Class OutboundFormsTests
         validation._Scan("7501000000042")
         Assert.StartsWith("El producto no pertenece al batch", validation.ErrorLbl.Text)
 
-        Dim ok = Answering()
-        Try
-            validation.Button2.PerformClick()
-        Finally
-            ok.Stop()
-        End Try
+        validation.Button2.PerformClick()
         Assert.Equal("1001:2:1", Sql("SELECT GROUP_CONCAT(CONCAT(product_id, ':', scanned_qty, ':', user_id)) FROM picking_list_validation WHERE batch = @p0", tag))
         validation.Close()
     End Sub
@@ -180,33 +182,49 @@ Public Class OutboundFormsTests
     <Fact>
     Public Sub RetailShipmentStoresTheBoxesAndShipsTheBoxedLines()
         NewOrder(7)
-        Dim boxes = Answering(Function(f)
-                                  Dim dialog = TryCast(f, WarehouseEmbarqueRetailBoxes)
-                                  If dialog Is Nothing Then Return False
-                                  dialog.CartonQuantityTxt.Text = "2"
-                                  dialog.MasterCartonQuantityTxt.Text = "1"
-                                  dialog.Button1.PerformClick()
-                                  Return True
-                              End Function)
-        Try
-            Dim shipment = Forms.WarehouseEmbarqueRetail
-            shipment.Show()
-            shipment.ReferenceOrderNumberTxt.Text = tag
-            shipment._LoadOrder()
-            Assert.Equal(2, shipment.DataGridView1.Rows.Count)
-            shipment._Scan("7501000000011")
-            Assert.Equal(2, shipment.DataGridView2.Rows.Count)
-            Dim batch As String = shipment.BatchTxt.Text
-            ' Cerrar Embarque after its confirmation. (Under Mono a dialog that disposes itself, as
-            ' the boxes dialog does, leaves its owner disabled, so the button cannot be clicked here.)
-            shipment._CloseShipment()
+        dialogs = Function(f)
+                      Dim dialog = TryCast(f, WarehouseEmbarqueRetailBoxes)
+                      If dialog Is Nothing Then Return False
+                      dialog.CartonQuantityTxt.Text = "2"
+                      dialog.MasterCartonQuantityTxt.Text = "1"
+                      dialog.Button1.PerformClick()
+                      Return True
+                  End Function
+        Dim shipment = Forms.WarehouseEmbarqueRetail
+        shipment.Show()
+        shipment.ReferenceOrderNumberTxt.Text = tag
+        shipment._LoadOrder()
+        Assert.Equal(2, shipment.DataGridView1.Rows.Count)
+        shipment._Scan("7501000000011")
+        Assert.Equal(2, shipment.DataGridView2.Rows.Count)
+        Dim batch As String = shipment.BatchTxt.Text
+        ' Cerrar Embarque after its confirmation. (Under Mono a dialog that disposes itself, as
+        ' the boxes dialog does, leaves its owner disabled, so the button cannot be clicked here.)
+        shipment._CloseShipment()
 
-            Assert.Equal("1:1001:1,2:1001:1", Sql("SELECT GROUP_CONCAT(CONCAT(box_number, ':', product_id, ':', quantity) ORDER BY box_number) FROM retail_shipment_box WHERE batch = @p0 AND sale_order_id = @p1", batch, so))
-            Assert.Equal("11,7", Sql("SELECT GROUP_CONCAT(sale_order_status_id ORDER BY sale_order_detail_id) FROM sale_order_detail WHERE sale_order_id = @p0", so))
-            shipment.Close()
-        Finally
-            boxes.Stop()
-        End Try
+        Assert.Equal("1:1001:1,2:1001:1", Sql("SELECT GROUP_CONCAT(CONCAT(box_number, ':', product_id, ':', quantity) ORDER BY box_number) FROM retail_shipment_box WHERE batch = @p0 AND sale_order_id = @p1", batch, so))
+        Assert.Equal("11,7", Sql("SELECT GROUP_CONCAT(sale_order_status_id ORDER BY sale_order_detail_id) FROM sale_order_detail WHERE sale_order_id = @p0", so))
+        shipment.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ShipmentMonitorFindsAShippedOrderAndMarksItDelivered()
+        NewOrder(11)
+        Sql("UPDATE sale_order_header SET warehouse_id = 398 WHERE sale_order_id = @p0", so)
+        Dim monitor = Forms.Warehouse_Outs_ShipmentMonitor
+        monitor.Show()
+        monitor.CBX_warehouse.SelectedValue = 34
+        monitor.TBX_search.Text = so.ToString()
+        monitor.BTN_search.PerformClick()
+        Assert.Equal(2, monitor.DGV_results.Rows.Count)
+        Assert.Equal(so.ToString() & "|" & tag, monitor.DGV_results.Rows(0).Cells(1).Value.ToString() & "|" & monitor.DGV_results.Rows(0).Cells(9).Value.ToString())
+
+        monitor.CBX_actions.SelectedValue = "Entregado"
+        monitor.DGV_results.Rows(0).Cells(0).Value = True
+        monitor.BTN_apply.PerformClick()
+        Assert.Equal("12,12", Sql("SELECT GROUP_CONCAT(sale_order_status_id) FROM sale_order_detail WHERE sale_order_id = @p0", so))
+        Assert.Equal("Entregado", monitor.DGV_results.Rows(0).Cells(3).Value.ToString())
+        monitor.Close()
     End Sub
 
     <Fact>
@@ -219,12 +237,7 @@ Public Class OutboundFormsTests
         Assert.Equal("BAT-002", detail.DataGridView1.Rows(0).Cells("seller_sku").Value)
         detail.CommentsTxt.Text = "surtida completa"
         detail.StatusIdCB.SelectedValue = 2
-        Dim ok = Answering()
-        Try
-            detail.Button1.PerformClick()
-        Finally
-            ok.Stop()
-        End Try
+        detail.Button1.PerformClick()
         Assert.Equal("2|surtida completa", Sql("SELECT CONCAT(pre_order_status_id, '|', comments) FROM retail_pre_order_header WHERE pre_order_id = @p0", id))
     End Sub
 
@@ -242,12 +255,7 @@ Public Class OutboundFormsTests
         Assert.Equal("5", detail.DataGridView1.Rows(0).Cells("piezas").Value.ToString())
         detail.RefExternaTxt.Text = "ACTA-" & tag
         detail.StatusCB.SelectedValue = 3
-        Dim ok = Answering()
-        Try
-            detail.Button1.PerformClick()
-        Finally
-            ok.Stop()
-        End Try
+        detail.Button1.PerformClick()
         Assert.Equal("3|ACTA-" & tag & "|1", Sql("SELECT CONCAT(status_id, '|', referencia_externa, '|', date_adjusted IS NOT NULL) FROM destruccion_fiscal_header WHERE id_df = @p0", id))
     End Sub
 End Class
