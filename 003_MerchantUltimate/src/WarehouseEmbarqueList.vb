@@ -17,7 +17,8 @@ Public Class WarehouseEmbarqueList
         If ModelUser.ds_userinfo.Tables(0).Rows(0)("warehouse_id") = 0 Then
             sqlCmd.CommandText = "SELECT 0 AS 'warehouse_id', '--Todos--' AS 'reference' UNION select warehouse_id, reference from warehouse where warehouse_type_id = 1 and active = 1;"
         Else
-            sqlCmd.CommandText = "select warehouse_id, reference from warehouse where warehouse_id = " & ModelUser.ds_userinfo.Tables(0).Rows(0)("warehouse_id") & ";"
+            sqlCmd.CommandText = "select warehouse_id, reference from warehouse where warehouse_id = @warehouse_id;"
+            sqlCmd.Parameters.AddWithValue("@warehouse_id", ModelUser.ds_userinfo.Tables(0).Rows(0)("warehouse_id"))
         End If
         With WarehouseIdCB
             .DataSource = ModelMain._GetDataSet(sqlCmd, "ds_warehouse_list").Tables(0)
