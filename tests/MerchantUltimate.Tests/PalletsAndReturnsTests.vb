@@ -1,0 +1,278 @@
+' MerchantBLLWinForm (#10): the pallet and return forms, created as MDIParent1's menu handlers
+' create them (New, then UserId/UserName/ds_userinfo or User_ID), with their data access
+' (AD_ControlPiasPiras, AD_DetallePallet, AD_ListadoPallets, AD_BuscaFenvevia) against the MariaDB
+' that .ci/run loaded. Each test makes its own rows under fresh ids; the forms' message boxes are
+' answered by MessageBoxes.
+Public Class PalletsAndReturnsTests
+
+    Private Shared ReadOnly Rnd As New Random()
+    Private ReadOnly n As Integer = 700000000 + Rnd.Next(100000000)
+    Private ReadOnly UserInfo As New DataSet
+
+    Public Sub New()
+        Global.MerchantUltimate.My.MyProject.Forms.MDIParent1.UserID_lbl.Text = "1"
+        Using da As New MySqlDataAdapter("SELECT * FROM `user` WHERE user_id = 1", System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            da.Fill(UserInfo)
+        End Using
+        Global.MerchantUltimate.ModelUser.ds_userinfo = UserInfo
+    End Sub
+
+    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
+        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            cn.Open()
+            Using cmd As New MySqlCommand(text, cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Return Convert.ToString(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    ' A control or field the library keeps internal or private.
+    Private Shared Function Field(Of T)(form As Object, name As String) As T
+        Return CType(form.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(form), T)
+    End Function
+
+    ' A private handler of a form, called as its control's event would call it.
+    Private Shared Sub Raise(form As Object, handler As String, ParamArray args() As Object)
+        form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, args)
+    End Sub
+
+    ' A handler that ends by opening the file or folder it wrote with the desktop: under Mono 6.8
+    ' that Process.Start throws Win32Exception, which is accepted here.
+    Private Shared Sub RaiseAndOpen(form As Object, handler As String)
+        Try
+            Raise(form, handler, form, EventArgs.Empty)
+        Catch ex As Reflection.TargetInvocationException When TypeOf ex.InnerException Is ComponentModel.Win32Exception
+        End Try
+    End Sub
+
+    ' A scanner: the text and then Enter.
+    Private Shared Sub Scan(form As Object, box As String, handler As String, code As String)
+        Field(Of TextBox)(form, box).Text = code
+        Raise(form, handler, form, New KeyPressEventArgs(ChrW(Keys.Return)))
+    End Sub
+
+    ' Closes the message boxes the forms show (under Mono a message box is a form that draws its
+    ' text from a string field) and keeps their captions and texts.
+    Private NotInheritable Class MessageBoxes
+        Implements IDisposable
+        Public ReadOnly Shown As New List(Of String)
+        Private WithEvents Tick As New Timer With {.Interval = 100, .Enabled = True}
+        Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.GetType().Name.Contains("MessageBox") Then
+                    Shown.Add(f.Text & " " & String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Tick.Dispose()
+        End Sub
+    End Class
+
+    ' A product with a 11-digit barcode "75<n>" and seller SKU "S-<n>".
+    Private Function NewProduct(id As Integer, supplier_id As Integer) As String
+        Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, codebar, cost_tax_inc, cost_tax_exc) VALUES (@p0, @p1, 'Batidora', CONCAT('S-', @p0), CONCAT('75', @p0), 116, 100)", id, supplier_id)
+        Return "75" & id
+    End Function
+
+    ' Control de Scrap: two scans of one code make one line of 2; the pallet is saved once, the
+    ' same batch is refused; the detail it opens exports its PDF.
+    <Fact>
+    Public Sub ScrapPalletIsSavedOnceAndItsDetailExportsToPdf()
+        Dim code As String = NewProduct(n, 1)
+        Dim form As New Global.MerchantBLLWinForm.Scrap
+        form.UserId = "1"
+        form.UserName = "admin@merchant.mx"
+        form.ds_userinfo = UserInfo
+        Using boxes As New MessageBoxes
+            form.Show()
+            Scan(form, "txtCodigo", "txtCodigo_KeyPress", code)
+            Scan(form, "txtCodigo", "txtCodigo_KeyPress", "S-" & n)
+            Field(Of ComboBox)(form, "cmbUsers").SelectedValue = 187
+            Dim batch As String = form.batch
+            Raise(form, "btnGuardar_Click", form, EventArgs.Empty)
+
+            Dim id As String = Sql("SELECT id FROM pallet_header WHERE batch = @p0", batch)
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("Pallet de Scrap No. " & id & " guardado."))
+            Assert.Equal("4|1|187|0|1", Sql("SELECT CONCAT(id_pallet_type, '|', user_id_entrega, '|', user_id_recibe, '|', warehouse_id, '|', pallet_status_id) FROM pallet_header WHERE id = @p0", id))
+            Assert.Equal(code & "|S-" & n & "|2|200.00", Sql("SELECT CONCAT(codebar, '|', seller_sku, '|', cantidad, '|', costo_total) FROM pallet_detail WHERE id_pallet_header = @p0", id))
+            Assert.NotEqual(batch, form.batch)
+
+            form.batch = batch
+            Scan(form, "txtCodigo", "txtCodigo_KeyPress", code)
+            Raise(form, "btnGuardar_Click", form, EventArgs.Empty)
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("Ya existe información almacenada con el batch: " & batch))
+            Assert.Equal("1", Sql("SELECT COUNT(*) FROM pallet_header WHERE batch = @p0", batch))
+
+            Dim detail As Global.MerchantBLLWinForm.DetallePallet = Application.OpenForms.OfType(Of Global.MerchantBLLWinForm.DetallePallet)().Single(Function(d) d.Pallet = batch)
+            Field(Of ComboBox)(detail, "CbmAcciones").SelectedItem = "Exportar PDF"
+            Field(Of Button)(detail, "btnAplicar").PerformClick()
+            Assert.StartsWith("%PDF", IO.File.ReadAllText("C:\MerchantExport\SCRAP_" & batch & ".pdf").Substring(0, 4))
+            detail.Close()
+        End Using
+        form.Close()
+    End Sub
+
+    ' Listado de pallets: the pallet is found by its batch and opened; its checked line is moved
+    ' from the cancelled location 412 to Sydarex stock (4) and the pallet becomes transferred (3).
+    <Fact>
+    Public Sub PalletFromTheListIsTransferredToStock()
+        Dim code As String = NewProduct(n, 86)
+        Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 412, 5)", n)
+        Dim pallet As String = Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, user_id_entrega, user_id_recibe, warehouse_id) VALUES (3, CONCAT('B', @p0), NOW(), 1, 187, 34); SELECT LAST_INSERT_ID()", n)
+        Sql("INSERT INTO pallet_detail (id_pallet_header, codebar, sku, seller_sku, supplier_id, cantidad, product_name) VALUES (@p0, @p1, @p2, CONCAT('S-', @p2), 86, 3, 'Batidora')", pallet, code, n)
+
+        Dim list As New Global.MerchantUltimate.WarehouseListPalletsCancelled
+        list.UserId = "1"
+        list.UserName = "admin@merchant.mx"
+        list.ds_userinfo = UserInfo
+        Using boxes As New MessageBoxes
+            list.Show()
+            Assert.True(list.WarehouseIdCB.Items.Count > 0)
+            list.chb_FilterByAll.Checked = True
+            list.chb_FilterByDate.Checked = False
+            list.SearchTxt.Text = "B" & n
+            list.BtnBuscarPallets.PerformClick()
+            Assert.Equal("B" & n, list.dgvPalletsList.Rows(0).Cells("#Pallet").Value)
+            Raise(list, "dgvPalletsList_CellContentDoubleClick", list.dgvPalletsList, New DataGridViewCellEventArgs(0, 0))
+
+            Dim detail As Global.MerchantBLLWinForm.DetallePallet = Application.OpenForms.OfType(Of Global.MerchantBLLWinForm.DetallePallet)().Single(Function(d) d.Pallet = "B" & n)
+            Field(Of ComboBox)(detail, "CbmAcciones").SelectedItem = "Seleccionar"
+            Field(Of Button)(detail, "btnAplicar").PerformClick()
+            Field(Of ComboBox)(detail, "CbmAcciones").SelectedItem = "Transferir"
+            Field(Of ComboBox)(detail, "cmbAlmacen").SelectedItem = "Sydarex Stock"
+            Field(Of Button)(detail, "btnAplicar").PerformClick()
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("La transferencia terminó correctamente."))
+            detail.Close()
+        End Using
+        list.Close()
+
+        Assert.Equal("2|3", Sql("SELECT CONCAT(SUM(IF(location_id = 412, quantity, 0)), '|', SUM(IF(location_id = 4, quantity, 0))) FROM product_location WHERE product_id = @p0", n))
+        Assert.Equal("-3,3", Sql("SELECT GROUP_CONCAT(quantity ORDER BY stock_move_id) FROM stock_move WHERE product_id = @p0 AND source = @p1 AND move_type_id = 2", n, pallet))
+        Assert.Equal("412|4|Transferido Correctamente|3", Sql("SELECT CONCAT(d.source_location_id, '|', d.destination_location_id, '|', d.transfer_status, '|', h.pallet_status_id) FROM pallet_detail d JOIN pallet_header h ON h.id = d.id_pallet_header WHERE h.id = @p0", pallet))
+    End Sub
+
+    ' Búsqueda masiva: codes found by barcode or seller SKU are listed, the others named.
+    <Fact>
+    Public Sub MassSearchListsFoundCodesAndNamesTheMissing()
+        Dim code As String = NewProduct(n, 1)
+        NewProduct(n + 1, 1)
+        Dim form As New Global.MerchantBLLWinForm.FormBusquedaMasiva(UserInfo)
+        form.ds_userinfo = UserInfo
+        form.Show()
+        Field(Of TextBox)(form, "txtCodigos").Lines = {code, " S-" & (n + 1), "NO" & n}
+        Field(Of Button)(form, "btnBuscar").PerformClick()
+        Assert.Equal({n, n + 1}, Field(Of DataGridView)(form, "dgvResultado").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells("product_id").Value)).OrderBy(Function(x) x).ToArray())
+        Assert.Equal("NO" & n, Field(Of TextBox)(form, "txtNoEncontrados").Text.Trim())
+        form.Close()
+    End Sub
+
+    ' Generador de códigos de barras: the sheet is written as a PDF and printed on the user's printer1.
+    <Fact>
+    Public Sub BarcodeSheetIsWrittenAndPrinted()
+        Dim form As New Global.MerchantBLLWinForm.GeneradorCodigoBarras
+        form.ds_userinfo = UserInfo
+        form.Show()
+        Field(Of TextBox)(form, "txtCodigo").Text = "CB" & n
+        Field(Of NumericUpDown)(form, "numCopias").Value = 4
+        RaiseAndOpen(form, "btnGenerar_Click")
+        Assert.StartsWith("%PDF", IO.File.ReadAllText("C:\MerchantExport\barcodes\CodigoBarras_CB" & n & ".pdf").Substring(0, 4))
+
+        Dim printDir As String = If(Environment.GetEnvironmentVariable("MERCHANT_PRINT_DIR"), IO.Path.Combine(Environment.CurrentDirectory, "print"))
+        Raise(form, "btnImprimir_Click", form, EventArgs.Empty)
+        Assert.Single(IO.Directory.GetFiles(printDir, "ZEBRA_*_CodigoBarras_CB" & n & ".pdf"))
+        form.Close()
+    End Sub
+
+    ' Listado de devoluciones finds a registered return by its tracking number; Recepción de
+    ' paquetes receives it once (status 2, one track row), the second scan is refused.
+    <Fact>
+    Public Sub ReturnIsListedAndReceivedOnce()
+        Dim guia As String = "G" & n
+        Sql("INSERT INTO `return` (product_id, seller_sku, reference_order_number, channel_id, tracking_number, carrier_id, current_status, reason_id, quantity, user_id) VALUES (1001, 'LIC-001', CONCAT('R-', @p0), 1, @p1, 47, 1, 1, 1, 1)", n, guia)
+
+        Dim list As New Global.MerchantBLLWinForm.ListadoDevoluciones
+        list.User_ID = "1"
+        list.Show()
+        Field(Of TextBox)(list, "txtBuscar").Text = guia
+        Raise(list, "btnBuscar_Click", list, EventArgs.Empty)
+        Assert.Equal("R-" & n & "|Registrada|AMPM", String.Join("|", list.dtDevoluciones.Rows.Cast(Of DataRow)().Select(Function(r) r("reference_order_number") & "|" & r("return_status_name") & "|" & r("carrier_name"))))
+
+        Dim reception As New Global.MerchantBLLWinForm.RetunrsReception
+        reception.User_ID = "1"
+        Using boxes As New MessageBoxes
+            reception.Show()
+            Scan(reception, "txtGuia", "txtGuia_KeyPress", guia)
+            Assert.Empty(boxes.Shown)
+            Scan(reception, "txtGuia", "txtGuia_KeyPress", guia)
+            Application.DoEvents()
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("No hay devoluciones por recibir con la guía " & guia))
+        End Using
+        Assert.Equal({"Recibida", "Ya recibida"}, reception.dtRecibidas.Rows.Cast(Of DataRow)().Select(Function(r) r("Resultado").ToString()).ToArray())
+        Assert.Equal("2|1|1", Sql("SELECT CONCAT(r.current_status, '|', r.date_received IS NOT NULL, '|', COUNT(t.id)) FROM `return` r JOIN return_track t ON t.return_id = r.id_return AND t.status_id = 2 WHERE r.tracking_number = @p0", guia))
+        reception.Close()
+
+        Raise(list, "btnBuscar_Click", list, EventArgs.Empty)
+        Assert.Equal("Recibida", list.dtDevoluciones.Rows(0)("return_status_name"))
+        list.Close()
+    End Sub
+
+    ' Sincronizar devoluciones creates the return of an order with a return label; Recepción de
+    ' paquete (return_header) receives it once by that label.
+    <Fact>
+    Public Sub SyncedReturnIsCreatedAndReceivedOnce()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number, tracking_number) VALUES (@p0, 27, 1, CONCAT('R-', @p0), CONCAT('F', @p0))", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity) VALUES (@p0, 1001, 2)", n)
+        Sql("INSERT INTO return_tracking_number (sale_order_id, return_tracking_number, user_id) VALUES (@p0, CONCAT('RT', @p0), 1)", n)
+
+        Dim sync As New Global.MerchantBLLWinForm.ReturnsSync
+        sync.User_ID = "1"
+        Using boxes As New MessageBoxes
+            sync.Show()
+            Raise(sync, "btnBuscar_Click", sync, EventArgs.Empty)
+            Assert.Contains("RT" & n, sync.dtPendientes.Rows.Cast(Of DataRow)().Select(Function(r) r("return_tracking_number").ToString()))
+            Raise(sync, "btnSincronizar_Click", sync, EventArgs.Empty)
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("devoluciones sincronizadas."))
+        End Using
+        Assert.DoesNotContain("RT" & n, sync.dtPendientes.Rows.Cast(Of DataRow)().Select(Function(r) r("return_tracking_number").ToString()))
+        Assert.Equal("1|1001|2|F" & n & "|1", Sql("SELECT CONCAT(h.status_id, '|', d.product_id, '|', d.quantity, '|', d.trackingNumber_forward, '|', t.status_id) FROM return_header h JOIN return_detail d ON d.id_return = h.id_return JOIN return_tracking t ON t.id_return = h.id_return WHERE h.sale_order_id = @p0 AND d.trackingNumber_return = CONCAT('RT', @p0)", n))
+        sync.Close()
+
+        Dim reception As New Global.MerchantBLLWinForm.RecepcionPaquete
+        reception.User_ID = "1"
+        Using boxes As New MessageBoxes
+            reception.Show()
+            Scan(reception, "txtGuia", "txtGuia_KeyPress", "RT" & n)
+            Scan(reception, "txtGuia", "txtGuia_KeyPress", "RT" & n)
+            Application.DoEvents()
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("No hay devoluciones por recibir con la guía RT" & n))
+        End Using
+        Assert.Equal({"Recibida", "Ya recibida"}, reception.dtRecibidas.Rows.Cast(Of DataRow)().Select(Function(r) r("Resultado").ToString()).ToArray())
+        Assert.Equal("2|1,2", Sql("SELECT CONCAT(h.status_id, '|', GROUP_CONCAT(t.status_id ORDER BY t.id)) FROM return_header h JOIN return_tracking t ON t.id_return = h.id_return WHERE h.sale_order_id = @p0 GROUP BY h.id_return", n))
+        reception.Close()
+    End Sub
+
+    ' Conciliación de facturación, only differences: the order invoiced in full is left out; the
+    ' other shows sold minus its active invoices (a cancelled one does not count).
+    <Fact>
+    Public Sub BillingReconciliationShowsTheDifference()
+        For Each so As Integer In {n, n + 1}
+            Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number) VALUES (@p0, 27, 1, CONCAT('R-', @p0))", so)
+        Next
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc) VALUES (@p0, 1001, 2, 116), (@p0 + 1, 1002, 1, 500)", n)
+        Sql("INSERT INTO listo_request (sale_order_id, invoice_total, serie, folio, status) VALUES (@p0, 232, 'A', '1', 1), (@p0 + 1, 300, 'A', '2', 1), (@p0 + 1, 200, 'A', '3', 0)", n)
+
+        Dim form As New Global.MerchantBLLWinForm.ConciliacionFacturacion
+        form.Show()
+        Field(Of CheckBox)(form, "chkDiferencias").Checked = True
+        Raise(form, "btnBuscar_Click", form, EventArgs.Empty)
+        Dim mine = form.dtConciliacion.Rows.Cast(Of DataRow)().Where(Function(r) CInt(r("sale_order_id")) >= n AndAlso CInt(r("sale_order_id")) <= n + 1).ToList()
+        Assert.Equal((n + 1) & "|500.00|300.00|A2|200.00", String.Join(";", mine.Select(Function(r) String.Join("|", r("sale_order_id"), CDec(r("total_venta")).ToString("0.00"), CDec(r("total_facturado")).ToString("0.00"), r("facturas"), CDec(r("diferencia")).ToString("0.00")))))
+        form.Close()
+    End Sub
+
+End Class
