@@ -226,7 +226,7 @@ Module ModelDropshippingCtiGroup
             st_json = System.Text.Encoding.UTF8.GetString(tempc, 0, thestreem.Length)
 
             Dim bytes() As Byte
-            url_endPoint = "https://cargowise.ctigroup.com.mx:44443/CTIService.svc/Order"
+            url_endPoint = _execScalar(New MySqlConnector.MySqlCommand("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_CTIGROUP_CARGOWISE';")) & "Order"
             bytes = System.Text.Encoding.UTF8.GetBytes(st_json)
 
             Dim oPostRequest As System.Net.WebRequest = System.Net.WebRequest.Create(url_endPoint)
@@ -396,7 +396,7 @@ Module ModelDropshippingCtiGroup
             st_json = System.Text.Encoding.UTF8.GetString(tempc, 0, thestreem.Length)
 
             Dim bytes() As Byte
-            url_endPoint = "https://cargowise.ctigroup.com.mx:44443/CTIService.svc/Receipt"
+            url_endPoint = _execScalar(New MySqlConnector.MySqlCommand("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_CTIGROUP_CARGOWISE';")) & "Receipt"
             bytes = System.Text.Encoding.UTF8.GetBytes(st_json)
 
             Dim oPostRequest As System.Net.WebRequest = System.Net.WebRequest.Create(url_endPoint)

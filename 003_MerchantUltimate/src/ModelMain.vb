@@ -306,7 +306,7 @@ Module ModelMain
     End Function
     Public Function _ZplToPdfBase64(zpl As String, Optional pdfOrOctet As Boolean = True) As String
         Try
-            Dim url As String = "http://api.labelary.com/v1/printers/8dpmm/labels/4x6/0/"
+            Dim url As String = _execScalar(New MySqlCommand("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_LABELARY';"))
 
             Dim responseApi = _ApiHandler(url, Method.POST, New Dictionary(Of String, String) From {
                 {"Accept", If(pdfOrOctet, "application/pdf", "application/octet-stream")},
