@@ -7,10 +7,10 @@ SET NAMES utf8mb4;
 -- Users (login: admin@merchant.mx / merchant).
 INSERT INTO `user` (user_id, user_name, user_fullname, email, password, active, warehouse_id, sales_reinvoicing,
                     warehouse_changestock, warehouse_returns, product_publication_actions, api_fedex_createlabel,
-                    printer1, printer2, date_add, warehouse_cancel) VALUES
- (1, 'admin', 'Administrador Merchant', 'admin@merchant.mx', 'merchant', 1, 0, 1, 1, 1, 1, 1, 'ZEBRA', 'LASER', NOW(), 1),
- (2, 'almacen', 'Operador Almacen CTI', 'almacen@merchant.mx', 'merchant', 1, 34, 0, 1, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0),
- (187, 'recibo', 'Recibo Devoluciones', 'recibo@merchant.mx', 'merchant', 1, 34, 0, 0, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0);
+                    printer1, printer2, date_add, warehouse_cancel, alpha_level) VALUES
+ (1, 'admin', 'Administrador Merchant', 'admin@merchant.mx', 'merchant', 1, 0, 1, 1, 1, 1, 1, 'ZEBRA', 'LASER', NOW(), 1, 1),
+ (2, 'almacen', 'Operador Almacen CTI', 'almacen@merchant.mx', 'merchant', 1, 34, 0, 1, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0, 0),
+ (187, 'recibo', 'Recibo Devoluciones', 'recibo@merchant.mx', 'merchant', 1, 34, 0, 0, 1, 0, 0, 'ZEBRA', 'LASER', NOW(), 0, 0);
 
 -- Warehouses (1 own, 11 Sydarex, 28 showroom, 34 CTI Vallejo, 51 Sydarex 2; type 3 = dropship supplier).
 INSERT INTO warehouse (warehouse_id, warehouse_name, reference, warehouse_type_id, active, company, address_1, address_2,
@@ -35,8 +35,12 @@ INSERT INTO location (location_id, warehouse_id, location_name, location_type_id
  (389, 1, 'DEFAULT', 1, 'LOC0389', 'Z', 1, 1, 1),
  (398, 34, 'GENERAL', 1, 'LOC0398', 'B', 1, 1, 1),
  (405, 34, 'AMAZON', 1, 'LOC0405', 'B', 2, 1, 1),
+ (412, 34, 'CANCELADOS SYDAREX', 9, 'LOC0412', 'X', 2, 1, 1),
+ (413, 34, 'CANCELADOS CTI', 9, 'LOC0413', 'X', 3, 1, 1),
  (414, 34, 'DEVOLUCIONES', 9, 'LOC0414', 'D', 1, 1, 1),
+ (416, 34, 'PIRAS SYDAREX', 9, 'LOC0416', 'X', 4, 1, 1),
  (430, 51, 'GENERAL', 1, 'LOC0430', 'C', 1, 1, 1),
+ (436, 34, 'PIRAS CTI', 9, 'LOC0436', 'X', 5, 1, 1),
  (443, 34, 'CANCELADOS', 9, 'LOC0443', 'X', 1, 1, 1);
 
 INSERT INTO warehouse_location (warehouse_id, zone_id, pasillo, x, y, z, external_id, enable) VALUES
@@ -62,11 +66,16 @@ INSERT INTO carrier (carrier_id, carrier_name, tracking_url, active) VALUES
  (3, 'DHL', 'https://www.dhl.com/mx-es/home/rastreo.html?tracking-id=#tracking', 1),
  (6, 'REDPACK', 'https://www.redpack.com.mx/es/rastreo/?guias=#tracking', 1),
  (10, 'SENDEX', 'https://sendex.mx/rastreo/#tracking', 1),
+ (13, 'ESTAFETA SR', 'https://www.skydropx.com/rastreo/#tracking', 1),
  (19, '99MINUTOS', 'https://tracking.99minutos.com/search/#tracking', 1),
  (24, 'MERCADOENVIOS', 'https://www.mercadolibre.com.mx/envios/#tracking', 1),
  (35, 'PAQUETEXPRESS', 'https://www.paquetexpress.com.mx/rastreo/#tracking', 1),
  (47, 'AMPM', 'https://ampm.mx/rastreo/#tracking', 1),
- (48, 'T1ENVIOS', 'https://t1envios.com/rastreo/#tracking', 1);
+ (48, 'T1ENVIOS', 'https://t1envios.com/rastreo/#tracking', 1),
+ (54, 'CODIGO ENVIO', 'https://codigoenvio.mx/rastreo/#tracking', 1),
+ (55, 'CASTORES', 'https://www.castores.com.mx/rastreo/#tracking', 1),
+ (56, '3 GUERRAS', 'https://www.tresguerras.com.mx/rastreo/#tracking', 1),
+ (61, 'ENVIOCLICK', 'https://www.envioclick.com/rastreo/#tracking', 1);
 
 INSERT INTO carrier_credentials (carrier_name, title, value) VALUES
  ('AMPM', 'ApiAccount', '1001'),
@@ -86,7 +95,37 @@ INSERT INTO carrier_credentials (carrier_name, title, value) VALUES
  ('SENDEX', 'UrlQuotes', 'http://127.0.0.1:8089/sendex/api/quotes'),
  ('SENDEX', 'UrlShipments', 'http://127.0.0.1:8089/sendex/api/shipments'),
  ('SENDEX', 'UrlLabels', 'http://127.0.0.1:8089/sendex/api/labels'),
- ('SENDEX', 'UrlTracking', 'http://127.0.0.1:8089/sendex/api/tracking');
+ ('SENDEX', 'UrlTracking', 'http://127.0.0.1:8089/sendex/api/tracking'),
+ ('FEDEX', 'ApiAccount', '000123456'),
+ ('FEDEX', 'UrlQuotes', 'http://127.0.0.1:8089/fedex/rate/v1/rates/quotes'),
+ ('FEDEX', 'UrlShipments', 'http://127.0.0.1:8089/fedex/ship/v1/shipments'),
+ ('FEDEX', 'UrlTracking', 'http://127.0.0.1:8089/fedex/track/v1/trackingnumbers'),
+ ('SRENVIOS', 'ApiToken', 'skydropx-token-local'),
+ ('SRENVIOS', 'UrlQuotes', 'http://127.0.0.1:8089/skydropx/v1/quotations'),
+ ('SRENVIOS', 'UrlShipments', 'http://127.0.0.1:8089/skydropx/v1/shipments'),
+ ('SRENVIOS', 'UrlLabels', 'http://127.0.0.1:8089/skydropx/v1/labels'),
+ ('SRENVIOS', 'UrlTracking', 'http://127.0.0.1:8089/skydropx/v1/tracking/#trackingNumber'),
+ ('CASTORES', 'ApiUser', 'merchant'),
+ ('CASTORES', 'ApiPassword', 'castores-local'),
+ ('CASTORES', 'UrlToken', 'http://127.0.0.1:8089/castores/api/token'),
+ ('CASTORES', 'UrlQuotes', 'http://127.0.0.1:8089/castores/api/quotes'),
+ ('CASTORES', 'UrlShipments', 'http://127.0.0.1:8089/castores/api/shipments'),
+ ('CASTORES', 'UrlTracking', 'http://127.0.0.1:8089/castores/api/tracking'),
+ ('ENVIOCLICK', 'ApiToken', 'envioclick-token-local'),
+ ('ENVIOCLICK', 'UrlQuotes', 'http://127.0.0.1:8089/envioclick/api/v1/quotation'),
+ ('ENVIOCLICK', 'UrlShipments', 'http://127.0.0.1:8089/envioclick/api/v1/shipment/request'),
+ ('ENVIOCLICK', 'UrlTracking', 'http://127.0.0.1:8089/envioclick/api/v1/track'),
+ ('ENVIOCLICK', 'UrlTrackingDHL', 'http://127.0.0.1:8089/envioclick/api/v1/track/dhl'),
+ ('TRESGUERRAS', 'ApiUser', 'merchant'),
+ ('TRESGUERRAS', 'ApiPassword', 'tresguerras-local'),
+ ('TRESGUERRAS', 'UrlQuotes', 'http://127.0.0.1:8089/tresguerras/api/cotizar'),
+ ('TRESGUERRAS', 'UrlShipments', 'http://127.0.0.1:8089/tresguerras/api/documentar'),
+ ('TRESGUERRAS', 'UrlTracking', 'http://127.0.0.1:8089/tresguerras/api/rastreo'),
+ ('CODIGOENVIO', 'ApiToken', 'codigoenvio-token-local'),
+ ('CODIGOENVIO', 'UrlQuotes', 'http://127.0.0.1:8089/codigoenvio/b2b/budgets'),
+ ('CODIGOENVIO', 'UrlShipments', 'http://127.0.0.1:8089/codigoenvio/b2b/shippings'),
+ ('CODIGOENVIO', 'UrlLabels', 'http://127.0.0.1:8089/codigoenvio/b2b/shippings/#id/label'),
+ ('CODIGOENVIO', 'UrlTracking', 'http://127.0.0.1:8089/codigoenvio/b2b/shippings/#id');
 
 INSERT INTO delivery_type (id_provider, service_type, title, serviceType_status) VALUES
  (47, '1', 'Estandar AMPM', 1), (47, '2', 'Express AMPM', 1),
@@ -103,7 +142,17 @@ INSERT INTO normalized_api_errors (api_source_id, keyword_error, normalized_erro
  (47, 'cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
  (47, 'token', 'Credenciales invalidas', 'E002', 'FATAL'),
  (48, 'cotizacion', 'Cotizacion no disponible', 'E003', 'WARNING'),
- (10, 'peso', 'Peso fuera de rango', 'E004', 'WARNING');
+ (10, 'peso', 'Peso fuera de rango', 'E004', 'WARNING'),
+ (1, 'no es válido', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
+ (1, 'credentials were not valid', 'Credenciales invalidas', 'E002', 'FATAL'),
+ (13, 'is invalid', 'Tarifa invalida', 'E005', 'FATAL'),
+ (54, 'sin cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
+ (54, 'excede el tamaño', 'Paquete fuera de rango', 'E004', 'FATAL'),
+ (55, 'sin cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
+ (55, 'excede el maximo', 'Peso fuera de rango', 'E004', 'FATAL'),
+ (56, 'sin cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
+ (61, 'Sin tarifas', 'Paquete fuera de rango', 'E004', 'FATAL'),
+ (61, 'AuthorizationKey invalido', 'Credenciales invalidas', 'E002', 'FATAL');
 
 INSERT INTO product_Block (product_id, carrier_id, activo) VALUES (1004, 10, 1);
 
@@ -387,6 +436,12 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('ACTIVE_CUSTOMERS_99MINUTOS_MERCH', '20|23|27|53|80|81|96|100', NOW()),
  ('ACTIVE_CUSTOMERS_T1ENVIOS_MERCH', '20|23|27|53|80|81|96|100', NOW()),
  ('ACTIVE_CUSTOMERS_SENDEX_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_FEDEX_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_SRENVIOS_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_CASTORES_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_ENVIOCLICK_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_TRESGUERRAS_MERCH', '20|23|27|53|80|81|96|100', NOW()),
+ ('ACTIVE_CUSTOMERS_CODIGOENVIO_MERCH', '20|23|27|53|80|81|96|100', NOW()),
  -- marketplaces
  ('MLM_ACCESS_TOKEN_TOML', 'ml-token-local', NOW()),
  ('ENDPOINT_LN_GETLABEL', 'http://127.0.0.1:8089/linio/label', NOW()),
@@ -396,6 +451,20 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('ENDPOINT_WM_PANGEA_TOKEN', 'http://127.0.0.1:8089/walmart/v3/token', NOW()),
  ('ENDPOINT_WM_PANGEA_CONFIRMSHIPPING', 'http://127.0.0.1:8089/walmart/v3/orders/', NOW()),
  ('ENDPOINT_EK_ORDERS', 'http://127.0.0.1:8089/elektra/api/oms/pvt/orders/', NOW()),
+ -- the marketplace clients of 001 Marketplaces (mdl*): stand-in server
+ ('ENDPOINT_ML_API', 'http://127.0.0.1:8089/mercadolibre', NOW()),
+ ('MLM_CLIENT_ID_TOML', 'ml-client-local', NOW()), ('MLM_CLIENT_SECRET_TOML', 'ml-secret-local', NOW()),
+ ('MLM_REFRESH_TOKEN_TOML', 'TG-ml-refresh-local', NOW()),
+ ('ENDPOINT_LN_GETORDER', 'http://127.0.0.1:8089/linio/order', NOW()),
+ ('ENDPOINT_LN2_API', 'http://127.0.0.1:8089/linio/sellercenter', NOW()), ('USER_ID_LN2', 'merchant@merchant.mx', NOW()),
+ ('ENDPOINT_CS_API', 'http://127.0.0.1:8089/claroshop', NOW()),
+ ('TOKEN_CS_80', 'claro-key-local', NOW()), ('TOKEN_CS_103', 'sears-key-local', NOW()), ('TOKEN_CS_132', 'sanborns-key-local', NOW()),
+ ('ENDPOINT_WM_PANGEA_ORDERS', 'http://127.0.0.1:8089/walmart/v3/orders', NOW()), ('AUTHORIZATION_WM', 'd20tbG9jYWw6c2VjcmV0', NOW()),
+ ('ENDPOINT_EK_LOGIN', 'http://127.0.0.1:8089/elektra/api/vtexid/apptoken/login', NOW()),
+ ('APPKEY_EK', 'ek-appkey-local', NOW()), ('APPTOKEN_EK', 'ek-apptoken-local', NOW()),
+ ('ENDPOINT_LP_API', 'http://127.0.0.1:8089/liverpool/api', NOW()), ('TOKEN_LP', 'liverpool-key-local', NOW()),
+ ('ENDPOINT_SHOPEE', 'http://127.0.0.1:8089/shopee', NOW()),
+ ('PARTNER_ID_SHOPEE', '2001', NOW()), ('SHOP_ID_SHOPEE', '3001', NOW()), ('TOKEN_SHOPEE', 'shopee-token-local', NOW()),
  ('MarketplaceIds_AMZ', 'A1AM78C64UM0Y8', NOW()),
  ('ENDPOINT_AMZ_CONFIRM', 'http://127.0.0.1:8089/amazon/orders/v0/orders/@orderId/shipmentConfirmation', NOW()),
  ('ENPOINT-API-TOKEN-AMZ', 'http://127.0.0.1:8089/amazon/auth/o2/token', NOW()),
@@ -477,3 +546,22 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('client_secret_zoho', 'zoho-secret-local', NOW()),
  ('refresh_token_zoho', 'zoho-refresh-local', NOW()),
  ('TOKEN-REFRESH-ZOHO', 'zoho-access-expired', NOW());
+
+-- Mail (clsSendMail: the stand-in SMTP receiver) and the balances SSH host (clsConexionSSH: a local sshd).
+INSERT INTO m_configuration (name, value, date_upd) VALUES
+ ('SMTP_HOST', '127.0.0.1', NOW()),
+ ('SMTP_PORT', '2525', NOW()),
+ ('SMTP_FROM', 'merchant@merchant.mx', NOW()),
+ ('SMTP_USER', '', NOW()),
+ ('SMTP_PASSWORD', '', NOW()),
+ ('MAIL_MANIFIESTO_TO', 'almacen@merchant.mx|admin@merchant.mx', NOW()),
+ ('SSH_BALANCES_HOST', '127.0.0.1', NOW()),
+ ('SSH_BALANCES_PORT', '2222', NOW()),
+ ('SSH_BALANCES_USER', 'balances', NOW()),
+ ('SSH_BALANCES_PASSWORD', 'balances', NOW()),
+ ('SSH_BALANCES_RUTA', '/home/balances/entrada', NOW()),
+ ('SSH_BALANCES_CMD_LIMPIAR', 'rm -f /home/balances/entrada/*.xlsx', NOW()),
+ ('SSH_BALANCES_CMD_PROCESAR', 'ls -l /home/balances/entrada', NOW());
+
+-- Locations of the inventory captures (CaptureInventoriesForm scans them).
+INSERT INTO inventories_locations_sydarex (location) VALUES ('SYD-A-01'), ('SYD-A-02'), ('SYD-B-01');
