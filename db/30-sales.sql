@@ -23,7 +23,7 @@ CREATE TABLE sale_order_header (
   carrier_shipping_status VARCHAR(100) NULL,
   carrier_date_tracking DATETIME NULL,
   shipping_type VARCHAR(50) NULL,
-  mediation_status VARCHAR(50) NULL,
+  mediation_status VARCHAR(50) NOT NULL DEFAULT '',
   shipping_recipient VARCHAR(200) NULL,
   shipping_address1 VARCHAR(255) NULL,
   shipping_address2 VARCHAR(255) NULL,

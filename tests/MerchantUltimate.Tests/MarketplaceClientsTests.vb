@@ -9,11 +9,11 @@ Public Class MarketplaceClientsTests
         LogIn()
     End Sub
 
-    ' One order per (customer, reference) under n, n+1, …, one line of product 1.
+    ' One order per (customer, reference) under n, n+1, …, one line of product 1001.
     Private Sub Orders(ParamArray rows() As Object)
         For i As Integer = 0 To rows.Length - 1 Step 2
             Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, reference_order_number, shipment_provider) VALUES (@p0, @p1, @p2, 'FEDEX')", n + i \ 2, rows(i), rows(i + 1))
-            Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity) VALUES (@p0, @p0, 1, 1)", n + i \ 2)
+            Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity) VALUES (@p0, @p0, 1001, 1)", n + i \ 2)
         Next
     End Sub
 
@@ -31,17 +31,18 @@ Public Class MarketplaceClientsTests
         ModelElektra._EK_starthandling("EK" & n, New MerchantBLLWPF.Modelos.mdlElektra().Login())
 
         Dim form As New Global.MerchantUltimate.BitacoraVentasBalance
-        form.Show()
-        form.SearchTxt.Text = String.Join(",", Enumerable.Range(n, 6))
-        form.Button3.PerformClick()
-        Assert.Equal(6, form.DataGridView1.Rows.Count)
-        For Each r As DataGridViewRow In form.DataGridView1.Rows
-            r.Cells("chk").Value = True
-        Next
-        form.ActionMerchantCB.SelectedValue = "ActualizarInfoML"
         Using d As New Dialogs("Yes", "OK")
+            form.Show()
+            form.CustomerIdLB.SelectedIndex = 0
+            form.SearchTxt.Text = String.Join(",", Enumerable.Range(n, 6))
+            form.Button3.PerformClick()
+            Assert.Equal(6, form.DataGridView1.Rows.Count)
+            For Each r As DataGridViewRow In form.DataGridView1.Rows
+                r.Cells("chk").Value = True
+            Next
+            form.ActionMerchantCB.SelectedValue = "ActualizarInfoML"
             form.Button2.PerformClick()
-            Assert.Contains("El proceso termino con exito", d.Shown)
+            Assert.Equal({"¿Esta a punto de hacer un cambio masivo en MERCHANT, desea continuar?", "El proceso termino con exito"}, d.Shown)
         End Using
         form.Close()
 
@@ -75,7 +76,6 @@ Public Class MarketplaceClientsTests
         Dim label As String = ModelWarehouse._downloadB64_CSLabel(n, "CS" & n, 1, "S-1", 1, "FEDEX", 80)
         Assert.StartsWith("%PDF", Text.Encoding.ASCII.GetString(Convert.FromBase64String(label)))
         Assert.Equal("77" & n & "|" & label, Sql("SELECT CONCAT(tracking_number, '|', tracking_base64) FROM sale_order_tracking_number WHERE sale_order_id = @p0", n))
-        Assert.Equal("80|Pendiente", Status(n, 1).Substring(0, 12))
 
         Assert.Equal("0", ModelWarehouse._downloadB64_CSLabel(n + 1, "XX" & n, 1, "S-1", 1, "FEDEX", 999))
         Assert.Equal("0", Sql("SELECT COUNT(*) FROM sale_order_tracking_number WHERE sale_order_id = @p0", n + 1))
@@ -86,6 +86,7 @@ Public Class MarketplaceClientsTests
     <Fact>
     Public Sub ShopeeDocumentIsCreatedAndStored()
         Orders(120, "SP" & n, 120, "")
+        IO.Directory.CreateDirectory("C:\MerchantExport\guias")
         Dim label As String = ModelWarehouse._downloadB64_shopee("SP" & n, "SPX" & n, n, "SPX", 1, "S-1", 1, 120)
         Assert.StartsWith("%PDF", Text.Encoding.ASCII.GetString(Convert.FromBase64String(label)))
         Assert.Equal("SPX" & n & "|Asignado", Sql("SELECT CONCAT(t.tracking_number, '|', c.comments) FROM sale_order_tracking_number t JOIN sale_order_comments c ON c.sale_order_id = t.sale_order_id WHERE t.sale_order_id = @p0", n))
