@@ -336,7 +336,7 @@ Partial Module ModelWarehouse
     ''' and date, who hands over and who receives) and a total line.
     ''' </summary>
     Private Sub _ListaPDF(ruta As String, dt As DataTable, batch As String, recibe As String, tipo As String)
-        If Not System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(ruta)) Then
+        If System.IO.Path.GetDirectoryName(ruta) <> "" AndAlso Not System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(ruta)) Then
             System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(ruta))
         End If
         Dim tabla_pdf As New iTextSharp.text.pdf.PdfPTable(dt.Columns.Count)

@@ -174,14 +174,15 @@ Friend Module TestKit
 
 End Module
 
-' Answers what a form asks while a test runs (under Mono a message box and a file dialog are forms):
-' a message box with the first of the given buttons it has, keeping its text in Shown; a file
-' dialog with FileName.
+' Answers what a form asks while a test runs (under Mono a message box, an InputBox and a file
+' dialog are forms): a message box with the first of the given buttons it has, keeping its text in
+' Shown; an InputBox with Answer; a file dialog with FileName.
 Friend NotInheritable Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Shown As New List(Of String)
     Public FileName As String
+    Public Answer As String = ""
     Private ReadOnly buttons() As String
     Private WithEvents Tick As New Timer With {.Interval = 100, .Enabled = True}
 
@@ -205,6 +206,10 @@ Friend NotInheritable Class Dialogs
                 Shown.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 Dim choices = f.Controls.OfType(Of Button)().ToList()
                 buttons.Select(Function(t) choices.FirstOrDefault(Function(b) b.Text.Replace("&", "") = t)).First(Function(b) b IsNot Nothing).PerformClick()
+            ElseIf f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox)().Count = 1 AndAlso f.Controls.OfType(Of Label)().Count = 1 Then
+                Shown.Add(f.Controls.OfType(Of Label)().First().Text)
+                f.Controls.OfType(Of TextBox)().First().Text = Answer
+                f.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
             ElseIf kind = "DialogForm" AndAlso FileName IsNot Nothing Then
                 All(f).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
                 All(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
