@@ -156,10 +156,10 @@ Friend Module TestKit
         ModelUser.ds_userinfo = user
     End Sub
 
-    ' A private handler or routine of a form, called as the program calls it.
-    Friend Sub Raise(form As Object, handler As String, ParamArray args() As Object)
-        form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, args)
-    End Sub
+    ' A private handler or routine of a form, called as the program calls it; what it returns.
+    Friend Function Raise(form As Object, handler As String, ParamArray args() As Object) As Object
+        Return form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, args)
+    End Function
 
     ' The outside service's own side of a test's setting (what the marketplace has before the
     ' program asks), straight to the stand-in server.
