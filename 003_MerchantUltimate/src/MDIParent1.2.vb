@@ -197,8 +197,8 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub SalidasXAlmacenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SalidasSalidasXAlmacenToolStripMenuItem.Click
-        WarehouseDeliveryOrderListByWarehouse.Show()
-        WarehouseDeliveryOrderListByWarehouse.MdiParent = Me
+        WarehouseDeliveryOrderListByWarehouseNew.Show()
+        WarehouseDeliveryOrderListByWarehouseNew.MdiParent = Me
     End Sub
 
     Private Sub RecepcionOCToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecepcionOCToolStripMenuItem.Click
@@ -557,10 +557,9 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub MonitorDePaquetesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MonitorDePaquetesToolStripMenuItem.Click
-        ' A new window each time: Salidas opens the default instance as a dialog.
-        Dim NewForm As New Warehouse_Outs_ShipmentMonitor
-        NewForm.MdiParent = Me
-        NewForm.Show()
+        ' ShipmentMonitorService reads and fills the default instance's controls.
+        Warehouse_Outs_ShipmentMonitor.Show()
+        Warehouse_Outs_ShipmentMonitor.MdiParent = Me
     End Sub
 
     ''' <summary>
