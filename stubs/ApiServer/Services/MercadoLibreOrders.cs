@@ -1,7 +1,8 @@
 // Stand-in for Mercado Libre's OAuth token, orders, packs and shipments (replaces api.mercadolibre.com
-// /oauth/token, /orders/{id}, /packs/{id}, /shipments/{id}) for 001 Marketplaces/mdlMercadoLibre.cs
-// (Login, GetOrder, GetOrder2, GetShipmentInfo; its GetLabelPDF uses /mercadolibre/shipment_labels of
-// MercadoLibre.cs, which finds the shipments made here).
+// /oauth/token, /orders/{id}, /orders/{id}/feedback, /packs/{id}, /shipments/{id}) for 001
+// Marketplaces/mdlMercadoLibre.cs (Login, GetOrder, GetOrder2, GetShipmentInfo; its GetLabelPDF uses
+// /mercadolibre/shipment_labels of MercadoLibre.cs, which finds the shipments made here) and for 003
+// ModelMeli.vb (_Meli_feedback, _Meli_getForceTrackingNumber; base URL ENDPOINT_MELI_API).
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_ML_API -> http://127.0.0.1:8089/mercadolibre
@@ -12,7 +13,8 @@
 // A pack (carrito) is made with POST /mercadolibre/packs {"orders":[ids]}: its id is then no order
 // (GET /orders/<pack id> is 404) and its orders share one shipment. A shipment's status follows its
 // tracking steps: ready_to_ship (ready_to_print), shipped (picked_up, in_transit, out_for_delivery),
-// delivered.
+// delivered. A sale's feedback (POST /orders/{id}/feedback) is kept with the order; "not fulfilled"
+// cancels the sale (GET /orders/{id} then says "cancelled").
 using System;
 using System.Linq;
 using System.Text.RegularExpressions;
@@ -30,6 +32,7 @@ namespace ApiServer.Services
         {
             r.Post("/mercadolibre/oauth/token", Token);
             r.Get("/mercadolibre/orders/{id}", Order);
+            r.Post("/mercadolibre/orders/{id}/feedback", Feedback);
             r.Post("/mercadolibre/packs", NewPack);
             r.Get("/mercadolibre/packs/{id}", Pack);
             r.Get("/mercadolibre/shipments/{id}", ShipmentInfo);
@@ -39,7 +42,7 @@ namespace ApiServer.Services
             Reply.Json(new JObject { ["message"] = message, ["error"] = error, ["status"] = status, ["cause"] = new JArray() }, status);
 
         /// <summary>An "APP_USR-…" token this server issued (Bearer or ?access_token=).</summary>
-        static bool Authorized(Req q)
+        internal static bool Authorized(Req q)
         {
             var token = q.Bearer() ?? q.Query["access_token"] ?? "";
             return token.StartsWith("APP_USR-") && Store.TokenValid(Service, token.Substring(8));
@@ -91,6 +94,36 @@ namespace ApiServer.Services
                 ["date_created"] = o["history"][0]["date"],
                 ["shipping"] = new JObject { ["id"] = long.Parse((string)o["detail"]["shipping_id"]) },
             });
+        }
+
+        static readonly string[] Ratings = { "positive", "neutral", "negative" };
+        static readonly string[] Reasons = { "OUT_OF_STOCK", "SELLER_REGRETS", "SELLER_DIDNT_TRY_TO_CONTACT_BUYER", "BUYER_NOT_ENOUGH_MONEY", "BUYER_REGRETS" };
+
+        /// <summary>The seller's feedback on a sale: kept with the order; not fulfilled cancels it.</summary>
+        Reply Feedback(Req q)
+        {
+            if (!Authorized(q)) return Error(401, "unauthorized", "invalid access token");
+            var id = q.Route["id"];
+            if (!IsId(id) || Store.FindOrder(Packs, id) != null) return Error(404, "not_found", "Order not found: " + id);
+            var b = q.Json() as JObject;
+            var fulfilled = b?["fulfilled"]?.Type == JTokenType.Boolean ? (bool?)b["fulfilled"] : null;
+            var rating = (string)b?["rating"];
+            var reason = (string)b?["reason"];
+            var message = (string)b?["message"] ?? "";
+            if (fulfilled == null || !Ratings.Contains(rating)) return Error(400, "validation_error", "fulfilled and rating are required");
+            if (fulfilled == false && !Reasons.Contains(reason)) return Error(400, "validation_error", "reason is required when the sale was not fulfilled: " + reason);
+            if (message.Length > 160) return Error(400, "validation_error", "message is longer than 160 characters");
+            var o = Store.FindOrder(Service, id) ?? NewOrder(id, null, null);
+            if (o["detail"]["feedback"] != null) return Error(400, "validation_error", "Feedback already given for order " + id);
+            var feedback = new JObject
+            {
+                ["id"] = long.Parse(Store.NewDigits(10)), ["role"] = "seller", ["fulfilled"] = fulfilled, ["rating"] = rating,
+                ["reason"] = fulfilled == false ? reason : null, ["message"] = message, ["date_created"] = DateTime.Now.ToString("s"),
+            };
+            var detail = (JObject)o["detail"];
+            detail["feedback"] = feedback;
+            Store.UpdateOrder(Service, id, fulfilled == false ? "cancelled" : (string)o["status"], detail);
+            return Reply.Json(feedback, 201);
         }
 
         Reply NewPack(Req q)
