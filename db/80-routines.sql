@@ -5,10 +5,13 @@ SET NAMES utf8mb4;
 DELIMITER //
 
 -- ---------------------------------------------------------------- carriers
--- title/value pairs of one carrier's API (ApiToken, UrlQuotes, UrlShipments, ...).
+-- title/value pairs of one carrier's API (ApiToken, UrlQuotes, UrlShipments, ...); the ApiToken is
+-- the one the carrier's client last renewed into m_configuration TOKEN_<carrier> (Sendex.RefreshToken).
 CREATE PROCEDURE SP_Creator_GetCarrierCredentials(IN carrier_name VARCHAR(50))
 BEGIN
-  SELECT c.title, c.value FROM carrier_credentials c WHERE c.carrier_name = carrier_name ORDER BY c.title;
+  SELECT c.title, IFNULL(t.value, c.value) AS value FROM carrier_credentials c
+    LEFT JOIN m_configuration t ON c.title = 'ApiToken' AND t.name = CONCAT('TOKEN_', c.carrier_name)
+   WHERE c.carrier_name = carrier_name ORDER BY c.title;
 END //
 
 -- Records a label a carrier created: the label (base64 PDF) and its info row; with

@@ -59,7 +59,7 @@ INSERT INTO channel (channel_id, channel_name) VALUES
 INSERT INTO merchant_filter_customer_id (customer_id) VALUES (20), (23), (27), (53), (80), (81), (96), (100);
 INSERT INTO balances_customers (customer_id, active) VALUES (27, 1), (86, 1), (87, 1);
 
--- Carriers.
+-- Carriers (T1Envios registers each guide under the "<carrier> T1" it quoted; EXPRESS T1 is 52).
 INSERT INTO carrier (carrier_id, carrier_name, tracking_url, active) VALUES
  (1, 'FEDEX', 'https://www.fedex.com/fedextrack/?trknbr=#tracking', 1),
  (2, 'ESTAFETA', 'https://rastreositecorecms.azurewebsites.net/Tracking/searchByGet/?wayBill=#tracking', 1),
@@ -72,6 +72,10 @@ INSERT INTO carrier (carrier_id, carrier_name, tracking_url, active) VALUES
  (35, 'PAQUETEXPRESS', 'https://www.paquetexpress.com.mx/rastreo/#tracking', 1),
  (47, 'AMPM', 'https://ampm.mx/rastreo/#tracking', 1),
  (48, 'T1ENVIOS', 'https://t1envios.com/rastreo/#tracking', 1),
+ (49, 'DHL T1', 'https://t1envios.com/rastreo/#tracking', 1),
+ (50, 'FEDEX T1', 'https://t1envios.com/rastreo/#tracking', 1),
+ (51, 'ESTAFETA T1', 'https://t1envios.com/rastreo/#tracking', 1),
+ (52, 'EXPRESS T1', 'https://t1envios.com/rastreo/#tracking', 1),
  (54, 'CODIGO ENVIO', 'https://codigoenvio.mx/rastreo/#tracking', 1),
  (55, 'CASTORES', 'https://www.castores.com.mx/rastreo/#tracking', 1),
  (56, '3 GUERRAS', 'https://www.tresguerras.com.mx/rastreo/#tracking', 1),
@@ -142,7 +146,9 @@ INSERT INTO normalized_api_errors (api_source_id, keyword_error, normalized_erro
  (47, 'cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
  (47, 'token', 'Credenciales invalidas', 'E002', 'FATAL'),
  (48, 'cotizacion', 'Cotizacion no disponible', 'E003', 'WARNING'),
+ (48, 'ya utilizada', 'Cotizacion no disponible', 'E003', 'FATAL'),
  (10, 'peso', 'Peso fuera de rango', 'E004', 'WARNING'),
+ (10, 'sin cobertura', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
  (1, 'no es válido', 'Codigo postal sin cobertura', 'E001', 'FATAL'),
  (1, 'credentials were not valid', 'Credenciales invalidas', 'E002', 'FATAL'),
  (13, 'is invalid', 'Tarifa invalida', 'E005', 'FATAL'),

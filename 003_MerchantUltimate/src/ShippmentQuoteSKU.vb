@@ -127,7 +127,7 @@ Public Class ShippmentQuoteSKU
                                                        }
 
             Dim oOrder = New RequiredCarriersProps With {.shipping_city = price, .shipping_state = state, .shipping_zipcode = ToPostalcode, .weight = weight,
-                    .length = lenght, .width = width, .height = heigth}
+                    .length = lenght, .width = width, .height = heigth, .multipack_items = New List(Of Product)}
             'fedex
             Dim FedexRate As String() = ModelFedex.GetFedexRateByZip(dictFedex, "FEDEX_EXPRESS_SAVER")
             If Not IsNothing(FedexRate) Then

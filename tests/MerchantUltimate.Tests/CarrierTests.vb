@@ -1,7 +1,7 @@
 ' The carriers (#7) through their classes, as ShippmentReturnList (quote, then the chosen row's label),
 ' ShippmentQuoteSKU and ShipmentMonitorService (tracking) use them, against the stand-in server.
 ' Each test makes its own order and writes the carrier's credentials pointing at the server.
-Public Class CarrierTests
+Partial Public Class CarrierTests
     Implements IDisposable
 
     Private Const Api As String = "http://127.0.0.1:8089"
@@ -63,8 +63,9 @@ Public Class CarrierTests
         Return carrier
     End Function
 
-    ' As btnCreateLabel_Click: the chosen quote row goes into the order, then CreateLabel.
-    Private Function CreateLabel(carrier As IGeneralCarrier, quote As String()) As String
+    ' As btnCreateLabel_Click: the chosen quote row goes into the order, then CreateLabel
+    ' (T1Envios doesn't put its guide on the order's screen: shown = False).
+    Private Function CreateLabel(carrier As IGeneralCarrier, quote As String(), Optional shown As Boolean = True) As String
         ' After an Await the test goes on in another thread, whose main window is another one.
         Global.MerchantUltimate.My.MyProject.Forms.MDIParent1.UserID_lbl.Text = "1"
         carrier.Order.ServiceType = quote(2)
@@ -74,7 +75,7 @@ Public Class CarrierTests
         Assert.True(carrier.CreateLabel())
         ' The label is registered with the quoted amount and becomes the order's guide.
         Dim tracking As String = Sql("SELECT tracking_number FROM sale_order_header WHERE sale_order_id = @p0", so)
-        Assert.Equal(tracking, Global.MerchantUltimate.My.MyProject.Forms.SaleOrderDetailForm.TrackingNumberTxt.Text)
+        If shown Then Assert.Equal(tracking, Global.MerchantUltimate.My.MyProject.Forms.SaleOrderDetailForm.TrackingNumberTxt.Text)
         Assert.Equal(Double.Parse(quote(4)), Double.Parse(Sql("SELECT shipment_cost FROM shipping_label_info WHERE sale_order_id = @p0 AND tracking_number = @p1", so, tracking)), 2)
         Dim pdf As Byte() = Convert.FromBase64String(Sql("SELECT tracking_base64 FROM sale_order_tracking_number WHERE sale_order_id = @p0 AND tracking_number = @p1", so, tracking))
         Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(pdf, 0, 4))
