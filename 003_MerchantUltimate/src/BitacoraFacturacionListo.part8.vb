@@ -361,5 +361,29 @@ Partial Public Class BitacoraFacturacionListo
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Aplicar: runs the action chosen in ActionMerchantCB on the ticked rows.
+    ''' "Fac. Cliente Final/Descuento" asks the discount amount (ListoCantidadDescuento leaves it in
+    ''' CantidadNC) and invoices the ticked rows with it (FacCupon); the log window shows the result.
+    ''' </summary>
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Dim myresult As Integer = RadMessageBox.Show("¿Esta a punto de hacer un cambio masivo en MERCHANT, desea continuar?", "Aviso", MessageBoxButtons.YesNo)
+        If myresult = DialogResult.No Then
+            Exit Sub
+        End If
+
+        Dim SelectMerchantAction As String = ActionMerchantCB.SelectedItem.Text
+        If SelectMerchantAction = "Fac. Cliente Final/Descuento" Then
+            CantidadNC = 0
+            ListoCantidadDescuento.ShowDialog()
+            If CantidadNC > 0 Then
+                FacCupon(CantidadNC)
+                WarehouseDeliveryOrderListLog.Show()
+            End If
+        Else
+            MsgBox("Seleccione una accion valida", MsgBoxStyle.Information, "Aviso")
+        End If
+    End Sub
+
 
 End Class

@@ -320,7 +320,7 @@ Partial Public Class SaleOrderDetailForm
 
 #End Region
 
-    Private Sub BtnChangeTrackingNumber_Click(sender As Object, e As EventArgs)
+    Private Sub BtnChangeTrackingNumber_Click(sender As Object, e As EventArgs) Handles BtnChangeTrackingNumber.Click
         Dim trackingNumber As String
         trackingNumber = "0"
         If Len(TrackingNumberTxt.Text) <= 6 Then
@@ -347,7 +347,7 @@ Partial Public Class SaleOrderDetailForm
 
     End Sub
 
-    Private Sub Button1_Click_2(sender As Object, e As EventArgs)
+    Private Sub Button1_Click_2(sender As Object, e As EventArgs) Handles TrackingLabelUploadButton.Click
 
         Try
             OpenFileDialog1.InitialDirectory _

@@ -11,7 +11,7 @@ Imports MySqlConnector                      'Libreria de MySql
 Partial Public Class SaleOrderDetailForm
     Inherits Telerik.WinControls.UI.RadForm
 
-    Private Sub BtnGuiasGarantia_Click(sender As Object, e As EventArgs)
+    Private Sub BtnGuiasGarantia_Click(sender As Object, e As EventArgs) Handles BtnGuiasGarantia.Click
 		Try
 			Dim filename As String = ""
 			'==================================
@@ -93,7 +93,7 @@ Partial Public Class SaleOrderDetailForm
 			RadMessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, RadMessageIcon.Error)
 		End Try
 	End Sub
-	Private Sub Button1_Click_4(sender As Object, e As EventArgs)
+	Private Sub Button1_Click_4(sender As Object, e As EventArgs) Handles cmdFormaPago.Click
 		Dim dtPagos As New DataTable()
 		dtPagos.Columns.Add("payment_name", GetType(String))
 		dtPagos.Columns.Add("mount", GetType(Double))
@@ -172,10 +172,10 @@ Partial Public Class SaleOrderDetailForm
 		cmd.CommandText = "UPDATE sale_order_header SET multiguia_warranty_flag = " & tmpCant & " WHERE sale_order_id = " & tmpSO
 		_InsertUpdateData(cmd)
 	End Sub
-	Private Sub UnlockBTN_Click(sender As Object, e As EventArgs)
+	Private Sub UnlockBTN_Click(sender As Object, e As EventArgs) Handles UnlockBTN.Click
 
 	End Sub
-	Private Sub btnGuiasRetorno_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub btnGuiasRetorno_Click(sender As System.Object, e As System.EventArgs) Handles btnGuiasRetorno.Click
 		Try
 			Dim filename As String = ""
 			'==================================

@@ -481,6 +481,49 @@ Partial Public Class SaleOrderDetailForm
     End Sub
 
     ''' <summary>
+    ''' The caller fills the order's fields (SaleOrderIdTxt, ProductIdTXT, ReferenceOrderTxt,
+    ''' CustomerIdLBL, ShippingIdNumberTxt, isKitLBL, isCartLBL) before ShowDialog. Kit and cart
+    ''' lines load only where the caller kept their tab; shipping, warranty and mediation remove
+    ''' their tabs when the order has none. The other tabs load their grids when selected.
+    ''' </summary>
+    Private Sub SaleOrderDetailForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If isKitLBL.Text = "1" Then
+            _loadKitItems(ProductIdTXT.Text)
+        End If
+        If isCartLBL.Text = "1" Then
+            _loadCartItems(ShippingIdNumberTxt.Text)
+        End If
+        _loadWarrantyInfo(SaleOrderIdTxt.Text)
+        _loadShippingInfo(SaleOrderIdTxt.Text, ProductIdTXT.Text)
+        _loadMediationinfo(ReferenceOrderTxt.Text)
+
+        Dim cmd As New MySqlConnector.MySqlCommand
+        cmd.CommandText = "SELECT comment_type_id, comment_type FROM comment_type ORDER BY comment_type_id"
+        With CommentTypeCB
+            .DataSource = ModelMain._GetDataTable(cmd)
+            .DisplayMember = "comment_type"
+            .ValueMember = "comment_type_id"
+        End With
+    End Sub
+
+    Private Sub MainTab_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MainTab.SelectedIndexChanged
+        Select Case MainTab.SelectedTab.Name
+            Case "TabPage6"
+                _loadForwardLabels()
+            Case "TabPage5"
+                _loadReturnLabels()
+            Case "TabPage7"
+                _loadInvoice(CustomerIdLBL.Text)
+            Case "TabReturns"
+                _loadReturnsInfo()
+            Case "TabPage9"
+                _loadComments()
+            Case "TabMovements"
+                _loadMovements()
+        End Select
+    End Sub
+
+    ''' <summary>
     ''' Disposing closes the form and releases its controls. The instance cannot be shown again
     ''' after this.
     ''' </summary>

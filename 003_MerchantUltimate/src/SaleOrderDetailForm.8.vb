@@ -18,7 +18,7 @@ Partial Public Class SaleOrderDetailForm
     ''' service. Every attempt that reaches the service is logged in autofactura_request, and the
     ''' customer's invoices are then reloaded.
     ''' </summary>
-    Private Sub Button1_Click_3(sender As Object, e As EventArgs)
+    Private Sub Button1_Click_3(sender As Object, e As EventArgs) Handles BtnReFactura.Click
         Try
 
             Dim referenceOrderNumber As String = ReferenceOrderTxt.Text
