@@ -28,18 +28,43 @@ Public Class StartTests
         Return GetType(Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase).GetProperty("MainForm", flags).GetValue(app)
     End Function
 
-    ' Answers the login dialog that MDIParent1_Load shows modally: each login attempt gets the next
-    ' password of the list; once the list is used up, Cancelar. Message boxes are closed and their
-    ' texts kept (by a timer of their own: under Mono a timer does not tick again while its handler
-    ' waits in a modal dialog).
-    Private NotInheritable Class LoginAnswers
+    Private Shared ReadOnly Rnd As New Random()
+    Private ReadOnly so As Integer = 720000000 + Rnd.Next(10000000)
+
+    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
+        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            cn.Open()
+            Using cmd As New MySqlCommand(text, cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Return Convert.ToString(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    ' The logged-in admin's row, as the login keeps it.
+    Private Shared Sub LoggedIn()
+        Dim user As New DataSet
+        Using da As New MySqlDataAdapter("SELECT * FROM `user` WHERE user_id = 1", System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
+            da.Fill(user)
+        End Using
+        Global.MerchantUltimate.ModelUser.ds_userinfo = user
+        Forms.MDIParent1.UserID_lbl.Text = "1"
+    End Sub
+
+    ' Answers the dialogs the code under test waits in: message boxes get their first button
+    ' (OK / Yes) and their texts are kept; every other visible form goes to answer, which deals
+    ' with the dialogs it knows. Two timers: under Mono a timer does not tick again while its
+    ' handler waits in a modal dialog.
+    Private NotInheritable Class Dialogs
         Implements IDisposable
         Public ReadOnly Shown As New List(Of String)
-        Private ReadOnly passwords As Queue(Of String)
+        Private ReadOnly answer As Action(Of Form)
         Private WithEvents Boxes As New Timer With {.Interval = 50, .Enabled = True}
-        Private WithEvents Logins As New Timer With {.Interval = 50, .Enabled = True}
-        Public Sub New(ParamArray passwords() As String)
-            Me.passwords = New Queue(Of String)(passwords)
+        Private WithEvents Others As New Timer With {.Interval = 50, .Enabled = True}
+        Public Sub New(Optional answer As Action(Of Form) = Nothing)
+            Me.answer = answer
         End Sub
         Private Sub Boxes_Tick(sender As Object, e As EventArgs) Handles Boxes.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -47,26 +72,39 @@ Public Class StartTests
                     ' Mono's message box keeps its text in a field and paints it.
                     Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                     Shown.Add(f.Text & ": " & If(text Is Nothing, "", CStr(text.GetValue(f))))
-                    f.Close()
+                    Dim first = f.Controls.OfType(Of Button)().OrderBy(Function(b) b.Left).FirstOrDefault()
+                    If first IsNot Nothing Then first.PerformClick() Else f.Close()
                 End If
             Next
         End Sub
-        Private Sub Logins_Tick(sender As Object, e As EventArgs) Handles Logins.Tick
-            Dim login = Application.OpenForms.OfType(Of Global.MerchantUltimate.Loginfrm).FirstOrDefault(Function(f) f.Visible)
-            If login Is Nothing Then Return
-            If passwords.Count > 0 Then
-                login.EmailTxt.Text = "admin@merchant.mx"
-                login.PasswordTxt.Text = passwords.Dequeue()
-                login.Button1.PerformClick()
-            Else
-                login.Button2.PerformClick()
-            End If
+        Private Sub Others_Tick(sender As Object, e As EventArgs) Handles Others.Tick
+            If answer Is Nothing Then Return
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.Visible AndAlso Not f.GetType().Name.Contains("MessageBox") Then answer(f)
+            Next
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose
             Boxes.Dispose()
-            Logins.Dispose()
+            Others.Dispose()
         End Sub
     End Class
+
+    ' The login dialog that MDIParent1_Load shows: each attempt gets the next password of the
+    ' list; once the list is used up, Cancelar.
+    Private Shared Function Login(ParamArray passwords() As String) As Action(Of Form)
+        Dim left As New Queue(Of String)(passwords)
+        Return Sub(f As Form)
+                   Dim dialog = TryCast(f, Global.MerchantUltimate.Loginfrm)
+                   If dialog Is Nothing Then Return
+                   If left.Count > 0 Then
+                       dialog.EmailTxt.Text = "admin@merchant.mx"
+                       dialog.PasswordTxt.Text = left.Dequeue()
+                       dialog.Button1.PerformClick()
+                   Else
+                       dialog.Button2.PerformClick()
+                   End If
+               End Sub
+    End Function
 
     <Fact>
     Public Sub StartAsksForTheLoginAndTheSeededUserGetsIn()
@@ -76,7 +114,7 @@ Public Class StartTests
                      main.MenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray())
         Assert.Equal("0", main.UserID_lbl.Text)
 
-        Using answers As New LoginAnswers("merchant")
+        Using New Dialogs(Login("merchant"))
             main.Show()
         End Using
 
@@ -96,7 +134,7 @@ Public Class StartTests
         Global.MerchantUltimate.ModelUser.ds_userinfo = Nothing
         Dim main = NewMainForm()
 
-        Using answers As New LoginAnswers("otra")
+        Using answers As New Dialogs(Login("otra"))
             main.Show()
             Assert.Equal(1, answers.Shown.Count)
             Assert.Contains("incorrectos", answers.Shown(0))
@@ -110,13 +148,8 @@ Public Class StartTests
     ' One item of each top menu, clicked on the logged-in main window, opens its form inside it.
     <Fact>
     Public Sub AnItemOfEachTopMenuOpensItsForm()
-        Dim user As New DataSet
-        Using da As New MySqlDataAdapter("SELECT * FROM `user` WHERE user_id = 1", System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            da.Fill(user)
-        End Using
-        Global.MerchantUltimate.ModelUser.ds_userinfo = user
         Dim main = NewMainForm()
-        main.UserID_lbl.Text = "1"
+        LoggedIn()
         main.Show()
 
         Dim opens As New List(Of Tuple(Of ToolStripMenuItem, String)) From {
@@ -128,13 +161,214 @@ Public Class StartTests
             Tuple.Create(main.PedidosPendientesToolStripMenuItem, "CatPendingOrders"),
             Tuple.Create(main.BitacoraCTToolStripMenuItem, "BitacoraCTI"),
             Tuple.Create(main.VersionToolStripMenuItem, "MerchantVersion")}
-        Using answers As New LoginAnswers()
+        Using New Dialogs()
             For Each o In opens
                 o.Item1.PerformClick()
                 Assert.Contains(o.Item2, main.MdiChildren.Select(Function(f) f.GetType().Name))
             Next
         End Using
         main.Close()
+    End Sub
+
+    ' ---- Form events (#17), through the forms as the program opens them. ----
+
+    ' An order of two lines in one cart, opened as the lists open it: their double-click fills the
+    ' detail form's fields (the kit tab goes when the line is no kit), then shows it.
+    Private Function OpenOrder() As Global.MerchantUltimate.SaleOrderDetailForm
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number, shipping_id_number, shipping_recipient, shipping_address1, shipping_address2, shipping_neighborhood, shipping_city, shipping_state, shipping_zipcode, shipping_phone, comments, count_items) " &
+            "VALUES (@p0, 27, 1, CONCAT('REF-', @p0), CONCAT('CART-', @p0), 'Juan Perez', 'Av. Obregon 100', '12', 'Centro', 'Culiacan', 'Sinaloa', '80000', '6671234567', 'Porton negro', 2)", so)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity, date_add) VALUES (@p0, @p0, 1002, 1, NOW()), (@p0 + 1, @p0, 1003, 2, NOW())", so)
+        LoggedIn()
+        ' Closing disposes the form; a fresh one for each test.
+        Forms.SaleOrderDetailForm = Nothing
+        Dim form = Forms.SaleOrderDetailForm
+        form.SaleOrderIdTxt.Text = so
+        form.SaleOrderDetailIdLBL.Text = so
+        form.CustomerIdLBL.Text = 27
+        form.ProductIdTXT.Text = 1002
+        form.ReferenceOrderTxt.Text = "REF-" & so
+        form.ShippingIdNumberTxt.Text = "CART-" & so
+        form.TrackingNumberTxt.Text = ""
+        form.MainTab.TabPages.RemoveByKey("TabPage2")
+        form.isKitLBL.Text = 0
+        form.isCartLBL.Text = 1
+        Return form
+    End Function
+
+    ' Load shows the cart's lines and the shipping data; the Comentarios tab lists the order's
+    ' comments when selected, and Agregar adds one of a type from the list Load filled.
+    <Fact>
+    Public Sub OrderDetailLoadsTheOrderAndItsTabsWhenSelected()
+        Dim form = OpenOrder()
+        Sql("INSERT INTO sale_order_comments (sale_order_id, comments, comment_type_id, user_id, date_created) VALUES (@p0, 'Llamar antes de entregar', 1, 1, NOW() - INTERVAL 1 HOUR)", so)
+        Using New Dialogs()
+            form.Show()
+            Assert.Equal({"1002", "1003"}, form.DataGridViewCart.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("product_id").Value)).OrderBy(Function(p) p).ToArray())
+            Assert.Equal("Juan Perez", form.TxtShippingRecipient.Text)
+
+            form.MainTab.SelectedTab = form.TabPage9
+            Assert.Equal("Llamar antes de entregar", form.DataGridViewComments.Rows(0).Cells("comments").Value)
+            form.CommentTypeCB.SelectedValue = 2
+            form.TxtSaleOrderComments.Text = "Pide factura a su nombre"
+            form.Button15.PerformClick()
+            Assert.Equal("Atencion a clientes|Pide factura a su nombre", form.DataGridViewComments.Rows(0).Cells("comment_type").Value & "|" & form.DataGridViewComments.Rows(0).Cells("comments").Value)
+            form.Close()
+        End Using
+    End Sub
+
+    ' The tracking-number button asks for the number and saves it on the order.
+    <Fact>
+    Public Sub OrderDetailChangesTheTrackingNumber()
+        Dim form = OpenOrder()
+        Dim answer = Sub(f As Form)
+                         Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                         If f.Modal AndAlso box IsNot Nothing AndAlso f IsNot form Then
+                             box.Text = "TRK" & so
+                             f.AcceptButton.PerformClick()
+                         End If
+                     End Sub
+        Using New Dialogs(answer)
+            form.Show()
+            form.BtnChangeTrackingNumber.Visible = True
+            form.BtnChangeTrackingNumber.PerformClick()
+            form.Close()
+        End Using
+        Assert.Equal("TRK" & so, Sql("SELECT tracking_number FROM sale_order_header WHERE sale_order_id = @p0", so))
+    End Sub
+
+    ' The payment-form button: the payment added in the payments dialog becomes the order's
+    ' payments and its header's payment form.
+    <Fact>
+    Public Sub OrderDetailReplacesThePaymentsWithTheDialogs()
+        Dim form = OpenOrder()
+        Dim answer = Sub(f As Form)
+                         Dim pays = TryCast(f, Global.MerchantUltimate.SaleOrderPays)
+                         If pays Is Nothing Then Return
+                         pays.PaymentIdCB.SelectedValue = 2
+                         pays.MountTxt.Text = "250"
+                         pays.BtnAgregar.PerformClick()
+                         pays.BtnAceptar.PerformClick()
+                     End Sub
+        Using New Dialogs(answer)
+            form.Show()
+            form.cmdFormaPago.PerformClick()
+            Assert.Equal(Sql("SELECT payment_name FROM sale_order_payment_list WHERE payment_id = 2") & " 250", form.PaymentNameTxt.Text)
+            form.Close()
+        End Using
+        Assert.Equal("250.00:2:1", Sql("SELECT GROUP_CONCAT(CONCAT(mount, ':', payment_id, ':', user_id)) FROM sale_order_pays WHERE sale_order_id = @p0", so))
+        Assert.Equal("2", Sql("SELECT payment_id FROM sale_order_header WHERE sale_order_id = @p0", so))
+    End Sub
+
+    ' Garantia: ShipmentWarranty quotes the order from the chosen warehouse (Cotizar) and creates
+    ' the warranty label of the ticked quote (Crear Guia) with the stand-in server's FedEx; the
+    ' detail form then lists it.
+    <Fact>
+    Public Sub WarrantyLabelIsQuotedAndCreated()
+        Dim form = OpenOrder()
+        Sql("INSERT INTO sale_order_warranty (sale_order_id, warranty_type_id, comments, user_id) VALUES (@p0, 1, 'Llego roto', 1)", so)
+        For Each c In {"ApiAccount|000123456", "UrlQuotes|/fedex/rate/v1/rates/quotes", "UrlShipments|/fedex/ship/v1/shipments"}
+            Dim pair = c.Split("|"c)
+            Sql("INSERT INTO carrier_credentials (carrier_name, title, value) VALUES ('FEDEX', @p0, @p1) ON DUPLICATE KEY UPDATE value = @p1", pair(0), If(pair(1).StartsWith("/"), "http://127.0.0.1:8089" & pair(1), pair(1)))
+        Next
+        Sql("INSERT IGNORE INTO m_configuration (name, value, date_upd) VALUES ('ACTIVE_CUSTOMERS_FEDEX_MERCH', '27', NOW())")
+        Dim quoted As Boolean = False
+        Dim answer = Sub(f As Form)
+                         Dim w = TryCast(f, Global.MerchantUltimate.ShipmentWarranty)
+                         If w Is Nothing OrElse Not w.Button1.Enabled Then Return
+                         If Not quoted Then
+                             quoted = True
+                             w.cbototalguias.SelectedIndex = 0
+                             w.ShipmentFormCB.SelectedValue = 34
+                             w.Button1.PerformClick()
+                         Else
+                             Dim saver = w.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("service_level_name").Value) = "FEDEX_EXPRESS_SAVER")
+                             If saver Is Nothing Then
+                                 w.Close()
+                                 Return
+                             End If
+                             saver.Cells("chk").Value = True
+                             w.btnCreateLabel.PerformClick()
+                         End If
+                     End Sub
+        Using dialogs As New Dialogs(answer)
+            form.Show()
+            form.MainTab.SelectedTab = form.TabPage4
+            form.BtnShippmentWarranty.PerformClick()
+            Assert.Contains(dialogs.Shown, Function(m) m.Contains("guia de garantia"))
+            Dim tracking As String = Sql("SELECT tracking_number FROM shipping_label_info WHERE sale_order_id = @p0 AND shipment_type = 3", so)
+            Assert.NotEmpty(tracking)
+            Assert.Equal(tracking, form.WarrantyDataGridView.Rows(0).Cells("tracking_number").Value)
+            form.Close()
+        End Using
+    End Sub
+
+    ' Bitacora Facturacion Listo, Aplicar with "Fac. Cliente Final/Descuento": the discount asked
+    ' for becomes one invoice of the ticked order at the stand-in Listo service.
+    <Fact>
+    Public Sub DiscountInvoiceOfTheTickedOrderIsSentToListo()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id, reference_order_number, shipping_id_number, mediation_status) VALUES (@p0, 27, 1, 1, CONCAT('REF-', @p0), '', '')", so)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity, date_add) VALUES (@p0, @p0, 1002, 1, NOW())", so)
+        Sql("INSERT INTO merchant_action (action_form, action_name, action_active, action_order) SELECT 'BitacoraFacturacionListo', 'Fac. Cliente Final/Descuento', 1, 5 FROM DUAL " &
+            "WHERE NOT EXISTS (SELECT 1 FROM merchant_action WHERE action_form = 'BitacoraFacturacionListo' AND action_name = 'Fac. Cliente Final/Descuento')")
+        LoggedIn()
+        Dim answer = Sub(f As Form)
+                         Dim amount = TryCast(f, Global.MerchantUltimate.ListoCantidadDescuento)
+                         If amount Is Nothing Then Return
+                         amount.TexCantidadNC.Text = "116"
+                         amount.BtnAceptar.PerformClick()
+                     End Sub
+        Dim form = Forms.BitacoraFacturacionListo
+        Using New Dialogs(answer)
+            form.Show()
+            form.CustomerIdLB.SelectedIndex = 0
+            form.SearchTxt.Text = so
+            form.Button3.PerformClick()
+            Assert.Equal(1, form.DataGridView1.Rows.Count)
+            form.DataGridView1.Rows(0).Cells("chk").Value = True
+            form.ActionMerchantCB.SelectedValue = "Fac. Cliente Final/Descuento"
+            form.Button2.PerformClick()
+            form.Close()
+        End Using
+        Assert.Equal("116.00|REF-" & so, Sql("SELECT CONCAT(invoice_total, '|', reference_order_number) FROM listo_request WHERE sale_order_id = @p0", so))
+        Assert.Equal("OK: ENVIADO A LISTO", Sql("SELECT response_str FROM autofactura_request WHERE sale_order_id = @p0", so))
+    End Sub
+
+    ' Guia Retorno: a return label PDF loaded by hand (file, tracking number, carrier) becomes a
+    ' return label of the order.
+    <Fact>
+    Public Sub ReturnLabelIsLoadedFromAPdf()
+        Dim form = OpenOrder()
+        Dim pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "guia-" & so & ".pdf")
+        IO.File.WriteAllText(pdf, "%PDF-1.4 guia de retorno")
+        Dim answer = Sub(f As Form)
+                         Dim carriers = TryCast(f, Global.MerchantUltimate.WarehouseCancelationList)
+                         If carriers IsNot Nothing Then
+                             carriers.ListBox1.SelectedValue = 1
+                             carriers.Button1.PerformClick()
+                         ElseIf f.Modal AndAlso f IsNot form Then
+                             ' Mono's file dialog (file name box, Open) or the InputBox (text box, OK).
+                             Dim name = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.Text = "OpenFileDialog1")
+                             If name IsNot Nothing Then
+                                 name.Text = pdf
+                                 f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                             ElseIf f.Controls.OfType(Of TextBox).Any() Then
+                                 f.Controls.OfType(Of TextBox).First().Text = "RET" & so
+                                 f.AcceptButton.PerformClick()
+                             End If
+                         End If
+                     End Sub
+        Using New Dialogs(answer)
+            form.Show()
+            form.MainTab.SelectedTab = form.TabPage5
+            form.btnGuiasRetorno.PerformClick()
+            ' Back on its tab, the return labels are listed again.
+            form.MainTab.SelectedTab = form.TabPage1
+            form.MainTab.SelectedTab = form.TabPage5
+            Assert.Equal("RET" & so, form.DataGridViewReturnLabel.Rows(0).Cells("tracking_number").Value)
+            form.Close()
+        End Using
+        Assert.Equal("Fedex|2", Sql("SELECT CONCAT(carrier_name, '|', shipment_type) FROM shipping_label_info WHERE sale_order_id = @p0 AND tracking_number = @p1", so, "RET" & so))
+        Assert.Equal("%PDF-1.4 guia de retorno", Text.Encoding.ASCII.GetString(Convert.FromBase64String(Sql("SELECT tracking_base64 FROM sale_order_tracking_number WHERE sale_order_id = @p0", so))).TrimEnd(ChrW(0)))
     End Sub
 
 End Class
