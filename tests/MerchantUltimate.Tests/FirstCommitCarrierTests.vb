@@ -84,4 +84,60 @@ Partial Public Class CarrierTests
         Next
     End Sub
 
+    ' ModelFedex's proxy (the rate as ShippmentReturnList asks it, the label as SaleOrderDetailForm's
+    ' return label) and ModelEstafeta's SOAP rate and label; then BitacoraVentas "EstatusPaqueteria"
+    ' reads each order's guide: Fedex's from its proxy, Estafeta's from its tracking service and, for
+    ' an Estafeta guide sold by SrEnvios, from ModelSrEnvios' radar. An unknown Estafeta guide is
+    ' marked NA; an unknown radar guide keeps its status.
+    <Fact>
+    Public Sub FedexAndEstafetaRateAndLabelThenTheSalesLogReadsTheirStatus()
+        Dim rate = Newtonsoft.Json.Linq.JObject.Parse(ModelFedex._getFedexRate("{""weight"":""2"", ""length"":""40"", ""width"":""30"", ""height"":""20"", ""to_personname"":"" "", ""to_postalcode"":""80000"", ""from_stateorprovincecode"":""DF"", ""from_postalcode"":""02300"", ""service_type"": ""FEDEX_EXPRESS_SAVER""}"))
+        Assert.Equal("0", CStr(rate("error")))
+        Assert.True(CDbl(rate("amount")) > 0)
+        Dim fedex = Newtonsoft.Json.Linq.JObject.Parse(ModelFedex._createFedexLabel("{""weight"":""2"", ""length"":""40"", ""width"":""30"", ""height"":""20"", ""shipper_name"":""Juan Perez"", ""shipper_phone"":""6671234567"", ""shipper_streetlines"":""Av. Obregon 100"", ""shipper_city"":""Culiacan"", ""shipper_statecode"":""SIN"", ""shipper_zipcode"":""80000"", " &
+            """shipping_recipient"":""Ana Lopez"", ""shipping_company"":""Merchant SA de CV"", ""shipping_phone"":""5550000003"", ""shipping_address1"":""Av. Universidad 200"", ""shipping_city"":""Ciudad de Mexico"", ""shippinig_statecode"":""DF"", ""shipping_zipcode"":""03020"", ""reference_order_number"":""REF-" & so & """, ""sale_order_id"":""" & so & """, ""user_id"":""1""}"))
+        Assert.Equal("0", CStr(fedex("error")))
+
+        ' Five orders of customer 27, which name their provider in the header.
+        Dim providers = {"FEDEX", "Estafeta", "ESTAFETA SR", "Estafeta", "PAQUETEXPRESS"}
+        For i As Integer = 0 To 4
+            Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id, shipment_provider, carrier_shipping_status, shipping_recipient, shipping_address1, shipping_address2, shipping_neighborhood, shipping_city, shipping_state, shipping_zipcode, shipping_phone) " &
+                "VALUES (@p0, 27, 1, 1, @p1, 'EN TRANSITO', 'Juan Perez', 'Av. Obregon 100', '12', 'Centro', 'Culiacan', 'Sinaloa', '80000', '6671234567')", so + i, providers(i))
+            Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity) VALUES (@p0, 1002, 1)", so + i)
+        Next
+
+        Dim services = ModelEstafeta._getEstafetaRate(so, 20, 15, 10, 1.1, "02300", "80000")
+        Assert.Equal({"Terrestre", "Dia Siguiente", "Dos Dias"}, services.Cast(Of Xml.XmlNode).Select(Function(x) x("DescripcionServicio").InnerText))
+        Dim label As New Xml.XmlDocument
+        label.LoadXml(ModelEstafeta._createEstafetaLabel(so, Rows("SELECT * FROM sale_order_header WHERE sale_order_id = @p0", so), Rows("SELECT * FROM warehouse WHERE warehouse_id = @p0", 28), Rows("SELECT * FROM product WHERE product_id = @p0", 1002), 1))
+        Assert.StartsWith("%PDF", Text.Encoding.ASCII.GetString(Convert.FromBase64String(label.GetElementsByTagName("labelPDF")(0).InnerText), 0, 4))
+        Dim estafeta As String = label.GetElementsByTagName("labelResult")(0)("resultDescription").InnerText
+
+        Dim guides = {CStr(fedex("tracking_number")), estafeta, estafeta, "0000000000000000000001", "7000000001"}
+        For i As Integer = 0 To 4
+            Sql("UPDATE sale_order_header SET tracking_number = @p1 WHERE sale_order_id = @p0", so + i, guides(i))
+        Next
+        Dim form As New Global.MerchantUltimate.BitacoraVentas
+        Using boxes As New Dialogs("Yes", "OK")
+            form.Show()
+            form.CustomerIdLB.SelectedIndex = 0
+            form.SearchTxt.Text = String.Join(",", Enumerable.Range(so, 5))
+            form.Button3.PerformClick()
+            For Each row As DataGridViewRow In form.DataGridView1.Rows
+                row.Cells("chk").Value = True
+            Next
+            form.ActionMerchantCB.SelectedIndex = 0
+            form.Button2.PerformClick()
+            Assert.Contains("El proceso termino con exito", boxes.Shown)
+        End Using
+        form.Close()
+        Assert.Equal("Información de envío enviada a FedEx|DOCUMENTADO|CREATED|NA|EN TRANSITO", Sql("SELECT GROUP_CONCAT(carrier_shipping_status ORDER BY sale_order_id SEPARATOR '|') FROM sale_order_header WHERE sale_order_id BETWEEN @p0 AND @p0 + 4", so))
+    End Sub
+
+    Private Shared Function Rows(text As String, value As Object) As DataSet
+        Dim cmd As New MySqlCommand(text)
+        cmd.Parameters.AddWithValue("@p0", value)
+        Return ModelMain._GetDataSet(cmd, "rows")
+    End Function
+
 End Class
