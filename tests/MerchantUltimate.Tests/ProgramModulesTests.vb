@@ -146,4 +146,104 @@ Public Class ProgramModulesTests
         Assert.Equal("27|OK", Sql("SELECT CONCAT(customer_id, '|', estatus) FROM pcg_carta_porte WHERE sale_order_id = @p0 AND tracking_number = @p1", so, counter))
     End Sub
 
+    ' CatPublicacionesML "Aplicar" on the checked listings: paused, then activated with the stock we
+    ' have (a listing with variations gets it per variation); Mercado Libre refuses a listing it
+    ' doesn't have. Its side is read back from the stand-in server.
+    <Fact>
+    Public Sub ListingsArePausedThenActivatedWithOurStock()
+        Call New MerchantBLLWPF.Modelos.mdlMercadoLibre().Login()
+        Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku) VALUES (@p0, 1, 'Batidora', CONCAT('ML-', @p0)), (@p0 + 1, 1, 'Licuadora', CONCAT('ML-', @p0 + 1))", so)
+        Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 7, 5), (@p0 + 1, 9, 3)", so)
+        Sql("INSERT INTO m_meliitems (item_id, seller_custom_field, status) VALUES (CONCAT('MLM', @p0), CONCAT('ML-', @p0), 'active'), (CONCAT('MLM', @p0 + 1), NULL, 'active'), (CONCAT('MLX', @p0), CONCAT('ML-', @p0), 'active')", so)
+        Sql("INSERT INTO m_meliitemvariations (variation_id, item_id, seller_custom_field) VALUES (@p0, CONCAT('MLM', @p0 + 1), CONCAT('ML-', @p0 + 1))", so)
+        LogIn()
+        Dim form As New Global.MerchantUltimate.CatPublicacionesML
+        form.Show()
+        form.SearchTxt.Text = $"MLM{so},MLM{so + 1},MLX{so}"
+        form.Button3.PerformClick()
+        Dim item = Function(id As String) Newtonsoft.Json.Linq.JObject.Parse(Http(Api & "/mercadolibre/items/" & id))
+
+        Assert.Equal({$"MLM{so}|Pausar|200 OK", $"MLM{so + 1}|Pausar|200 OK", $"MLX{so}|Pausar|404 NotFound"}, Apply(form, "Pausar"))
+        Assert.Equal("paused|paused", item("MLM" & so)("status").ToString & "|" & item("MLM" & (so + 1))("status").ToString)
+
+        Assert.Equal({$"MLM{so}|Activar|200 OK", $"MLM{so + 1}|Activar|200 OK", $"MLX{so}|Activar|404 NotFound"}, Apply(form, "Activar"))
+        Assert.Equal("active|5", item("MLM" & so)("status").ToString & "|" & item("MLM" & so)("available_quantity").ToString)
+        Assert.Equal("active|" & so & "|3", item("MLM" & (so + 1))("status").ToString & "|" & item("MLM" & (so + 1))("variations")(0)("id").ToString & "|" & item("MLM" & (so + 1))("variations")(0)("available_quantity").ToString)
+        form.Close()
+    End Sub
+
+    ' The action on every listing found, confirmed; what ProductApiResponseList then shows.
+    Private Shared Function Apply(form As Global.MerchantUltimate.CatPublicacionesML, action As String) As String()
+        For Each row As DataGridViewRow In form.DataGridView1.Rows
+            row.Cells("chk").Value = True
+        Next
+        form.ActionMerchantCB.SelectedIndex = form.ActionMerchantCB.Items.Select(Function(i) i.Text).ToList().IndexOf(action)
+        Using boxes As New Dialogs("Yes"), closer As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler closer.Tick, Sub() If Forms.ProductApiResponseList.Visible Then Forms.ProductApiResponseList.Close()
+            form.Button2.PerformClick()
+        End Using
+        Return Forms.ProductApiResponseList.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) CStr(r.Cells(1).Value & "|" & r.Cells(2).Value & "|" & r.Cells(3).Value)).OrderBy(Function(t) t).ToArray()
+    End Function
+
+    ' WarehouseDeliveryOrderListByWarehouseNew "Cancelar" on a Mercado Libre order for lack of stock:
+    ' the sale gets the seller's feedback (Mercado Libre cancels it) and its listing's variation no
+    ' stock, as the cancel flow calls them.
+    <Fact>
+    Public Sub OrderCancelledForLackOfStockGetsFeedbackAndItsListingNoStock()
+        Call New MerchantBLLWPF.Modelos.mdlMercadoLibre().Login()
+        Dim token As String = Sql("SELECT value FROM m_configuration WHERE name = 'MLM_ACCESS_TOKEN_TOML'")
+        Dim order As String = "2" & so
+        Http(Api & "/mercadolibre/orders/" & order, , token)
+
+        ModelMeli._Meli_feedback(order, "Falta de Stock")
+        Assert.Equal("200 OK", ModelMeli._Meli_ItemStockChange("MLM" & so, 0, so, so))
+
+        Assert.Equal("cancelled", CStr(Newtonsoft.Json.Linq.JObject.Parse(Http(Api & "/mercadolibre/orders/" & order, , token))("status")))
+        Assert.Contains("""reason"":""OUT_OF_STOCK""", Sql("SELECT response_str FROM pcg_request WHERE source = 'Merch - Meli Feedback' AND request_str LIKE CONCAT('%/orders/', @p0, '/feedback%')", order))
+        Dim item = Newtonsoft.Json.Linq.JObject.Parse(Http(Api & "/mercadolibre/items/MLM" & so))
+        Assert.Equal("paused|out_of_stock|0", item("status").ToString & "|" & item("sub_status")(0).ToString & "|" & item("variations")(0)("available_quantity").ToString)
+    End Sub
+
+    ' SaleOrderDetailForm "Sync" (Mercado Libre orders): the order's guide becomes the one Mercado
+    ' Libre has for its shipment; a shipment it doesn't know leaves the guide as it was. (SyncBtn then
+    ' asks an outside host for the order, so the module is called as SyncBtn calls it.)
+    <Fact>
+    Public Sub MercadoLibreGuideReplacesTheOrdersOwn()
+        Call New MerchantBLLWPF.Modelos.mdlMercadoLibre().Login()
+        Dim token As String = Sql("SELECT value FROM m_configuration WHERE name = 'MLM_ACCESS_TOKEN_TOML'")
+        Dim shipment As String = CStr(Newtonsoft.Json.Linq.JObject.Parse(Http(Api & "/mercadolibre/orders/2" & so, , token))("shipping")("id"))
+        NewOrder()
+        Sql("UPDATE sale_order_header SET shipping_id_number = @p1, tracking_number = 'GUIA-1' WHERE sale_order_id = @p0", so, shipment)
+
+        Assert.Equal("MEL" & shipment, ModelMeli._Meli_getForceTrackingNumber(so))
+        Assert.Equal("MEL" & shipment, Sql("SELECT tracking_number FROM sale_order_header WHERE sale_order_id = @p0", so))
+
+        Sql("UPDATE sale_order_header SET shipping_id_number = '1', tracking_number = 'GUIA-1' WHERE sale_order_id = @p0", so)
+        Using boxes As New Dialogs("OK")
+            Assert.Equal("", ModelMeli._Meli_getForceTrackingNumber(so))
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("404 NotFound"))
+        End Using
+        Assert.Equal("GUIA-1", Sql("SELECT tracking_number FROM sale_order_header WHERE sale_order_id = @p0", so))
+    End Sub
+
+    ' WarehouseWeeklyDemandExctractionsReport's new extraction renews Zoho's token first; a refresh
+    ' token Zoho refuses leaves the stored one.
+    <Fact>
+    Public Sub ZohoTokenIsRenewedBeforeAnExtraction()
+        Sql("UPDATE m_configuration SET value = 'zoho-access-expired' WHERE name = 'TOKEN-REFRESH-ZOHO'")
+        Call New Global.MerchantUltimate.WarehouseWeeklyDemandExctractionsReport()._NewG1()
+        Dim token As String = Sql("SELECT value FROM m_configuration WHERE name = 'TOKEN-REFRESH-ZOHO'")
+        Assert.StartsWith("1000.", token)
+
+        Dim refresh As String = Sql("SELECT value FROM m_configuration WHERE name = 'refresh_token_zoho'")
+        Try
+            Sql("UPDATE m_configuration SET value = '' WHERE name = 'refresh_token_zoho'")
+            Assert.Equal("", ModelZoho._RefreshZohoToken())
+        Finally
+            Sql("UPDATE m_configuration SET value = @p0 WHERE name = 'refresh_token_zoho'", refresh)
+        End Try
+        Assert.Equal(token, Sql("SELECT value FROM m_configuration WHERE name = 'TOKEN-REFRESH-ZOHO'"))
+    End Sub
+
 End Class
