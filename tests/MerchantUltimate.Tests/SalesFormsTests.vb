@@ -293,6 +293,7 @@ Public Class SalesFormsTests
             Forms.ShippmentList.ProductIdLbl.Text = n
             Dim form = Forms.ShippmentList
             form.Show()
+            FormContext.Install(form)
             form.Button1.PerformClick()
             Dim until = Now.AddSeconds(60)
             Do Until form.Button1.Enabled OrElse Now > until

@@ -279,6 +279,7 @@ Public Class StartTests
                              quoted = True
                              w.cbototalguias.SelectedIndex = 0
                              w.ShipmentFormCB.SelectedValue = 34
+                             FormContext.Install(w)
                              w.Button1.PerformClick()
                          Else
                              Dim saver = w.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("service_level_name").Value) = "FEDEX_EXPRESS_SAVER")
