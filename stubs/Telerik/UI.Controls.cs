@@ -13,10 +13,20 @@ namespace Telerik.WinControls.UI
 {
     public class RadForm : Form, ISupportInitialize
     {
+        bool loaded;
         public RootRadElement RootElement { get; } = new RootRadElement();
         public string ThemeName { get; set; }
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
+
+        /// <summary>Load is raised once per form, as on .NET: Mono raises it again when MdiParent is
+        /// set after Show (the program's menus do "X.Show(): X.MdiParent = Me").</summary>
+        protected override void OnLoad(EventArgs e)
+        {
+            if (loaded) return;
+            loaded = true;
+            base.OnLoad(e);
+        }
     }
 
     public class RadButton : Button, ISupportInitialize
