@@ -49,19 +49,21 @@ Public Class Castores
         End Try
     End Sub
 
+    Private Function Headers() As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {
+            {"Authorization", $"Bearer {ApiCredentials("ApiToken")}"},
+            {"Content-Type", "application/json"}
+        }
+    End Function
+
     ''' <summary>
     ''' POST con el token vigente; con 401 se pide otro token y se intenta una vez mas.
     ''' </summary>
     Private Function Send(url As String, request As Object, source As String) As RestSharp.IRestResponse
-        Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(request)
         Dim response As RestSharp.IRestResponse = Nothing
         For i As Integer = 1 To 2
             If String.IsNullOrEmpty(ApiCredentials("ApiToken")) Then RefreshToken()
-            response = _ApiHandler(url, RestSharp.Method.POST, New Dictionary(Of String, String) From {
-                {"Authorization", $"Bearer {ApiCredentials("ApiToken")}"},
-                {"Content-Type", "application/json"}
-            }, Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, source)
+            response = PostRequest(Order, url, Headers(), request, source)
             If response.StatusCode <> Net.HttpStatusCode.Unauthorized Then Exit For
             ApiCredentials("ApiToken") = ""
         Next
@@ -69,15 +71,10 @@ Public Class Castores
     End Function
 
     Private Async Function SendAsync(url As String, request As Object, source As String) As Task(Of RestSharp.IRestResponse)
-        Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(request)
         Dim response As RestSharp.IRestResponse = Nothing
         For i As Integer = 1 To 2
             If String.IsNullOrEmpty(ApiCredentials("ApiToken")) Then RefreshToken()
-            response = Await _ApiHandlerAsync(url, RestSharp.Method.POST, New Dictionary(Of String, String) From {
-                {"Authorization", $"Bearer {ApiCredentials("ApiToken")}"},
-                {"Content-Type", "application/json"}
-            }, Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, source)
+            response = Await PostRequestAsync(Order, url, Headers(), request, source)
             If response.StatusCode <> Net.HttpStatusCode.Unauthorized Then Exit For
             ApiCredentials("ApiToken") = ""
         Next
@@ -85,14 +82,6 @@ Public Class Castores
     End Function
 
 #Region "Quotes"
-    Private Function CanQuote() As Boolean
-        If Not CarrierIsActive("ACTIVE_CUSTOMERS_CASTORES_MERCH", Order.customer_id) And Not Order.QuoteByZip Then
-            Order.QuoteBlock = True
-            Return False
-        End If
-        Return ProductIsActive(55, Order.product_id)
-    End Function
-
     Public Sub GenerateRequestRates()
         Try
             _requestRates = New Quotes.RequestRates With {
@@ -150,7 +139,7 @@ Public Class Castores
 
     Public Function QuoteList() As List(Of String()) Implements IGeneralCarrier.QuoteList
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_CASTORES_MERCH", 55) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
             Return ReadRates(Send(ApiCredentials("UrlQuotes"), _requestRates, "Merch - Cotiza Castores"))
@@ -161,7 +150,7 @@ Public Class Castores
 
     Public Async Function QuoteListAsync() As Task(Of List(Of String())) Implements IGeneralCarrier.QuoteListAsync
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_CASTORES_MERCH", 55) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
             Return ReadRates(Await SendAsync(ApiCredentials("UrlQuotes"), _requestRates, "Merch - Cotiza Castores"))

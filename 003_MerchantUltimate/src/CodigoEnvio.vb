@@ -55,14 +55,6 @@ Public Class CodigoEnvio
     End Function
 
 #Region "Quotes"
-    Private Function CanQuote() As Boolean
-        If Not CarrierIsActive("ACTIVE_CUSTOMERS_CODIGOENVIO_MERCH", Order.customer_id) And Not Order.QuoteByZip Then
-            Order.QuoteBlock = True
-            Return False
-        End If
-        Return ProductIsActive(54, Order.product_id)
-    End Function
-
     Public Sub GenerateRequestRates()
         Try
             Dim isForward As Boolean = Order.LabelType = 1 OrElse Order.LabelType = 3
@@ -98,13 +90,10 @@ Public Class CodigoEnvio
 
     Public Function QuoteList() As List(Of String()) Implements IGeneralCarrier.QuoteList
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_CODIGOENVIO_MERCH", 54) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
-            Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(_requestRates)
-            Dim response As RestSharp.IRestResponse = _ApiHandler(ApiCredentials("UrlQuotes"), RestSharp.Method.POST, Headers(), Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, "Merch - Cotiza Codigo Envio")
-            Return ReadRates(response)
+            Return ReadRates(PostRequest(Order, ApiCredentials("UrlQuotes"), Headers(), _requestRates, "Merch - Cotiza Codigo Envio"))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -112,13 +101,10 @@ Public Class CodigoEnvio
 
     Public Async Function QuoteListAsync() As Task(Of List(Of String())) Implements IGeneralCarrier.QuoteListAsync
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_CODIGOENVIO_MERCH", 54) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
-            Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(_requestRates)
-            Dim response As RestSharp.IRestResponse = Await _ApiHandlerAsync(ApiCredentials("UrlQuotes"), RestSharp.Method.POST, Headers(), Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, "Merch - Cotiza Codigo Envio")
-            Return ReadRates(response)
+            Return ReadRates(Await PostRequestAsync(Order, ApiCredentials("UrlQuotes"), Headers(), _requestRates, "Merch - Cotiza Codigo Envio"))
         Catch ex As Exception
             Return Nothing
         End Try

@@ -41,14 +41,6 @@ Public Class EnvioClick
     End Function
 
 #Region "Quotes"
-    Private Function CanQuote() As Boolean
-        If Not CarrierIsActive("ACTIVE_CUSTOMERS_ENVIOCLICK_MERCH", Order.customer_id) And Not Order.QuoteByZip Then
-            Order.QuoteBlock = True
-            Return False
-        End If
-        Return ProductIsActive(61, Order.product_id)
-    End Function
-
     Public Sub GenerateRequestRates()
         Try
             Dim isForward As Boolean = Order.LabelType = 1 OrElse Order.LabelType = 3
@@ -87,13 +79,10 @@ Public Class EnvioClick
 
     Public Function QuoteList() As List(Of String()) Implements IGeneralCarrier.QuoteList
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_ENVIOCLICK_MERCH", 61) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
-            Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(_requestRates)
-            Dim response As RestSharp.IRestResponse = _ApiHandler(ApiCredentials("UrlQuotes"), RestSharp.Method.POST, Headers(), Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, "Merch - Cotiza EnvioClick")
-            Return ReadRates(response)
+            Return ReadRates(PostRequest(Order, ApiCredentials("UrlQuotes"), Headers(), _requestRates, "Merch - Cotiza EnvioClick"))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -101,13 +90,10 @@ Public Class EnvioClick
 
     Public Async Function QuoteListAsync() As Task(Of List(Of String())) Implements IGeneralCarrier.QuoteListAsync
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_ENVIOCLICK_MERCH", 61) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
-            Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(_requestRates)
-            Dim response As RestSharp.IRestResponse = Await _ApiHandlerAsync(ApiCredentials("UrlQuotes"), RestSharp.Method.POST, Headers(), Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, "Merch - Cotiza EnvioClick")
-            Return ReadRates(response)
+            Return ReadRates(Await PostRequestAsync(Order, ApiCredentials("UrlQuotes"), Headers(), _requestRates, "Merch - Cotiza EnvioClick"))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -196,9 +182,8 @@ Public Class EnvioClick
     ''' </summary>
     Public Async Function GetTrackingStatus() As Task(Of Object) Implements IGeneralCarrier.GetTrackingStatus
         Try
-            Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(New Dictionary(Of String, String) From {{"trackingCode", Order.tracking_number}})
-            Dim response As RestSharp.IRestResponse = Await _ApiHandlerAsync(ApiCredentials("UrlTracking"), RestSharp.Method.POST, Headers(), Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, "Merch - Rastreo EnvioClick")
+            Dim response As RestSharp.IRestResponse = Await PostRequestAsync(Order, ApiCredentials("UrlTracking"), Headers(),
+                                                                             New Dictionary(Of String, String) From {{"trackingCode", Order.tracking_number}}, "Merch - Rastreo EnvioClick")
             Return Newtonsoft.Json.Linq.JObject.Parse(response.Content)
         Catch ex As Exception
             Return Nothing
@@ -216,9 +201,7 @@ Public Class EnvioClick
                 .showEvent = True,
                 .countryCode = "MX"
             }
-            Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(request)
-            Dim response As RestSharp.IRestResponse = Await _ApiHandlerAsync(ApiCredentials("UrlTrackingDHL"), RestSharp.Method.POST, Headers(), Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, "Merch - Rastreo DHL")
+            Dim response As RestSharp.IRestResponse = Await PostRequestAsync(Order, ApiCredentials("UrlTrackingDHL"), Headers(), request, "Merch - Rastreo DHL")
             Return Newtonsoft.Json.Linq.JObject.Parse(response.Content)
         Catch ex As Exception
             Return Nothing

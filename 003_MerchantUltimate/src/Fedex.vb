@@ -42,11 +42,9 @@ Public Class Fedex
     End Function
 
     Private Function Send(url As String, request As Object, source As String) As RestSharp.IRestResponse
-        Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(request)
         Dim response As RestSharp.IRestResponse = Nothing
         For i As Integer = 1 To 2
-            response = _ApiHandler(url, RestSharp.Method.POST, Headers(), Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, source)
+            response = PostRequest(Order, url, Headers(), request, source)
             If response.StatusCode <> Net.HttpStatusCode.Unauthorized Then Exit For
             ModelFedex.RefreshToken()
         Next
@@ -54,11 +52,9 @@ Public Class Fedex
     End Function
 
     Private Async Function SendAsync(url As String, request As Object, source As String) As Task(Of RestSharp.IRestResponse)
-        Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(request)
         Dim response As RestSharp.IRestResponse = Nothing
         For i As Integer = 1 To 2
-            response = Await _ApiHandlerAsync(url, RestSharp.Method.POST, Headers(), Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, source)
+            response = Await PostRequestAsync(Order, url, Headers(), request, source)
             If response.StatusCode <> Net.HttpStatusCode.Unauthorized Then Exit For
             ModelFedex.RefreshToken()
         Next
@@ -86,14 +82,6 @@ Public Class Fedex
     End Function
 
 #Region "Quotes"
-    Private Function CanQuote() As Boolean
-        If Not CarrierIsActive("ACTIVE_CUSTOMERS_FEDEX_MERCH", Order.customer_id) And Not Order.QuoteByZip Then
-            Order.QuoteBlock = True
-            Return False
-        End If
-        Return ProductIsActive(1, Order.product_id)
-    End Function
-
     Public Sub GenerateRequestRates()
         Try
             Dim isForward As Boolean = Order.LabelType = 1 OrElse Order.LabelType = 3
@@ -147,7 +135,7 @@ Public Class Fedex
 
     Public Function QuoteList() As List(Of String()) Implements IGeneralCarrier.QuoteList
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_FEDEX_MERCH", 1) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
             Return ReadRates(Send(ApiCredentials("UrlQuotes"), _requestRates, "Merch - Cotiza Fedex"))
@@ -158,7 +146,7 @@ Public Class Fedex
 
     Public Async Function QuoteListAsync() As Task(Of List(Of String())) Implements IGeneralCarrier.QuoteListAsync
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_FEDEX_MERCH", 1) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
             Return ReadRates(Await SendAsync(ApiCredentials("UrlQuotes"), _requestRates, "Merch - Cotiza Fedex"))

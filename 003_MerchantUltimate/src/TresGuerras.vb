@@ -49,14 +49,6 @@ Public Class TresGuerras
     End Function
 
 #Region "Quotes"
-    Private Function CanQuote() As Boolean
-        If Not CarrierIsActive("ACTIVE_CUSTOMERS_TRESGUERRAS_MERCH", Order.customer_id) And Not Order.QuoteByZip Then
-            Order.QuoteBlock = True
-            Return False
-        End If
-        Return ProductIsActive(56, Order.product_id)
-    End Function
-
     Public Sub GenerateRequestRates()
         Try
             Dim isForward As Boolean = Order.LabelType = 1 OrElse Order.LabelType = 3
@@ -96,13 +88,10 @@ Public Class TresGuerras
 
     Public Function QuoteList() As List(Of String()) Implements IGeneralCarrier.QuoteList
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_TRESGUERRAS_MERCH", 56) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
-            Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(_requestRates)
-            Dim response As RestSharp.IRestResponse = _ApiHandler(ApiCredentials("UrlQuotes"), RestSharp.Method.POST, Headers, Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, "Merch - Cotiza 3 Guerras")
-            Return ReadRates(response)
+            Return ReadRates(PostRequest(Order, ApiCredentials("UrlQuotes"), Headers, _requestRates, "Merch - Cotiza 3 Guerras"))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -110,13 +99,10 @@ Public Class TresGuerras
 
     Public Async Function QuoteListAsync() As Task(Of List(Of String())) Implements IGeneralCarrier.QuoteListAsync
         Try
-            If Not CanQuote() Then Return Nothing
+            If Not CanQuote(Order, "ACTIVE_CUSTOMERS_TRESGUERRAS_MERCH", 56) Then Return Nothing
             GenerateRequestRates()
             If _requestRates Is Nothing Then Return Nothing
-            Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(_requestRates)
-            Dim response As RestSharp.IRestResponse = Await _ApiHandlerAsync(ApiCredentials("UrlQuotes"), RestSharp.Method.POST, Headers, Nothing, body)
-            If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", Order.sale_order_id, "Merch - Cotiza 3 Guerras")
-            Return ReadRates(response)
+            Return ReadRates(Await PostRequestAsync(Order, ApiCredentials("UrlQuotes"), Headers, _requestRates, "Merch - Cotiza 3 Guerras"))
         Catch ex As Exception
             Return Nothing
         End Try

@@ -196,6 +196,36 @@ Public Class GeneralCarrier
             Return False
         End Try
     End Function
+    ''' <summary>
+    ''' Cotizan los clientes de la lista nameConfig (con la cotizacion por CP, cualquiera; si no,
+    ''' QuoteBlock) y los productos que la paqueteria no bloquea.
+    ''' </summary>
+    Public Function CanQuote(order As DB.RequiredCarriersProps, nameConfig As String, carrierId As Integer) As Boolean
+        If Not CarrierIsActive(nameConfig, order.customer_id) And Not order.QuoteByZip Then
+            order.QuoteBlock = True
+            Return False
+        End If
+        Return ProductIsActive(carrierId, order.product_id)
+    End Function
+
+    ''' <summary>
+    ''' POST del request en JSON; con pedido, la peticion y la respuesta quedan en pcg_request con
+    ''' el source dado.
+    ''' </summary>
+    Public Function PostRequest(order As DB.RequiredCarriersProps, url As String, headers As Dictionary(Of String, String), request As Object, source As String) As RestSharp.IRestResponse
+        Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(request)
+        Dim response As RestSharp.IRestResponse = _ApiHandler(url, RestSharp.Method.POST, headers, Nothing, body)
+        If Not String.IsNullOrEmpty(order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", order.sale_order_id, source)
+        Return response
+    End Function
+
+    Public Async Function PostRequestAsync(order As DB.RequiredCarriersProps, url As String, headers As Dictionary(Of String, String), request As Object, source As String) As Task(Of RestSharp.IRestResponse)
+        Dim body As String = Newtonsoft.Json.JsonConvert.SerializeObject(request)
+        Dim response As RestSharp.IRestResponse = Await _ApiHandlerAsync(url, RestSharp.Method.POST, headers, Nothing, body)
+        If Not String.IsNullOrEmpty(order.sale_order_id) Then _addRequestTrack(body, response.Content, "0", order.sale_order_id, source)
+        Return response
+    End Function
+
     Public Function SplitBase64Pages(base64Pdf As String) As List(Of String)
         Try
             ' Spaces, line breaks, tabs and backslashes are removed before decoding, so an escaped
