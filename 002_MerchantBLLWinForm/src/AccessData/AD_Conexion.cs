@@ -1,4 +1,8 @@
+using System;
 using System.Configuration;
+using System.Data;
+
+using MySqlConnector;
 
 namespace MerchantBLLWinForm.AccessData
 {
@@ -9,5 +13,46 @@ namespace MerchantBLLWinForm.AccessData
     public class AD_Conexion
     {
         public string conexion = ConfigurationManager.ConnectionStrings["db_conn"].ConnectionString;
+
+        /// <summary>
+        /// Lo que regresa el procedimiento almacenado, en su propia conexión; null si falla.
+        /// </summary>
+        public DataTable TraeTabla(string procedimiento, params MySqlParameter[] parametros)
+        {
+            DataTable tabla = new DataTable();
+            using (MySqlConnection cn = new MySqlConnection(conexion))
+            {
+                try
+                {
+                    MySqlCommand cmd = new MySqlCommand(procedimiento, cn);
+                    cmd.CommandType = CommandType.StoredProcedure;
+                    cmd.Parameters.AddRange(parametros);
+                    cn.Open();
+                    tabla.Load(cmd.ExecuteReader());
+                    cn.Close();
+                }
+                catch (Exception ex)
+                {
+                    tabla = null;
+                }
+                return tabla;
+            }
+        }
+
+        /// <summary>
+        /// Ejecuta el procedimiento almacenado en su propia conexión; un error llega al que llama.
+        /// </summary>
+        public void Ejecuta(string procedimiento, params MySqlParameter[] parametros)
+        {
+            using (MySqlConnection cn = new MySqlConnection(conexion))
+            {
+                MySqlCommand cmd = new MySqlCommand(procedimiento, cn);
+                cmd.CommandType = CommandType.StoredProcedure;
+                cmd.Parameters.AddRange(parametros);
+                cn.Open();
+                cmd.ExecuteNonQuery();
+                cn.Close();
+            }
+        }
     }
 }

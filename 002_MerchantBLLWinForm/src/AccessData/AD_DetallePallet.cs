@@ -1,4 +1,3 @@
-using System;
 using System.Data;
 
 using MySqlConnector;
@@ -30,28 +29,7 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public DataTable GetUsersDeliveryReceptPallet(string pallet)
         {
-            DataTable tabla = new DataTable();
-            using (MySqlConnection cn = new MySqlConnection(this.cn.conexion))
-            {
-                try
-                {
-                    MySqlDataReader dataReader;
-                    MySqlCommand cmd = new MySqlCommand("SP_GetUsersDeliveryReceptPallet", cn);
-
-                    cmd.CommandType = CommandType.StoredProcedure;
-                    cmd.Parameters.Clear();
-                    cmd.Parameters.Add("@var_batch", MySqlDbType.VarChar, 20).Value = pallet;
-                    cn.Open();
-                    dataReader = cmd.ExecuteReader();
-                    tabla.Load(dataReader);
-                    cn.Close();
-                }
-                catch (Exception ex)
-                {
-                    tabla = null;
-                }
-                return tabla;
-            }
+            return cn.TraeTabla("SP_GetUsersDeliveryReceptPallet", new MySqlParameter("@var_batch", MySqlDbType.VarChar, 20) { Value = pallet });
         }
 
         /// <summary>
@@ -59,28 +37,7 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public DataTable GetSupplierId(string barcode)
         {
-            DataTable tabla = new DataTable();
-            using (MySqlConnection cn = new MySqlConnection(this.cn.conexion))
-            {
-                try
-                {
-                    MySqlDataReader dataReader;
-                    MySqlCommand cmd = new MySqlCommand("SP_GetSupplierId", cn);
-
-                    cmd.CommandType = CommandType.StoredProcedure;
-                    cmd.Parameters.Clear();
-                    cmd.Parameters.Add("@var_codebar", MySqlDbType.VarChar, 20).Value = barcode;
-                    cn.Open();
-                    dataReader = cmd.ExecuteReader();
-                    tabla.Load(dataReader);
-                    cn.Close();
-                }
-                catch (Exception ex)
-                {
-                    tabla = null;
-                }
-                return tabla;
-            }
+            return cn.TraeTabla("SP_GetSupplierId", new MySqlParameter("@var_codebar", MySqlDbType.VarChar, 20) { Value = barcode });
         }
 
         /// <summary>
@@ -89,21 +46,12 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public void InsertEstatusTransfer(int source_location_id, int destination_location_id, string msg, int pallet_id, string barcode)
         {
-            using (MySqlConnection cn = new MySqlConnection(this.cn.conexion))
-            {
-                MySqlCommand cmd = new MySqlCommand("SP_InsertEstatusTransfer", cn);
-
-                cmd.CommandType = CommandType.StoredProcedure;
-                cmd.Parameters.Clear();
-                cmd.Parameters.Add("@var_source_location_id", MySqlDbType.Int32).Value = source_location_id;
-                cmd.Parameters.Add("@var_destination_location_id", MySqlDbType.Int32).Value = destination_location_id;
-                cmd.Parameters.Add("@var_status_transfer", MySqlDbType.VarChar, 255).Value = msg;
-                cmd.Parameters.Add("@var_id_pallet_header", MySqlDbType.Int32).Value = pallet_id;
-                cmd.Parameters.Add("@var_codebar", MySqlDbType.VarChar, 20).Value = barcode;
-                cn.Open();
-                cmd.ExecuteNonQuery();
-                cn.Close();
-            }
+            cn.Ejecuta("SP_InsertEstatusTransfer",
+                new MySqlParameter("@var_source_location_id", MySqlDbType.Int32) { Value = source_location_id },
+                new MySqlParameter("@var_destination_location_id", MySqlDbType.Int32) { Value = destination_location_id },
+                new MySqlParameter("@var_status_transfer", MySqlDbType.VarChar, 255) { Value = msg },
+                new MySqlParameter("@var_id_pallet_header", MySqlDbType.Int32) { Value = pallet_id },
+                new MySqlParameter("@var_codebar", MySqlDbType.VarChar, 20) { Value = barcode });
         }
 
         /// <summary>
@@ -112,23 +60,14 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public void Transfer(int product_id, int quantity, int move_type, int pallet_id, string comments, int source_location_id, int destination_location_id)
         {
-            using (MySqlConnection cn = new MySqlConnection(this.cn.conexion))
-            {
-                MySqlCommand cmd = new MySqlCommand("SP_TransferPallet", cn);
-
-                cmd.CommandType = CommandType.StoredProcedure;
-                cmd.Parameters.Clear();
-                cmd.Parameters.Add("@var_product_id", MySqlDbType.Int32).Value = product_id;
-                cmd.Parameters.Add("@var_quantity", MySqlDbType.Int32).Value = quantity;
-                cmd.Parameters.Add("@var_move_type_id", MySqlDbType.Int32).Value = move_type;
-                cmd.Parameters.Add("@var_source", MySqlDbType.Int32).Value = pallet_id;
-                cmd.Parameters.Add("@var_comments", MySqlDbType.VarChar, 255).Value = comments;
-                cmd.Parameters.Add("@var_source_location_id", MySqlDbType.Int32).Value = source_location_id;
-                cmd.Parameters.Add("@var_destination_location_id", MySqlDbType.Int32).Value = destination_location_id;
-                cn.Open();
-                cmd.ExecuteNonQuery();
-                cn.Close();
-            }
+            cn.Ejecuta("SP_TransferPallet",
+                new MySqlParameter("@var_product_id", MySqlDbType.Int32) { Value = product_id },
+                new MySqlParameter("@var_quantity", MySqlDbType.Int32) { Value = quantity },
+                new MySqlParameter("@var_move_type_id", MySqlDbType.Int32) { Value = move_type },
+                new MySqlParameter("@var_source", MySqlDbType.Int32) { Value = pallet_id },
+                new MySqlParameter("@var_comments", MySqlDbType.VarChar, 255) { Value = comments },
+                new MySqlParameter("@var_source_location_id", MySqlDbType.Int32) { Value = source_location_id },
+                new MySqlParameter("@var_destination_location_id", MySqlDbType.Int32) { Value = destination_location_id });
         }
 
         /// <summary>
@@ -137,44 +76,14 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public DataTable GetPalletDetail(string pallet)
         {
-            DataTable tabla = new DataTable();
-            using (MySqlConnection cn = new MySqlConnection(this.cn.conexion))
-            {
-                try
-                {
-                    MySqlDataReader dataReader;
-                    MySqlCommand cmd = new MySqlCommand("SP_GetPalletDetail", cn);
-
-                    cmd.CommandType = CommandType.StoredProcedure;
-                    cmd.Parameters.Clear();
-                    cmd.Parameters.Add("@var_batch", MySqlDbType.VarChar, 20).Value = pallet;
-                    cn.Open();
-                    dataReader = cmd.ExecuteReader();
-                    tabla.Load(dataReader);
-                    cn.Close();
-                }
-                catch (Exception ex)
-                {
-                    tabla = null;
-                }
-                return tabla;
-            }
+            return cn.TraeTabla("SP_GetPalletDetail", new MySqlParameter("@var_batch", MySqlDbType.VarChar, 20) { Value = pallet });
         }
 
         public void UpdatePalletStatus(int id, int status)
         {
-            using (MySqlConnection cn = new MySqlConnection(this.cn.conexion))
-            {
-                MySqlCommand cmd = new MySqlCommand("SP_UpdatePalletStatus", cn);
-
-                cmd.CommandType = CommandType.StoredProcedure;
-                cmd.Parameters.Clear();
-                cmd.Parameters.Add("@var_id", MySqlDbType.Int32).Value = id;
-                cmd.Parameters.Add("@var_pallet_status_id", MySqlDbType.Int32).Value = status;
-                cn.Open();
-                cmd.ExecuteNonQuery();
-                cn.Close();
-            }
+            cn.Ejecuta("SP_UpdatePalletStatus",
+                new MySqlParameter("@var_id", MySqlDbType.Int32) { Value = id },
+                new MySqlParameter("@var_pallet_status_id", MySqlDbType.Int32) { Value = status });
         }
     }
 }

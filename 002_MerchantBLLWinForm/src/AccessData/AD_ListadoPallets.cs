@@ -1,7 +1,4 @@
-using System;
 using System.Data;
-
-using MySqlConnector;
 
 namespace MerchantBLLWinForm.AccessData
 {
@@ -27,27 +24,7 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public DataTable GetWareHouse()
         {
-            DataTable tabla = new DataTable();
-            using (MySqlConnection cn = new MySqlConnection(this.cn.conexion))
-            {
-                try
-                {
-                    MySqlDataReader dataReader;
-                    MySqlCommand cmd = new MySqlCommand("SP_GetWarehouse", cn);
-
-                    cmd.CommandType = CommandType.StoredProcedure;
-                    cmd.Parameters.Clear();
-                    cn.Open();
-                    dataReader = cmd.ExecuteReader();
-                    tabla.Load(dataReader);
-                    cn.Close();
-                }
-                catch (Exception ex)
-                {
-                    tabla = null;
-                }
-                return tabla;
-            }
+            return cn.TraeTabla("SP_GetWarehouse");
         }
     }
 }
