@@ -84,24 +84,7 @@ Public Class BitacoraFinanzas
     End Sub
 
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
-        Dim _fecha As DateTime = DateTime.Now
-        Dim pathCustomFolder As String = "C:\MerchantExport"
-        If Not System.IO.Directory.Exists(pathCustomFolder) Then
-            System.IO.Directory.CreateDirectory(pathCustomFolder)
-        End If
-
-        Dim delimiter As String = ";"
-        Dim SW As System.IO.StreamWriter = System.IO.File.CreateText(pathCustomFolder & "\" & "bitacora_finanzas_" & _fecha.Month & _fecha.Day & _fecha.Minute & ".txt")
-        SW.WriteLine(String.Join(delimiter, DataGridView1.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name.Replace(delimiter, ""))))
-        For Each row As DataGridViewRow In DataGridView1.Rows
-            If row.Cells(0).Value Then
-                SW.WriteLine(String.Join(delimiter, row.Cells.Cast(Of DataGridViewCell).Select(Function(c) If(c.Value, "").ToString.Replace(delimiter, "").Replace(vbCr, "").Replace(vbLf, ""))))
-            End If
-        Next
-        SW.Close()
-
-        MsgBox("Se exporto correctamente")
-        Process.Start("C:\MerchantExport")
+        _ExportCheckedRows(DataGridView1, "bitacora_finanzas")
     End Sub
 
     Private Sub LinkSelectAll_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked

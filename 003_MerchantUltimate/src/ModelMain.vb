@@ -361,4 +361,29 @@ Module ModelMain
             Return Nothing
         End Try
     End Function
+    ''' <summary>
+    ''' Writes the ticked rows of a list (check box in column 0) to a ';'-separated text file
+    ''' C:\MerchantExport\&lt;fileName&gt;_&lt;month day minute&gt;.txt, headed by the column names, and
+    ''' opens the folder.
+    ''' </summary>
+    Public Sub _ExportCheckedRows(grid As DataGridView, fileName As String)
+        Dim _fecha As DateTime = DateTime.Now
+        Dim pathCustomFolder As String = "C:\MerchantExport"
+        If Not System.IO.Directory.Exists(pathCustomFolder) Then
+            System.IO.Directory.CreateDirectory(pathCustomFolder)
+        End If
+
+        Dim delimiter As String = ";"
+        Dim SW As System.IO.StreamWriter = System.IO.File.CreateText(pathCustomFolder & "\" & fileName & "_" & _fecha.Month & _fecha.Day & _fecha.Minute & ".txt")
+        SW.WriteLine(String.Join(delimiter, grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name.Replace(delimiter, ""))))
+        For Each row As DataGridViewRow In grid.Rows
+            If row.Cells(0).Value Then
+                SW.WriteLine(String.Join(delimiter, row.Cells.Cast(Of DataGridViewCell).Select(Function(c) If(c.Value, "").ToString.Replace(delimiter, "").Replace(vbCr, "").Replace(vbLf, ""))))
+            End If
+        Next
+        SW.Close()
+
+        MsgBox("Se exporto correctamente")
+        Process.Start("C:\MerchantExport")
+    End Sub
 End Module
