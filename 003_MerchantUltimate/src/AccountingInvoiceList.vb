@@ -64,23 +64,8 @@ Public Class AccountingInvoiceList
 
         _sqlCmd.CommandText = _sqlCmd.CommandText & " ORDER BY d.purchase_order_id DESC, d.purchase_order_detail_id"
 
-        DataGridView1.Columns.Clear()
-        DataGridView1.DataSource = Nothing
-        Dim ds As DataSet = _GetDataSet(_sqlCmd, "ds_invoicelist")
-
-        If ds.Tables(0).Rows.Count <= 0 Then
-            GroupBox2.Text = "Resultado: 0"
-            MsgBox("Sin resultados en la busqueda", vbCritical, "Sin resultados")
-            Exit Sub
-        End If
-        GroupBox2.Text = "Resultado: " & ds.Tables(0).Rows.Count & " registros"
-
-        DataGridView1.DataSource = ds.Tables(0)
-        DataGridView1.Columns.Insert(0, New DataGridViewCheckBoxColumn With {.Name = "chk", .HeaderText = "", .Width = 25})
         ' Only the tick and the invoiced amount are typed in the grid.
-        For Each column As DataGridViewColumn In DataGridView1.Columns
-            column.ReadOnly = column.Name <> "chk" And column.Name <> "invoice_amount"
-        Next
+        _ShowCheckList(DataGridView1, GroupBox2, _sqlCmd, "ds_invoicelist", "invoice_amount")
 
     End Sub
 

@@ -74,25 +74,11 @@ Public Class BitacoraCompras
 
         _sqlCmd.CommandText = _sqlCmd.CommandText & " ORDER BY h.date_add DESC, d.purchase_order_detail_id"
 
-        DataGridView1.Columns.Clear()
-        DataGridView1.DataSource = Nothing
         TXTTotalAmount.Text = ""
-        Dim ds As DataSet = _GetDataSet(_sqlCmd, "ds_bitacoracompras")
+        Dim dt As DataTable = _ShowCheckList(DataGridView1, GroupBox2, _sqlCmd, "ds_bitacoracompras")
+        If dt Is Nothing Then Exit Sub
 
-        If ds.Tables(0).Rows.Count <= 0 Then
-            GroupBox2.Text = "Resultado: 0"
-            MsgBox("Sin resultados en la busqueda", vbCritical, "Sin resultados")
-            Exit Sub
-        End If
-        GroupBox2.Text = "Resultado: " & ds.Tables(0).Rows.Count & " registros"
-
-        DataGridView1.DataSource = ds.Tables(0)
-        DataGridView1.Columns.Insert(0, New DataGridViewCheckBoxColumn With {.Name = "chk", .HeaderText = "", .Width = 25})
-        For Each column As DataGridViewColumn In DataGridView1.Columns
-            column.ReadOnly = column.Name <> "chk"
-        Next
-
-        TXTTotalAmount.Text = CDec(ds.Tables(0).Compute("SUM(total_cost_tax_inc)", "")).ToString("0,0.00")
+        TXTTotalAmount.Text = CDec(dt.Compute("SUM(total_cost_tax_inc)", "")).ToString("0,0.00")
 
     End Sub
 

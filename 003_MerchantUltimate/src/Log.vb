@@ -47,22 +47,7 @@ Public Class Log
 
         _sqlCmd.CommandText = _sqlCmd.CommandText & " GROUP BY DATE(date_created), source ORDER BY 1 DESC, 3 DESC"
 
-        DataGridView1.Columns.Clear()
-        DataGridView1.DataSource = Nothing
-        Dim ds As DataSet = _GetDataSet(_sqlCmd, "ds_log")
-
-        If ds.Tables(0).Rows.Count <= 0 Then
-            GroupBox2.Text = "Resultado: 0"
-            MsgBox("Sin resultados en la busqueda", vbCritical, "Sin resultados")
-            Exit Sub
-        End If
-        GroupBox2.Text = "Resultado: " & ds.Tables(0).Rows.Count & " registros"
-
-        DataGridView1.DataSource = ds.Tables(0)
-        DataGridView1.Columns.Insert(0, New DataGridViewCheckBoxColumn With {.Name = "chk", .HeaderText = "", .Width = 25})
-        For Each column As DataGridViewColumn In DataGridView1.Columns
-            column.ReadOnly = column.Name <> "chk"
-        Next
+        _ShowCheckList(DataGridView1, GroupBox2, _sqlCmd, "ds_log")
 
     End Sub
 

@@ -386,4 +386,29 @@ Module ModelMain
         MsgBox("Se exporto correctamente")
         Process.Start("C:\MerchantExport")
     End Sub
+    ''' <summary>
+    ''' Shows a list's search in its grid: the rows after a check box column "chk" at index 0,
+    ''' which is typed in with the editable columns named (the rest is read-only), and the count in
+    ''' the group box. With no rows the grid stays empty, the box says "Resultado: 0", a message
+    ''' says so and Nothing is returned.
+    ''' </summary>
+    Public Function _ShowCheckList(grid As DataGridView, box As GroupBox, cmd As MySqlCommand, dsName As String, ParamArray editable() As String) As DataTable
+        grid.Columns.Clear()
+        grid.DataSource = Nothing
+        Dim ds As DataSet = _GetDataSet(cmd, dsName)
+
+        If ds.Tables(0).Rows.Count <= 0 Then
+            box.Text = "Resultado: 0"
+            MsgBox("Sin resultados en la busqueda", vbCritical, "Sin resultados")
+            Return Nothing
+        End If
+        box.Text = "Resultado: " & ds.Tables(0).Rows.Count & " registros"
+
+        grid.DataSource = ds.Tables(0)
+        grid.Columns.Insert(0, New DataGridViewCheckBoxColumn With {.Name = "chk", .HeaderText = "", .Width = 25})
+        For Each column As DataGridViewColumn In grid.Columns
+            column.ReadOnly = column.Name <> "chk" And Not editable.Contains(column.Name)
+        Next
+        Return ds.Tables(0)
+    End Function
 End Module

@@ -69,24 +69,9 @@ Public Class TrackingLog
         End If
         _sqlCmd.CommandText = _sqlCmd.CommandText & " ORDER BY 1"
 
-        DataGridView1.Columns.Clear()
-        DataGridView1.DataSource = Nothing
         RequestTxt.Text = ""
         ResponseTxt.Text = ""
-        Dim ds As DataSet = _GetDataSet(_sqlCmd, "ds_trackinglog")
-
-        If ds.Tables(0).Rows.Count <= 0 Then
-            GroupBox2.Text = "Resultado: 0"
-            MsgBox("Sin resultados en la busqueda", vbCritical, "Sin resultados")
-            Exit Sub
-        End If
-        GroupBox2.Text = "Resultado: " & ds.Tables(0).Rows.Count & " registros"
-
-        DataGridView1.DataSource = ds.Tables(0)
-        DataGridView1.Columns.Insert(0, New DataGridViewCheckBoxColumn With {.Name = "chk", .HeaderText = "", .Width = 25})
-        For Each column As DataGridViewColumn In DataGridView1.Columns
-            column.ReadOnly = column.Name <> "chk"
-        Next
+        _ShowCheckList(DataGridView1, GroupBox2, _sqlCmd, "ds_trackinglog")
 
     End Sub
 
