@@ -4,9 +4,7 @@
 //
 // Settings that point here:
 //   m_configuration ENDPOINT_CTIGROUP -> http://127.0.0.1:8089/cti/ws/Pedidos.asmx
-//   (fixed URLs in ModelDropshippingCtiGroup.vb:229 and :399; a row such as ENDPOINT_CTIGROUP_CARGOWISE
-//    = http://127.0.0.1:8089/cti/CTIService.svc/ + "Order" / "Receipt")
-//        -> http://127.0.0.1:8089/cti/CTIService.svc/Order and http://127.0.0.1:8089/cti/CTIService.svc/Receipt
+//   m_configuration ENDPOINT_CTIGROUP_CARGOWISE -> http://127.0.0.1:8089/cti/CTIService.svc/   (the code appends "Order" / "Receipt")
 // Orders and receipts it accepts are kept; GET /cti/orders/<sale_order_id> and
 // GET /cti/receipts/<purchase_order_id> read them back.
 using System;

@@ -4,8 +4,7 @@
 // Code 128 barcodes (text and barcodes only; no graphics).
 //
 // Settings that point here:
-//   (fixed URL in ModelMain.vb:309; a row such as ENDPOINT_LABELARY)
-//        -> http://127.0.0.1:8089/labelary/v1/printers/8dpmm/labels/4x6/0/
+//   m_configuration ENDPOINT_LABELARY -> http://127.0.0.1:8089/labelary/v1/printers/8dpmm/labels/4x6/0/
 using System;
 using System.Collections.Generic;
 using System.Globalization;

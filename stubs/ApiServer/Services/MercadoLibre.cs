@@ -2,8 +2,7 @@
 // /shipment_labels) for 003 ModelWarehouse.2.vb _download_MLLabel.
 //
 // Settings that point here:
-//   (fixed URL in ModelWarehouse.2.vb:23; a row such as ENDPOINT_ML_GETLABEL, like its siblings
-//    ENDPOINT_LN_GETLABEL / ENDPOINT_WM_GETLABEL) -> http://127.0.0.1:8089/mercadolibre/shipment_labels
+//   m_configuration ENDPOINT_ML_GETLABEL -> http://127.0.0.1:8089/mercadolibre/shipment_labels
 //        (the code appends ?shipment_ids=…&response_type=pdf&access_token=…)
 //   m_configuration MLM_ACCESS_TOKEN_TOML -> any text (the code has no refresh path for it, so any
 //        non-empty token is taken; a request without one gets 401).

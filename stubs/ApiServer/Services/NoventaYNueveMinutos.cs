@@ -12,7 +12,6 @@
 //     UrlTracking    -> http://127.0.0.1:8089/99minutos/api/v1/tracking/#trackingNumber
 //     ApiToken       -> any text (Bearer token / "apikey")
 //   m_configuration ENDPOINT_99MINUTOS        -> http://127.0.0.1:8089/99minutos/api/v1/
-//                   (QuoteByZip posts to a fixed URL instead, _99Minutos.vb:647)
 //                   (+ "shipping/rates", "autorization/order", "tracking/full/order?tracking=")
 //                   ENDPOINT_99MINUTOS_APIKEY -> any text
 // Delivery types offered (99Minutos_deliveryType.deliverytype_code): sameDay, nextDay, CO2.

@@ -4,8 +4,7 @@
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_SKYDROPQUOTATION -> http://127.0.0.1:8089/skydropx/v1/quotations
-//   ENDPOINT_SRENVIOS         -> http://127.0.0.1:8089/skydropx/v1/quotations
-//                                (QuoteByZip reads it but posts to a fixed URL, ModelSrEnvios.vb:52)
+//   ENDPOINT_SRENVIOS         -> http://127.0.0.1:8089/skydropx/v1/quotations   (QuoteByZip)
 //   ENDPOINT_SKYDROPRADAR     -> http://127.0.0.1:8089/skydropx/v1/radar
 // The API token is sent as "Bearer <token>"; any non-empty token is taken (the code sends a fixed one).
 // Providers quoted (sr_envios_providers.provider): FEDEX, ESTAFETA, REDPACK, PAQUETEXPRESS.
