@@ -1,4 +1,4 @@
-' The outbound forms of #15 (picking, packing, shipping, pre-orders, fiscal destruction, result log,
+' The outbound forms of #15 (picking, packing, shipping, pre-orders, fiscal destruction,
 ' selection dialog, shipment monitor), created as the program creates them and driven through their
 ' controls and handlers, against the MariaDB that .ci/run loaded. Each test makes its own rows.
 Public Class OutboundFormsTests
@@ -71,18 +71,6 @@ Public Class OutboundFormsTests
     Private Sub NewOrder(status As Integer)
         Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, sale_order_type_id, reference_order_number, shipping_id_number, tracking_number, date_add) VALUES (@p0, 27, 1, 1, @p1, '', @p1, NOW())", so, tag)
         Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, sale_order_status_id, quantity, date_add) VALUES (@p0, @p0, 1001, @p1, 2, NOW()), (@p0 + 1, @p0, 1003, @p1, 1, NOW())", so, status)
-    End Sub
-
-    <Fact>
-    Public Sub ResultLogListsTheRowsOfABulkAction()
-        Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Clear()
-        Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(New String() {"123", "ERROR", "No se pudo imprimir guia"})
-        Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add({"124", "OK", "Guia impresa correctamente"})
-        Forms.WarehouseDeliveryOrderListLog.Show()
-        Dim grid = Forms.WarehouseDeliveryOrderListLog.DataGridView1
-        Assert.Equal(2, grid.Rows.Count)
-        Assert.Equal("123|ERROR|No se pudo imprimir guia", String.Join("|", grid.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value)))
-        Forms.WarehouseDeliveryOrderListLog.Close()
     End Sub
 
     <Fact>

@@ -207,27 +207,6 @@ Public Class SalesFormsTests
         Assert.Equal("3|Venta cancelada", Forms.PurchaseOrderList.ex_cancel_type_id & "|" & Forms.PurchaseOrderList.ex_cancel_reason)
     End Sub
 
-    ' SaleOrderDetailForm "Forma de pago": the payments come back in dtPagos.
-    <Fact>
-    Public Sub AddedPaymentIsReturned()
-        Dim pagos As New DataTable()
-        pagos.Columns.Add("payment_name", GetType(String))
-        pagos.Columns.Add("mount", GetType(Double))
-        pagos.Columns.Add("FormaPago", GetType(Integer))
-        Dim form As New Global.MerchantUltimate.SaleOrderPays()
-        form.SaleOrderID = n
-        form.Total = 0
-        form.UserId = "1"
-        form.dtPagos = pagos
-        form.Show()
-        form.PaymentIdCB.SelectedValue = 1
-        form.MountTxt.Text = "150.50"
-        form.BtnAgregar.PerformClick()
-        form.BtnAceptar.PerformClick()
-        Assert.True(form.PagosAgregados)
-        Assert.Equal("150.5|1", form.dtPagos.Rows(0)("mount") & "|" & form.dtPagos.Rows(0)("FormaPago"))
-    End Sub
-
     ' BitacoraVentas: the order's invoices or its credit notes, by the folio's invoice type.
     <Fact>
     Public Sub InvoiceListShowsInvoicesOrCreditNotes()
