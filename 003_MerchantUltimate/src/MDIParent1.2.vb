@@ -324,7 +324,7 @@ Partial Public Class MDIParent1
         Log.MdiParent = Me
     End Sub
 
-    Private Sub CapturaInventarioToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CapturaInventarioToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CapturaInventarioToolStripMenuItem.Click
 
     End Sub
 
@@ -560,5 +560,13 @@ Partial Public Class MDIParent1
         ' ShipmentMonitorService reads and fills the default instance's controls.
         Warehouse_Outs_ShipmentMonitor.Show()
         Warehouse_Outs_ShipmentMonitor.MdiParent = Me
+    End Sub
+
+    ''' <summary>
+    ''' Pre-Ordenes, Planeacion Envios, Garantias Retail and Cotizador only hold the items under them,
+    ''' and no form of the program serves Addendas, Nueva Reparacion or Prevalidacion: their Click
+    ''' opens nothing.
+    ''' </summary>
+    Private Sub MenuSinForma_Click(sender As Object, e As EventArgs) Handles PreOrdenesToolStripMenuItem.Click, PlaneacionEnviosToolStripMenuItem.Click, GarantiasRetailToolStripMenuItem.Click, CotizadorToolStripMenuItem.Click, AddendasToolStripMenuItem.Click, NuevaReparacionToolStripMenuItem.Click, PrevalidacionToolStripMenuItem.Click
     End Sub
 End Class

@@ -172,7 +172,7 @@ Partial Public Class SaleOrderDetailForm
 		cmd.CommandText = "UPDATE sale_order_header SET multiguia_warranty_flag = " & tmpCant & " WHERE sale_order_id = " & tmpSO
 		_InsertUpdateData(cmd)
 	End Sub
-	Private Sub UnlockBTN_Click(sender As Object, e As EventArgs)
+	Private Sub UnlockBTN_Click(sender As Object, e As EventArgs) Handles UnlockBTN.Click
 
 	End Sub
 	Private Sub btnGuiasRetorno_Click(sender As System.Object, e As System.EventArgs) Handles btnGuiasRetorno.Click

@@ -361,7 +361,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
 
 
 
-    Private Sub ActionMerchantCB_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ActionMerchantCB_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ActionMerchantCB.SelectedIndexChanged
     End Sub
 
     Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
@@ -371,7 +371,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
     End Sub
 
 
-    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
 
     End Sub
 
