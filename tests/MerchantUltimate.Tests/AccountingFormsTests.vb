@@ -3,30 +3,11 @@
 ' own rows under fresh ids; the forms' message boxes are answered by MessageBoxes.
 Public Class AccountingFormsTests
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly n As Integer = 600000000 + Rnd.Next(100000000)
 
     Public Sub New()
         Forms.MDIParent1.UserID_lbl.Text = "1"
     End Sub
-
-    Private Shared ReadOnly Property Forms As Global.MerchantUltimate.My.MyProject.MyForms
-        Get
-            Return Global.MerchantUltimate.My.MyProject.Forms
-        End Get
-    End Property
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 
     ' Closes the message boxes the forms show (under Mono a message box is a form) and keeps their
     ' captions; the first other modal form is handed to OnModal, once, from the message loop.

@@ -4,8 +4,6 @@
 Partial Public Class CarrierTests
     Implements IDisposable
 
-    Private Const Api As String = "http://127.0.0.1:8089"
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly so As Integer = 710000000 + Rnd.Next(10000000)
 
     Public Sub New()
@@ -19,18 +17,6 @@ Partial Public Class CarrierTests
     Public Sub Dispose() Implements IDisposable.Dispose
         WindowsFormsSynchronizationContext.AutoInstall = True
     End Sub
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 
     ' The carrier's credentials (title, value; a value starting with "/" is a path on the server),
     ' customer 27 among the customers the carrier serves and its fatal API errors (GetErrorsDic: a

@@ -3,24 +3,11 @@
 ' own rows under fresh names and ids.
 Public Class DataAccessTests
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly n As Integer = 700000000 + Rnd.Next(100000000)
 
     Public Sub New()
         Global.MerchantUltimate.My.MyProject.Forms.MDIParent1.UserID_lbl.Text = "1"
     End Sub
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 
     Private Shared Function Cmd(text As String, ParamArray values() As Object) As MySqlCommand
         Dim c As New MySqlCommand(text)

@@ -5,7 +5,6 @@
 ' after the test's own database instead.
 Public Class DatabaseTests
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly n As Integer = 700000000 + Rnd.Next(100000000)
 
     Public Sub New()

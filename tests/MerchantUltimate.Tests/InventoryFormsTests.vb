@@ -3,43 +3,19 @@
 Public Class InventoryFormsTests
     Implements IDisposable
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly id As Integer = 800000000 + Rnd.Next(100000000)
     Private ReadOnly sku As String
     Private shown As Form
 
-    Private Shared ReadOnly Property Forms As Global.MerchantUltimate.My.MyProject.MyForms
-        Get
-            Return Global.MerchantUltimate.My.MyProject.Forms
-        End Get
-    End Property
-
     Public Sub New()
         sku = "T14-" & id
-        Forms.MDIParent1.UserID_lbl.Text = "1"
-        ModelUser.ds_userinfo = New DataSet()
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            Dim da As New MySqlDataAdapter("SELECT * FROM `user` WHERE user_id = 1", cn)
-            da.Fill(ModelUser.ds_userinfo)
-        End Using
+        LogIn()
         Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, codebar) VALUES (@p0, 1, 'Producto prueba', @p1, @p1)", id, sku)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If shown IsNot Nothing AndAlso Not shown.IsDisposed Then shown.Dispose()
     End Sub
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 
     Private Function Open(Of T As Form)(f As T) As T
         shown = f

@@ -4,7 +4,6 @@
 Public Class OutboundFormsTests
     Implements IDisposable
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly so As Integer = 800000000 + Rnd.Next(100000000)
     Private ReadOnly tag As String = "T" & Rnd.Next(100000000)
 
@@ -22,24 +21,6 @@ Public Class OutboundFormsTests
     Public Sub Dispose() Implements IDisposable.Dispose
         answers.Stop()
     End Sub
-
-    Private Shared ReadOnly Property Forms As Global.MerchantUltimate.My.MyProject.MyForms
-        Get
-            Return Global.MerchantUltimate.My.MyProject.Forms
-        End Get
-    End Property
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 
     ' While the code under test waits in a modal dialog, answer it: dialogs gets each open modal
     ' form and returns True once it has dealt with it. Message boxes are answered with their first

@@ -2,42 +2,21 @@
 ' create them (New, then UserId/UserName/ds_userinfo or User_ID), with their data access
 ' (AD_ControlPiasPiras, AD_DetallePallet, AD_ListadoPallets, AD_BuscaFenvevia) against the MariaDB
 ' that .ci/run loaded. Each test makes its own rows under fresh ids; the forms' message boxes are
-' answered by MessageBoxes.
+' answered by Dialogs.
 Public Class PalletsAndReturnsTests
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly n As Integer = 700000000 + Rnd.Next(100000000)
-    Private ReadOnly UserInfo As New DataSet
+    Private ReadOnly UserInfo As DataSet
 
     Public Sub New()
-        Global.MerchantUltimate.My.MyProject.Forms.MDIParent1.UserID_lbl.Text = "1"
-        Using da As New MySqlDataAdapter("SELECT * FROM `user` WHERE user_id = 1", System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            da.Fill(UserInfo)
-        End Using
-        Global.MerchantUltimate.ModelUser.ds_userinfo = UserInfo
+        LogIn()
+        UserInfo = ModelUser.ds_userinfo
     End Sub
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 
     ' A control or field the library keeps internal or private.
     Private Shared Function Field(Of T)(form As Object, name As String) As T
         Return CType(form.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(form), T)
     End Function
-
-    ' A private handler of a form, called as its control's event would call it.
-    Private Shared Sub Raise(form As Object, handler As String, ParamArray args() As Object)
-        form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, args)
-    End Sub
 
     ' A handler that ends by opening the file or folder it wrote with the desktop: under Mono 6.8
     ' that Process.Start throws Win32Exception, which is accepted here.
@@ -54,25 +33,6 @@ Public Class PalletsAndReturnsTests
         Raise(form, handler, form, New KeyPressEventArgs(ChrW(Keys.Return)))
     End Sub
 
-    ' Closes the message boxes the forms show (under Mono a message box is a form that draws its
-    ' text from a string field) and keeps their captions and texts.
-    Private NotInheritable Class MessageBoxes
-        Implements IDisposable
-        Public ReadOnly Shown As New List(Of String)
-        Private WithEvents Tick As New Timer With {.Interval = 100, .Enabled = True}
-        Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If f.GetType().Name.Contains("MessageBox") Then
-                    Shown.Add(f.Text & " " & String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
-                    f.Close()
-                End If
-            Next
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Tick.Dispose()
-        End Sub
-    End Class
-
     ' A product with a 11-digit barcode "75<n>" and seller SKU "S-<n>".
     Private Function NewProduct(id As Integer, supplier_id As Integer) As String
         Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, codebar, cost_tax_inc, cost_tax_exc) VALUES (@p0, @p1, 'Batidora', CONCAT('S-', @p0), CONCAT('75', @p0), 116, 100)", id, supplier_id)
@@ -88,7 +48,7 @@ Public Class PalletsAndReturnsTests
         form.UserId = "1"
         form.UserName = "admin@merchant.mx"
         form.ds_userinfo = UserInfo
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             form.Show()
             Scan(form, "txtCodigo", "txtCodigo_KeyPress", code)
             Scan(form, "txtCodigo", "txtCodigo_KeyPress", "S-" & n)
@@ -130,7 +90,7 @@ Public Class PalletsAndReturnsTests
         list.UserId = "1"
         list.UserName = "admin@merchant.mx"
         list.ds_userinfo = UserInfo
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             list.Show()
             Assert.True(list.WarehouseIdCB.Items.Count > 0)
             list.chb_FilterByAll.Checked = True
@@ -204,7 +164,7 @@ Public Class PalletsAndReturnsTests
 
         Dim reception As New Global.MerchantBLLWinForm.RetunrsReception
         reception.User_ID = "1"
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             reception.Show()
             Scan(reception, "txtGuia", "txtGuia_KeyPress", guia)
             Assert.Empty(boxes.Shown)
@@ -231,7 +191,7 @@ Public Class PalletsAndReturnsTests
 
         Dim sync As New Global.MerchantBLLWinForm.ReturnsSync
         sync.User_ID = "1"
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             sync.Show()
             Raise(sync, "btnBuscar_Click", sync, EventArgs.Empty)
             Assert.Contains("RT" & n, sync.dtPendientes.Rows.Cast(Of DataRow)().Select(Function(r) r("return_tracking_number").ToString()))
@@ -244,7 +204,7 @@ Public Class PalletsAndReturnsTests
 
         Dim reception As New Global.MerchantBLLWinForm.RecepcionPaquete
         reception.User_ID = "1"
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             reception.Show()
             Scan(reception, "txtGuia", "txtGuia_KeyPress", "RT" & n)
             Scan(reception, "txtGuia", "txtGuia_KeyPress", "RT" & n)

@@ -2,25 +2,12 @@
 ' Each test makes its own order/purchase/transfer rows under fresh ids.
 Public Class ProgramModulesTests
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly so As Integer = 700000000 + Rnd.Next(100000000)
 
     Public Sub New()
         ' The modules take the current user from the main window's label.
         Global.MerchantUltimate.My.MyProject.Forms.MDIParent1.UserID_lbl.Text = "1"
     End Sub
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 
     ' An order with two lines (so, so+1) in status 1.
     Private Sub NewOrder()

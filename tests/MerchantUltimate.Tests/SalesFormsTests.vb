@@ -1,56 +1,13 @@
 ' The sales, product, purchase and catalogue forms (#13), created as the program creates them (the
 ' My.Forms default instance or New), against the MariaDB that .ci/run loaded. Each test makes its own
-' rows under fresh ids; the forms' message boxes are answered by MessageBoxes.
+' rows under fresh ids; the forms' message boxes are answered by Dialogs.
 Public Class SalesFormsTests
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly n As Integer = 700000000 + Rnd.Next(100000000)
 
     Public Sub New()
         Global.MerchantUltimate.My.MyProject.Forms.MDIParent1.UserID_lbl.Text = "1"
     End Sub
-
-    Private Shared ReadOnly Property Forms As Global.MerchantUltimate.My.MyProject.MyForms
-        Get
-            Return Global.MerchantUltimate.My.MyProject.Forms
-        End Get
-    End Property
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
-
-    ' A private handler of a form, called as its control's event would call it.
-    Private Shared Sub Raise(form As Object, handler As String, ParamArray args() As Object)
-        form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, args)
-    End Sub
-
-    ' Closes the message boxes the forms show (under Mono a message box is a form) and keeps
-    ' their texts.
-    Private NotInheritable Class MessageBoxes
-        Implements IDisposable
-        Public ReadOnly Shown As New List(Of String)
-        Private WithEvents Tick As New Timer With {.Interval = 100, .Enabled = True}
-        Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If f.GetType().Name.Contains("MessageBox") Then
-                    Shown.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
-                    f.Close()
-                End If
-            Next
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Tick.Dispose()
-        End Sub
-    End Class
 
     Private Function NewProduct(Optional supplier_id As Integer = 1) As Integer
         Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, cost_tax_inc, cost_tax_exc, default_price, box_weight) VALUES (@p0, @p1, 'Silla', CONCAT('S-', @p0), 116, 100, 250, 7.5)", n, supplier_id)
@@ -112,7 +69,7 @@ Public Class SalesFormsTests
     ' Menu Catalogo > Nuevo producto.
     <Fact>
     Public Sub NewProductIsSaved()
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             Dim form As New Global.MerchantUltimate.ProductFormfrm
             form.TXTProductID.Text = "0"
             form.EsNuevo = True
@@ -132,7 +89,7 @@ Public Class SalesFormsTests
     <Fact>
     Public Sub ProductOpenedFromAListIsUpdated()
         Dim product = NewProduct()
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             Forms.ProductFormfrm.TXTProductID.Text = product
             Dim form = Forms.ProductFormfrm
             form.Show()
@@ -147,7 +104,7 @@ Public Class SalesFormsTests
     <Fact>
     Public Sub NewSaleOrderIsSavedWithItsLines()
         Dim product = NewProduct()
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             Forms.SaleOrderFormfrm.TxtSaleOrderId.Text = 0
             Dim form = Forms.SaleOrderFormfrm
             form.Show()
@@ -169,7 +126,7 @@ Public Class SalesFormsTests
     <Fact>
     Public Sub NewPurchaseOrderIsSavedWithItsLines()
         Dim product = NewProduct(2)
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             Forms.PurchaseOrderForm.PurchaseOrderIdTXT.Text = 0
             Dim form = Forms.PurchaseOrderForm
             form.Show()
@@ -229,7 +186,7 @@ Public Class SalesFormsTests
     <Fact>
     Public Sub OnlyAnAlphaLevelLoginUnlocks()
         Sql("INSERT INTO `user` (user_id, user_name, email, password, alpha_level) VALUES (@p0, 'a', CONCAT('a', @p0, '@m.mx'), 'pw', 1), (@p0 + 1, 'b', CONCAT('b', @p0, '@m.mx'), 'pw', 0)", n)
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             Dim form = Forms.LoginAlphaLevel
             form.Show()
             form.EmailTxt.Text = "b" & n & "@m.mx"
@@ -259,15 +216,11 @@ Public Class SalesFormsTests
     <Fact>
     Public Sub ForwardLabelIsCreatedAndItsCarrierStatusRead()
         NewOrderToShip()
-        ' The logged-in user's row, as the login keeps it (admin may create labels).
-        Dim user As New DataSet
-        Using da As New MySqlDataAdapter("SELECT * FROM `user` WHERE user_id = 1", System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            da.Fill(user)
-        End Using
-        Global.MerchantUltimate.ModelUser.ds_userinfo = user
+        ' The logged-in admin (admin may create labels).
+        LogIn()
         Forms.SaleOrderDetailForm.SaleOrderIdTxt.Text = n
 
-        Using boxes As New MessageBoxes
+        Using boxes As New Dialogs
             Forms.ShippmentList.SaleOrderIdLbl.Text = n
             Forms.ShippmentList.ProductIdLbl.Text = n
             Dim form = Forms.ShippmentList

@@ -6,12 +6,6 @@ Public Class StartTests
     Private ReadOnly culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
     Private ReadOnly uiCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
 
-    Private Shared ReadOnly Property Forms As Global.MerchantUltimate.My.MyProject.MyForms
-        Get
-            Return Global.MerchantUltimate.My.MyProject.Forms
-        End Get
-    End Property
-
     ' MDIParent1_Load sets es-MX on the thread; the other tests keep theirs.
     Public Sub Dispose() Implements IDisposable.Dispose
         Threading.Thread.CurrentThread.CurrentCulture = culture
@@ -28,30 +22,7 @@ Public Class StartTests
         Return GetType(Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase).GetProperty("MainForm", flags).GetValue(app)
     End Function
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly so As Integer = 720000000 + Rnd.Next(10000000)
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
-
-    ' The logged-in admin's row, as the login keeps it.
-    Private Shared Sub LoggedIn()
-        Dim user As New DataSet
-        Using da As New MySqlDataAdapter("SELECT * FROM `user` WHERE user_id = 1", System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            da.Fill(user)
-        End Using
-        Global.MerchantUltimate.ModelUser.ds_userinfo = user
-        Forms.MDIParent1.UserID_lbl.Text = "1"
-    End Sub
 
     ' Answers the dialogs the code under test waits in: message boxes get their first button
     ' (OK / Yes) and their texts are kept; every other visible form goes to answer, which deals
@@ -149,7 +120,7 @@ Public Class StartTests
     <Fact>
     Public Sub AnItemOfEachTopMenuOpensItsForm()
         Dim main = NewMainForm()
-        LoggedIn()
+        TestKit.LogIn()
         main.Show()
 
         Dim opens As New List(Of Tuple(Of ToolStripMenuItem, String)) From {
@@ -178,7 +149,7 @@ Public Class StartTests
         Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number, shipping_id_number, shipping_recipient, shipping_address1, shipping_address2, shipping_neighborhood, shipping_city, shipping_state, shipping_zipcode, shipping_phone, comments, count_items) " &
             "VALUES (@p0, 27, 1, CONCAT('REF-', @p0), CONCAT('CART-', @p0), 'Juan Perez', 'Av. Obregon 100', '12', 'Centro', 'Culiacan', 'Sinaloa', '80000', '6671234567', 'Porton negro', 2)", so)
         Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity, date_add) VALUES (@p0, @p0, 1002, 1, NOW()), (@p0 + 1, @p0, 1003, 2, NOW())", so)
-        LoggedIn()
+        TestKit.LogIn()
         ' Closing disposes the form; a fresh one for each test.
         Forms.SaleOrderDetailForm = Nothing
         Dim form = Forms.SaleOrderDetailForm
@@ -311,7 +282,7 @@ Public Class StartTests
         Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity, date_add) VALUES (@p0, @p0, 1002, 1, NOW())", so)
         Sql("INSERT INTO merchant_action (action_form, action_name, action_active, action_order) SELECT 'BitacoraFacturacionListo', 'Fac. Cliente Final/Descuento', 1, 5 FROM DUAL " &
             "WHERE NOT EXISTS (SELECT 1 FROM merchant_action WHERE action_form = 'BitacoraFacturacionListo' AND action_name = 'Fac. Cliente Final/Descuento')")
-        LoggedIn()
+        TestKit.LogIn()
         Dim answer = Sub(f As Form)
                          Dim amount = TryCast(f, Global.MerchantUltimate.ListoCantidadDescuento)
                          If amount Is Nothing Then Return

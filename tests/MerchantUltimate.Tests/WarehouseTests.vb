@@ -3,7 +3,6 @@
 ' that .ci/run started. Each test makes its own order under a fresh id.
 Public Class WarehouseTests
 
-    Private Shared ReadOnly Rnd As New Random()
     Private ReadOnly so As Integer = 800000000 + Rnd.Next(100000000)
 
     Public Sub New()
@@ -16,18 +15,6 @@ Public Class WarehouseTests
             IO.Directory.CreateDirectory(IO.Path.Combine("C:", "MerchantExport", folder))
         Next
     End Sub
-
-    Private Shared Function Sql(text As String, ParamArray values() As Object) As String
-        Using cn As New MySqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("db_conn").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(text, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 
     ' One order line (so) of product 1001 / LIC-001, assigned (6) today, of the customer given.
     Private Sub NewOrder(customer_id As Integer, shipping_id_number As String)
