@@ -411,4 +411,19 @@ Module ModelMain
         Next
         Return ds.Tables(0)
     End Function
+    ''' <summary>
+    ''' The grid's rows as an Excel book C:\MerchantExport\&lt;fileName&gt;_&lt;month day minute&gt;.xlsx,
+    ''' opened once written; with nothing to write, a message says so.
+    ''' </summary>
+    Public Sub _ExportGridToExcel(grid As DataGridView, fileName As String)
+        Dim strDate As DateTime = DateTime.Now
+        Dim dir As String = "C:\MerchantExport"
+        If Not System.IO.Directory.Exists(dir) Then System.IO.Directory.CreateDirectory(dir)
+        Dim ruta As String = dir & "\" & fileName & "_" & strDate.Month & strDate.Day & strDate.Minute & ".xlsx"
+        If New MerchantBLLWinForm.Exporta_dt_to_excel().GeneraExcel(grid.DataSource, ruta) Then
+            Process.Start(ruta)
+        Else
+            MsgBox("Sin resultados para exportar", MsgBoxStyle.Information)
+        End If
+    End Sub
 End Module

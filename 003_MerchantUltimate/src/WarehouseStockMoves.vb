@@ -64,15 +64,7 @@ Public Class WarehouseStockMoves
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        Dim strDate As DateTime = DateTime.Now
-        Dim dir As String = "C:\MerchantExport"
-        If Not System.IO.Directory.Exists(dir) Then System.IO.Directory.CreateDirectory(dir)
-        Dim ruta As String = dir & "\trazabilidad_" & strDate.Month & strDate.Day & strDate.Minute & ".xlsx"
-        If New MerchantBLLWinForm.Exporta_dt_to_excel().GeneraExcel(DataGridView1.DataSource, ruta) Then
-            Process.Start(ruta)
-        Else
-            MsgBox("Sin resultados para exportar", MsgBoxStyle.Information)
-        End If
+        _ExportGridToExcel(DataGridView1, "trazabilidad")
     End Sub
 
 End Class
