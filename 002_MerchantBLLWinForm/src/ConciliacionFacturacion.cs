@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using System.IO;
 using System.Windows.Forms;
 
 using MerchantBLLWPF.Modelos;
@@ -56,16 +55,7 @@ namespace MerchantBLLWinForm
 
         private void btnExportar_Click(object sender, EventArgs e)
         {
-            DateTime dt = DateTime.Now;
-            string path = @"C:\MerchantExport";
-            if (!Directory.Exists(path)) Directory.CreateDirectory(path);
-            if (new Exporta_dt_to_excel().GeneraExcel(dtConciliacion, path + @"\Conciliacion_Facturacion_" + dt.Month.ToString() + dt.Day.ToString() + dt.Minute.ToString() + ".xlsx") == false)
-            {
-                RadMessageBox.Show("Sin resultados para exportar.", "Info", MessageBoxButtons.OK, RadMessageIcon.Info);
-                return;
-            }
-            RadMessageBox.Show("Se exporto correctamente", "Info", MessageBoxButtons.OK, RadMessageIcon.Info);
-            System.Diagnostics.Process.Start(path);
+            new Exporta_dt_to_excel().ExportaAMerchantExport(dtConciliacion, "Conciliacion_Facturacion", "Info");
         }
     }
 }

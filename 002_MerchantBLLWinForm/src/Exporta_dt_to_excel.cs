@@ -1,7 +1,9 @@
 using System;
 using System.Data;
 using System.IO;
+using System.Windows.Forms;
 using ClosedXML.Excel;
+using Telerik.WinControls;
 
 namespace MerchantBLLWinForm
 {
@@ -34,6 +36,24 @@ namespace MerchantBLLWinForm
             {
                 return false;
             }
+        }
+
+        /// <summary>
+        /// La tabla como C:\MerchantExport\&lt;nombre&gt;_&lt;mes día minuto&gt;.xlsx y la carpeta abierta;
+        /// sin tabla que escribir, un aviso. titulo: el de los avisos.
+        /// </summary>
+        public void ExportaAMerchantExport(DataTable dt, string nombre, string titulo)
+        {
+            DateTime fecha = DateTime.Now;
+            string path = @"C:\MerchantExport";
+            if (!Directory.Exists(path)) Directory.CreateDirectory(path);
+            if (GeneraExcel(dt, path + @"\" + nombre + "_" + fecha.Month.ToString() + fecha.Day.ToString() + fecha.Minute.ToString() + ".xlsx") == false)
+            {
+                RadMessageBox.Show("Sin resultados para exportar.", titulo, MessageBoxButtons.OK, RadMessageIcon.Info);
+                return;
+            }
+            RadMessageBox.Show("Se exporto correctamente", titulo, MessageBoxButtons.OK, RadMessageIcon.Info);
+            System.Diagnostics.Process.Start(path);
         }
     }
 }

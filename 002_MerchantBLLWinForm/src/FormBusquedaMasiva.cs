@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using System.IO;
 using System.Windows.Forms;
 
 using MerchantBLLWinForm.AccessData;
@@ -59,17 +58,7 @@ namespace MerchantBLLWinForm
 
         private void btnExportar_Click(object sender, EventArgs e)
         {
-            DateTime dt = DateTime.Now;
-            string path = @"C:\MerchantExport";
-            if (!Directory.Exists(path)) Directory.CreateDirectory(path);
-            string archivo = path + @"\Busqueda_Masiva_" + dt.Month.ToString() + dt.Day.ToString() + dt.Minute.ToString() + ".xlsx";
-            if (new Exporta_dt_to_excel().GeneraExcel(dtResultado, archivo) == false)
-            {
-                RadMessageBox.Show("Sin resultados para exportar.", "Información", MessageBoxButtons.OK, RadMessageIcon.Info);
-                return;
-            }
-            RadMessageBox.Show("Se exporto correctamente", "Información", MessageBoxButtons.OK, RadMessageIcon.Info);
-            System.Diagnostics.Process.Start(path);
+            new Exporta_dt_to_excel().ExportaAMerchantExport(dtResultado, "Busqueda_Masiva", "Información");
         }
     }
 }
