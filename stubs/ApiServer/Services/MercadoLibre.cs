@@ -12,6 +12,7 @@ using System;
 using System.Linq;
 using System.Text.RegularExpressions;
 using Newtonsoft.Json.Linq;
+using static ApiServer.Services.MercadoLibreOrders;
 
 namespace ApiServer.Services
 {
@@ -23,9 +24,6 @@ namespace ApiServer.Services
         {
             r.Get("/mercadolibre/shipment_labels", Labels_);
         }
-
-        static Reply Error(int status, string error, string message) =>
-            Reply.Json(new JObject { ["message"] = message, ["error"] = error, ["status"] = status, ["cause"] = new JArray() }, status);
 
         Reply Labels_(Req q)
         {

@@ -14,6 +14,7 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Text.RegularExpressions;
 using Newtonsoft.Json.Linq;
+using static ApiServer.Services.MercadoLibreOrders;
 
 namespace ApiServer.Services
 {
@@ -27,9 +28,6 @@ namespace ApiServer.Services
             r.Put("/mercadolibre/items/{id}", Update);
             r.Get("/mercadolibre/items/{id}", Read);
         }
-
-        static Reply Error(int status, string error, string message) =>
-            Reply.Json(new JObject { ["message"] = message, ["error"] = error, ["status"] = status, ["cause"] = new JArray() }, status);
 
         static bool Quantity(JToken t, out int qty)
         {

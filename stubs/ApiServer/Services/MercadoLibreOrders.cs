@@ -38,7 +38,8 @@ namespace ApiServer.Services
             r.Get("/mercadolibre/shipments/{id}", ShipmentInfo);
         }
 
-        static Reply Error(int status, string error, string message) =>
+        /// <summary>Mercado Libre's error body (also for MercadoLibre and MercadoLibreItems).</summary>
+        internal static Reply Error(int status, string error, string message) =>
             Reply.Json(new JObject { ["message"] = message, ["error"] = error, ["status"] = status, ["cause"] = new JArray() }, status);
 
         /// <summary>An "APP_USR-…" token this server issued (Bearer or ?access_token=).</summary>
