@@ -38,21 +38,5 @@ namespace MerchantBLLWinForm.AccessData
                 return tabla;
             }
         }
-
-        /// <summary>
-        /// Ejecuta el procedimiento almacenado en su propia conexión; un error llega al que llama.
-        /// </summary>
-        public void Ejecuta(string procedimiento, params MySqlParameter[] parametros)
-        {
-            using (MySqlConnection cn = new MySqlConnection(conexion))
-            {
-                MySqlCommand cmd = new MySqlCommand(procedimiento, cn);
-                cmd.CommandType = CommandType.StoredProcedure;
-                cmd.Parameters.AddRange(parametros);
-                cn.Open();
-                cmd.ExecuteNonQuery();
-                cn.Close();
-            }
-        }
     }
 }

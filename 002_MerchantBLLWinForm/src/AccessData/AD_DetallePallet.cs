@@ -1,5 +1,6 @@
 using System.Data;
 
+using MerchantBLLWPF.Modelos;
 using MySqlConnector;
 
 namespace MerchantBLLWinForm.AccessData
@@ -46,12 +47,12 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public void InsertEstatusTransfer(int source_location_id, int destination_location_id, string msg, int pallet_id, string barcode)
         {
-            cn.Ejecuta("SP_InsertEstatusTransfer",
+            new clsConexion().EjecutaConsulta("SP_InsertEstatusTransfer", new MySqlParameter[] {
                 new MySqlParameter("@var_source_location_id", MySqlDbType.Int32) { Value = source_location_id },
                 new MySqlParameter("@var_destination_location_id", MySqlDbType.Int32) { Value = destination_location_id },
                 new MySqlParameter("@var_status_transfer", MySqlDbType.VarChar, 255) { Value = msg },
                 new MySqlParameter("@var_id_pallet_header", MySqlDbType.Int32) { Value = pallet_id },
-                new MySqlParameter("@var_codebar", MySqlDbType.VarChar, 20) { Value = barcode });
+                new MySqlParameter("@var_codebar", MySqlDbType.VarChar, 20) { Value = barcode } }, CommandType.StoredProcedure);
         }
 
         /// <summary>
@@ -60,14 +61,14 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public void Transfer(int product_id, int quantity, int move_type, int pallet_id, string comments, int source_location_id, int destination_location_id)
         {
-            cn.Ejecuta("SP_TransferPallet",
+            new clsConexion().EjecutaConsulta("SP_TransferPallet", new MySqlParameter[] {
                 new MySqlParameter("@var_product_id", MySqlDbType.Int32) { Value = product_id },
                 new MySqlParameter("@var_quantity", MySqlDbType.Int32) { Value = quantity },
                 new MySqlParameter("@var_move_type_id", MySqlDbType.Int32) { Value = move_type },
                 new MySqlParameter("@var_source", MySqlDbType.Int32) { Value = pallet_id },
                 new MySqlParameter("@var_comments", MySqlDbType.VarChar, 255) { Value = comments },
                 new MySqlParameter("@var_source_location_id", MySqlDbType.Int32) { Value = source_location_id },
-                new MySqlParameter("@var_destination_location_id", MySqlDbType.Int32) { Value = destination_location_id });
+                new MySqlParameter("@var_destination_location_id", MySqlDbType.Int32) { Value = destination_location_id } }, CommandType.StoredProcedure);
         }
 
         /// <summary>
@@ -81,9 +82,9 @@ namespace MerchantBLLWinForm.AccessData
 
         public void UpdatePalletStatus(int id, int status)
         {
-            cn.Ejecuta("SP_UpdatePalletStatus",
+            new clsConexion().EjecutaConsulta("SP_UpdatePalletStatus", new MySqlParameter[] {
                 new MySqlParameter("@var_id", MySqlDbType.Int32) { Value = id },
-                new MySqlParameter("@var_pallet_status_id", MySqlDbType.Int32) { Value = status });
+                new MySqlParameter("@var_pallet_status_id", MySqlDbType.Int32) { Value = status } }, CommandType.StoredProcedure);
         }
     }
 }
