@@ -16,15 +16,9 @@ Module ModelZoho
             cmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'refresh_token_zoho'"
             Dim _refresh_token As String = _execScalar(cmd)
 
-            Dim client = New RestSharp.RestClient(_url)
-            Dim request = New RestSharp.RestRequest(RestSharp.Method.POST)
-            request.AddParameter("refresh_token", _refresh_token)
-            request.AddParameter("client_id", _client_id)
-            request.AddParameter("client_secret", _client_secret)
-            request.AddParameter("grant_type", "refresh_token")
-            request.AddHeader("Content-Type", "application/x-www-form-urlencoded")
-
-            Dim response As RestSharp.IRestResponse = client.Execute(request)
+            Dim response As RestSharp.IRestResponse = _ApiHandler(_url, RestSharp.Method.POST,
+                New Dictionary(Of String, String) From {{"Content-Type", "application/x-www-form-urlencoded"}},
+                New Dictionary(Of String, String) From {{"refresh_token", _refresh_token}, {"client_id", _client_id}, {"client_secret", _client_secret}, {"grant_type", "refresh_token"}})
 
             If response.StatusCode = Net.HttpStatusCode.OK Then
                 Dim access_token As String = CStr(Newtonsoft.Json.Linq.JObject.Parse(response.Content).SelectToken("access_token"))
