@@ -172,6 +172,17 @@ namespace Telerik.WinControls.UI
         public new Telerik.WinControls.Data.IReadOnlyCollection<RadListDataItem> SelectedItems =>
             new RadListDataItemReadOnlyCollection(base.SelectedItems.Cast<object>().Select(entry => RadListDataItem.For(this, entry)));
 
+        /// <summary>A bound list keeps the row at the data's current position selected (the first one after
+        /// binding), as Telerik's does: Mono's ListBox drops it when DisplayMember/ValueMember follow DataSource.</summary>
+        protected override void OnDisplayMemberChanged(EventArgs e) { base.OnDisplayMemberChanged(e); KeepPosition(); }
+        protected override void OnValueMemberChanged(EventArgs e) { base.OnValueMemberChanged(e); KeepPosition(); }
+
+        void KeepPosition()
+        {
+            if (SelectedIndex < 0 && DataManager != null && DataManager.Position >= 0 && DataManager.Position < Items.Count)
+                SelectedIndex = DataManager.Position;
+        }
+
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
     }
