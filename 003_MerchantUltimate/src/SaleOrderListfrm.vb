@@ -79,6 +79,7 @@ Public Class SaleOrderListfrm
             .ValueMember = "sale_order_type_id"
             .SelectedIndex = 0 'Ninguno
         End With
+        ChannelStatusCB.SelectedIndex = 0 'Todos
 
     End Sub
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
