@@ -308,19 +308,19 @@ INSERT INTO sale_order_header (sale_order_id, customer_id, channel_id, user_id, 
                                tracking_number, carrier_id, shipment_provider, shipping_status, shipping_type, mediation_status,
                                shipping_recipient, shipping_address1, shipping_address2, shipping_neighborhood, shipping_city,
                                shipping_municipality, shipping_state, shippinig_statecode, shipping_zipcode, shipping_phone,
-                               shipping_cost, total_cost_tax_inc, count_items, multiguia_flag, warehouse_id, comments, date_add) VALUES
+                               shipping_cost, total_cost_tax_inc, count_items, multiguia_flag, warehouse_id, comments, date_add, payment_id) VALUES
  (100001, 27, 1, 1, 1, '2000001111', '4100001111', '990000000001', 19, '99MINUTOS', 'ready_to_ship', 'estandar', '',
   'Maria Gonzalez', 'Calle Roble 12', 'Depto 3', 'Del Valle', 'Ciudad de Mexico', 'Benito Juarez', 'Ciudad de Mexico', 'DF', '03100', '5512345678',
-  99.00, 998.00, 1, 0, 398, 'Entregar en horario de oficina', DATE_SUB(NOW(), INTERVAL 2 DAY)),
+  99.00, 998.00, 1, 0, 398, 'Entregar en horario de oficina', DATE_SUB(NOW(), INTERVAL 2 DAY), 31),
  (100002, 53, 2, 1, 1, '701-1234567-1234567', '', NULL, NULL, '', 'pending', 'standard', '',
   'Jose Ramirez', 'Av. Hidalgo 300', '', 'Centro', 'Guadalajara', 'Guadalajara', 'Jalisco', 'JA', '44100', '3311112222',
-  0, 1448.00, 2, 0, 398, '', DATE_SUB(NOW(), INTERVAL 1 DAY)),
+  0, 1448.00, 2, 0, 398, '', DATE_SUB(NOW(), INTERVAL 1 DAY), 31),
  (100003, 23, 3, 1, 1, 'LN-300300', 'LN-300300', 'AMPM000000003', 47, 'AMPM', 'shipped', 'estandar', 'claim_opened',
   'Ana Torres', 'Calle 5 de Mayo 20', '', 'Centro', 'Monterrey', 'Monterrey', 'Nuevo Leon', 'NL', '64000', '8133334444',
-  120.00, 399.00, 1, 0, 4, '', DATE_SUB(NOW(), INTERVAL 6 DAY)),
+  120.00, 399.00, 1, 0, 4, '', DATE_SUB(NOW(), INTERVAL 6 DAY), 31),
  (100004, 20, 7, 1, 2, 'VD-0004', '', NULL, NULL, '', '', 'estandar', '',
   'Pedro Sanchez', 'Av. Reforma 100', '', 'Centro', 'Puebla', 'Puebla', 'Puebla', 'PU', '72000', '2225556666',
-  0, 1799.00, 1, 0, 398, 'Venta mostrador', NOW());
+  0, 1799.00, 1, 0, 398, 'Venta mostrador', NOW(), 1);
 
 INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, sale_order_status_id, quantity, unit_price_tax_inc,
                                unit_price_tax_exc, unit_cost_tax_inc, unit_cost_tax_exc, product_avg_cost, flag, date_add) VALUES
