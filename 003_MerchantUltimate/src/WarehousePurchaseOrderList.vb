@@ -166,7 +166,7 @@ Public Class WarehousePurchaseOrderList
 
         DataGridView1.Columns(3).Name = "total_tax_inc"
         DataGridView1.Columns(3).HeaderText = "Total(c/IVA)"
-        DataGridView1.Columns(3).DataPropertyName = "total_tax_inc"
+        DataGridView1.Columns(3).DataPropertyName = "total_line_tax_inc"
         DataGridView1.Columns(3).DefaultCellStyle.Format = "n2"
         DataGridView1.Columns(3).ReadOnly = True
         DataGridView1.Columns(3).Width = 50
