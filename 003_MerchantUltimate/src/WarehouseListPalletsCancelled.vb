@@ -102,7 +102,7 @@ Public Class WarehouseListPalletsCancelled
         End Try
     End Sub
 
-    Private Sub dgvPalletsList_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvPalletsList.CellContentDoubleClick
+    Private Sub dgvPalletsList_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvPalletsList.CellDoubleClick
         Try
             ' A header cell gives row index -1.
             If e.RowIndex < 0 Then Exit Sub

@@ -231,7 +231,7 @@ Public Class WarehousePurchaseOrderList
 
     End Sub
 
-    Private Sub DataGridView1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentDoubleClick
+    Private Sub DataGridView1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
 
         ' This takes the order id from the current row. WarehousePurchaseOrderForm gets its fields
         ' set before Show so it opens on that order.

@@ -144,6 +144,24 @@ Public Class InventoryFormsTests
         Assert.Equal("3|3|3", Sql("SELECT CONCAT(d.quantity_received, '|', d.purchase_order_status_id, '|', h.purchase_order_status_id) FROM purchase_order_detail d JOIN purchase_order_header h ON h.purchase_order_id = d.purchase_order_id WHERE d.purchase_order_id = @p0", po))
     End Sub
 
+    ' Recepción OC: the order is listed with its total, and a double-click on it opens its reception.
+    <Fact>
+    Public Sub PurchaseOrderListOpensTheReceptionOfTheOrderDoubleClicked()
+        Dim po As Integer = ModelPurchase._addPurchaseOderHeader(1, 580D, 500D, 1, "REF" & id, "", 1, "", "", "")
+        ModelPurchase._addPurchaseOrderRow(5, 116D, 100D, 1, po, id, 0, "", "", 0, 1)
+        Dim list = Open(Forms.WarehousePurchaseOrderList)
+        list.chb_FilterByDate.Checked = False
+        list.SearchTxt.Text = "REF" & id
+        list.Button3.PerformClick()
+        Assert.Equal(580D, CDec(list.DataGridView1.Rows(0).Cells("total_tax_inc").Value))
+        Raise(list.DataGridView1, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, 0))
+        Dim f = Forms.WarehousePurchaseOrderForm
+        Assert.True(f.Visible)
+        Assert.Equal(po.ToString(), f.PurchaseOrderIdTXT.Text)
+        Assert.Equal(1, f.DataGridView1.Rows.Count)
+        f.Close()
+    End Sub
+
     ' WarehouseShippingPlanList opens the plan; the new date is what it flags as 'Changed'.
     <Fact>
     Public Sub ShippingPlanDetailSavesTheNewAppointmentDate()

@@ -98,7 +98,7 @@ Public Class PalletsAndReturnsTests
             list.SearchTxt.Text = "B" & n
             list.BtnBuscarPallets.PerformClick()
             Assert.Equal("B" & n, list.dgvPalletsList.Rows(0).Cells("#Pallet").Value)
-            Raise(list, "dgvPalletsList_CellContentDoubleClick", list.dgvPalletsList, New DataGridViewCellEventArgs(0, 0))
+            Raise(list.dgvPalletsList, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
 
             Dim detail As Global.MerchantBLLWinForm.DetallePallet = Application.OpenForms.OfType(Of Global.MerchantBLLWinForm.DetallePallet)().Single(Function(d) d.Pallet = "B" & n)
             Field(Of ComboBox)(detail, "CbmAcciones").SelectedItem = "Seleccionar"
