@@ -580,3 +580,7 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
 
 -- Locations of the inventory captures (CaptureInventoriesForm scans them).
 INSERT INTO inventories_locations_sydarex (location) VALUES ('SYD-A-01'), ('SYD-A-02'), ('SYD-B-01');
+-- Aisle locations that Impresión Ubicaciones lists (levels y >= 2, in OrderID order).
+INSERT INTO inventories_locations (warehouse_id, LOCATION, PASILLO, y, OrderID) VALUES
+ (11, 'DK01-01-02', 'DK01', 2, 1), (11, 'DK01-02-02', 'DK01', 2, 2), (11, 'DK01-01-03', 'DK01', 3, 3), (11, 'DK01-02-03', 'DK01', 3, 4),
+ (34, 'DK01-01-02', 'DK01', 2, 1), (34, 'DK01-02-02', 'DK01', 2, 2);

@@ -51,8 +51,8 @@ Public Class InventoryPrintLocation
 
             doc.Open()
 
-            Dim gif As Image = Image.GetInstance("LOGO4.JPG")
-            Dim gifFooter As Image = Image.GetInstance("PIE_HOJA.JPG")
+            Dim gif As Image = Image.GetInstance(Path.Combine(Application.StartupPath, "LOGO4.JPG"))
+            Dim gifFooter As Image = Image.GetInstance(Path.Combine(Application.StartupPath, "PIE_HOJA.JPG"))
             Dim lPageNo As Integer = 0
             ' CInt throws on empty or non-numeric text, and the Catch below reports it.
             Dim lFolio As Integer = CInt(Me.TexFolio.Text)
@@ -334,8 +334,8 @@ Public Class InventoryPrintLocation
 
             doc.Open()
 
-            Dim gif As Image = Image.GetInstance("LOGO4.JPG")
-            Dim gifFooter As Image = Image.GetInstance("PIE_HOJA.JPG")
+            Dim gif As Image = Image.GetInstance(Path.Combine(Application.StartupPath, "LOGO4.JPG"))
+            Dim gifFooter As Image = Image.GetInstance(Path.Combine(Application.StartupPath, "PIE_HOJA.JPG"))
             Dim lPageNo As Integer = 0
             Dim lFolio As Integer = CInt(Me.TexFolio.Text)
             contentByte = writer.DirectContent

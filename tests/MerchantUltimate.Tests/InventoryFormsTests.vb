@@ -162,6 +162,28 @@ Public Class InventoryFormsTests
         f.Close()
     End Sub
 
+    ' Impresión Ubicaciones: the aisle's sheet, with its logo and footer, lists its locations.
+    <Fact>
+    Public Sub LocationSheetListsTheLocationsOfTheAisle()
+        Dim aisle As String = "P" & id
+        Sql("INSERT INTO inventories_locations (warehouse_id, LOCATION, PASILLO, y, OrderID) VALUES (11, @p0, @p1, 2, 1)", "L-" & id, aisle)
+        Dim f = Open(Forms.InventoryPrintLocation)
+        f.CmbAlmacen.Text = "11-SYDAREX"
+        f.CmbPasillo.Text = aisle
+        f.TexFolio.Text = "1"
+        ' Under Mono the PDF is closed and then opening it fails: the form's own box says so.
+        Using New Dialogs
+            f.BtnImprimir.PerformClick()
+        End Using
+        ' The iTextSharp port keeps the file open until its stream is collected.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        Dim reader As New iTextSharp.text.pdf.PdfReader(IO.Directory.GetFiles(".", "*IMPRESION_UBICACIONES_PASILLO_ " & aisle & "_*.pdf").Single())
+        Dim text As String = String.Join(" ", Enumerable.Range(1, reader.NumberOfPages).Select(Function(page) iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(reader, page, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy())))
+        Assert.Contains("L-" & id, text)
+        Assert.Contains("FOLIO 1", text)
+    End Sub
+
     ' WarehouseShippingPlanList opens the plan; the new date is what it flags as 'Changed'.
     <Fact>
     Public Sub ShippingPlanDetailSavesTheNewAppointmentDate()
