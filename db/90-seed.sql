@@ -357,6 +357,21 @@ INSERT INTO m_melimovements (reference_order_number, payment_date, type_operatio
  ('2000001111', DATE_SUB(NOW(), INTERVAL 2 DAY), 'Cobro', 998.00),
  ('2000001111', DATE_SUB(NOW(), INTERVAL 2 DAY), 'Comisión por venta de Mercado Libre', -134.85);
 
+-- Amazon's listings and FBA stock (m_amazonitems, fba_inventory_handler) for two products of
+-- supplier 86, the one Reporte Planeación's FBA plan covers.
+INSERT INTO supplier (supplier_id, supplier_name, active) VALUES (86, 'Merchant Importaciones', 1);
+INSERT INTO product (product_id, supplier_id, category_id, product_type_id, brand_id, product_name, seller_sku, codebar,
+                     cost_tax_inc, cost_tax_exc, default_price, weight, height, width, length, user_id, date_add) VALUES
+ (1006, 86, '52141500', 1, 2, 'Olla de presion 6 L', 'OLL-006', '7501000000066', 464.00, 400.00, 799.00, 4.000, 30, 28, 28, 1, NOW()),
+ (1007, 86, '52141500', 1, 2, 'Cafetera 12 tazas', 'CAF-007', '7501000000073', 348.00, 300.00, 599.00, 2.500, 35, 25, 20, 1, NOW());
+INSERT INTO product_location (product_id, location_id, quantity, date_creation, date_updated) VALUES
+ (1006, 398, 40, NOW(), NOW()), (1007, 4, 25, NOW(), NOW());
+INSERT INTO m_amazonitems (sku, asin, fnsku, product_id, fulfillment_channel, price, buybox, referral_fee, fba_fees,
+                           total_fees_estimate, reception_warehouse, status) VALUES
+ ('OLL-006', 'B0MRCH0006', 'X00MRCH006', '7501000000066', 'AMAZON_NA', 799.00, 789.00, 119.85, 85.00, 204.85, 'MEX1', 'Active'),
+ ('CAF-007', 'B0MRCH0007', 'X00MRCH007', '7501000000073', 'AMAZON_NA', 599.00, 599.00, 89.85, 70.00, 159.85, 'MEX1', 'Inactive');
+INSERT INTO fba_inventory_handler (ASIN, Fulfillable) VALUES ('B0MRCH0006', 6), ('B0MRCH0007', 0);
+
 -- Returns.
 INSERT INTO `return` (id_return, product_id, seller_sku, reference_order_number, channel_id, tracking_number, carrier_id, current_status,
                       reason_id, merchandise_state_id, quantity, comments, location_id, user_id, date_created) VALUES
