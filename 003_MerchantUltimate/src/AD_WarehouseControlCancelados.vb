@@ -128,7 +128,7 @@ Public Class AD_WarehouseControlCancelados
         For Each row As DataGridViewRow In dgw.Rows
             For Each cell As DataGridViewCell In row.Cells
                 Try
-                    pdfTable.AddCell(New Phrase(cell.Value.ToString(), _totales))
+                    pdfTable.AddCell(New Phrase(Convert.ToString(cell.Value), _totales))
                 Catch
                 End Try
             Next

@@ -485,7 +485,7 @@ Public Class WareHouseControlCancelados
                 ' a header without details.
                 For Each row As DataGridViewRow In dgvControlcancelados.Rows
                     pallet_Detail.Codebar = Convert.ToString(row.Cells("CodeBar").Value)
-                    pallet_Detail.Cantidad = row.Cells("Cantidad").Value.ToString()
+                    pallet_Detail.Cantidad = row.Cells("quantity").Value.ToString()
 
                     If pallet_Detail.Cantidad = "" OrElse pallet_Detail.Cantidad = "0" Then
                         Throw New Exception("El campo cantidad del código " & pallet_Detail.Codebar & " no puede ser 0.")
@@ -498,11 +498,11 @@ Public Class WareHouseControlCancelados
                     For Each row As DataGridViewRow In dgvControlcancelados.Rows
                         pallet_Detail.IdPalletHeader.ToString
                         pallet_Detail.Codebar = Convert.ToString(row.Cells("CodeBar").Value)
-                        pallet_Detail.Sku = row.Cells("SKU").Value.ToString()
+                        pallet_Detail.Sku = row.Cells("product_id").Value.ToString()
                         pallet_Detail.Seller_sku = row.Cells("seller_sku").Value.ToString()
-                        pallet_Detail.Proveedor = row.Cells("Proveedor").Value.ToString()
-                        pallet_Detail.Cantidad = row.Cells("Cantidad").Value.ToString()
-                        pallet_Detail.Item = row.Cells("item").Value.ToString()
+                        pallet_Detail.Proveedor = piaspiras.GetInfoProduct(pallet_Detail.Codebar).Rows(0)("supplier_id")
+                        pallet_Detail.Cantidad = row.Cells("quantity").Value.ToString()
+                        pallet_Detail.Item = row.Cells("product_name").Value.ToString()
                         ' The same pallet_Detail instance is refilled and saved for each row. It
                         ' keeps the header key set above.
                         piaspiras.SaveDetail(pallet_Detail)
