@@ -370,10 +370,13 @@ BEGIN
    ORDER BY u.user_name;
 END //
 
--- The delivering parties of cancelled-order pallets (the carriers), as the form binds them.
+-- The warehouses of the pallets, under the names the forms bind (carrier_id / carrier_name); the
+-- first row (0) is "no choice", which WareHouseControlCancelados refuses to save.
 CREATE PROCEDURE SP_GetWarehouse()
 BEGIN
-  SELECT c.carrier_id, c.carrier_name FROM carrier c WHERE c.active = 1 ORDER BY c.carrier_name;
+  SELECT 0 AS carrier_id, '--Seleccione Almacen--' AS carrier_name
+  UNION ALL
+  SELECT w.warehouse_id, w.warehouse_name FROM warehouse w WHERE w.warehouse_type_id = 1 AND w.active = 1 ORDER BY 1;
 END //
 
 CREATE PROCEDURE SP_SelectEstatusDF()
