@@ -99,6 +99,14 @@ Public Class WarehouseStockTakeNew
                                     FROM stocktake_detail as sd
                                     WHERE sd.stocktake_id = " & rel_stktk & ";"
             ModelMain._InsertUpdateData(cmd)
+        Else
+            ' The first count freezes the warehouse's stock per product, which the conciliation
+            ' compares the counts with.
+            cmd.Parameters.Clear()
+            cmd.CommandText = "INSERT INTO stocktake_freeze (stocktake_id, product_id, quantity) SELECT @stocktake_id, product_id, SUM(quantity) FROM mu_v_product_to_location WHERE warehouse_id = @warehouse_id GROUP BY product_id;"
+            cmd.Parameters.AddWithValue("@stocktake_id", stocktake_id)
+            cmd.Parameters.AddWithValue("@warehouse_id", warehouse_id)
+            ModelMain._InsertUpdateData(cmd)
         End If
         MsgBox("Nuevo Conteo Creado", MsgBoxStyle.Information, "Aviso")
         Me.Close()
