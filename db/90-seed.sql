@@ -379,6 +379,15 @@ INSERT INTO transfer_header (transfer_id, reference, comments, source_location_i
  (1, 'TR-0001', 'Reabasto Sydarex', 398, 4, 1, 1, NOW());
 INSERT INTO transfer_detail (transfer_id, product_id, quantity, source_location_id, destination_location_id) VALUES (1, 1002, 5, 398, 4);
 
+-- A fiscal destruction (created outside this program) holding one scrap pallet.
+INSERT INTO destruccion_fiscal_header (id_df, status_id, referencia_interna, referencia_externa, user_id, fecha_creacion) VALUES
+ (1, 1, 'DF-0001', '', 1, NOW());
+INSERT INTO pallet_header (id, id_pallet_type, batch, fecha_recepcion, user_id_entrega, user_id_recibe, warehouse_id, destruccion_fiscal, id_df) VALUES
+ (1, 4, 'SCRAP0001', NOW(), 1, 187, 34, 1, 1);
+INSERT INTO pallet_detail (id_pallet_header, codebar, sku, seller_sku, supplier_id, cantidad, costo_unitario, costo_total, product_name) VALUES
+ (1, '7501000000028', '1002', 'BAT-002', 1, 2, 300.00, 600.00, 'Batidora de mano 5 velocidades');
+INSERT INTO destruccion_fiscal_detail (id_df, id_pallet) VALUES (1, 1);
+
 INSERT INTO shipping_plan_header (shipping_plan_id, shipment_id, source_location_id, destination_location_id, date_appointment, date_load,
                                   transport_name, destination_final, comments, shipping_plan_status_id, user_id, date_created) VALUES
  (1, 'FBA15ABCDE01', 398, 405, DATE_ADD(NOW(), INTERVAL 3 DAY), CURDATE(), 'Transportes del Valle', 'Amazon MEX1', 'Primer envio', 1, 1, NOW());

@@ -243,7 +243,26 @@ Public Class WarehouseFiscalDestructionList
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-
+        ' ExportarDetalle, the list's one action: the pallet lines of the ticked destructions.
+        Dim cmd As New MySqlCommand
+        Dim id_df_list As String = ""
+        For i = 0 To DataGridView1.Rows.Count - 1
+            If CBool(DataGridView1.Rows(i).Cells("chk").Value) Then
+                id_df_list = id_df_list & ",@id_df" & i
+                cmd.Parameters.AddWithValue("@id_df" & i, DataGridView1.Rows(i).Cells("id_df").Value)
+            End If
+        Next
+        If id_df_list = "" Then
+            MsgBox("Seleccione al menos una destruccion", MsgBoxStyle.Information, "Aviso")
+            Exit Sub
+        End If
+        cmd.CommandText = "SELECT dfd.id_df, ph.batch, pd.codebar, pd.sku, pd.seller_sku, pd.product_name, pd.supplier_id, pd.cantidad, pd.costo_unitario, pd.costo_total
+                            FROM destruccion_fiscal_detail AS dfd
+                            INNER JOIN pallet_header AS ph ON ph.id = dfd.id_pallet
+                            INNER JOIN pallet_detail AS pd ON pd.id_pallet_header = ph.id
+                            WHERE dfd.id_df IN (" & id_df_list.Substring(1) & ") ORDER BY dfd.id_df, ph.id, pd.id;"
+        Dim exportar As New MerchantBLLWinForm.Exporta_dt_to_excel
+        exportar.ExportaAMerchantExport(_GetDataTable(cmd), "df_detail", "Destruccion Fiscal")
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
