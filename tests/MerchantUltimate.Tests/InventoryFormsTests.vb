@@ -96,6 +96,34 @@ Public Class InventoryFormsTests
         Assert.Equal("2", Sql("SELECT COUNT(*) FROM stock_move WHERE product_id = @p0 AND source = @p1", id, t))
     End Sub
 
+    ' Nuevo Conteo (a first count of Sydarex 2) freezes the warehouse's stock, 12; the conciliation
+    ' of a count of 2 shows Dif -10 and Aplicar leaves the stock at 2.
+    <Fact>
+    Public Sub FirstCountFreezesTheStockAndConciliationSetsTheCountedStock()
+        Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 430, 12)", id)
+        Using boxes As New Dialogs("Yes", "OK")
+            Dim f = Forms.WarehouseStockTakeNew
+            f.Show()
+            f.WarehouseIdCB.SelectedValue = 51
+            f.NoCountCB.SelectedItem = 1
+            f.StockTakeTypeCB.SelectedValue = 3
+            f.StockTakeNameTxt.Text = sku
+            Raise(f, "Button1_Click", f, EventArgs.Empty)
+            Dim stocktake As String = Sql("SELECT stocktake_id FROM stocktake_header WHERE name = @p0", sku)
+            Assert.Equal("12", Sql("SELECT quantity FROM stocktake_freeze WHERE stocktake_id = @p0 AND product_id = @p1", stocktake, id))
+            Sql("INSERT INTO stocktake_detail (stocktake_id, location_name, product_id, quantity) VALUES (@p0, 'C-1-1-1', @p1, 2)", stocktake, id)
+            Sql("UPDATE stocktake_header SET stocktake_status_id = 2 WHERE stocktake_id = @p0", stocktake)
+
+            Dim c = Open(Forms.WarehouseStockTakeConciliation)
+            c.StockTakeIDCB.SelectedValue = stocktake
+            c.SearchTxt.Text = sku
+            Raise(c, "Button1_Click", c, EventArgs.Empty)
+            Assert.Equal("2|12|-10", Cell(c.DataGridView1, 0, "Unificacion") & "|" & Cell(c.DataGridView1, 0, "InvFreeze") & "|" & Cell(c.DataGridView1, 0, "Dif"))
+            Raise(c, "Button2_Click", c, EventArgs.Empty)
+        End Using
+        Assert.Equal("2", Sql("SELECT quantity FROM product_location WHERE product_id = @p0 AND location_id = 430", id))
+    End Sub
+
     ' What InventoryList reads back for the folio.
     <Fact>
     Public Sub NewCaptureIsSavedUnderItsFolio()

@@ -227,4 +227,38 @@ Public Class OutboundFormsTests
         detail.Button1.PerformClick()
         Assert.Equal("3|ACTA-" & tag & "|1", Sql("SELECT CONCAT(status_id, '|', referencia_externa, '|', date_adjusted IS NOT NULL) FROM destruccion_fiscal_header WHERE id_df = @p0", id))
     End Sub
+
+    ' Destrucción Fiscal, Aplicar (ExportarDetalle): with nothing ticked it is refused; the ticked
+    ' destruction's pallet lines are written to C:\MerchantExport\df_detail_<month day minute>.xlsx.
+    <Fact>
+    Public Sub FiscalDestructionListExportsTheLinesOfTheTickedDestruction()
+        Dim id As String = Sql("INSERT INTO destruccion_fiscal_header (status_id, referencia_interna, user_id) VALUES (1, @p0, 1); SELECT LAST_INSERT_ID();", tag)
+        Dim pallet As String = Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, id_df, destruccion_fiscal) VALUES (4, @p0, NOW(), @p1, 1); SELECT LAST_INSERT_ID();", tag, id)
+        Sql("INSERT INTO pallet_detail (id_pallet_header, seller_sku, cantidad, costo_total) VALUES (@p0, 'BAT-002', 3, 30)", pallet)
+        Sql("INSERT INTO destruccion_fiscal_detail (id_df, id_pallet) VALUES (@p0, @p1)", id, pallet)
+
+        Dim list = Forms.WarehouseFiscalDestructionList
+        list.Show()
+        list.SearchTxt.Text = tag
+        list.Button1.PerformClick()
+        Dim before As Date = Now
+        answers.Stop()
+        Using boxes As New Dialogs
+            list.Button2.PerformClick()
+            Assert.Contains("Seleccione al menos una destruccion", boxes.Shown)
+            list.DataGridView1.Rows(0).Cells("chk").Value = True
+            Try
+                list.Button2.PerformClick()
+            Catch ex As ComponentModel.Win32Exception
+                ' Opening the folder afterwards: Mono's shell-execute fails.
+            End Try
+        End Using
+        Dim file As String = {before, Now}.Select(Function(d) "C:\MerchantExport\df_detail_" & d.Month & d.Day & d.Minute & ".xlsx").Last(Function(f) IO.File.Exists(f) AndAlso IO.File.GetLastWriteTime(f) >= before.AddSeconds(-1))
+        Using book As New ClosedXML.Excel.XLWorkbook(file)
+            Dim sheet = book.Worksheet(1)
+            Assert.Equal(2, sheet.LastRowUsed().RowNumber())
+            Assert.Equal(id & "|" & tag & "|BAT-002|3", String.Join("|", {1, 2, 5, 8}.Select(Function(c) sheet.Cell(2, c).GetString())))
+        End Using
+        list.Close()
+    End Sub
 End Class

@@ -116,6 +116,62 @@ Public Class PalletsAndReturnsTests
         Assert.Equal("412|4|Transferido Correctamente|3", Sql("SELECT CONCAT(d.source_location_id, '|', d.destination_location_id, '|', d.transfer_status, '|', h.pallet_status_id) FROM pallet_detail d JOIN pallet_header h ON h.id = d.id_pallet_header WHERE h.id = @p0", pallet))
     End Sub
 
+    ' Control de PIAS y PIRAS: a cancelled order's scan lists its lines; Guardar saves them as a
+    ' cancelled pallet (type 3) of the chosen warehouse, each line with its product's supplier, and
+    ' the pallet's PDF holds every line.
+    <Fact>
+    Public Sub CancelledOrderIsSavedAsAPalletWithItsPdf()
+        Dim code As String = NewProduct(n, 1)
+        Dim code2 As String = NewProduct(n + 1, 2)
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number, tracking_number, shipping_status) VALUES (@p0, 27, 1, CONCAT('R-', @p0), CONCAT('CX', @p0), 'cancelled')", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, sale_order_status_id) VALUES (@p0, @p0, 2, 5), (@p0, @p0 + 1, 1, 5)", n)
+
+        Dim form As New Global.MerchantUltimate.WareHouseControlCancelados
+        form.UserId = "1"
+        form.UserName = "admin@merchant.mx"
+        form.ds_userinfo = UserInfo
+        Using boxes As New Dialogs
+            form.Show()
+            form.TrackingNumberTXT.Text = "CX" & n
+            Raise(form, "TrackingNumberTXT_KeyPress", form, New KeyPressEventArgs(ChrW(Keys.Return)))
+            form.WarehouseIdCB.SelectedValue = 34
+            form.cmbUsers.SelectedValue = 187
+            Raise(form, "BtnGuardarPallet_Click", form, EventArgs.Empty)
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("La información se guardo correctammente."))
+        End Using
+        Dim id As String = Sql("SELECT id FROM pallet_header WHERE batch = @p0", form.batch)
+        Assert.Equal("3|1|187|34", Sql("SELECT CONCAT_WS('|', id_pallet_type, user_id_entrega, user_id_recibe, warehouse_id) FROM pallet_header WHERE id = @p0", id))
+        Assert.Equal(code & "|" & n & "|S-" & n & "|1|2|Batidora;" & code2 & "|" & (n + 1) & "|S-" & (n + 1) & "|2|1|Batidora", Sql("SELECT GROUP_CONCAT(CONCAT_WS('|', codebar, sku, seller_sku, supplier_id, cantidad, product_name) ORDER BY id SEPARATOR ';') FROM pallet_detail WHERE id_pallet_header = @p0", id))
+        Dim pdf As String = iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(New iTextSharp.text.pdf.PdfReader("C:\MerchantExport\CANCELADOS_" & form.batch & ".pdf"), 1, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy())
+        Assert.Contains(code2, pdf)
+        form.Close()
+    End Sub
+
+    ' Listado de pallets, Almacén: the list offers the warehouses; a pallet is found under its own
+    ' warehouse and not under another.
+    <Fact>
+    Public Sub PalletListFindsAPalletUnderItsWarehouseOnly()
+        Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, user_id_entrega, user_id_recibe, warehouse_id) VALUES (3, CONCAT('W', @p0), NOW(), 1, 187, 11)", n)
+        Dim list As New Global.MerchantUltimate.WarehouseListPalletsCancelled
+        list.UserId = "1"
+        list.UserName = "admin@merchant.mx"
+        list.ds_userinfo = UserInfo
+        Using boxes As New Dialogs
+            list.Show()
+            list.chb_FilterByAll.Checked = False
+            list.chb_FilterByDate.Checked = False
+            list.SearchTxt.Text = "W" & n
+            list.WarehouseIdCB.SelectedValue = 11
+            Assert.Equal("Sydarex", list.WarehouseIdCB.Text)
+            list.BtnBuscarPallets.PerformClick()
+            Assert.Equal("W" & n & "|Sydarex", list.dtPallets.Rows(0)("#Pallet") & "|" & list.dtPallets.Rows(0)("Almacen"))
+            list.WarehouseIdCB.SelectedValue = 34
+            list.BtnBuscarPallets.PerformClick()
+            Assert.Equal(0, list.dtPallets.Rows.Count)
+        End Using
+        list.Close()
+    End Sub
+
     ' Búsqueda masiva: codes found by barcode or seller SKU are listed, the others named.
     <Fact>
     Public Sub MassSearchListsFoundCodesAndNamesTheMissing()
