@@ -116,6 +116,25 @@ Public Class StartTests
         Assert.True(main.IsDisposed OrElse Not main.Visible)
     End Sub
 
+    ' An exception that leaves an event handler (under Mono, the Process.Start that opens an export)
+    ' goes to Application.OnThreadException: the start's handler shows its message and the program
+    ' stays. (Every MyApplication made so far answers it, so there may be more than one box.)
+    <Fact>
+    Public Sub AnExceptionInAHandlerIsShownAndTheProgramGoesOn()
+        Dim main = NewMainForm()
+        TestKit.LogIn()
+        main.Show()
+
+        Using boxes As New Dialogs()
+            Application.OnThreadException(New ComponentModel.Win32Exception(2, "Cannot find the specified file"))
+            Assert.NotEmpty(boxes.Shown)
+            Assert.All(boxes.Shown, Sub(m) Assert.Equal("Error: Cannot find the specified file", m))
+        End Using
+
+        Assert.True(main.Visible)
+        main.Close()
+    End Sub
+
     ' One item of each top menu, clicked on the logged-in main window, opens its form inside it.
     <Fact>
     Public Sub AnItemOfEachTopMenuOpensItsForm()
