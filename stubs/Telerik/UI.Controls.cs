@@ -27,6 +27,28 @@ namespace Telerik.WinControls.UI
             loaded = true;
             base.OnLoad(e);
         }
+
+        /// <summary>Mono moves a form that is already shown into the MDI client (the menus do
+        /// "X.Show(): X.MdiParent = Me") by making its window anew, and the old windows of its controls
+        /// stay over the new ones, so typed keys never reach them. The controls of such a form step out
+        /// of it until its new window is made, and come back into that.</summary>
+        protected override void OnControlAdded(ControlEventArgs e)
+        {
+            base.OnControlAdded(e);
+            if (e.Control is MdiClient) e.Control.ControlAdded += MdiChildAdded;
+        }
+
+        static void MdiChildAdded(object sender, ControlEventArgs e)
+        {
+            var child = e.Control;
+            if (!child.IsHandleCreated) return;
+            var controls = new Control[child.Controls.Count];
+            child.Controls.CopyTo(controls, 0);
+            child.Controls.Clear();
+            EventHandler back = null;
+            back = (s, a) => { child.HandleCreated -= back; child.Controls.AddRange(controls); };
+            child.HandleCreated += back;
+        }
     }
 
     public class RadButton : Button, ISupportInitialize
