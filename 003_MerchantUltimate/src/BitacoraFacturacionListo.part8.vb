@@ -56,7 +56,7 @@ Partial Public Class BitacoraFacturacionListo
                 Else
                     xconsultfactlis.CommandText = "SELECT serie FROM sale_order_folio_listo WHERE invoice_type_id=7 AND id_customer=" & plat & " order by folio limit 1;"
                     tfactlis = ModelMain._GetDataTable(xconsultfactlis)
-                    If tfactlis.Rows.Count > 0 Then
+                    If Not IsNothing(tfactlis) Then
                         fol = tfactlis.Rows(0)("serie").ToString
                     End If
                 End If

@@ -17,7 +17,7 @@ Module ModelListoFac
             Dim _request As String = ""
             Dim _AtributosRequestGenerateXml As New MerchantBLLWPF.Modelos.AtributosRequestGenerateXml
 
-            Dim _serie As String
+            Dim _serie As String = ""
             Dim _folio As String
             ' Converting the date to String uses the machine's culture format, and that text is
             ' sent as IssuedOn.
@@ -59,7 +59,7 @@ Module ModelListoFac
             Else
                 _comm.CommandText = "SELECT serie FROM sale_order_folio_listo WHERE invoice_type_id=1 AND id_customer=@cus_id order by folio limit 1;"
                 _dt = _GetDataTable(_comm)
-                If _dt.Rows.Count > 0 Then
+                If Not IsNothing(_dt) Then
                     _serie = _dt.Rows(0).Item("serie").ToString
                 End If
             End If
