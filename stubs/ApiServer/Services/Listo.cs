@@ -14,6 +14,8 @@
 // The vault signs any message (RSA-SHA256); the certification takes only a signature this server
 // made over a message that holds the XML, stamps a UUID (TimbreFiscalDigital), keeps the invoice
 // with a PDF and the XML as files, and answers stamp errors with HTTP 200 and status "error".
+// A cancellation takes the SAT reason ("motive" 01-04; 01 also names the "substitution" UUID) and
+// leaves the invoice PRE_CANCELADA.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -385,11 +387,16 @@ namespace ApiServer.Services
             if (!Authorized(q)) return NoAuth();
             var inv = Find(q.Route["id"]);
             if (inv == null) return Detail(404, "No encontrado.");
+            var request = q.Json() as JObject ?? new JObject();
+            var motive = ((string)request["motive"] ?? "").Trim();
+            if (!Regex.IsMatch(motive, "^0[1-4]$")) return Detail(400, "motive invalido (01, 02, 03 o 04)");
+            if (motive == "01" && string.IsNullOrWhiteSpace((string)request["substitution"]))
+                return Detail(400, "El motivo 01 requiere el UUID que sustituye (substitution)");
             lock (Gate)
             {
                 if (inv.Cancellation != null)
                     return Reply.Json(new JObject { ["code"] = 202, ["message"] = "La cancelacion ya fue solicitada.", ["uuid"] = inv.Uuid }, 202);
-                inv.Cancellation = q.Json() as JObject ?? new JObject();
+                inv.Cancellation = request;
                 inv.Status = "PRE_CANCELADA";
             }
             return Reply.Json(new JObject { ["code"] = 201, ["message"] = "Solicitud de cancelacion recibida.", ["uuid"] = inv.Uuid }, 201);
