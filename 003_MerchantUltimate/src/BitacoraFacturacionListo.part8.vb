@@ -8,9 +8,11 @@ Partial Public Class BitacoraFacturacionListo
     ''' <summary>
     ''' Builds one invoice for all checked rows and records each order. CantFac is the gross amount
     ''' per checked row, 16% IVA included, and every row becomes an item with that same amount. The
-    ''' checked rows must share one customer_id.
+    ''' checked rows must share one customer_id. With piezas, each row's amount is piezas times its
+    ''' unit_price_tax_inc instead; with a cliente (AltaClienteListo) the document goes to that
+    ''' customer instead of the general public and is mailed to it.
     ''' </summary>
-    Private Sub FacCupon(CantFac As Double)
+    Private Sub FacCupon(CantFac As Double, Optional piezas As Double = 0, Optional cliente As MerchantBLLWPF.Modelos.clsListo.ClienteListo = Nothing)
         Try
             Dim row_user As DataRow = ModelUser.ds_userinfo.Tables(0).Rows(0)
             Dim orderid, reference_number As String
@@ -111,6 +113,7 @@ Partial Public Class BitacoraFacturacionListo
                 For Each Row As DataGridViewRow In Me.DataGridView1.Rows
                     '******************************* Inicio Validacion tabla listo********************************
                     If Row.Cells("chk").Value Then
+                        If piezas > 0 Then CantFac = piezas * Row.Cells("unit_price_tax_inc").Value
                         Dim TaxesItemTbl1 As New MerchantBLLWPF.Modelos.Taxes_1
                         Dim xml_Item_Taxes_Base As String = ""
                         Dim xml_Item_Taxes_Amount As String = ""
@@ -218,6 +221,7 @@ Partial Public Class BitacoraFacturacionListo
                 RequestGenerateXml.RelatedCfdisType = relatedCfdisType
                 RequestGenerateXml.RelatedCfdis = IList
                 RequestGenerateXml.Addendas = AddendasJson
+                If Not IsNothing(cliente) Then ModelListoFac._setClienteFinal(RequestGenerateXml, cliente)
                 request_xml = Newtonsoft.Json.JsonConvert.SerializeObject(RequestGenerateXml)
                 'Arreglo al XML
                 request_xml = "[" & request_xml & "]"
@@ -331,6 +335,7 @@ Partial Public Class BitacoraFacturacionListo
                     End If
                     'FIN DE VALIDACION DATAGRIDVIEW LISTO
                 Next
+                If Not IsNothing(cliente) Then ModelListoFac.EnviarMail(cliente.mail, listo_id)
 
             Else
             End If
@@ -362,9 +367,63 @@ Partial Public Class BitacoraFacturacionListo
     End Sub
 
     ''' <summary>
-    ''' Aplicar: runs the action chosen in ActionMerchantCB on the ticked rows.
-    ''' "Fac. Cliente Final/Descuento" asks the discount amount (ListoCantidadDescuento leaves it in
-    ''' CantidadNC) and invoices the ticked rows with it (FacCupon); the log window shows the result.
+    ''' Invoices each ticked line on its own (ModelListoFac._sendFacListo): to the general public for
+    ''' the customers whose manual invoicing is on (LISTO_CUST_ID_ACTIVE_MANUAL), or to the given
+    ''' cliente. An order with an invoice from before this run is skipped; each line's result goes
+    ''' to the log window.
+    ''' </summary>
+    Private Sub FacListoPorLinea(cliente As MerchantBLLWPF.Modelos.clsListo.ClienteListo)
+        Dim enviados As New List(Of String)
+        For Each Row As DataGridViewRow In Me.DataGridView1.Rows
+            If Row.Cells("chk").Value Then
+                Dim orderid As String = Row.Cells("sale_order_id").Value.ToString
+                Dim coment As String = ""
+                Dim ok As Boolean = False
+                If Not enviados.Contains(orderid) AndAlso ModelListoFac.Valida_Fac_Anterior(orderid) Then
+                    coment = "Pedido facturado anteriormente en Listo"
+                ElseIf IsNothing(cliente) AndAlso Not ModelListoFac.Valida_Cust_Id_Fac(Row.Cells("customer_id").Value.ToString) Then
+                    coment = "Cliente sin facturacion manual en Listo"
+                Else
+                    ok = ModelListoFac._sendFacListo(orderid, Row.Cells("reference_order_number").Value.ToString, Row.Cells("customer_id").Value, Row.Cells("seller_sku").Value, Row.Cells("quantity").Value, Row.Cells("unit_price_tax_inc").Value, Row.Cells("product_id").Value, coment, cliente)
+                    If ok Then enviados.Add(orderid)
+                End If
+                WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(New String() {orderid, If(ok, "OK", "ERROR"), coment})
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Asks Listo to cancel the invoice (its uuid column) of each ticked line with the reason code
+    ''' motivo; an accepted request leaves the invoice pre-cancelled (status 2). Each result goes to
+    ''' the log window.
+    ''' </summary>
+    Private Sub CancelaFactura(motivo As String)
+        For Each Row As DataGridViewRow In Me.DataGridView1.Rows
+            If Row.Cells("chk").Value Then
+                Dim orderid As String = Row.Cells("sale_order_id").Value.ToString
+                Dim command As New MySqlConnector.MySqlCommand
+                command.CommandText = "SELECT invoice_id FROM listo_request WHERE UUID = @uuid;"
+                command.Parameters.AddWithValue("@uuid", Row.Cells("uuid").Value.ToString)
+                Dim respuesta As String = ModelListoFac.Cancellation(orderid, "{""motive"": """ & motivo & """}", ModelMain._execScalar(command))
+                If IsNothing(respuesta) Then
+                    WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(New String() {orderid, "ERROR", "No se pudo cancelar la factura " & Row.Cells("uuid").Value.ToString})
+                Else
+                    command.CommandText = "UPDATE listo_request SET status = 2 WHERE UUID = @uuid;"
+                    ModelMain._InsertUpdateData(command)
+                    WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(New String() {orderid, "OK", respuesta})
+                End If
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Aplicar: runs the action chosen in ActionMerchantCB on the ticked rows through its dialogs,
+    ''' which leave their answers in alta_cliente_res, CantidadNC and FormaPago (TipoForma says which
+    ''' list DataInvoiceListo offers); the log window shows the result. The amount actions make one
+    ''' credit note of the ticked rows (FacCupon): "Fac. Cliente Final/Descuento" and "Nota de
+    ''' Credito" ask the amount, "Nota Credito/Parcialidad" the pieces, "Nota Credito/Cliente Final"
+    ''' the customer and the amount. "Fac. Listo Global" and "Fac. Cliente Final" (customer and
+    ''' payment form first) invoice each line; "Cancelacion Factura" asks the reason and cancels.
     ''' </summary>
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim myresult As Integer = RadMessageBox.Show("¿Esta a punto de hacer un cambio masivo en MERCHANT, desea continuar?", "Aviso", MessageBoxButtons.YesNo)
@@ -373,15 +432,50 @@ Partial Public Class BitacoraFacturacionListo
         End If
 
         Dim SelectMerchantAction As String = ActionMerchantCB.SelectedItem.Text
-        If SelectMerchantAction = "Fac. Cliente Final/Descuento" Then
-            CantidadNC = 0
-            ListoCantidadDescuento.ShowDialog()
-            If CantidadNC > 0 Then
-                FacCupon(CantidadNC)
-                WarehouseDeliveryOrderListLog.Show()
+        Dim cliente As MerchantBLLWPF.Modelos.clsListo.ClienteListo = Nothing
+        Dim piezas As Double = 0
+        If SelectMerchantAction = "Fac. Cliente Final" Or SelectMerchantAction = "Nota Credito/Cliente Final" Then
+            alta_cliente_res = False
+            AltaClienteListo.ShowDialog()
+            If Not alta_cliente_res Then
+                Exit Sub
             End If
+            cliente = AltaClienteListo.cli_listo
+        End If
+        CantidadNC = 0
+        FormaPago = ""
+        If SelectMerchantAction = "Fac. Cliente Final/Descuento" Then
+            ListoCantidadDescuento.ShowDialog()
+        ElseIf SelectMerchantAction = "Nota de Credito" Or SelectMerchantAction = "Nota Credito/Cliente Final" Then
+            ListoCantidadNC.ShowDialog()
+        ElseIf SelectMerchantAction = "Nota Credito/Parcialidad" Then
+            ListoCantidadNCPiezas.ShowDialog()
+            piezas = CantidadNC
+        ElseIf SelectMerchantAction = "Fac. Listo Global" Or SelectMerchantAction = "Fac. Cliente Final" Or SelectMerchantAction = "Cancelacion Factura" Then
+            If SelectMerchantAction <> "Fac. Listo Global" Then
+                ' TipoForma 0 lists the payment forms (Fac. Cliente Final), 1 the cancellation
+                ' reasons; a new dialog each time, so that its Load fills the list TipoForma names.
+                TipoForma = If(IsNothing(cliente), 1, 0)
+                Using dialogo As New DataInvoiceListo
+                    dialogo.ShowDialog()
+                End Using
+                If FormaPago = "" Then
+                    Exit Sub
+                End If
+            End If
+            If SelectMerchantAction = "Cancelacion Factura" Then
+                CancelaFactura(FormaPago)
+            Else
+                If Not IsNothing(cliente) Then cliente.f_forma_pago = FormaPago
+                FacListoPorLinea(cliente)
+            End If
+            WarehouseDeliveryOrderListLog.Show()
         Else
             MsgBox("Seleccione una accion valida", MsgBoxStyle.Information, "Aviso")
+        End If
+        If CantidadNC > 0 Then
+            FacCupon(CantidadNC, piezas, cliente)
+            WarehouseDeliveryOrderListLog.Show()
         End If
     End Sub
 

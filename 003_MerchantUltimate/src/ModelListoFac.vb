@@ -6,9 +6,10 @@ Module ModelListoFac
     ''' <summary>
     ''' Issues one invoice for a single order line: folio, XML, signature, certification, then the
     ''' database records. coment receives "Exito" or the reason for failure. Returns True only after
-    ''' every recording step has run without an exception.
+    ''' every recording step has run without an exception. With a cliente (AltaClienteListo) the
+    ''' invoice goes to that customer instead of the general public and is mailed to it.
     ''' </summary>
-    Public Function _sendFacListo(sale_order_id, reference_order_number, cus_id, seller_sku, quantity, unit_price_tax_inc, product_id, ByRef coment) As Boolean
+    Public Function _sendFacListo(sale_order_id, reference_order_number, cus_id, seller_sku, quantity, unit_price_tax_inc, product_id, ByRef coment, Optional cliente = Nothing) As Boolean
         Try
 
             Dim dr As DataRow = ModelUser.ds_userinfo.Tables(0).Rows(0)
@@ -180,6 +181,7 @@ Module ModelListoFac
             _AtributosRequestGenerateXml.RelatedCfdis = _RelatedCfdis
             _AtributosRequestGenerateXml.Addendas = _Addendas
 
+            If Not IsNothing(cliente) Then _setClienteFinal(_AtributosRequestGenerateXml, cliente)
             _request = Newtonsoft.Json.JsonConvert.SerializeObject(_AtributosRequestGenerateXml)
             ' The service takes a JSON array. Any "[{}]" in the payload is sent as an empty array
             ' "[]".
@@ -284,6 +286,7 @@ Module ModelListoFac
                         _cTrans.Parameters.AddWithValue("@sale_order_id", sale_order_id)
                         _cTrans.Parameters.AddWithValue("@reference_order_number", reference_order_number)
                         _InsertUpdateData(_cTrans)
+                        If Not IsNothing(cliente) Then EnviarMail(cliente.mail, invoice_id)
                     End If
                 Else
                     coment = "No se pudo obtener la Firma."
@@ -301,6 +304,18 @@ Module ModelListoFac
             Return False
         End Try
     End Function
+    ''' <summary>
+    ''' Addresses the request to the final customer captured in AltaClienteListo instead of the
+    ''' general public: its RFC, name, CFDI use, tax regime and postal code, its payment method
+    ''' (PUE/PPD, sent as PaymentForm) and payment form code (sent as PaymentMethod) and comment.
+    ''' </summary>
+    Public Sub _setClienteFinal(request As AtributosRequestGenerateXml, cliente As clsListo.ClienteListo)
+        request.PaymentForm = cliente.f_metodo_pago
+        request.PaymentMethod = cliente.f_forma_pago
+        request.Comments = cliente.f_comentario
+        request.Receiver = New Receiver With {.Rfc = cliente.Rfc, .RfcName = cliente.NameCust, .IntendedUse = cliente.f_uso_cfdi,
+            .TaxRegime = cliente.reg_fis_customer, .Address = New Address_1 With {.PostalCode = cliente.CpCustomer}}
+    End Sub
     ''' <summary>
     ''' Posts the invoice JSON to invoicing/generate_xml with token authorization. Returns the
     ''' response body on success and "" on any failure.

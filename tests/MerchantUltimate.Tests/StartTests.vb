@@ -280,29 +280,180 @@ Public Class StartTests
     Public Sub DiscountInvoiceOfTheTickedOrderIsSentToListo()
         Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id, reference_order_number, shipping_id_number, mediation_status) VALUES (@p0, 27, 1, 1, CONCAT('REF-', @p0), '', '')", so)
         Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity, date_add) VALUES (@p0, @p0, 1002, 1, NOW())", so)
-        Sql("INSERT INTO merchant_action (action_form, action_name, action_active, action_order) SELECT 'BitacoraFacturacionListo', 'Fac. Cliente Final/Descuento', 1, 5 FROM DUAL " &
-            "WHERE NOT EXISTS (SELECT 1 FROM merchant_action WHERE action_form = 'BitacoraFacturacionListo' AND action_name = 'Fac. Cliente Final/Descuento')")
-        TestKit.LogIn()
         Dim answer = Sub(f As Form)
                          Dim amount = TryCast(f, Global.MerchantUltimate.ListoCantidadDescuento)
                          If amount Is Nothing Then Return
                          amount.TexCantidadNC.Text = "116"
                          amount.BtnAceptar.PerformClick()
                      End Sub
-        Dim form = Forms.BitacoraFacturacionListo
-        Using New Dialogs(answer)
-            form.Show()
-            form.CustomerIdLB.SelectedIndex = 0
-            form.SearchTxt.Text = so
-            form.Button3.PerformClick()
-            Assert.Equal(1, form.DataGridView1.Rows.Count)
-            form.DataGridView1.Rows(0).Cells("chk").Value = True
-            form.ActionMerchantCB.SelectedValue = "Fac. Cliente Final/Descuento"
-            form.Button2.PerformClick()
-            form.Close()
-        End Using
+        Aplicar("Fac. Cliente Final/Descuento", answer, so)
         Assert.Equal("116.00|REF-" & so, Sql("SELECT CONCAT(invoice_total, '|', reference_order_number) FROM listo_request WHERE sale_order_id = @p0", so))
         Assert.Equal("OK: ENVIADO A LISTO", Sql("SELECT response_str FROM autofactura_request WHERE sale_order_id = @p0", so))
+    End Sub
+
+    ' An order (id) of the customer with one line of the product, carrier 1, as the list shows it.
+    Private Shared Sub ListoOrder(id As Integer, customer As Integer, product As Integer, quantity As Integer, price As Decimal)
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id, reference_order_number, shipping_id_number, mediation_status) VALUES (@p0, @p1, 1, 1, CONCAT('REF-', @p0), '', '')", id, customer)
+        ListoLine(id, id, product, quantity, price)
+    End Sub
+
+    Private Shared Sub ListoLine(detail As Integer, id As Integer, product As Integer, quantity As Integer, price As Decimal)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, sale_order_status_id, quantity, unit_price_tax_inc, date_add) VALUES (@p0, @p1, @p2, 7, @p3, @p4, NOW())", detail, id, product, quantity, price)
+    End Sub
+
+    ' Bitacora Facturacion Listo as the menu opens it: the orders searched, their rows ticked, the
+    ' action applied (Aplicar) and its dialogs answered by answer; the messages shown.
+    Private Function Aplicar(action As String, answer As Action(Of Form), ParamArray orders() As Integer) As List(Of String)
+        TestKit.LogIn()
+        Dim form = Forms.BitacoraFacturacionListo
+        Using dialogs As New Dialogs(answer)
+            form.Show()
+            form.CustomerIdLB.SelectedIndex = 0
+            form.SearchTxt.Text = String.Join(",", orders)
+            form.Button3.PerformClick()
+            For Each row As DataGridViewRow In form.DataGridView1.Rows
+                row.Cells("chk").Value = True
+            Next
+            form.ActionMerchantCB.SelectedValue = action
+            form.Button2.PerformClick()
+            form.Close()
+            Return dialogs.Shown
+        End Using
+    End Function
+
+    ' ListoCantidadNC / ListoCantidadNCPiezas: the first try gives a mistake (an empty amount, one
+    ' piece) that the dialog refuses, the next gives value.
+    Private Shared Function Amount(value As String) As Action(Of Form)
+        Dim tries As Integer = 0
+        Return Sub(f As Form)
+                   Dim nc = TryCast(f, Global.MerchantUltimate.ListoCantidadNC)
+                   Dim pieces = TryCast(f, Global.MerchantUltimate.ListoCantidadNCPiezas)
+                   If nc Is Nothing AndAlso pieces Is Nothing Then Return
+                   Dim text As String = If(tries > 0, value, If(pieces Is Nothing, "", "1"))
+                   tries += 1
+                   If pieces Is Nothing Then
+                       nc.TexCantidadNC.Text = text
+                       nc.BtnAceptar.PerformClick()
+                   Else
+                       pieces.TexCantidadNC.Text = text
+                       pieces.BtnAceptar.PerformClick()
+                   End If
+               End Sub
+    End Function
+
+    ' AltaClienteListo filled for the final customer rfc (regime 605, form 04, PUE, G03); the
+    ' dialogs after it are answered by next.
+    Private Shared Function Customer(rfc As String, [next] As Action(Of Form)) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim alta = TryCast(f, Global.MerchantUltimate.AltaClienteListo)
+                   If alta Is Nothing Then
+                       [next](f)
+                       Return
+                   End If
+                   alta.TexRFC.Text = rfc
+                   alta.TexName.Text = "CLIENTE " & rfc
+                   alta.TexMail.Text = "cliente@correo.mx"
+                   alta.TexCP.Text = "06000"
+                   alta.CmbRegimen.SelectedIndex = 2
+                   alta.CmbFormaPago.SelectedIndex = 3
+                   alta.CmbMetodoPago.SelectedIndex = 0
+                   alta.CmbUsocfdi.SelectedIndex = 2
+                   alta.BtnAgregarCliente.PerformClick()
+               End Sub
+    End Function
+
+    ' DataInvoiceListo answered with the item of its list at index.
+    Private Shared Function Choice(index As Integer) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim data = TryCast(f, Global.MerchantUltimate.DataInvoiceListo)
+                   If data Is Nothing Then Return
+                   data.CmbFormaPago.SelectedIndex = index
+                   data.BtnAceptar.PerformClick()
+               End Sub
+    End Function
+
+    Private Shared Function Invoices(ParamArray orders() As Integer) As String
+        Return Sql("SELECT GROUP_CONCAT(CONCAT_WS('|', sale_order_id, invoice_client_name, invoice_total, status) ORDER BY id SEPARATOR ', ') FROM listo_request WHERE sale_order_id IN (@p0, @p1)", orders(0), orders(orders.Length - 1))
+    End Function
+
+    ' "Fac. Listo Global": each ticked line gets its own general public invoice when its customer
+    ' invoices by hand (20); a customer outside LISTO_CUST_ID_ACTIVE_MANUAL (27) gets none.
+    <Fact>
+    Public Sub GlobalInvoicesEachLineOfTheManualCustomers()
+        ListoOrder(so, 20, 1001, 2, 116D)
+        ListoOrder(so + 1, 27, 1003, 1, 399D)
+        Aplicar("Fac. Listo Global", Nothing, so, so + 1)
+        Assert.Equal(so & "|Publico General|232.00|1", Invoices(so, so + 1))
+        Assert.Equal("OK: ENVIADO A LISTO ASIGNACION MANUAL", Sql("SELECT response_str FROM autofactura_request WHERE sale_order_id = @p0", so))
+    End Sub
+
+    ' "Fac. Cliente Final": the customer registered in AltaClienteListo and the payment form chosen
+    ' in DataInvoiceListo; both lines of the order are invoiced to it and mailed through Listo.
+    <Fact>
+    Public Sub FinalCustomerInvoiceGoesToTheRegisteredCustomer()
+        Dim rfc As String = "GOMA" & (so Mod 1000000).ToString("000000") & "AB1"
+        ListoOrder(so, 27, 1001, 3, 232D)
+        ListoLine(so + 1, so, 1002, 1, 549D)
+        Aplicar("Fac. Cliente Final", Customer(rfc, Choice(2)), so)
+        Assert.Equal(so & "|CLIENTE " & rfc & "|696.00|1, " & so & "|CLIENTE " & rfc & "|549.00|1", Invoices(so))
+        Assert.Equal("605|06000", Sql("SELECT CONCAT(reg_fis_customer, '|', cp_customer) FROM listo_customer WHERE rfc = @p0", rfc))
+        Using wc As New Net.WebClient
+            wc.Headers("Authorization") = "Token " & Sql("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_LISTO_TOKEN_PROD'")
+            Dim xml As String = wc.DownloadString(Sql("SELECT invoice_xml_url FROM listo_request WHERE sale_order_id = @p0 LIMIT 1", so))
+            Assert.Contains("FormaPago=""28""", xml)
+            Assert.Contains("<cfdi:Receptor Rfc=""" & rfc & """ Nombre=""CLIENTE " & rfc & """ DomicilioFiscalReceptor=""06000"" RegimenFiscalReceptor=""605"" UsoCFDI=""G03"" />", xml)
+        End Using
+        Assert.Equal("2", Sql("SELECT COUNT(*) FROM pcg_request p JOIN listo_request l ON l.invoice_id = p.sale_order_id WHERE l.sale_order_id = @p0 AND p.source = 'Merch Listo_Mail' AND p.response_str = ''", so))
+    End Sub
+
+    ' "Nota de Credito": an empty amount is refused by ListoCantidadNC; the amount given then makes
+    ' one credit note of both ticked orders.
+    <Fact>
+    Public Sub CreditNoteOfTheAmountCoversTheTickedOrders()
+        ListoOrder(so, 20, 1001, 1, 116D)
+        ListoOrder(so + 1, 20, 1003, 1, 399D)
+        Assert.Contains(Aplicar("Nota de Credito", Amount("58"), so, so + 1), Function(m) m.EndsWith(": Debe de introducir una cantidad valida"))
+        Assert.Equal(so & "|Publico General|116.00|1, " & (so + 1) & "|Publico General|116.00|1", Invoices(so, so + 1))
+        Assert.Equal("1", Sql("SELECT COUNT(DISTINCT UUID) FROM listo_request WHERE sale_order_id IN (@p0, @p1)", so, so + 1))
+    End Sub
+
+    ' "Nota Credito/Parcialidad": one piece is refused by ListoCantidadNCPiezas; two pieces credit
+    ' twice each line's unit price.
+    <Fact>
+    Public Sub PartialCreditNoteCreditsThePiecesOfEachLine()
+        ListoOrder(so, 20, 1001, 3, 232D)
+        ListoLine(so + 1, so, 1002, 1, 549D)
+        Assert.Contains(Aplicar("Nota Credito/Parcialidad", Amount("2"), so), Function(m) m.EndsWith(": La Cantidad debe de ser mayor a 1"))
+        Assert.Equal(so & "|Publico General|1562.00|1, " & so & "|Publico General|1562.00|1", Invoices(so))
+    End Sub
+
+    ' "Nota Credito/Cliente Final": the credit note of the amount goes to the registered customer;
+    ' with the registration cancelled nothing is sent.
+    <Fact>
+    Public Sub FinalCustomerCreditNoteGoesToTheRegisteredCustomer()
+        ListoOrder(so, 20, 1001, 1, 116D)
+        ListoOrder(so + 1, 20, 1003, 1, 399D)
+        Aplicar("Nota Credito/Cliente Final", Sub(f) TryCast(f, Global.MerchantUltimate.AltaClienteListo)?.BtnCancelar.PerformClick(), so, so + 1)
+        Assert.Equal("", Invoices(so, so + 1))
+        Aplicar("Nota Credito/Cliente Final", Customer("XEXX010101000", Amount("87")), so, so + 1)
+        Assert.Equal(so & "|CLIENTE XEXX010101000|174.00|1, " & (so + 1) & "|CLIENTE XEXX010101000|174.00|1", Invoices(so, so + 1))
+    End Sub
+
+    ' "Cancelacion Factura": the reason chosen in DataInvoiceListo goes to Listo for each ticked
+    ' order's invoice, which both sides then hold as pre-cancelled.
+    <Fact>
+    Public Sub CancellationLeavesTheInvoicesPreCancelled()
+        ListoOrder(so, 20, 1001, 1, 116D)
+        ListoOrder(so + 1, 20, 1003, 1, 399D)
+        Aplicar("Fac. Listo Global", Nothing, so, so + 1)
+        Aplicar("Cancelacion Factura", Choice(1), so, so + 1)
+        Assert.Equal(so & "|Publico General|116.00|2, " & (so + 1) & "|Publico General|399.01|2", Invoices(so, so + 1))
+        Using wc As New Net.WebClient
+            wc.Headers("Authorization") = "Token " & Sql("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_LISTO_TOKEN_PROD'")
+            Dim ids As String = Sql("SELECT GROUP_CONCAT(invoice_id) FROM listo_request WHERE sale_order_id IN (@p0, @p1)", so, so + 1)
+            Dim export = Newtonsoft.Json.Linq.JObject.Parse(wc.DownloadString(Api & "/listo/api/invoices/export_json?ids=" & ids))
+            Assert.Equal({"PRE_CANCELADA", "PRE_CANCELADA"}, export("results").Select(Function(r) CStr(r("status"))).ToArray())
+        End Using
     End Sub
 
     ' Guia Retorno: a return label PDF loaded by hand (file, tracking number, carrier) becomes a
