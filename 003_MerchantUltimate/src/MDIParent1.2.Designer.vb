@@ -106,6 +106,7 @@ Partial Class MDIParent1
         Me.RecepciónDePaquetesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DetalleDeRecepciónesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ListadoDeDevolucionesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BusquedaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PlaneacionEnviosToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ReportePlaneacionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
@@ -637,7 +638,7 @@ Partial Class MDIParent1
         '
         'LogisticaInversaToolStripMenuItem
         '
-        Me.LogisticaInversaToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RecepciónDePaquetesToolStripMenuItem, Me.DetalleDeRecepciónesToolStripMenuItem, Me.ListadoDeDevolucionesToolStripMenuItem})
+        Me.LogisticaInversaToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RecepciónDePaquetesToolStripMenuItem, Me.DetalleDeRecepciónesToolStripMenuItem, Me.ListadoDeDevolucionesToolStripMenuItem, Me.BusquedaToolStripMenuItem})
         Me.LogisticaInversaToolStripMenuItem.Name = "LogisticaInversaToolStripMenuItem"
         Me.LogisticaInversaToolStripMenuItem.Text = "Logistica Inversa"
         '
@@ -655,6 +656,11 @@ Partial Class MDIParent1
         '
         Me.ListadoDeDevolucionesToolStripMenuItem.Name = "ListadoDeDevolucionesToolStripMenuItem"
         Me.ListadoDeDevolucionesToolStripMenuItem.Text = "Listado de Devoluciones"
+        '
+        'BusquedaToolStripMenuItem
+        '
+        Me.BusquedaToolStripMenuItem.Name = "BusquedaToolStripMenuItem"
+        Me.BusquedaToolStripMenuItem.Text = "Búsqueda"
         '
         'PlaneacionEnviosToolStripMenuItem
         '

@@ -108,7 +108,7 @@ Partial Public Class MDIParent1
         ReturnList.MdiParent = Me
     End Sub
 
-    Private Sub BusquedaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BusquedaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BusquedaToolStripMenuItem.Click
         ReturnSearchbyTrackingNumber.Show()
         ReturnSearchbyTrackingNumber.MdiParent = Me
     End Sub

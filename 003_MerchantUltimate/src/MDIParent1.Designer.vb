@@ -155,6 +155,7 @@ Partial Class MDIParent1
     Friend WithEvents RecepciónDePaquetesToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents DetalleDeRecepciónesToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ListadoDeDevolucionesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BusquedaToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents PlaneacionEnviosToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
     Friend WithEvents ReportePlaneacionToolStripMenuItem As ToolStripMenuItem
