@@ -20,7 +20,8 @@ INSERT INTO warehouse (warehouse_id, warehouse_name, reference, warehouse_type_i
  (28, 'Showroom', 'SHOWROOM', 1, 1, 'Merchant SA de CV', 'Av. Universidad 200', 'Narvarte', 'Ciudad de Mexico', 'Ciudad de Mexico', 'CMX', '03020', 'MX', 'Ana Lopez', '5550000003', 'showroom@merchant.mx', ''),
  (34, 'CTI Vallejo', 'CTI', 1, 1, 'CTI Group', 'Poniente 140 No. 600', 'Industrial Vallejo', 'Azcapotzalco', 'Ciudad de Mexico', 'CMX', '02300', 'MX', 'Mario Diaz', '5550000004', 'cti@merchant.mx', 'Cortina 5'),
  (51, 'Sydarex 2', 'SYDAREX2', 1, 1, 'Sydarex Logistica', 'Av. Tlahuac 50', 'Santa Ana', 'Tlahuac', 'Ciudad de Mexico', 'CMX', '13300', 'MX', 'Jorge Ruiz', '5550000005', 'sydarex2@merchant.mx', ''),
- (60, 'Proveedor Mikels', 'MIKELS', 3, 1, 'Mikels SA', 'Av. Central 10', 'Centro', 'Guadalajara', 'Jalisco', 'JAL', '44100', 'MX', 'Ventas', '3330000000', 'mikels@example.mx', '');
+ (60, 'Proveedor Mikels', 'MIKELS', 3, 1, 'Mikels SA', 'Av. Central 10', 'Centro', 'Guadalajara', 'Jalisco', 'JAL', '44100', 'MX', 'Ventas', '3330000000', 'mikels@example.mx', ''),
+ (61, 'Proveedor Naviplastic', 'NAVIPLASTIC', 3, 1, 'Naviplastic SA', 'Calle Plasticos 5', 'Industrial', 'Monterrey', 'Nuevo Leon', 'NLE', '64000', 'MX', 'Pedidos', '8180000000', 'pedidos@naviplastic.example.mx', '');
 
 INSERT INTO location_type (location_type_id, location_type_name) VALUES
  (1, 'Almacenaje'), (2, 'Recibo'), (6, 'Picking'), (9, 'Devoluciones');
@@ -221,13 +222,29 @@ INSERT INTO purchase_order_substatus (purchase_order_substatus_id, substatus_nam
 INSERT INTO purchase_type (id_purchase_type, purchase_type_name) VALUES (1, 'Nacional'), (2, 'Importacion'), (3, 'Venta'), (10, 'Dropshipping');
 INSERT INTO purchase_payment_status (purchase_payment_status_id, purchase_payment_status_name) VALUES (1, 'Pendiente'), (2, 'Pagada');
 
--- Actions per form (list contents).
+-- Actions per form (list contents). WarehouseDeliveryOrderList: every action its Aplicar runs, in its
+-- designer's order (ImprimirGuia, Embarcado and Agregar Alerta beside their neighbours); Garantia
+-- stays off (nothing in the code creates the warranty order).
 INSERT INTO merchant_action (action_form, action_name, action_active, action_order) VALUES
- ('WarehouseDeliveryOrderList', 'ImprimirGuia', 1, 1),
- ('WarehouseDeliveryOrderList', 'DescargarGuia', 1, 2),
- ('WarehouseDeliveryOrderList', 'Embarcado', 1, 3),
- ('WarehouseDeliveryOrderList', 'Agregar Alerta', 1, 4),
- ('WarehouseDeliveryOrderList', 'Cancelar', 1, 5),
+ ('WarehouseDeliveryOrderList', 'Pendiente', 1, 1),
+ ('WarehouseDeliveryOrderList', 'Surtido', 1, 2),
+ ('WarehouseDeliveryOrderList', 'Dropshipping', 1, 3),
+ ('WarehouseDeliveryOrderList', 'ReenvioDrop', 1, 4),
+ ('WarehouseDeliveryOrderList', 'DropMikels-CrearOC', 1, 5),
+ ('WarehouseDeliveryOrderList', 'DropMikels-Reenvio', 1, 6),
+ ('WarehouseDeliveryOrderList', 'Garantia', 0, 7),
+ ('WarehouseDeliveryOrderList', 'ImprimirGuia', 1, 8),
+ ('WarehouseDeliveryOrderList', 'DescargarGuia', 1, 9),
+ ('WarehouseDeliveryOrderList', 'CrearOC', 1, 10),
+ ('WarehouseDeliveryOrderList', 'Cancelar', 1, 11),
+ ('WarehouseDeliveryOrderList', 'Entregado', 1, 12),
+ ('WarehouseDeliveryOrderList', 'Enviado', 1, 13),
+ ('WarehouseDeliveryOrderList', 'Embarcado', 1, 14),
+ ('WarehouseDeliveryOrderList', 'ActualizaEstatusMkp', 1, 15),
+ ('WarehouseDeliveryOrderList', 'Agregar Alerta', 1, 16),
+ ('WarehouseDeliveryOrderList', 'Asignar ==> SYDAREX', 1, 17),
+ ('WarehouseDeliveryOrderList', 'Asignar ==> VALLEJO', 1, 18),
+ ('WarehouseDeliveryOrderList', 'Asignar ==> SEVILLA', 1, 19),
  ('BitacoraFacturacionListo', 'Excel Listo', 1, 1),
  ('BitacoraFacturacionListo', 'Fac. Listo Global', 1, 2),
  ('BitacoraFacturacionListo', 'Fac. Listo CS/SR', 0, 3),

@@ -40,6 +40,14 @@ Partial Public Class WarehouseDeliveryOrderList
                 MsgBox("No se selecciono ningun almacen", MsgBoxStyle.Critical, "Error")
                 Exit Sub
             End If
+        ElseIf accion = "Dropshipping" Or accion = "ReenvioDrop" Then
+            ' As PurchaseSaleOrderList's Dropshipping: the dropshipping warehouse the lines ship from.
+            dropshipping_warehouse_id = 0
+            WarehouseDeliveryOrderListDropshippingWarehouseList.ShowDialog()
+            If dropshipping_warehouse_id = 0 Then
+                MsgBox("No se selecciono ningun almacen", MsgBoxStyle.Critical, "Error")
+                Exit Sub
+            End If
         End If
 
         WarehouseDeliveryOrderListLog.DataGridView1.Rows.Clear()
@@ -122,6 +130,41 @@ Partial Public Class WarehouseDeliveryOrderList
             Case "Asignar ==> SYDAREX", "Asignar ==> VALLEJO", "Asignar ==> SEVILLA"
                 Return _AsignaPedido(row, sale_order_id, sale_order_detail_id, product_id, quantity, carrier_name, tracking_number, is_kit)
 
+            Case "CrearOC"
+                Dim purchase_order_id As Integer = _CreaOrdenCompra(row, sale_order_detail_id, product_id, quantity)
+                If purchase_order_id = 0 Then
+                    Return New String() {sale_order_id, "ERROR", "Ocurrio un error al crear orden de compra"}
+                End If
+                Return New String() {sale_order_id, "OK", "Orden de compra " & purchase_order_id}
+
+            Case "Dropshipping", "ReenvioDrop", "DropMikels-CrearOC", "DropMikels-Reenvio"
+                ' DropMikels-* ship from Mikels (60), the others from the warehouse chosen in
+                ' WarehouseDeliveryOrderListDropshippingWarehouseList; DropMikels-CrearOC buys the line
+                ' first (CrearOC). The warehouse's partner is sent the order under the line's purchase
+                ' order; then, as PurchaseSaleOrderList's Dropshipping, the line is Dropshipping (8)
+                ' and ships from that warehouse. The Reenvio actions only send it again.
+                Dim almacen As Integer = If(accion.StartsWith("DropMikels"), 60, dropshipping_warehouse_id)
+                Dim purchase_order_id As String = row.Cells("purchase_order_id").Value & ""
+                If accion = "DropMikels-CrearOC" Then
+                    purchase_order_id = _CreaOrdenCompra(row, sale_order_detail_id, product_id, quantity)
+                    If purchase_order_id = "0" Then
+                        Return New String() {sale_order_id, "ERROR", "Ocurrio un error al crear orden de compra"}
+                    End If
+                End If
+                Dim enviado As Boolean = True
+                If almacen = 60 Then
+                    enviado = ModelDropshippingMikels._sendMikelsRest(purchase_order_id, sale_order_id, row.Cells("date_add").Value, tracking_number, row.Cells("seller_sku").Value, quantity, carrier_name, row.Cells("codebar").Value)
+                ElseIf almacen = 61 Then
+                    enviado = ModelDropshippingNaviplastic._sendNaviplastic(Newtonsoft.Json.JsonConvert.SerializeObject(New With {.pedido = sale_order_id, .oc = purchase_order_id, .sku = row.Cells("seller_sku").Value, .cantidad = quantity, .guia = tracking_number, .paqueteria = carrier_name}), sale_order_id)
+                End If
+                If Not enviado Then
+                    Return New String() {sale_order_id, "ERROR", "El almacen de dropshipping no recibio el pedido"}
+                End If
+                If Not accion.Contains("Reenvio") Then
+                    ModelSales._updSaleOrderStatus(sale_order_id, sale_order_detail_id, 8)
+                    ModelSales._updSaleOrderDropshipping(sale_order_id, almacen)
+                End If
+
             Case Else
                 Return New String() {sale_order_id, "ERROR", "La accion " & accion & " no se aplica desde este listado"}
         End Select
@@ -172,6 +215,22 @@ Partial Public Class WarehouseDeliveryOrderList
         ModelSales._updSaleOrderStatus(sale_order_id, sale_order_detail_id, 6)
         ModelSales._updSaleOrderDropshipping(sale_order_id, piezas(0)(2))
         Return New String() {sale_order_id, "OK", "Asignado"}
+    End Function
+
+    ''' <summary>
+    ''' The purchase order that buys the line from its supplier, as SaleOrderDetailForm's cart
+    ''' CrearOC makes it (a sale's purchase, 3, due tomorrow); the line keeps its id (flag). 0 if
+    ''' the order could not be saved.
+    ''' </summary>
+    Private Function _CreaOrdenCompra(row As DataGridViewRow, sale_order_detail_id As Integer, product_id As Integer, quantity As Integer) As Integer
+        Dim costTaxIncl = row.Cells("cost_tax_inc").Value
+        Dim costTaxExc = row.Cells("cost_tax_exc").Value
+        Dim purchase_order_id As Integer = ModelPurchase._addPurchaseOderHeader(1, costTaxIncl, costTaxExc, row.Cells("supplier_id").Value, "", "", 3, "", Date.Now.AddDays(1).ToString("yyyy-MM-dd HH:mm:ss"), "")
+        If purchase_order_id Then
+            ModelPurchase._addPurchaseOrderRow(quantity, costTaxIncl, costTaxExc, 3, purchase_order_id, product_id, 0, row.Cells("reference_order_number").Value, "", 0, 1)
+            ModelPurchase._updSaleRowtoPurchase(purchase_order_id, sale_order_detail_id, False)
+        End If
+        Return purchase_order_id
     End Function
 
     ''' <summary>

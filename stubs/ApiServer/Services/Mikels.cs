@@ -6,7 +6,7 @@
 //   ENPOINT_MIKELS_PROD  -> http://127.0.0.1:8089/mikels/api/deliveries
 //   MIKELS_KEY-PROD      -> any text (header api-key; a request without it gets 401)
 //   ENDPOINT_ONESTMIKELS -> http://127.0.0.1:8089/mikels/onest
-// Deliveries it accepts are kept; GET /mikels/api/deliveries/<Delivery_Id or doctoReferencia> reads one back.
+// A delivery needs its guide's tracking number (Docto_Anexo3). Deliveries it accepts are kept; GET /mikels/api/deliveries/<Delivery_Id or doctoReferencia> reads one back.
 using System;
 using System.Linq;
 using System.Security;
@@ -36,6 +36,7 @@ namespace ApiServer.Services
             foreach (var d in deliveries)
             {
                 if (string.IsNullOrWhiteSpace((string)d["Delivery_Id"])) return Error(400, "Delivery_Id es requerido");
+                if (string.IsNullOrWhiteSpace((string)d["Docto_Anexo3"])) return Error(400, "Docto_Anexo3 (guia) es requerido");
                 var lines = d["Detalle_Delivery"] as JArray;
                 if (lines == null || lines.Count == 0) return Error(400, "Detalle_Delivery es requerido");
                 if (lines.Any(l => string.IsNullOrWhiteSpace((string)l["Item_Id"]) || Pricing.Num(l["Cantidad"]) <= 0))

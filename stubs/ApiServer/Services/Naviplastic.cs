@@ -3,7 +3,8 @@
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_NAVIPLASTIC -> http://127.0.0.1:8089/naviplastic/pedidos
-// The header customnpl must be non-empty, else 401. An accepted order answers {"estatus":"Pendiente"}
+// The header customnpl must be non-empty, else 401. An order needs pedido, sku, guia (the tracking
+// number of its label) and a positive cantidad, else 400. An accepted order answers {"estatus":"Pendiente"}
 // and is kept; GET /naviplastic/pedidos/<folio> reads it back.
 using System;
 using System.Linq;
@@ -28,6 +29,9 @@ namespace ApiServer.Services
             if (string.IsNullOrWhiteSpace(q.Header("customnpl"))) return Error(401, "customnpl requerido");
             var b = q.Json() as JObject;
             if (b == null || !b.Properties().Any()) return Error(400, "Pedido vacio o JSON invalido");
+            var missing = new[] { "pedido", "sku", "guia" }.FirstOrDefault(f => string.IsNullOrWhiteSpace((string)b[f]));
+            if (missing != null) return Error(400, missing + " es requerido");
+            if (Pricing.Num(b["cantidad"]) <= 0) return Error(400, "cantidad invalida");
             var folio = "NPL" + Store.NewDigits(8);
             Store.UpdateOrder(Service, folio, "Pendiente", b);
             return Reply.Json(new JObject { ["estatus"] = "Pendiente", ["folio"] = folio, ["fecha"] = DateTime.Now.ToString("s") });
