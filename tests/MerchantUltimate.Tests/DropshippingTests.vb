@@ -1,6 +1,7 @@
 ' The CTI CargoWise sender (ModelDropshippingCtiGroup, #5: its Order/Receipt URL from
 ' ENDPOINT_CTIGROUP_CARGOWISE) through its callers: WarehouseDeliveryOrderList assigning an order to
-' CTI (34) and PurchaseOrderList "Enviar a CTI-CW", against the stand-in server.
+' CTI (34) and PurchaseOrderList "Enviar a CTI-CW", against the stand-in server. Salidas' purchase
+' order and dropshipping actions (#23): CrearOC, DropMikels-*, Dropshipping and ReenvioDrop.
 Public Class DropshippingTests
 
     Private ReadOnly n As Integer = 740000000 + Rnd.Next(10000000)
@@ -67,6 +68,101 @@ Public Class DropshippingTests
         Assert.Equal(po & "|" & n & ":4,1001:6", CStr(cti.SelectToken("detail.request.contenedores[0].num_contenedor")) & "|" &
                      String.Join(",", cti.SelectToken("detail.request.items").Select(Function(i) CStr(i("SKU")) & ":" & CStr(i("Cantidad")))))
         Assert.Equal("Confirmada", Sql("SELECT substatus_name FROM mu_v_getPurchaseOrderHeaderByID WHERE purchase_order_id = @p0", po))
+    End Sub
+
+    ' Order n (2 pieces of product n, cost 116/100 from supplier 1, guide tracking, purchase order
+    ' flag) as Salidas finds it by its id; the action Aplicar runs on that line, with the dropshipping
+    ' warehouse chosen; its log row.
+    Private Function Salidas(accion As String, tracking As String, Optional almacen As Integer = 0, Optional flag As Object = Nothing) As String()
+        Sql("UPDATE product SET cost_tax_inc = 116, cost_tax_exc = 100 WHERE product_id = @p0", n)
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, reference_order_number, tracking_number) VALUES (@p0, 27, CONCAT('R', @p0), @p1)", n, tracking)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity, flag) VALUES (@p0, @p0, @p0, 2, @p1)", n, If(flag, DBNull.Value))
+        Dim form As New Global.MerchantUltimate.WarehouseDeliveryOrderList With {.dropshipping_warehouse_id = almacen}
+        form.Show()
+        form.SearchTxt.Text = CStr(n)
+        form.Button3.PerformClick()
+        Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Clear()
+        ' On the culture MDIParent1_Load gives the program (the Mikels sender reads back a dd/MM/yyyy date).
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-MX")
+        Try
+            Return CType(Raise(form, "_AplicaAccion", accion, form.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(n))), String())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            form.Close()
+        End Try
+    End Function
+
+    Private Function Line() As String
+        Return Sql("SELECT CONCAT(d.sale_order_status_id, '|', IFNULL(h.warehouse_id, '-'), '|', IFNULL(d.flag, '-')) FROM sale_order_detail d JOIN sale_order_header h ON h.sale_order_id = d.sale_order_id WHERE d.sale_order_id = @p0", n)
+    End Function
+
+    ' The Mikels delivery the stand-in keeps for a purchase order: its guide, item and quantity.
+    Private Function Mikels(purchase_order_id As String) As String
+        Dim d = Newtonsoft.Json.Linq.JObject.Parse(Http(Api & "/mikels/api/deliveries/FENVEVIA" & purchase_order_id)).SelectToken("history[0].detail.request")
+        Return CStr(d("Docto_Anexo3")) & "|" & CStr(d.SelectToken("Detalle_Delivery[0].Item_Id")) & "|" & CStr(d.SelectToken("Detalle_Delivery[0].Cantidad"))
+    End Function
+
+    ' CrearOC: a purchase order from the line's supplier for its pieces at its cost; the line keeps it.
+    <Fact>
+    Public Sub CrearOCBuysTheLineFromItsSupplier()
+        Dim log = Salidas("CrearOC", "7" & n)
+        Dim po As String = Sql("SELECT flag FROM sale_order_detail WHERE sale_order_id = @p0", n)
+        Assert.Equal({CStr(n), "OK", "Orden de compra " & po}, log)
+        Assert.Equal("1|3|1|" & n & "|2|100.0000", Sql("SELECT CONCAT(h.supplier_id, '|', h.purchase_type_id, '|', h.purchase_order_status_id, '|', d.product_id, '|', d.quantity, '|', d.unit_cost_tax_exc) FROM purchase_order_header h JOIN purchase_order_detail d ON d.purchase_order_id = h.purchase_order_id WHERE h.purchase_order_id = @p0", po))
+    End Sub
+
+    ' DropMikels-CrearOC: the line is bought, Mikels gets the delivery under that purchase order with
+    ' its guide, and the line is dropshipped (8) from Mikels (60).
+    <Fact>
+    Public Sub DropMikelsCrearOCSendsTheNewPurchaseOrderToMikels()
+        Assert.Equal("OK", Salidas("DropMikels-CrearOC", "7" & n)(1))
+        Dim po As String = Sql("SELECT flag FROM sale_order_detail WHERE sale_order_id = @p0", n)
+        Assert.Equal("8|60|" & po, Line())
+        Assert.Equal("7" & n & "|0|2", Mikels(po))
+    End Sub
+
+    ' DropMikels-Reenvio: Mikels gets the delivery again under the purchase order the line has; the
+    ' line stays as it was.
+    <Fact>
+    Public Sub DropMikelsReenvioSendsTheLinesPurchaseOrderAgain()
+        Assert.Equal("OK", Salidas("DropMikels-Reenvio", "7" & n, flag:=n)(1))
+        Assert.Equal("1|-|" & n, Line())
+        Assert.Equal("7" & n & "|0|2", Mikels(CStr(n)))
+    End Sub
+
+    ' An order without its guide: Mikels refuses it, the refusal is logged (screen, pcg_request) and
+    ' the line stays pending.
+    <Fact>
+    Public Sub OrderWithoutGuideIsRefusedByMikels()
+        Assert.Equal({CStr(n), "ERROR", "El almacen de dropshipping no recibio el pedido"}, Salidas("DropMikels-Reenvio", "", flag:=n))
+        Assert.Contains("(400) Bad Request", CStr(Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows(0).Cells(2).Value))
+        Assert.Equal(CStr(n), Sql("SELECT purchase_order_id FROM pcg_request WHERE sale_order_id = @p0 AND source = 'Mikels'", n))
+        Assert.Equal("1|-|" & n, Line())
+    End Sub
+
+    ' The Naviplastic order the stand-in keeps under the folio its answer (pcg_request) gave.
+    Private Function Naviplastic() As String
+        Dim folio As String = Newtonsoft.Json.Linq.JObject.Parse(Sql("SELECT response_str FROM pcg_request WHERE sale_order_id = @p0 AND source = 'Naviplastic' ORDER BY id DESC LIMIT 1", n))("folio")
+        Dim o = Newtonsoft.Json.Linq.JObject.Parse(Http(Api & "/naviplastic/pedidos/" & folio)).SelectToken("history[0].detail")
+        Return CStr(o("pedido")) & "|" & CStr(o("sku")) & "|" & CStr(o("cantidad")) & "|" & CStr(o("guia"))
+    End Function
+
+    ' Dropshipping to Naviplastic (61): its partner gets the order with its guide, and the line is
+    ' dropshipped (8) from that warehouse.
+    <Fact>
+    Public Sub DropshippingSendsTheOrderToTheWarehousesPartner()
+        Assert.Equal("OK", Salidas("Dropshipping", "7" & n, 61)(1))
+        Assert.Equal(n & "|SKU-" & n & "|2|7" & n, Naviplastic())
+        Assert.Equal("8|61|-", Line())
+    End Sub
+
+    ' ReenvioDrop: the partner gets the order again; the line stays as it was.
+    <Fact>
+    Public Sub ReenvioDropSendsTheOrderAgain()
+        Assert.Equal("OK", Salidas("ReenvioDrop", "7" & n, 61)(1))
+        Assert.Equal(n & "|SKU-" & n & "|2|7" & n, Naviplastic())
+        Assert.Equal("1|-|-", Line())
     End Sub
 
 End Class

@@ -141,6 +141,23 @@ Public Class StartTests
         main.Close()
     End Sub
 
+    ' Logistica Inversa > Busqueda (#23) opens the return search, which finds a return by its tracking
+    ' number.
+    <Fact>
+    Public Sub BusquedaFindsAReturnByItsTrackingNumber()
+        Sql("INSERT INTO `return` (product_id, seller_sku, reference_order_number, channel_id, tracking_number, carrier_id, quantity, user_id) VALUES (1001, 'LIC-001', CONCAT('R-', @p0), 1, CONCAT('DEV', @p0), 1, 1, 1)", so)
+        Dim main = NewMainForm()
+        TestKit.LogIn()
+        main.Show()
+        main.BusquedaToolStripMenuItem.PerformClick()
+        Dim search = main.MdiChildren.OfType(Of Global.MerchantUltimate.ReturnSearchbyTrackingNumber)().Single()
+        search.TrackingNumberTxt.Text = "DEV" & so
+        search.Button1.PerformClick()
+        Dim row As DataGridViewRow = search.DataGridView1.Rows(0)
+        Assert.Equal("R-" & so & "|DEV" & so & "|" & Sql("SELECT id_return FROM `return` WHERE tracking_number = CONCAT('DEV', @p0)", so), row.Cells("reference_order_number").Value & "|" & row.Cells("tracking_number").Value & "|" & row.Cells("id_return").Value)
+        main.Close()
+    End Sub
+
     ' ---- Form events (#17), through the forms as the program opens them. ----
 
     ' An order of two lines in one cart, opened as the lists open it: their double-click fills the
