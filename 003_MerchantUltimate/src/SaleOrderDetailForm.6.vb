@@ -77,9 +77,9 @@ Partial Public Class SaleOrderDetailForm
             Dim ReferenceOrderStr As String = ReferenceOrderTxt.Text
             Dim TrackingNumberStr As String = TrackingNumberTxt.Text
 
-            ' This is declared Integer here, but String in the AsignarOBSOLETE branch. In the
-            ' OnHold, UnHold and CrearOC branches, a non-numeric shipping id stops the action.
-            Dim ShippingIdNumberStr As Integer = ShippingIdNumberTxt.Text
+            ' String, as in the AsignarOBSOLETE branch: the shipping id may be empty, text or
+            ' too large for an Integer.
+            Dim ShippingIdNumberStr As String = ShippingIdNumberTxt.Text
             Dim PaymentNameStr As String = PaymentNameTxt.Text
             Dim SupplierNameStr As String = SupplierNameTxt.Text
             Dim SODateAddStr As String = SODateAddTxt.Text
@@ -118,7 +118,7 @@ Partial Public Class SaleOrderDetailForm
             Dim ReferenceOrderStr As String = ReferenceOrderTxt.Text
             Dim TrackingNumberStr As String = TrackingNumberTxt.Text
 
-            Dim ShippingIdNumberStr As Integer = ShippingIdNumberTxt.Text
+            Dim ShippingIdNumberStr As String = ShippingIdNumberTxt.Text
             Dim PaymentNameStr As String = PaymentNameTxt.Text
             Dim SupplierNameStr As String = SupplierNameTxt.Text
             Dim SODateAddStr As String = SODateAddTxt.Text
@@ -150,7 +150,7 @@ Partial Public Class SaleOrderDetailForm
             Dim ReferenceOrderStr As String = ReferenceOrderTxt.Text
             Dim TrackingNumberStr As String = TrackingNumberTxt.Text
 
-            Dim ShippingIdNumberStr As Integer = ShippingIdNumberTxt.Text
+            Dim ShippingIdNumberStr As String = ShippingIdNumberTxt.Text
             Dim PaymentNameStr As String = PaymentNameTxt.Text
             Dim SupplierNameStr As String = SupplierNameTxt.Text
             Dim SODateAddStr As String = SODateAddTxt.Text

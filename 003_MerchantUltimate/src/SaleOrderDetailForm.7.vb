@@ -52,7 +52,7 @@ Partial Public Class SaleOrderDetailForm
             CommentCommand.Parameters.AddWithValue("@sale_order_detail_id", SaleOrderDetailIdAffected)
             CommentCommand.Parameters.AddWithValue("@user_id", MDIParent1.UserID_lbl.Text)
             ModelMain._InsertUpdateData(CommentCommand)
-            WarehouseDeliveryOrderList._SearchWarehouseDeliveryOrderList()
+            If WarehouseDeliveryOrderList.Visible Then WarehouseDeliveryOrderList._SearchWarehouseDeliveryOrderList()
 
             MsgBox("El cambio se realizo correctamente", vbInformation, "Aviso")
             ' ProductIdTXT still holds the SKU shown before the change, so the comment reads

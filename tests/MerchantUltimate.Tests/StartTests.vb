@@ -305,6 +305,43 @@ Public Class StartTests
         Assert.Equal("OK: ENVIADO A LISTO", Sql("SELECT response_str FROM autofactura_request WHERE sale_order_id = @p0", so))
     End Sub
 
+    ' Kit tab, Aplicar with OnHold on an order with no shipping id (as Ventas > Nueva makes it):
+    ' the line goes on hold.
+    <Fact>
+    Public Sub KitOfAnOrderWithoutShippingIdGoesOnHold()
+        Dim form = OpenOrder()
+        form.ShippingIdNumberTxt.Text = ""
+        form.QuantityTxt.Text = "1"
+        Using New Dialogs()
+            form.Show()
+            form.ActionSaleDetailCB.SelectedIndex = form.ActionSaleDetailCB.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.Text = "OnHold")
+            ' OpenOrder took the kit tab away (its line is no kit): its Aplicar's handler is called.
+            Raise(form, "Button5_Click", form.BtnAsignarKit, EventArgs.Empty)
+            form.Close()
+        End Using
+        Assert.Equal("3", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_detail_id = @p0", so))
+    End Sub
+
+    ' Info tab "Sku" on an order opened from another list while Salidas is not open: the line
+    ' takes the new product, the change is commented and the form closes.
+    <Fact>
+    Public Sub SkuIsChangedAndCommentedWithoutTheSalidasList()
+        Dim form = OpenOrder()
+        Forms.WarehouseDeliveryOrderList = Nothing
+        Dim answer = Sub(f As Form)
+                         If f.Modal AndAlso f IsNot form AndAlso f.Controls.OfType(Of TextBox).Any() Then
+                             f.Controls.OfType(Of TextBox).First().Text = "1004"
+                             f.AcceptButton.PerformClick()
+                         End If
+                     End Sub
+        Using New Dialogs(answer)
+            form.Show()
+            form.BtnChangeSku.PerformClick()
+        End Using
+        Assert.True(form.IsDisposed)
+        Assert.Equal("1004|Cambio de Sku:1002 -> 1004", Sql("SELECT CONCAT(d.product_id, '|', c.comments) FROM sale_order_detail d JOIN sale_order_comments c ON c.sale_order_id = d.sale_order_id WHERE d.sale_order_detail_id = @p0", so))
+    End Sub
+
     ' Guia Retorno: a return label PDF loaded by hand (file, tracking number, carrier) becomes a
     ' return label of the order.
     <Fact>
