@@ -29,6 +29,7 @@ Partial Public Class ShipmentWarranty
             .ValueMember = "warehouse_id"
             .SelectedIndex = 0
         End With
+        cbototalguias.SelectedIndex = 0
         _carrierList.Add(_Fedex)
         _carrierList.Add(_SrEnvios)
         _carrierList.Add(_99Minutos)

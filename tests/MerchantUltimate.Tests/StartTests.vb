@@ -230,9 +230,9 @@ Public Class StartTests
         Assert.Equal("2", Sql("SELECT payment_id FROM sale_order_header WHERE sale_order_id = @p0", so))
     End Sub
 
-    ' Garantia: ShipmentWarranty quotes the order from the chosen warehouse (Cotizar) and creates
-    ' the warranty label of the ticked quote (Crear Guia) with the stand-in server's FedEx; the
-    ' detail form then lists it.
+    ' Garantia: ShipmentWarranty quotes the order from the chosen warehouse (Cotizar, with the
+    ' count of labels it opens with) and creates the warranty label of the ticked quote (Crear
+    ' Guia) with the stand-in server's FedEx; the detail form then lists it.
     <Fact>
     Public Sub WarrantyLabelIsQuotedAndCreated()
         Dim form = OpenOrder()
@@ -248,7 +248,6 @@ Public Class StartTests
                          If w Is Nothing OrElse Not w.Button1.Enabled Then Return
                          If Not quoted Then
                              quoted = True
-                             w.cbototalguias.SelectedIndex = 0
                              w.ShipmentFormCB.SelectedValue = 34
                              FormContext.Install(w)
                              w.Button1.PerformClick()
