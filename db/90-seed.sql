@@ -216,7 +216,7 @@ INSERT INTO retail_pre_order_status (pre_order_status_id, pre_order_status_name)
 INSERT INTO transfer_status (transfer_status_id, status_name) VALUES (1, 'Abierta'), (2, 'Transferida');
 
 INSERT INTO purchase_order_status (purchase_order_status_id, status_name) VALUES
- (1, 'Nueva'), (2, 'Completa'), (3, 'Incompleta'), (4, 'Cancelada'), (6, 'En transito');
+ (1, 'Nueva'), (2, 'Completa'), (3, 'Incompleta'), (4, 'Cancelada'), (5, 'Programar'), (6, 'En transito'), (7, 'Proveedor Entrega');
 INSERT INTO purchase_order_substatus (purchase_order_substatus_id, substatus_name) VALUES (1, 'Por confirmar'), (2, 'Confirmada');
 INSERT INTO purchase_type (id_purchase_type, purchase_type_name) VALUES (1, 'Nacional'), (2, 'Importacion'), (3, 'Venta'), (10, 'Dropshipping');
 INSERT INTO purchase_payment_status (purchase_payment_status_id, purchase_payment_status_name) VALUES (1, 'Pendiente'), (2, 'Pagada');

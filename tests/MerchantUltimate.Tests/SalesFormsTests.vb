@@ -164,6 +164,26 @@ Public Class SalesFormsTests
         Assert.Equal("3|Venta cancelada", Forms.PurchaseOrderList.ex_cancel_type_id & "|" & Forms.PurchaseOrderList.ex_cancel_reason)
     End Sub
 
+    ' PurchaseOrderList "Programar" and "Proveedor Entrega": the order is listed again with the
+    ' status its button gave it.
+    <Fact>
+    Public Sub ScheduledPurchaseOrderIsListedWithItsStatus()
+        Dim po As Integer = ModelPurchase._addPurchaseOderHeader(1, 0, 0, 1, "", "", 1, "", "", "")
+        Dim form As New Global.MerchantUltimate.PurchaseOrderList
+        Using New Dialogs("Yes", "OK")
+            form.Show()
+            form.SearchTxt.Text = CStr(po)
+            form.Button3.PerformClick()
+            For Each action In {"Programar", "Proveedor Entrega"}
+                form.DataGridView1.Rows(0).Cells("chk").Value = True
+                form.ActionMerchantCB.SelectedIndex = form.ActionMerchantCB.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.Text = action)
+                form.Button2.PerformClick()
+                Assert.Equal(action, form.DataGridView1.Rows(0).Cells("status_name").FormattedValue)
+            Next
+        End Using
+        form.Close()
+    End Sub
+
     ' BitacoraVentas: the order's invoices or its credit notes, by the folio's invoice type.
     <Fact>
     Public Sub InvoiceListShowsInvoicesOrCreditNotes()
