@@ -265,4 +265,33 @@ Public Class SalesFormsTests
         Assert.Equal(status, Sql("SELECT carrier_shipping_status FROM sale_order_header WHERE sale_order_id = @p0", n))
     End Sub
 
+    ' SaleOrderDetailForm (Guia Retorno): the return label's quotes are listed cheapest first and
+    ' the label is created with the AMPM rate (stand-in server).
+    <Fact>
+    Public Sub ReturnLabelIsQuotedAndCreatedWithAQuotedCarrier()
+        NewOrderToShip()
+        LogIn()
+        Forms.SaleOrderDetailForm.SaleOrderIdTxt.Text = n
+        Forms.SaleOrderDetailForm.ProductIdTXT.Text = n
+
+        Using boxes As New Dialogs
+            Forms.ShippmentReturnList.SaleOrderIdLbl.Text = n
+            Dim form = Forms.ShippmentReturnList
+            form.Show()
+            FormContext.Install(form)
+            form.Button1.PerformClick()
+            Dim until = Now.AddSeconds(60)
+            Do Until form.Button1.Enabled OrElse Now > until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+            Dim prices = form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).Select(Function(r) Double.Parse(CStr(r.Cells("total_pricing").Value))).ToList()
+            Assert.Equal(prices.OrderBy(Function(p) p), prices)
+            form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_rate").Value) = "47").Cells("chk").Value = True
+            form.btnCreateLabel.PerformClick()
+            Assert.True(form.IsDisposed)
+        End Using
+        Assert.Equal("AMPM|2", Sql("SELECT CONCAT(carrier_name, '|', shipment_type) FROM shipping_label_info WHERE sale_order_id = @p0", n))
+    End Sub
+
 End Class
