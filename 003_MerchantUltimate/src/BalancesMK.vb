@@ -348,6 +348,7 @@ Public Class BalancesMK
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT date_inicio, date_final FROM bitacora_carga_balance_ml"
         Dim dt As DataTable = _GetDataTable(cmd)
+        If dt Is Nothing Then Return False
 
         For Each row As DataRow In dt.Rows
             Dim existenteInicio As Date = Convert.ToDateTime(row("date_inicio"))

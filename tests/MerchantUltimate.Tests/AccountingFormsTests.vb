@@ -82,6 +82,23 @@ Public Class AccountingFormsTests
         Assert.Equal("F-" & n & "|58.00,F-" & n & "|60.00", Sql("SELECT GROUP_CONCAT(CONCAT(invoice_nbr, '|', invoice_amount) ORDER BY purchase_order_detail_id) FROM purchase_order_detail WHERE purchase_order_id = @p0", n))
     End Sub
 
+    ' BalancesMK "Procesar" the first time, with nothing in its log yet: the Mercado Libre balance
+    ' is processed and the dates logged. (Limpiar y Cargar, which enables it, needs the SSH host.)
+    <Fact>
+    Public Sub FirstBalanceIsProcessedAndLogged()
+        Sql("DELETE FROM bitacora_carga_balance_ml")
+        Using boxes As New MessageBoxes
+            Dim form = Forms.BalancesMK
+            form.Show()
+            form.dtpfechainicio.Value = New Date(2023, 8, 1)
+            form.dtpfechafin.Value = New Date(2023, 8, 31)
+            form.BtnProcesar.Enabled = True
+            form.BtnProcesar.PerformClick()
+            form.Close()
+        End Using
+        Assert.Equal("2023-08-01|2023-08-31|PROCESADO", Sql("SELECT CONCAT(date_inicio, '|', date_final, '|', status) FROM bitacora_carga_balance_ml"))
+    End Sub
+
     ' The order (116) is paid once an advance (50) and a pay note (66) cover it.
     <Fact>
     Public Sub PayNoteThatCoversTheOrderMarksItPaid()
