@@ -393,6 +393,7 @@ Module ModelMain
     ''' says so and Nothing is returned.
     ''' </summary>
     Public Function _ShowCheckList(grid As DataGridView, box As GroupBox, cmd As MySqlCommand, dsName As String, ParamArray editable() As String) As DataTable
+        grid.EndEdit()
         grid.Columns.Clear()
         grid.DataSource = Nothing
         Dim ds As DataSet = _GetDataSet(cmd, dsName)

@@ -63,7 +63,8 @@ Public Class AccountingFormsTests
         form.Close()
     End Sub
 
-    ' A line whose invoiced amount is left empty is invoiced at what was received of it.
+    ' A line whose invoiced amount is left empty is invoiced at what was received of it. The
+    ' amount typed in is still being edited when Asignar is clicked.
     <Fact>
     Public Sub SupplierInvoiceIsGivenToTheTickedLines()
         NewPurchaseOrder()
@@ -75,6 +76,8 @@ Public Class AccountingFormsTests
             form.DataGridView1.Rows(0).Cells("chk").Value = True
             form.DataGridView1.Rows(1).Cells("chk").Value = True
             form.DataGridView1.Rows(1).Cells("invoice_amount").Value = 60D
+            form.DataGridView1.CurrentCell = form.DataGridView1.Rows(1).Cells("invoice_amount")
+            form.DataGridView1.BeginEdit(True)
             form.InvoiceNbrTxt.Text = "F-" & n
             form.Button2.PerformClick()
             form.Close()
