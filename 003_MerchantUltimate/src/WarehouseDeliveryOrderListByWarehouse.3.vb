@@ -359,6 +359,10 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         End If
     End Sub
 
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        _SearchWarehouseDeliveryOrderList()
+    End Sub
+
 
 
     Private Sub ActionMerchantCB_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ActionMerchantCB.SelectedIndexChanged

@@ -27,6 +27,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
         anterior.isKitCHK = isKitCHK
         anterior.IsNormalChk = IsNormalChk
         anterior.SearchTxt = SearchTxt
+        anterior.Button3 = Button3
         anterior.WarehouseIdCB = WarehouseIdCB
         anterior.CarrierListLB = CarrierListLB
         anterior.cbshippingtype = cbshippingtype

@@ -126,7 +126,7 @@ Public Class WarehouseTests
     End Sub
 
     ' WarehouseDeliveryOrderListByWarehouseNew as the older version's copy: its Load fills its own
-    ' lists, Enter in its search box fills its grid, and its Aplicar ships the ticked line.
+    ' lists, Buscar fills its grid, and its Aplicar ships the ticked line.
     <Fact>
     Public Sub DeliveryOrdersByWarehouseNewSearchesAndShipsTheTickedLine()
         NewOrder(23, "")
@@ -134,7 +134,7 @@ Public Class WarehouseTests
         f.Show()
         Assert.Equal("--Todos--", f.CustomerIdLB.Text)
         f.SearchTxt.Text = CStr(so)
-        Answering(Sub() f._SearchWarehouseDeliveryOrderList())
+        Answering(Sub() f.Button3.PerformClick())
         Dim row As DataGridViewRow = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so))
         row.Cells("chk").Value = True
         f.ActionMerchantCB.SelectedValue = "Embarcado"
