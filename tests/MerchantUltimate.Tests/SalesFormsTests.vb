@@ -164,6 +164,26 @@ Public Class SalesFormsTests
         Assert.Equal("3|Venta cancelada", Forms.PurchaseOrderList.ex_cancel_type_id & "|" & Forms.PurchaseOrderList.ex_cancel_reason)
     End Sub
 
+    ' PurchaseOrderList "Programar" and "Proveedor Entrega": the order is listed again with the
+    ' status its button gave it.
+    <Fact>
+    Public Sub ScheduledPurchaseOrderIsListedWithItsStatus()
+        Dim po As Integer = ModelPurchase._addPurchaseOderHeader(1, 0, 0, 1, "", "", 1, "", "", "")
+        Dim form As New Global.MerchantUltimate.PurchaseOrderList
+        Using New Dialogs("Yes", "OK")
+            form.Show()
+            form.SearchTxt.Text = CStr(po)
+            form.Button3.PerformClick()
+            For Each action In {"Programar", "Proveedor Entrega"}
+                form.DataGridView1.Rows(0).Cells("chk").Value = True
+                form.ActionMerchantCB.SelectedIndex = form.ActionMerchantCB.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.Text = action)
+                form.Button2.PerformClick()
+                Assert.Equal(action, form.DataGridView1.Rows(0).Cells("status_name").FormattedValue)
+            Next
+        End Using
+        form.Close()
+    End Sub
+
     ' BitacoraVentas: the order's invoices or its credit notes, by the folio's invoice type.
     <Fact>
     Public Sub InvoiceListShowsInvoicesOrCreditNotes()
@@ -243,6 +263,35 @@ Public Class SalesFormsTests
         Dim status As String = New Global.MerchantUltimate.TemplatePaqueteras()._Paqueteras("99MINUTOS", tracking, n)
         Assert.False(String.IsNullOrEmpty(status))
         Assert.Equal(status, Sql("SELECT carrier_shipping_status FROM sale_order_header WHERE sale_order_id = @p0", n))
+    End Sub
+
+    ' SaleOrderDetailForm (Guia Retorno): the return label's quotes are listed cheapest first and
+    ' the label is created with the AMPM rate (stand-in server).
+    <Fact>
+    Public Sub ReturnLabelIsQuotedAndCreatedWithAQuotedCarrier()
+        NewOrderToShip()
+        LogIn()
+        Forms.SaleOrderDetailForm.SaleOrderIdTxt.Text = n
+        Forms.SaleOrderDetailForm.ProductIdTXT.Text = n
+
+        Using boxes As New Dialogs
+            Forms.ShippmentReturnList.SaleOrderIdLbl.Text = n
+            Dim form = Forms.ShippmentReturnList
+            form.Show()
+            FormContext.Install(form)
+            form.Button1.PerformClick()
+            Dim until = Now.AddSeconds(60)
+            Do Until form.Button1.Enabled OrElse Now > until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+            Dim prices = form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).Select(Function(r) Double.Parse(CStr(r.Cells("total_pricing").Value))).ToList()
+            Assert.Equal(prices.OrderBy(Function(p) p), prices)
+            form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_rate").Value) = "47").Cells("chk").Value = True
+            form.btnCreateLabel.PerformClick()
+            Assert.True(form.IsDisposed)
+        End Using
+        Assert.Equal("AMPM|2", Sql("SELECT CONCAT(carrier_name, '|', shipment_type) FROM shipping_label_info WHERE sale_order_id = @p0", n))
     End Sub
 
 End Class
