@@ -230,6 +230,19 @@ Public Class SalesFormsTests
         Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity) VALUES (@p0, @p0, @p0, 1)", n)
     End Sub
 
+    ' Cotizar on a shipping form shown in its own context (its quotes come from an Async handler);
+    ' back once Cotizar is enabled again, or after a minute.
+    Private Shared Sub Cotiza(form As Form, cotizar As Button)
+        form.Show()
+        FormContext.Install(form)
+        cotizar.PerformClick()
+        Dim until = Now.AddSeconds(60)
+        Do Until cotizar.Enabled OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
     ' SaleOrderDetailForm (Info.Envio): forward label quoted and created with the 99Minutos rate
     ' (stand-in server); then the delivery-order list's "EstatusPaqueteria" asks the carrier for its
     ' status.
@@ -244,14 +257,7 @@ Public Class SalesFormsTests
             Forms.ShippmentList.SaleOrderIdLbl.Text = n
             Forms.ShippmentList.ProductIdLbl.Text = n
             Dim form = Forms.ShippmentList
-            form.Show()
-            FormContext.Install(form)
-            form.Button1.PerformClick()
-            Dim until = Now.AddSeconds(60)
-            Do Until form.Button1.Enabled OrElse Now > until
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            Loop
+            Cotiza(form, form.Button1)
             Dim rate = form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_rate").Value) = "19")
             rate.Cells("chk").Value = True
             form.btnCreateLabel.PerformClick()
@@ -277,14 +283,7 @@ Public Class SalesFormsTests
         Using boxes As New Dialogs
             Forms.ShippmentReturnList.SaleOrderIdLbl.Text = n
             Dim form = Forms.ShippmentReturnList
-            form.Show()
-            FormContext.Install(form)
-            form.Button1.PerformClick()
-            Dim until = Now.AddSeconds(60)
-            Do Until form.Button1.Enabled OrElse Now > until
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            Loop
+            Cotiza(form, form.Button1)
             Dim prices = form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).Select(Function(r) Double.Parse(CStr(r.Cells("total_pricing").Value))).ToList()
             Assert.Equal(prices.OrderBy(Function(p) p), prices)
             form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_rate").Value) = "47").Cells("chk").Value = True
