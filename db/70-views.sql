@@ -174,12 +174,12 @@ LEFT JOIN carrier ca ON ca.carrier_id = soh.carrier_id
 LEFT JOIN mu_v_locationinfo li ON li.location_id = soh.warehouse_id
 LEFT JOIN `user` u ON u.user_id = soh.user_id;
 
--- Purchase order lines totals.
+-- Purchase order lines totals of what was received (Recepción OC sums them as Recibido and Saldo).
 CREATE VIEW v_getPurchaseOrderDetailByPOID2 AS
 SELECT pod.purchase_order_detail_id, pod.purchase_order_id, pod.product_id, pod.purchase_order_status_id,
        pod.quantity, pod.quantity_received, pod.unit_cost_tax_inc, pod.discount,
-       pod.quantity * pod.unit_cost_tax_inc AS total_cost_tax_inc,
-       pod.quantity * (pod.unit_cost_tax_inc - pod.discount) AS total_cost_discount_tax_inc
+       pod.quantity_received * pod.unit_cost_tax_inc AS total_cost_tax_inc,
+       pod.quantity_received * (pod.unit_cost_tax_inc - pod.discount) AS total_cost_discount_tax_inc
 FROM purchase_order_detail pod;
 
 CREATE VIEW mu_v_getPurchaseOrderHeaderByID AS

@@ -155,9 +155,10 @@ Public Class InventoryFormsTests
         Assert.Equal("2", Cell(f.DataGridView1, 0, "folios"))
     End Sub
 
-    ' WarehousePurchaseOrderList opens the order; 3 of 5 received now, the rest later.
+    ' WarehousePurchaseOrderList opens the order; 3 of 5 received now, the rest later. Back in the
+    ' list, Recibido is what came in (3 x 116) and Saldo what is still due (2 x 116).
     <Fact>
-    Public Sub PartialReceptionEntersStockAndLeavesTheOrderIncomplete()
+    Public Sub PartialReceptionEntersStockLeavesTheOrderIncompleteAndListsWhatIsDue()
         Dim po As Integer = ModelPurchase._addPurchaseOderHeader(1, 580D, 500D, 1, "REF" & id, "", 1, "", "", "")
         ModelPurchase._addPurchaseOrderRow(5, 116D, 100D, 1, po, id, 0, "", "", 0, 1)
         Dim f = Forms.WarehousePurchaseOrderForm
@@ -170,6 +171,13 @@ Public Class InventoryFormsTests
         f._receivePurchaseOrder()
         Assert.Equal("3", Sql("SELECT quantity FROM product_location WHERE product_id = @p0 AND location_id = 4", id))
         Assert.Equal("3|3|3", Sql("SELECT CONCAT(d.quantity_received, '|', d.purchase_order_status_id, '|', h.purchase_order_status_id) FROM purchase_order_detail d JOIN purchase_order_header h ON h.purchase_order_id = d.purchase_order_id WHERE d.purchase_order_id = @p0", po))
+        f.Close()
+        Dim list = Open(Forms.WarehousePurchaseOrderList)
+        list.chb_FilterByDate.Checked = False
+        list.SearchTxt.Text = "REF" & id
+        list.Button3.PerformClick()
+        Assert.Equal(348D, CDec(list.DataGridView1.Rows(0).Cells("received_total_cost_tax_inc").Value))
+        Assert.Equal(232D, CDec(list.DataGridView1.Rows(0).Cells("balance_due").Value))
     End Sub
 
     ' Recepción OC: the order is listed with its total, and a double-click on it opens its reception.
