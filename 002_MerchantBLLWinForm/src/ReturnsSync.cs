@@ -9,9 +9,10 @@ using Telerik.WinControls;
 namespace MerchantBLLWinForm
 {
     /// <summary>
-    /// Sincronizar devoluciones: las guías de retorno generadas (return_tracking_number) cuya orden aún
-    /// no tiene devolución se dan de alta en return_header / return_detail / return_tracking, una
-    /// devolución por guía con las partidas de la orden.
+    /// Sincronizar devoluciones: las guías de retorno generadas (return_tracking_number, y las que hace
+    /// el programa: shipping_label_info con shipment_type 2) cuya orden aún no tiene devolución se dan
+    /// de alta en return_header / return_detail / return_tracking, una devolución por guía con las
+    /// partidas de la orden.
     /// </summary>
     public partial class ReturnsSync : Telerik.WinControls.UI.RadForm
     {
@@ -26,8 +27,8 @@ namespace MerchantBLLWinForm
         public DataTable Buscar()
         {
             clsConexion cn = new clsConexion();
-            dtPendientes = cn.TraeDataTable("SELECT rtn.sale_order_id, rtn.return_tracking_number, soh.reference_order_number, soh.tracking_number, rtn.date_created FROM return_tracking_number rtn INNER JOIN sale_order_header soh ON soh.sale_order_id = rtn.sale_order_id WHERE NOT EXISTS (SELECT 1 FROM return_header rh WHERE rh.sale_order_id = rtn.sale_order_id) ORDER BY rtn.date_created",
-                new MySqlParameter[] { }, CommandType.Text);
+            dtPendientes = cn.TraeDataTable("SELECT rtn.sale_order_id, rtn.return_tracking_number, soh.reference_order_number, soh.tracking_number, rtn.date_created FROM (SELECT sale_order_id, return_tracking_number, date_created FROM return_tracking_number UNION SELECT sale_order_id, tracking_number, date_created FROM shipping_label_info WHERE shipment_type = @shipment_type) rtn INNER JOIN sale_order_header soh ON soh.sale_order_id = rtn.sale_order_id WHERE NOT EXISTS (SELECT 1 FROM return_header rh WHERE rh.sale_order_id = rtn.sale_order_id) ORDER BY rtn.date_created",
+                new MySqlParameter[] { new MySqlParameter("@shipment_type", 2) }, CommandType.Text);
             dgvPendientes.DataSource = dtPendientes;
             lblTotal.Text = dtPendientes.Rows.Count + " Registros";
             return dtPendientes;
