@@ -237,13 +237,35 @@ Public Class PalletsAndReturnsTests
         list.Close()
     End Sub
 
-    ' Sincronizar devoluciones creates the return of an order with a return label; Recepción de
-    ' paquete (return_header) receives it once by that label.
+    ' A return label uploaded on the order's Guia Retorno tab (btnGuiasRetorno: the PDF, its tracking
+    ' number, the carrier) is listed by Sincronizar devoluciones, which creates its return; the order,
+    ' having a return, is no longer listed. Recepción de paquete (return_header) receives it once.
     <Fact>
     Public Sub SyncedReturnIsCreatedAndReceivedOnce()
-        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number, tracking_number) VALUES (@p0, 27, 1, CONCAT('R-', @p0), CONCAT('F', @p0))", n)
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number) VALUES (@p0, 27, 1, CONCAT('R-', @p0))", n)
         Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity) VALUES (@p0, 1001, 2)", n)
-        Sql("INSERT INTO return_tracking_number (sale_order_id, return_tracking_number, user_id) VALUES (@p0, CONCAT('RT', @p0), 1)", n)
+        Forms.SaleOrderDetailForm = Nothing
+        Dim order = Forms.SaleOrderDetailForm
+        order.SaleOrderIdTxt.Text = n
+        order.ReferenceOrderTxt.Text = "R-" & n
+        Dim pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "RT" & n & ".pdf")
+        IO.File.WriteAllText(pdf, "%PDF-1.4 guia de retorno")
+        ' The carrier list (WarehouseCancelationList): carrier 1.
+        Dim carrier As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler carrier.Tick, Sub()
+                                     For Each f In Application.OpenForms.OfType(Of Global.MerchantUltimate.WarehouseCancelationList)().ToList()
+                                         f.ListBox1.SelectedValue = 1
+                                         f.Button1.PerformClick()
+                                     Next
+                                 End Sub
+        Using boxes As New Dialogs With {.FileName = pdf, .Answer = "RT" & n}
+            order.Show()
+            order.MainTab.SelectedTab = order.TabPage5
+            order.btnGuiasRetorno.PerformClick()
+            Assert.Contains("Se cargo correctamente documento.", boxes.Shown)
+        End Using
+        carrier.Dispose()
+        order.Close()
 
         Dim sync As New Global.MerchantBLLWinForm.ReturnsSync
         sync.User_ID = "1"
@@ -255,7 +277,7 @@ Public Class PalletsAndReturnsTests
             Assert.Contains(boxes.Shown, Function(t) t.Contains("devoluciones sincronizadas."))
         End Using
         Assert.DoesNotContain("RT" & n, sync.dtPendientes.Rows.Cast(Of DataRow)().Select(Function(r) r("return_tracking_number").ToString()))
-        Assert.Equal("1|1001|2|F" & n & "|1", Sql("SELECT CONCAT(h.status_id, '|', d.product_id, '|', d.quantity, '|', d.trackingNumber_forward, '|', t.status_id) FROM return_header h JOIN return_detail d ON d.id_return = h.id_return JOIN return_tracking t ON t.id_return = h.id_return WHERE h.sale_order_id = @p0 AND d.trackingNumber_return = CONCAT('RT', @p0)", n))
+        Assert.Equal("1|1001|2|1", Sql("SELECT CONCAT(h.status_id, '|', d.product_id, '|', d.quantity, '|', t.status_id) FROM return_header h JOIN return_detail d ON d.id_return = h.id_return JOIN return_tracking t ON t.id_return = h.id_return WHERE h.sale_order_id = @p0 AND d.trackingNumber_return = CONCAT('RT', @p0)", n))
         sync.Close()
 
         Dim reception As New Global.MerchantBLLWinForm.RecepcionPaquete
