@@ -200,6 +200,8 @@ INSERT INTO comment_type (comment_type_id, comment_type) VALUES (1, 'General'), 
 INSERT INTO warranty_type (warranty_type_id, warranty_name) VALUES (1, 'Cambio fisico'), (2, 'Reparacion'), (3, 'Reenvio');
 INSERT INTO listo_invoice_type (invoice_type_id, invoice_type_name) VALUES (1, 'Factura'), (7, 'Nota de credito');
 INSERT INTO bank_name (bank_id, bank_name) VALUES ('002', 'BANAMEX'), ('012', 'BBVA MEXICO'), ('014', 'SANTANDER'), ('072', 'BANORTE');
+-- Row 93: the bank that Refund_Invoice saves for a non-bank refund method (CLABE of nines, shown as N/A).
+INSERT INTO bank_name (id, bank_id, bank_name) VALUES (93, '999', 'N/A');
 
 INSERT INTO return_status (id, return_status_name) VALUES (1, 'Registrada'), (2, 'Recibida'), (3, 'En revision'), (4, 'Reingresada'), (5, 'Cerrada');
 INSERT INTO return_reason (id, reason_name) VALUES (1, 'Devolucion del cliente'), (2, 'Paquete no entregado'), (3, 'Producto danado'), (4, 'Producto equivocado');

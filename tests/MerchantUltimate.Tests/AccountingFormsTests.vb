@@ -235,6 +235,7 @@ Public Class AccountingFormsTests
         form.Close()
     End Sub
 
+    ' A non-bank refund (Refund_Invoice saves bank row 93) lists its bank as N/A.
     <Fact>
     Public Sub RefundListShowsTheRefundsOfAnOrder()
         NewSaleOrder()
@@ -245,6 +246,7 @@ Public Class AccountingFormsTests
         form.TipoCB.SelectedIndex = 2
         form.Button3.PerformClick()
         Assert.Equal({n.ToString()}, Column(form.DataGridView1, "sale_order_id"))
+        Assert.Equal({"N/A"}, Column(form.DataGridView1, "bank_name"))
         Assert.Equal((100D).ToString("0,0.00"), form.TXTTotalAmount.Text)
         form.Close()
     End Sub
