@@ -22,7 +22,7 @@ CREATE TABLE sale_order_header (
   shipping_substatus VARCHAR(50) NULL,
   carrier_shipping_status VARCHAR(100) NULL,
   carrier_date_tracking DATETIME NULL,
-  shipping_type VARCHAR(50) NULL,
+  shipping_type VARCHAR(50) NOT NULL DEFAULT '',
   mediation_status VARCHAR(50) NOT NULL DEFAULT '',
   shipping_recipient VARCHAR(200) NULL,
   shipping_address1 VARCHAR(255) NULL,

@@ -145,6 +145,26 @@ Public Class WarehouseTests
         f.Close()
     End Sub
 
+    ' Its ImprimirGuia on an order as Ventas > Nueva saves it (no shipping_type) with its label
+    ' stored: the label is printed and the line marked printed (7).
+    <Fact>
+    Public Sub DeliveryOrdersByWarehouseNewPrintsTheLabelOfAnOrderWithoutShippingType()
+        NewOrder(20, "")
+        Sql("INSERT INTO sale_order_tracking_number (sale_order_id, tracking_number, tracking_base64, label_type) VALUES (@p0, @p1, @p2, 1)", so, "TRK" & so, PdfLabel("GUIA " & so))
+        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
+        f.Show()
+        f.SearchTxt.Text = CStr(so)
+        Answering(Sub() f.Button3.PerformClick())
+        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
+        f.ActionMerchantCB.SelectedValue = "ImprimirGuia"
+
+        Answering(Sub() f.Button2.PerformClick())
+
+        Assert.Contains("GUIA " & so, PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1))
+        Assert.Equal("7", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub AplicarWritesTheResultOfTheTickedRowToTheLog()
         NewOrder(23, "")
