@@ -49,6 +49,15 @@ namespace Telerik.WinControls.UI
             back = (s, a) => { child.HandleCreated -= back; child.Controls.AddRange(controls); };
             child.HandleCreated += back;
         }
+
+        /// <summary>A modal dialog that disposes itself ("Me.Dispose()") ends its loop as Close does:
+        /// Mono enables the windows its ShowDialog disabled only in FormClosed, which its loop leaves
+        /// out for a dialog destroyed with no DialogResult, so they stayed disabled.</summary>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && Modal && DialogResult == DialogResult.None) DialogResult = DialogResult.Cancel;
+            base.Dispose(disposing);
+        }
     }
 
     public class RadButton : Button, ISupportInitialize
