@@ -96,6 +96,42 @@ Public Class InventoryFormsTests
         Assert.Equal("2", Sql("SELECT COUNT(*) FROM stock_move WHERE product_id = @p0 AND source = @p1", id, t))
     End Sub
 
+    ' Almacén > Bin Transfer: Producto opens the selection dialog, where the supplier's suggestion
+    ' of the product and Enter fill the form and the dialog disposes itself; the form and the main
+    ' window are usable again, and Transferir moves 2 from 4 to 398.
+    <Fact>
+    Public Sub BinTransferMovesTheProductPickedInItsSelectionDialog()
+        Stock()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture, uiCulture = Threading.Thread.CurrentThread.CurrentUICulture
+        ' A main window of its own: forms of other tests took the shared one as their MdiParent.
+        Forms.MDIParent1 = Nothing
+        LogIn()
+        Dim main = Forms.MDIParent1
+        shown = main
+        main.Show()
+        ' MDIParent1_Load sets es-MX on the thread; the other tests keep theirs.
+        Threading.Thread.CurrentThread.CurrentCulture = culture
+        Threading.Thread.CurrentThread.CurrentUICulture = uiCulture
+        Raise(main, "BinTransferToolStripMenuItem_Click", main, EventArgs.Empty)
+        Dim f = Forms.WarehouseBinTransfer
+        f.BeginInvoke(Sub()
+                          Dim d = Forms.WarehouseBinTransferProductSelection
+                          d.CBSupplier_id.SelectedValue = 1
+                          d.TxtSearchSellerSku.Text = d.TxtSearchSellerSku.AutoCompleteCustomSource.Cast(Of String)().Single(Function(s) s.StartsWith(sku & " *"))
+                          Raise(d, "TxtSearchSellerSku_KeyDown", d.TxtSearchSellerSku, New KeyEventArgs(Keys.Enter))
+                      End Sub)
+        f.Button2.PerformClick()
+        Assert.True(f.Enabled AndAlso main.Enabled)
+        Assert.Equal(CStr(id), f.ProductIdLbl.Text)
+        f.SourceLocationCB.SelectedValue = 4
+        f.DestinationLocationCB.SelectedValue = 398
+        f.QuantityTxt.Text = "2"
+        Using New Dialogs
+            f.Button1.PerformClick()
+        End Using
+        Assert.Equal("3|5", Sql("SELECT CONCAT(SUM(IF(location_id = 4, quantity, 0)), '|', SUM(IF(location_id = 398, quantity, 0))) FROM product_location WHERE product_id = @p0", id))
+    End Sub
+
     ' Nuevo Conteo (a first count of Sydarex 2) freezes the warehouse's stock, 12; the conciliation
     ' of a count of 2 shows Dif -10 and Aplicar leaves the stock at 2.
     <Fact>
