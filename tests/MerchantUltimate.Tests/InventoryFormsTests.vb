@@ -106,9 +106,7 @@ Public Class InventoryFormsTests
         ' A main window of its own: forms of other tests took the shared one as their MdiParent.
         Forms.MDIParent1 = Nothing
         LogIn()
-        Dim main = Forms.MDIParent1
-        shown = main
-        main.Show()
+        Dim main = Open(Forms.MDIParent1)
         ' MDIParent1_Load sets es-MX on the thread; the other tests keep theirs.
         Threading.Thread.CurrentThread.CurrentCulture = culture
         Threading.Thread.CurrentThread.CurrentUICulture = uiCulture
