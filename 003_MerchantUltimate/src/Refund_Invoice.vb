@@ -100,7 +100,7 @@ Public Class Refund_Invoice
 
         ElseIf CmbDevolucion.Text = "T-TOTAL" Then
             TxtCantidadDev.Enabled = False
-            numero = Decimal.Parse(TxtPrecio.Text, (New CultureInfo("es-MX")))
+            numero = Decimal.Parse((TxtCantidad.Text * TxtPrecio.Text), New CultureInfo("es-MX"))
             DwCantidadDevolver.Items.Clear()
             DwCantidadDevolver.Text = TxtCantidad.Text
             TxtCantidadDev.Text = numero.ToString("N2")

@@ -251,6 +251,25 @@ Public Class AccountingFormsTests
         form.Close()
     End Sub
 
+    ' Nuevo Reembolso, T-TOTAL of the order's line (2 pieces at 100) by a non-bank method (01, bank
+    ' row 93): the whole line is refunded.
+    <Fact>
+    Public Sub TotalRefundIsThePiecesTimesThePrice()
+        NewSaleOrder()
+        Using boxes As New MessageBoxes
+            Dim form = Forms.Refund_Invoice
+            form.Show()
+            form.SearchTxt.Text = n.ToString()
+            form.Btnbuscar.PerformClick()
+            form.BtnCrear.PerformClick()
+            form.CmbDevolucion.SelectedIndex = 0
+            form.CmbReembolso.SelectedIndex = 0
+            form.BtnGuardar.PerformClick()
+            form.Close()
+        End Using
+        Assert.Equal("200.00|2", Sql("SELECT CONCAT(Total, '|', CantidadDevolver) FROM sale_order_refunds WHERE sale_order_id = @p0", n))
+    End Sub
+
     ' ReturnList "Nuevo": the return is created for the order of its reference, and opens again
     ' with what was saved.
     <Fact>
