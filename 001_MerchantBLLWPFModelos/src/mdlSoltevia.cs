@@ -120,6 +120,7 @@ namespace MerchantBLLWPF.Modelos
             int TotalLineItems = get.fulfillment_orders.Count;
             try
             {
+                bool posted = false;
                 for (int i = 0; i < TotalLineItems; i++)
                 {
                     int Total = get.fulfillment_orders[i].line_items.Count;
@@ -160,7 +161,7 @@ namespace MerchantBLLWPF.Modelos
                         // "Created".
                         if (response.StatusCode.ToString() == "Created")
                         {
-                            return true;
+                            posted = true;
                         }
                         else
                         {
@@ -169,8 +170,8 @@ namespace MerchantBLLWPF.Modelos
                     }
                 }
 
-                // Also reached when there are no fulfillment orders or no line items.
-                return false;
+                // False when there are no fulfillment orders or no line items.
+                return posted;
             }
             catch (Exception)
             {
