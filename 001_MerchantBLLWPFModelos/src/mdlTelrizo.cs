@@ -120,6 +120,7 @@ namespace MerchantBLLWPF.Modelos
             // fulfillment_orders throws here, before the try.
             clsConexion instancia = new clsConexion();
             int TotalLineItems = get.fulfillment_orders.Count;
+            bool enviado = false;
             try
             {
                 for (int i = 0; i < TotalLineItems; i++)
@@ -162,7 +163,7 @@ namespace MerchantBLLWPF.Modelos
                         // "Created".
                         if (response.StatusCode.ToString() == "Created")
                         {
-                            return true;
+                            enviado = true;
                         }
                         else
                         {
@@ -171,8 +172,8 @@ namespace MerchantBLLWPF.Modelos
                     }
                 }
 
-                // Also reached when there are no fulfillment orders or no line items.
-                return false;
+                // Gives false when there are no fulfillment orders or no line items.
+                return enviado;
             }
             catch (Exception)
             {
