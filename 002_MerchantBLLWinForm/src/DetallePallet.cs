@@ -154,7 +154,8 @@ namespace MerchantBLLWinForm
         public void ExportarPDF(DataGridView dgw)
         {
             // This removes the selection column from the on-screen grid itself, not from a copy.
-            // After this call, index 0 is the first data column.
+            // Until it is put back after the file is written, index 0 is the first data column.
+            DataGridViewColumn selectionColumn = dgw.Columns[0];
             dgw.Columns.RemoveAt(0);
             dtUsers = cn.GetUsersDeliveryReceptPallet(Pallet);
             // The lookup must return at least one row, otherwise Rows[0] throws before any file is
@@ -230,6 +231,7 @@ namespace MerchantBLLWinForm
                 fs.Close();
 
             }
+            dgw.Columns.Insert(0, selectionColumn);
             System.Diagnostics.Process.Start(@"C:\MerchantExport");
         }
 
@@ -243,6 +245,7 @@ namespace MerchantBLLWinForm
         }
         public void PrintPDF(DataGridView dgw)
         {
+            DataGridViewColumn selectionColumn = dgw.Columns[0];
             dgw.Columns.RemoveAt(0);
             PdfPrint pdfPrint = new PdfPrint("demoCompany", "demoKey");
             dtUsers = cn.GetUsersDeliveryReceptPallet(Pallet);
@@ -303,6 +306,7 @@ namespace MerchantBLLWinForm
             }
 
 
+            dgw.Columns.Insert(0, selectionColumn);
             PrinterSettings printersettings = new PrinterSettings();
             string printer;
             // new PrinterSettings starts on the system default printer. If reading its name fails,
@@ -428,10 +432,6 @@ namespace MerchantBLLWinForm
                     {
                         ExportExcel();
                     }
-                    if (CbmAcciones.Text == "Exportar Excel")
-                    {
-                        ExportExcel();
-                    }
                     if (CbmAcciones.Text == "Seleccionar")
                     {
                         Seleccionar();
@@ -451,6 +451,8 @@ namespace MerchantBLLWinForm
                         {
                             //Verificar si la fila seleccionada tiene el CheckBox en true para transferirla.
                             if (!Convert.ToBoolean(dr.Cells[0].Value)) continue;
+                            try
+                            {
                             valida = true;
                             // The column name "Codogo de Barras" must match the bound table
                             // exactly, or the indexer throws.
@@ -481,11 +483,7 @@ namespace MerchantBLLWinForm
 
                                 if (data.Rows.Count > 0 && valida == true)
                                 {
-                                // The source location id comes from a fresh lookup at 412, not
-                                // from the row found above. If that lookup returns no rows,
-                                // Rows[0] throws. The catch below then logs the error and the
-                                // remaining checked rows are not processed.
-                                data = _getLocation(412, product_id, quantity);
+                                // The source location id comes from the row found above.
                                 warehouse_id_origen = Convert.ToInt32(data.Rows[0]["location_id"].ToString());
                                 //Transferencia origen y destino.                                
                                 cn.Transfer(Convert.ToInt32(product_id), quantity, 2, pallet_id, reason, warehouse_id_origen, warehouse_id_destination);
@@ -514,6 +512,13 @@ namespace MerchantBLLWinForm
                                 cn.InsertEstatusTransfer(warehouse_id_origen, warehouse_id_destination, msg, pallet_id, barCode);
                                 }
                             }
+                            }
+                            catch (Exception rowEx)
+                            {
+                                msg = rowEx.Message;
+                                cn.InsertEstatusTransfer(warehouse_id_origen, warehouse_id_destination, msg, pallet_id, barCode);
+                                Interaction.MsgBox(rowEx.Message, MsgBoxStyle.Exclamation, "Advertencia");
+                            }
                         }
                         Microsoft.VisualBasic.Interaction.MsgBox("La transferencia terminó correctamente.", MsgBoxStyle.Information,"Information");
                         // The grid is rebuilt from the database so the status column shows what
@@ -529,10 +534,9 @@ namespace MerchantBLLWinForm
                             
                             string strvalue;
                             strvalue = Convert.ToString(row.Cells["status transfer"].Value);
-                            // msg holds whatever the last processed row left in it. All rows count
-                            // as done only if that text was "Transferido Correctamente" and every
-                            // reloaded row's status matches it.
-                            if (strvalue == msg)
+                            // All rows count as done only if every reloaded row's status is
+                            // "Transferido Correctamente".
+                            if (strvalue == "Transferido Correctamente")
                             {
                                 countFinal++;
                             }
@@ -576,6 +580,7 @@ namespace MerchantBLLWinForm
                 {
                     msg = ex.Message;
                     cn.InsertEstatusTransfer(warehouse_id_origen, warehouse_id_destination, msg, pallet_id, barCode);
+                    Interaction.MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Advertencia");
                 }
             }
         }
@@ -646,11 +651,13 @@ namespace MerchantBLLWinForm
             string path = @"C:\MerchantExport";
             if (!Directory.Exists(path)) Directory.CreateDirectory(path);
             // The selection column is removed before SelectAll, so the CSV holds only data
-            // columns. It stays removed from the grid afterwards.
+            // columns. It is put back at index 0 once the content is copied.
+            DataGridViewColumn selectionColumn = dgvPalletDetail.Columns[0];
             dgvPalletDetail.Columns.RemoveAt(0);
             this.dgvPalletDetail.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText;
             this.dgvPalletDetail.SelectAll();
             DataObject dataObj = this.dgvPalletDetail.GetClipboardContent();
+            dgvPalletDetail.Columns.Insert(0, selectionColumn);
             System.IO.File.WriteAllText(path + @"\Detalle_" + Tipo + "-" + Pallet + dt.Month.ToString() + dt.Day.ToString() + dt.Minute.ToString() + ".csv", dataObj.GetText(TextDataFormat.CommaSeparatedValue));
             Interaction.MsgBox("Se exporto correctamente", MsgBoxStyle.OkOnly, null);
             System.Diagnostics.Process.Start(path);
