@@ -139,6 +139,7 @@ namespace MerchantBLLWPF.Modelos
         {
             clsConexion con = new clsConexion();
             int count = get.fulfillment_orders.Count;
+            bool posted = false;
             try
             {
                 //For each to get the array childs
@@ -179,9 +180,8 @@ namespace MerchantBLLWPF.Modelos
                         // Compares the enum name, so only HTTP 201 counts as success.
                         if (response.StatusCode.ToString() == "Created")
                         {
-                            // Both branches return, so only the first line item of the first
-                            // fulfillment order is ever posted.
-                            return true;
+                            // Continues with the remaining line items.
+                            posted = true;
 
                         }
                         else
@@ -191,8 +191,8 @@ namespace MerchantBLLWPF.Modelos
                     }
 
                 }
-                // Reached only when there are no fulfillment orders or no line items.
-                return false;
+                // False when there are no fulfillment orders or no line items.
+                return posted;
             }
             catch (Exception ex)
             {

@@ -107,8 +107,6 @@ namespace MerchantBLLWPF.Modelos
                 for (int i = 0; i < Count; i++)
                 {
                     int Count2 = get.fulfillment_orders[i].line_items.Count;
-                    // Both branches of the status check return, so only the first line item of the
-                    // first fulfillment order is posted on each call.
                     for (int ii = 0; Count2 > ii; ii++)
                     {
                         long id = get.fulfillment_orders[i].line_items[ii].id;
@@ -155,7 +153,7 @@ namespace MerchantBLLWPF.Modelos
                         // The status is compared by its enum name, "Created", which is HTTP 201.
                         if (response.StatusCode.ToString() == "Created")
                         {
-                            return false;
+                            // Continues with the remaining line items.
                         }
                         else
                         {

@@ -178,9 +178,7 @@ namespace MerchantBLLWPF.Modelos
                         // Compares the enum name, so only HTTP 201 matches this branch.
                         if (response.StatusCode.ToString() == "Created")
                         {
-                            // Both branches return, so only the first line item of the first
-                            // fulfillment order is ever posted.
-                            return false;
+                            // Continues with the remaining line items.
 
                         }
                         else
@@ -190,7 +188,7 @@ namespace MerchantBLLWPF.Modelos
                     }
 
                 }
-                // Reached only when there are no fulfillment orders or no line items.
+                // Also reached when every line item was posted.
                 return false;
             }
             catch (Exception ex)
