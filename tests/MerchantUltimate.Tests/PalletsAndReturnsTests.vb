@@ -93,27 +93,78 @@ Public Class PalletsAndReturnsTests
         Using boxes As New Dialogs
             list.Show()
             Assert.True(list.WarehouseIdCB.Items.Count > 0)
-            list.chb_FilterByAll.Checked = True
-            list.chb_FilterByDate.Checked = False
-            list.SearchTxt.Text = "B" & n
-            list.BtnBuscarPallets.PerformClick()
-            Assert.Equal("B" & n, list.dgvPalletsList.Rows(0).Cells("#Pallet").Value)
-            Raise(list.dgvPalletsList, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
-
-            Dim detail As Global.MerchantBLLWinForm.DetallePallet = Application.OpenForms.OfType(Of Global.MerchantBLLWinForm.DetallePallet)().Single(Function(d) d.Pallet = "B" & n)
-            Field(Of ComboBox)(detail, "CbmAcciones").SelectedItem = "Seleccionar"
-            Field(Of Button)(detail, "btnAplicar").PerformClick()
-            Field(Of ComboBox)(detail, "CbmAcciones").SelectedItem = "Transferir"
-            Field(Of ComboBox)(detail, "cmbAlmacen").SelectedItem = "Sydarex Stock"
-            Field(Of Button)(detail, "btnAplicar").PerformClick()
+            TransferToSydarexStock(list, "B" & n)
             Assert.Contains(boxes.Shown, Function(t) t.Contains("La transferencia terminó correctamente."))
-            detail.Close()
         End Using
         list.Close()
 
         Assert.Equal("2|3", Sql("SELECT CONCAT(SUM(IF(location_id = 412, quantity, 0)), '|', SUM(IF(location_id = 4, quantity, 0))) FROM product_location WHERE product_id = @p0", n))
         Assert.Equal("-3,3", Sql("SELECT GROUP_CONCAT(quantity ORDER BY stock_move_id) FROM stock_move WHERE product_id = @p0 AND source = @p1 AND move_type_id = 2", n, pallet))
         Assert.Equal("412|4|Transferido Correctamente|3", Sql("SELECT CONCAT(d.source_location_id, '|', d.destination_location_id, '|', d.transfer_status, '|', h.pallet_status_id) FROM pallet_detail d JOIN pallet_header h ON h.id = d.id_pallet_header WHERE h.id = @p0", pallet))
+    End Sub
+
+    ' Listado de pallets: the pallet found by its batch and opened with a double-click; its lines
+    ' ticked with Seleccionar and moved to Sydarex stock with Transferir, after the given actions.
+    Private Shared Sub TransferToSydarexStock(list As Global.MerchantUltimate.WarehouseListPalletsCancelled, batch As String, ParamArray before() As String)
+        list.chb_FilterByAll.Checked = True
+        list.chb_FilterByDate.Checked = False
+        list.SearchTxt.Text = batch
+        list.BtnBuscarPallets.PerformClick()
+        Assert.Equal(batch, list.dgvPalletsList.Rows(0).Cells("#Pallet").Value)
+        Raise(list.dgvPalletsList, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
+
+        Dim detail As Global.MerchantBLLWinForm.DetallePallet = Application.OpenForms.OfType(Of Global.MerchantBLLWinForm.DetallePallet)().Single(Function(d) d.Pallet = batch)
+        For Each action In before.Concat({"Seleccionar", "Transferir"})
+            Field(Of ComboBox)(detail, "CbmAcciones").SelectedItem = action
+            Field(Of ComboBox)(detail, "cmbAlmacen").SelectedItem = "Sydarex Stock"
+            Field(Of Button)(detail, "btnAplicar").PerformClick()
+        Next
+        detail.Close()
+    End Sub
+
+    ' After Exportar PDF (which takes the tick column off the grid while it writes), a line whose bar
+    ' code no product has shows its error and the next line goes on: a line of another supplier than
+    ' 86 is moved from the location that holds its stock (413); the pallet stays open.
+    <Fact>
+    Public Sub PalletLinesAreTransferredFromTheirStockAfterAnExport()
+        Dim code As String = NewProduct(n, 1)
+        Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 413, 5)", n)
+        Dim pallet As String = Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, user_id_entrega, user_id_recibe, warehouse_id) VALUES (3, CONCAT('B', @p0), NOW(), 1, 187, 34); SELECT LAST_INSERT_ID()", n)
+        Sql("INSERT INTO pallet_detail (id_pallet_header, codebar, sku, seller_sku, supplier_id, cantidad, product_name) VALUES (@p0, CONCAT('X', @p2), @p2, '', 1, 1, 'Batidora'), (@p0, @p1, @p2, CONCAT('S-', @p2), 1, 3, 'Batidora')", pallet, code, n)
+
+        Dim list As New Global.MerchantUltimate.WarehouseListPalletsCancelled
+        list.UserId = "1"
+        list.UserName = "admin@merchant.mx"
+        list.ds_userinfo = UserInfo
+        Using boxes As New Dialogs
+            list.Show()
+            TransferToSydarexStock(list, "B" & n, "Exportar PDF")
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("There is no row at position 0"))
+        End Using
+        list.Close()
+
+        Assert.Equal("2|3", Sql("SELECT CONCAT(SUM(IF(location_id = 413, quantity, 0)), '|', SUM(IF(location_id = 4, quantity, 0))) FROM product_location WHERE product_id = @p0", n))
+        Assert.Equal("413|4|Transferido Correctamente|1", Sql("SELECT CONCAT(d.source_location_id, '|', d.destination_location_id, '|', d.transfer_status, '|', h.pallet_status_id) FROM pallet_detail d JOIN pallet_header h ON h.id = d.id_pallet_header WHERE h.id = @p0 AND d.codebar = @p1", pallet, code))
+    End Sub
+
+    ' A pallet whose one line has no stock at the returns locations keeps its status; the line keeps why.
+    <Fact>
+    Public Sub PalletWhoseLineHasNoStockStaysOpen()
+        Dim code As String = NewProduct(n, 1)
+        Dim pallet As String = Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, user_id_entrega, user_id_recibe, warehouse_id) VALUES (3, CONCAT('B', @p0), NOW(), 1, 187, 34); SELECT LAST_INSERT_ID()", n)
+        Sql("INSERT INTO pallet_detail (id_pallet_header, codebar, sku, seller_sku, supplier_id, cantidad, product_name) VALUES (@p0, @p1, @p2, CONCAT('S-', @p2), 1, 3, 'Batidora')", pallet, code, n)
+
+        Dim list As New Global.MerchantUltimate.WarehouseListPalletsCancelled
+        list.UserId = "1"
+        list.UserName = "admin@merchant.mx"
+        list.ds_userinfo = UserInfo
+        Using boxes As New Dialogs
+            list.Show()
+            TransferToSydarexStock(list, "B" & n)
+        End Using
+        list.Close()
+
+        Assert.Equal("El producto" & n & "No cuenta con stock en Sydarex Garantias, ni CTI Garantias|1", Sql("SELECT CONCAT(d.transfer_status, '|', h.pallet_status_id) FROM pallet_detail d JOIN pallet_header h ON h.id = d.id_pallet_header WHERE h.id = @p0", pallet))
     End Sub
 
     ' Control de PIAS y PIRAS: a cancelled order's scan lists its lines; Guardar saves them as a
