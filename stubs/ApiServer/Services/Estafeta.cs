@@ -1,6 +1,6 @@
 // Stand-in for the Estafeta SOAP web services (replaces EstafetaLabel createLabel, the
 // FrecuenciaCotizador rate service and the ExecuteQuery tracking service) for 003 ModelEstafeta.vb
-// (_createEstafetaLabel, _getEstafetaRate, _getEstafetaTracking) and BitacoraVentas.5.vb.
+// (_createEstafetaLabel, _getEstafetaRate, _getEstafetaTracking) and BitacoraVentas.GridActions.vb.
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_ESTAFETACREATELABEL     -> http://127.0.0.1:8089/estafeta/label

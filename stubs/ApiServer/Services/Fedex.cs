@@ -1,7 +1,8 @@
 // Stand-in for FedEx (replaces the FedEx REST APIs — OAuth token, rate quotes, ship, track — and the
 // in-house FedEx proxy that ModelFedex's _getFedexRate/_createFedexLabel/_getFedexShippingStatus
 // post flat JSON to) for 003 ModelFedex.vb (GetFedexRateByZip, RefreshToken, REST_FEDEX, _get*/_create*),
-// ShippmentReturnList.FedexQuoteAndCreateLabel.vb, BitacoraVentas.5.vb, SaleOrderDetailForm.LabelActionsAndReturns.vb and the Fedex carrier class.
+// ShippmentReturnList.FedexQuoteAndCreateLabel.vb, BitacoraVentas.GridActions.vb,
+// SaleOrderDetailForm.LabelActionsAndReturns.vb and the Fedex carrier class.
 //
 // Settings that point here (m_configuration name -> value):
 //   TOKEN-URL-FEDEX                 -> http://127.0.0.1:8089/fedex/oauth/token

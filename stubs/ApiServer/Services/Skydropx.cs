@@ -1,6 +1,6 @@
 // Stand-in for Skydropx ("SrEnvios"; replaces api.skydropx.com quotations and the Skydropx
 // radar tracking service) for 003 ModelSrEnvios.vb (_getSrEnviosQuote, QuoteByZip,
-// _getSrEnviosShippingEstatus) and BitacoraVentas.5.vb.
+// _getSrEnviosShippingEstatus) and BitacoraVentas.GridActions.vb.
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_SKYDROPQUOTATION -> http://127.0.0.1:8089/skydropx/v1/quotations
