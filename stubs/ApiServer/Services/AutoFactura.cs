@@ -1,6 +1,6 @@
 // Stand-in for the AutoFactura self-invoicing portal (replaces the web portal where a customer
 // invoices his own ticket) for 001 Invoicing/clsAutoFactura.cs (Enviar), called from
-// BitacoraFacturacionListo.4.vb, BitacoraVentasCS.4.vb, SaleOrderDetailForm.OrderChangesAndAutoFactura/.ReFactura.vb and
+// BitacoraFacturacionListo.4.vb, BitacoraVentasCS.AutoFacturaSend.vb, SaleOrderDetailForm.OrderChangesAndAutoFactura/.ReFactura.vb and
 // clsImportaExcel.EnviaAF.
 //
 // Settings that point here (m_configuration name -> value):

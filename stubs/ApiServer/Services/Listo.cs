@@ -1,6 +1,6 @@
 // Stand-in for the Listo e-invoicing API (replaces its CFDI 4.0 XML generation, the private-key
 // vault signature, the certification (timbrado), the invoice export, file download, cancellation
-// and e-mail) for 003 ModelListoFac.vb, BitacoraFacturacionListo(s).vb, BitacoraVentasCS.6.vb,
+// and e-mail) for 003 ModelListoFac.vb, BitacoraFacturacionListo(s).vb, BitacoraVentasCS.ListoInvoice.vb,
 // SaleOrderDetailForm.LabelUploadsAndListoInvoices.vb and 001 Invoicing/clsListo.cs.
 //
 // Settings that point here (m_configuration name -> value):
