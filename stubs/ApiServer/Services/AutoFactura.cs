@@ -1,7 +1,7 @@
 // Stand-in for the AutoFactura self-invoicing portal (replaces the web portal where a customer
 // invoices his own ticket) for 001 Invoicing/clsAutoFactura.cs (Enviar), called from
-// BitacoraFacturacionListo.4.vb, BitacoraVentasCS.AutoFacturaSend.vb, SaleOrderDetailForm.OrderChangesAndAutoFactura/.ReFactura.vb and
-// clsImportaExcel.EnviaAF.
+// BitacoraFacturacionListo.GridActionsAndNoConsolidado.vb, BitacoraVentasCS.AutoFacturaSend.vb,
+// SaleOrderDetailForm.OrderChangesAndAutoFactura/.ReFactura.vb and clsImportaExcel.EnviaAF.
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_IXVARIOAUTOFACTURA -> http://127.0.0.1:8089/autofactura/

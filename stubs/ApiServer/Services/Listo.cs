@@ -1,7 +1,8 @@
 // Stand-in for the Listo e-invoicing API (replaces its CFDI 4.0 XML generation, the private-key
 // vault signature, the certification (timbrado), the invoice export, file download, cancellation
-// and e-mail) for 003 ModelListoFac.vb, BitacoraFacturacionListo(s).vb, BitacoraVentasCS.ListoInvoice.vb,
-// SaleOrderDetailForm.LabelUploadsAndListoInvoices.vb and 001 Invoicing/clsListo.cs.
+// and e-mail) for 003 ModelListoFac.vb, BitacoraFacturacionListo.InvoiceActions/.ListoSendAndInvoice.vb,
+// BitacoraVentasCS.ListoInvoice.vb, SaleOrderDetailForm.LabelUploadsAndListoInvoices.vb and 001
+// Invoicing/clsListo.cs.
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_LISTO_API_URL_PROD, ENDPOINT_LISTO_API_URL_DES -> http://127.0.0.1:8089/listo/api/
