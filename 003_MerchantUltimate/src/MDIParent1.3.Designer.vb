@@ -1,4 +1,0 @@
-Partial Class MDIParent1
-    Inherits Telerik.WinControls.UI.RadForm
-
-End Class
