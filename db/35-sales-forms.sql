@@ -1,4 +1,4 @@
--- Sales forms (#13): what the new forms read that no table held yet.
+-- Sales forms: what the new forms read that no table held yet.
 
 -- PurchaseOrderCancelList: the reasons a purchase order is cancelled; action_order is the
 -- cancel type kept in purchase_order_header.cancel_type.

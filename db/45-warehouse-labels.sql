@@ -1,4 +1,4 @@
--- Warehouse labels and picking (#12, #17): the switches WarehouseDeliveryOrderListByWarehouse(New)
+-- Warehouse labels and picking: the switches WarehouseDeliveryOrderListByWarehouse(New)
 -- reads on Load into its habilita_* fields (the new picking list for the ticked orders, its print
 -- for the user's warehouse 34 CTI / 11 Sydarex / 51 Sydarex 2 / 0 all, and the kit and cart detail
 -- pages of the labels). A missing row reads as 0 (off).

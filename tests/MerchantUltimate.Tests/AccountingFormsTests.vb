@@ -1,4 +1,4 @@
-' The accounting, log, refund, return and RedPack folio forms (#16), created as the program creates
+' The accounting, log, refund, return and RedPack folio forms, created as the program creates
 ' them (the My.Forms default instance), against the MariaDB that .ci/run loaded. Each test makes its
 ' own rows under fresh ids; the forms' message boxes are answered by MessageBoxes.
 Public Class AccountingFormsTests

@@ -1,4 +1,4 @@
-' The carriers (#7) through their classes, as ShippmentReturnList (quote, then the chosen row's label),
+' The carriers through their classes, as ShippmentReturnList (quote, then the chosen row's label),
 ' ShippmentQuoteSKU and ShipmentMonitorService (tracking) use them, against the stand-in server.
 ' Each test makes its own order and writes the carrier's credentials pointing at the server.
 Partial Public Class CarrierTests

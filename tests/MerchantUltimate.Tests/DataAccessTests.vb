@@ -1,4 +1,4 @@
-' Data access (#3) through ModelMain and ModelReturns as the forms call them (clsConexion and
+' Data access through ModelMain and ModelReturns as the forms call them (clsConexion and
 ' clsConexionTransaccion underneath), against the MariaDB that .ci/run loaded. Each test makes its
 ' own rows under fresh names and ids.
 Public Class DataAccessTests

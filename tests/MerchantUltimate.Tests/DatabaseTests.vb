@@ -1,4 +1,4 @@
-' The database (#4): db/*.sql loaded in name order into an empty database of the test's own, and a
+' The database: db/*.sql loaded in name order into an empty database of the test's own, and a
 ' given query of each area run there through ModelMain, so that a broken db file fails CI.
 ' db/load.sh is not used: it drops and recreates merchantdao, which the other tests share. The
 ' files go through the mysql client as load.sh sends them, with the merchantdao schema named

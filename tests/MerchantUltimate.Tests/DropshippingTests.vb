@@ -1,7 +1,7 @@
-' The CTI CargoWise sender (ModelDropshippingCtiGroup, #5: its Order/Receipt URL from
+' The CTI CargoWise sender (ModelDropshippingCtiGroup: its Order/Receipt URL from
 ' ENDPOINT_CTIGROUP_CARGOWISE) through its callers: WarehouseDeliveryOrderList assigning an order to
 ' CTI (34) and PurchaseOrderList "Enviar a CTI-CW", against the stand-in server. Salidas' purchase
-' order and dropshipping actions (#23): CrearOC, DropMikels-*, Dropshipping and ReenvioDrop.
+' order and dropshipping actions: CrearOC, DropMikels-*, Dropshipping and ReenvioDrop.
 Public Class DropshippingTests
 
     Private ReadOnly n As Integer = 740000000 + Rnd.Next(10000000)

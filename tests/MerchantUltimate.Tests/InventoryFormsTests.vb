@@ -1,4 +1,4 @@
-' The inventory forms of #14 as the program opens them (My.Forms default instances), against the
+' The inventory forms as the program opens them (My.Forms default instances), against the
 ' MariaDB that .ci/run loaded. Each test makes its own product, stock and documents under fresh ids.
 Public Class InventoryFormsTests
     Implements IDisposable

@@ -1,4 +1,4 @@
-' The outbound forms of #15 (picking, packing, shipping, pre-orders, fiscal destruction,
+' The outbound forms (picking, packing, shipping, pre-orders, fiscal destruction,
 ' selection dialog, shipment monitor), created as the program creates them and driven through their
 ' controls and handlers, against the MariaDB that .ci/run loaded. Each test makes its own rows.
 Public Class OutboundFormsTests

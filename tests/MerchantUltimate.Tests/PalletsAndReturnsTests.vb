@@ -1,4 +1,4 @@
-' MerchantBLLWinForm (#10): the pallet and return forms, created as MDIParent1's menu handlers
+' MerchantBLLWinForm: the pallet and return forms, created as MDIParent1's menu handlers
 ' create them (New, then UserId/UserName/ds_userinfo or User_ID), with their data access
 ' (AD_ControlPiasPiras, AD_DetallePallet, AD_ListadoPallets, AD_BuscaFenvevia) against the MariaDB
 ' that .ci/run loaded. Each test makes its own rows under fresh ids; the forms' message boxes are

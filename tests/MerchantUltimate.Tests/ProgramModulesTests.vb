@@ -1,4 +1,4 @@
-' The program modules (#11) as the forms call them, against the MariaDB that .ci/run loaded.
+' The program modules as the forms call them, against the MariaDB that .ci/run loaded.
 ' Each test makes its own order/purchase/transfer rows under fresh ids.
 Public Class ProgramModulesTests
 

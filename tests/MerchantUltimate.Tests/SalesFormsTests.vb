@@ -1,4 +1,4 @@
-' The sales, product, purchase and catalogue forms (#13), created as the program creates them (the
+' The sales, product, purchase and catalogue forms, created as the program creates them (the
 ' My.Forms default instance or New), against the MariaDB that .ci/run loaded. Each test makes its own
 ' rows under fresh ids; the forms' message boxes are answered by Dialogs.
 Public Class SalesFormsTests

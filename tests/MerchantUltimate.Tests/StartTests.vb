@@ -1,4 +1,4 @@
-' The start (#18): the main window as My.Application creates it, its login and its menu, against the
+' The start: the main window as My.Application creates it, its login and its menu, against the
 ' MariaDB that .ci/run loaded (seeded user admin@merchant.mx / merchant, user_id 1).
 Public Class StartTests
     Implements IDisposable
@@ -160,7 +160,7 @@ Public Class StartTests
         main.Close()
     End Sub
 
-    ' Logistica Inversa > Busqueda (#23) opens the return search, which finds a return by its tracking
+    ' Logistica Inversa > Busqueda opens the return search, which finds a return by its tracking
     ' number.
     <Fact>
     Public Sub BusquedaFindsAReturnByItsTrackingNumber()
@@ -177,7 +177,7 @@ Public Class StartTests
         main.Close()
     End Sub
 
-    ' ---- Form events (#17), through the forms as the program opens them. ----
+    ' ---- Form events, through the forms as the program opens them. ----
 
     ' An order of two lines in one cart, opened as the lists open it: their double-click fills the
     ' detail form's fields (the kit tab goes when the line is no kit), then shows it.

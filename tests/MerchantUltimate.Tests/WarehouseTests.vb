@@ -1,5 +1,5 @@
-' ModelWarehouse's labels, picking lists and shipment manifest (#12) and the delivery-order lists'
-' Load and Aplicar (#17), as the warehouse forms call them, against the MariaDB and stand-in server
+' ModelWarehouse's labels, picking lists and shipment manifest and the delivery-order lists'
+' Load and Aplicar, as the warehouse forms call them, against the MariaDB and stand-in server
 ' that .ci/run started. Each test makes its own order under a fresh id.
 Public Class WarehouseTests
 
