@@ -127,7 +127,7 @@ namespace MerchantBLLWPF.Modelos
                     };
                 // The 'T' and 'Z' in the format are literal characters around the UTC time, which
                 // gives the shape yyyy-MM-ddTHH:mm:ss.fffZ.
-                string result_unix = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffZ");
+                string ship_date = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffZ");
 
                 requestConfirmAMZ body = new requestConfirmAMZ
                 {
@@ -139,7 +139,7 @@ namespace MerchantBLLWPF.Modelos
                         carrierName = carrier_name,
                         shippingMethod = "SHIPPING",
                         trackingNumber = tracking_number,
-                        shipDate = result_unix,
+                        shipDate = ship_date,
                         orderItems = new List<OrderItem_> {
                             new OrderItem_() {
                                 orderItemId = OrderID,
