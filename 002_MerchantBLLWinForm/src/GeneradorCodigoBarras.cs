@@ -80,7 +80,7 @@ namespace MerchantBLLWinForm
             if (!Generar()) return;
             PdfPrint pdfPrint = new PdfPrint("demoCompany", "demoKey");
             pdfPrint.PrinterName = Convert.ToString(ds_userinfo.Tables[0].Rows[0]["printer1"]);
-            pdfPrint.Copies = (short)1;
+            pdfPrint.Copies = 1;
             pdfPrint.Scale = PdfPrint.ScaleTypes.Normal;
             pdfPrint.Print(archivo);
         }

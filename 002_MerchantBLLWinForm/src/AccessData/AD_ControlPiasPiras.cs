@@ -196,7 +196,7 @@ namespace MerchantBLLWinForm.AccessData
                 }
                 catch (Exception ex)
                 {
-                    return ex.Message.ToString();
+                    return ex.Message;
                 }
             }
             return message;
