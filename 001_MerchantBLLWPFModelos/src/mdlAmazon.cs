@@ -40,7 +40,6 @@ namespace MerchantBLLWPF.Modelos
         {
             string url_api = string.Empty;
             clsConexion ocon = new clsConexion();
-            RestClient LoginClient = new RestClient();
             try
             {
                 DataTable minfo_api = ocon.TraeDataTable("select `value` from m_configuration where name='ENPOINT-API-TOKEN-AMZ'", new MySqlConnector.MySqlParameter[0], CommandType.Text);

@@ -72,7 +72,6 @@ namespace MerchantBLLWPF.Modelos
         public string ConfirmDramelio(string tracking, string carrier_name, string reference, int qty, string item_id, string so)
         {
             clsConexion conc = new clsConexion();
-            UtilsHelper helper = new UtilsHelper();
 
             try
             {
