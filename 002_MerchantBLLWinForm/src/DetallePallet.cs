@@ -323,7 +323,7 @@ namespace MerchantBLLWinForm
             printersettings = null;
             {
                 pdfPrint.PrinterName = printer;
-                pdfPrint.Copies = (short)1;
+                pdfPrint.Copies = 1;
                 pdfPrint.IsLandscape = true;
                 // range is only assigned at its declaration, so this test always holds and only
                 // page 1 is sent to the printer.
