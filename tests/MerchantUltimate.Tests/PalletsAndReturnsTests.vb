@@ -83,29 +83,34 @@ Public Class PalletsAndReturnsTests
     Public Sub PalletFromTheListIsTransferredToStock()
         Dim code As String = NewProduct(n, 86)
         Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 412, 5)", n)
-        Dim pallet As String = Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, user_id_entrega, user_id_recibe, warehouse_id) VALUES (3, CONCAT('B', @p0), NOW(), 1, 187, 34); SELECT LAST_INSERT_ID()", n)
+        Dim pallet As String = NewPallet()
         Sql("INSERT INTO pallet_detail (id_pallet_header, codebar, sku, seller_sku, supplier_id, cantidad, product_name) VALUES (@p0, @p1, @p2, CONCAT('S-', @p2), 86, 3, 'Batidora')", pallet, code, n)
 
-        Dim list As New Global.MerchantUltimate.WarehouseListPalletsCancelled
-        list.UserId = "1"
-        list.UserName = "admin@merchant.mx"
-        list.ds_userinfo = UserInfo
         Using boxes As New Dialogs
-            list.Show()
-            Assert.True(list.WarehouseIdCB.Items.Count > 0)
-            TransferToSydarexStock(list, "B" & n)
+            TransferToSydarexStock()
             Assert.Contains(boxes.Shown, Function(t) t.Contains("La transferencia terminó correctamente."))
         End Using
-        list.Close()
 
         Assert.Equal("2|3", Sql("SELECT CONCAT(SUM(IF(location_id = 412, quantity, 0)), '|', SUM(IF(location_id = 4, quantity, 0))) FROM product_location WHERE product_id = @p0", n))
         Assert.Equal("-3,3", Sql("SELECT GROUP_CONCAT(quantity ORDER BY stock_move_id) FROM stock_move WHERE product_id = @p0 AND source = @p1 AND move_type_id = 2", n, pallet))
         Assert.Equal("412|4|Transferido Correctamente|3", Sql("SELECT CONCAT(d.source_location_id, '|', d.destination_location_id, '|', d.transfer_status, '|', h.pallet_status_id) FROM pallet_detail d JOIN pallet_header h ON h.id = d.id_pallet_header WHERE h.id = @p0", pallet))
     End Sub
 
-    ' Listado de pallets: the pallet found by its batch and opened with a double-click; its lines
+    ' A cancelled pallet "B<n>" delivered by user 1 to user 187 at warehouse 34; its id.
+    Private Function NewPallet() As String
+        Return Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, user_id_entrega, user_id_recibe, warehouse_id) VALUES (3, CONCAT('B', @p0), NOW(), 1, 187, 34); SELECT LAST_INSERT_ID()", n)
+    End Function
+
+    ' Listado de pallets: pallet "B<n>" found by its batch and opened with a double-click; its lines
     ' ticked with Seleccionar and moved to Sydarex stock with Transferir, after the given actions.
-    Private Shared Sub TransferToSydarexStock(list As Global.MerchantUltimate.WarehouseListPalletsCancelled, batch As String, ParamArray before() As String)
+    Private Sub TransferToSydarexStock(ParamArray before() As String)
+        Dim batch As String = "B" & n
+        Dim list As New Global.MerchantUltimate.WarehouseListPalletsCancelled
+        list.UserId = "1"
+        list.UserName = "admin@merchant.mx"
+        list.ds_userinfo = UserInfo
+        list.Show()
+        Assert.True(list.WarehouseIdCB.Items.Count > 0)
         list.chb_FilterByAll.Checked = True
         list.chb_FilterByDate.Checked = False
         list.SearchTxt.Text = batch
@@ -120,6 +125,7 @@ Public Class PalletsAndReturnsTests
             Field(Of Button)(detail, "btnAplicar").PerformClick()
         Next
         detail.Close()
+        list.Close()
     End Sub
 
     ' After Exportar PDF (which takes the tick column off the grid while it writes), a line whose bar
@@ -129,19 +135,13 @@ Public Class PalletsAndReturnsTests
     Public Sub PalletLinesAreTransferredFromTheirStockAfterAnExport()
         Dim code As String = NewProduct(n, 1)
         Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 413, 5)", n)
-        Dim pallet As String = Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, user_id_entrega, user_id_recibe, warehouse_id) VALUES (3, CONCAT('B', @p0), NOW(), 1, 187, 34); SELECT LAST_INSERT_ID()", n)
+        Dim pallet As String = NewPallet()
         Sql("INSERT INTO pallet_detail (id_pallet_header, codebar, sku, seller_sku, supplier_id, cantidad, product_name) VALUES (@p0, CONCAT('X', @p2), @p2, '', 1, 1, 'Batidora'), (@p0, @p1, @p2, CONCAT('S-', @p2), 1, 3, 'Batidora')", pallet, code, n)
 
-        Dim list As New Global.MerchantUltimate.WarehouseListPalletsCancelled
-        list.UserId = "1"
-        list.UserName = "admin@merchant.mx"
-        list.ds_userinfo = UserInfo
         Using boxes As New Dialogs
-            list.Show()
-            TransferToSydarexStock(list, "B" & n, "Exportar PDF")
+            TransferToSydarexStock("Exportar PDF")
             Assert.Contains(boxes.Shown, Function(t) t.Contains("There is no row at position 0"))
         End Using
-        list.Close()
 
         Assert.Equal("2|3", Sql("SELECT CONCAT(SUM(IF(location_id = 413, quantity, 0)), '|', SUM(IF(location_id = 4, quantity, 0))) FROM product_location WHERE product_id = @p0", n))
         Assert.Equal("413|4|Transferido Correctamente|1", Sql("SELECT CONCAT(d.source_location_id, '|', d.destination_location_id, '|', d.transfer_status, '|', h.pallet_status_id) FROM pallet_detail d JOIN pallet_header h ON h.id = d.id_pallet_header WHERE h.id = @p0 AND d.codebar = @p1", pallet, code))
@@ -151,18 +151,12 @@ Public Class PalletsAndReturnsTests
     <Fact>
     Public Sub PalletWhoseLineHasNoStockStaysOpen()
         Dim code As String = NewProduct(n, 1)
-        Dim pallet As String = Sql("INSERT INTO pallet_header (id_pallet_type, batch, fecha_recepcion, user_id_entrega, user_id_recibe, warehouse_id) VALUES (3, CONCAT('B', @p0), NOW(), 1, 187, 34); SELECT LAST_INSERT_ID()", n)
+        Dim pallet As String = NewPallet()
         Sql("INSERT INTO pallet_detail (id_pallet_header, codebar, sku, seller_sku, supplier_id, cantidad, product_name) VALUES (@p0, @p1, @p2, CONCAT('S-', @p2), 1, 3, 'Batidora')", pallet, code, n)
 
-        Dim list As New Global.MerchantUltimate.WarehouseListPalletsCancelled
-        list.UserId = "1"
-        list.UserName = "admin@merchant.mx"
-        list.ds_userinfo = UserInfo
-        Using boxes As New Dialogs
-            list.Show()
-            TransferToSydarexStock(list, "B" & n)
+        Using New Dialogs
+            TransferToSydarexStock()
         End Using
-        list.Close()
 
         Assert.Equal("El producto" & n & "No cuenta con stock en Sydarex Garantias, ni CTI Garantias|1", Sql("SELECT CONCAT(d.transfer_status, '|', h.pallet_status_id) FROM pallet_detail d JOIN pallet_header h ON h.id = d.id_pallet_header WHERE h.id = @p0", pallet))
     End Sub
