@@ -251,9 +251,9 @@ Partial Public Class AMPM
         Try
             ' ServiceType must hold "id,name" as built by the quote row. Without a comma the index
             ' fails, and the label is not created.
-            Dim tssResource As String() = Order.ServiceType.Split(",")
-            Order.ServiceId = tssResource(0)
-            Order.ServiceType = tssResource(1)
+            Dim serviceParts As String() = Order.ServiceType.Split(",")
+            Order.ServiceId = serviceParts(0)
+            Order.ServiceType = serviceParts(1)
 
             'GENERAR PETICION DE CREAR LA GUIA
             GenerateRequestShipment()

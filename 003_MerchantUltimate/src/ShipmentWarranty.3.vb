@@ -113,8 +113,8 @@ Partial Public Class ShipmentWarranty
                 Exit Sub
             End If
             Dim depth As Double = info_product.Rows(0).Item("length")
-            Dim collyhost As Double = (info_product.Rows(0).Item("length") * info_product.Rows(0).Item("width") * info_product.Rows(0).Item("height")) / 5000
-            collyhost = Math.Ceiling(collyhost)
+            Dim volume As Double = (info_product.Rows(0).Item("length") * info_product.Rows(0).Item("width") * info_product.Rows(0).Item("height")) / 5000
+            volume = Math.Ceiling(volume)
 
             ' The route is appended without a separator, so the configured endpoint must already
             ' end with a slash.

@@ -40,7 +40,7 @@ Partial Public Class ShippmentReturnList
 
     Sub _getCheaper()
         Dim numFila As Integer = 0
-        Dim CBaultCost As Decimal = 0
+        Dim CMinCost As Decimal = 0
         Dim CNewCost As Decimal = 0
         ' Nothing is highlighted unless the grid has at least two rows.
         If DataGridViewSrEnvios.Rows.Count > 1 Then
@@ -50,14 +50,14 @@ Partial Public Class ShippmentReturnList
                 CNewCost = DataGridViewSrEnvios.Rows(count).Cells("total_pricing").Value.ToString().Replace(" ", String.Empty)
                 ' A cost of zero counts as unset, so a zero-priced row is replaced by the next row
                 ' and is never kept as cheapest.
-                If CBaultCost <> 0 Then
+                If CMinCost <> 0 Then
                     ' The strict comparison keeps the first row among equal prices.
-                    If CNewCost < CBaultCost Then
-                        CBaultCost = CNewCost
+                    If CNewCost < CMinCost Then
+                        CMinCost = CNewCost
                         numFila = count
                     End If
                 Else
-                    CBaultCost = CNewCost
+                    CMinCost = CNewCost
                     numFila = count
                 End If
             Next
@@ -93,7 +93,7 @@ Partial Public Class ShippmentReturnList
         myCmd.Parameters.AddWithValue("@user_id_assigned", user_id_assigned)
         folioredpack = _execScalar(myCmd)
 
-        Dim chof As String
+        Dim jsonRequest As String
         Dim volumetricoFloat As Single
         Dim altoCm As Single
         Dim anchoCm As Single
@@ -101,7 +101,7 @@ Partial Public Class ShippmentReturnList
         Dim volumetrico As Single
         Dim kilos As Single
         Dim Trynumero As Single
-        chof = ""
+        jsonRequest = ""
         Try
 
             'Calcula Peso Volumetrico para RedPack
@@ -232,7 +232,7 @@ Partial Public Class ShippmentReturnList
             If redpack_respuesta_to = True Then
                 ' Captured before the call so that the log, including the one in the Catch block,
                 ' holds the request. It stays empty if a failure comes earlier.
-                chof = JsonConvert.SerializeObject(guias)
+                jsonRequest = JsonConvert.SerializeObject(guias)
                 'envia cotización
                 guias = _redpack_client.cotizacionNacional(s_red_pin, s_red_id, True, guias.ToArray).ToList()
                 guia = guias(0)
@@ -250,13 +250,13 @@ Partial Public Class ShippmentReturnList
                 Else
                     RadMessageBox.Show("Error en RedPack: " & guia.resultadoConsumoWS(0).descripcion, "Error RedPack", MessageBoxButtons.OK, RadMessageIcon.Error)
                 End If
-                _addRequestTrack(chof, JsonConvert.SerializeObject(guias), "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Cotizacion RedPack")
+                _addRequestTrack(jsonRequest, JsonConvert.SerializeObject(guias), "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Cotizacion RedPack")
             End If
 
 
         Catch ex As Exception
             mensajeerror = ex.Message
-            _addRequestTrack(chof, mensajeerror, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Error RedPack")
+            _addRequestTrack(jsonRequest, mensajeerror, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Error RedPack")
         End Try
     End Sub
 End Class

@@ -98,7 +98,7 @@ Partial Public Class ShippmentReturnList
                 Exit Function
             Else
                 ' Weight is converted from kilograms to grams here. peso goes to the transport
-                ' document; peso_saaz repeats the same value for the band check.
+                ' document; peso_fisico repeats the same value for the band check.
                 peso = ds2.Tables(0).Rows(0)("weight") * 1000
             End If
 
@@ -132,10 +132,10 @@ Partial Public Class ShippmentReturnList
                 Largo = ds2.Tables(0).Rows(0)("length")
             End If
 
-            Dim peso_saaz As Double = ds2.Tables(0).Rows(0)("weight") * 1000
+            Dim peso_fisico As Double = ds2.Tables(0).Rows(0)("weight") * 1000
 
             ' Volume over 5000 is treated as kilograms, then scaled to grams and rounded up, to
-            ' match peso_saaz. Example: 40 x 30 x 20 = 24000, / 5000 = 4.8, which gives 4800 and
+            ' match peso_fisico. Example: 40 x 30 x 20 = 24000, / 5000 = 4.8, which gives 4800 and
             ' band "xs".
             Dim peso_volumetrico As Double = (ds2.Tables(0).Rows(0)("length") * ds2.Tables(0).Rows(0)("width") * ds2.Tables(0).Rows(0)("height")) / 5000
             peso_volumetrico = peso_volumetrico * 1000
@@ -153,18 +153,18 @@ Partial Public Class ShippmentReturnList
                 datavol = "l"
             End If
 
-            If peso_saaz <= 10000 Then
+            If peso_fisico <= 10000 Then
                 dataprod = "xs"
-            ElseIf peso_saaz <= 15000 Then
+            ElseIf peso_fisico <= 15000 Then
                 dataprod = "s"
-            ElseIf peso_saaz <= 20000 Then
+            ElseIf peso_fisico <= 20000 Then
                 dataprod = "m"
-            ElseIf peso_saaz <= 25000 Then
+            ElseIf peso_fisico <= 25000 Then
                 dataprod = "l"
             End If
 
             If dataprod = "" Or datavol = "" Then
-                RadMessageBox.Show("El tamaño del paquete excede los 25 Kilogramos Fisicos o Volumetricos : " & peso_volumetrico.ToString & "/" & peso_saaz.ToString, "Error", MessageBoxButtons.OK, RadMessageIcon.Error)
+                RadMessageBox.Show("El tamaño del paquete excede los 25 Kilogramos Fisicos o Volumetricos : " & peso_volumetrico.ToString & "/" & peso_fisico.ToString, "Error", MessageBoxButtons.OK, RadMessageIcon.Error)
                 Exit Function
             End If
 

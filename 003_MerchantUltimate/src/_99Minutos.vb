@@ -710,12 +710,12 @@ Public Class _99Minutos
             'Evaluar respuesta del API
 
             If response.StatusCode = Net.HttpStatusCode.OK Then
-                Dim zwitterson As String = response.Content
+                Dim content As String = response.Content
                 ' Drops the first and last characters of the body, so a response of the form
                 ' [{...}] becomes the single object JObject.Parse expects; a body that is not
                 ' wrapped this way fails to parse and the catch returns Nothing.
-                zwitterson = zwitterson.Substring(1, zwitterson.Length - 2)
-                Dim obj_99Minutos_rest As JObject = JObject.Parse(zwitterson)
+                content = content.Substring(1, content.Length - 2)
+                Dim obj_99Minutos_rest As JObject = JObject.Parse(content)
                 Dim jsonadulteado As Response_99Min.Response_99Min = JsonConvert.DeserializeObject(Of Response_99Min.Response_99Min)(obj_99Minutos_rest.ToString(), New JsonSerializerSettings With {.NullValueHandling = NullValueHandling.Ignore})
 
                 'Acontinuaciona validar los response
