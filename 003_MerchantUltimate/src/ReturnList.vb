@@ -460,17 +460,17 @@ Public Class ReturnList
             ' treats as False.
             If DataGridView1.Rows(iny).Cells(0).Value Then
                 myString_1 = ""
-                For satx As Integer = 0 To no_of_cols Step 1
+                For inx As Integer = 0 To no_of_cols Step 1
                     ' Null or empty cells are written as NA so that no field is left blank.
-                    If IsDBNull(DataGridView1.Rows(iny).Cells(satx).Value) Or IsNothing(DataGridView1.Rows(iny).Cells(satx).Value) Then
-                        myString_1 = myString_1 & Replace("NA", csv_separator, "", 1, -1, CompareMethod.Binary) & IIf(satx < no_of_cols, csv_separator, "")
+                    If IsDBNull(DataGridView1.Rows(iny).Cells(inx).Value) Or IsNothing(DataGridView1.Rows(iny).Cells(inx).Value) Then
+                        myString_1 = myString_1 & Replace("NA", csv_separator, "", 1, -1, CompareMethod.Binary) & IIf(inx < no_of_cols, csv_separator, "")
                     Else
-                        append = DataGridView1.Rows(iny).Cells(satx).Value.ToString()
+                        append = DataGridView1.Rows(iny).Cells(inx).Value.ToString()
                         ' CR and LF are stripped so that each grid row stays on a single line of
                         ' the file.
                         append = append.Replace(vbCr, "")
                         append = append.Replace(vbLf, "")
-                        myString_1 = myString_1 & Replace(append, csv_separator, "", 1, -1, CompareMethod.Binary) & IIf(satx < no_of_cols, csv_separator, "")
+                        myString_1 = myString_1 & Replace(append, csv_separator, "", 1, -1, CompareMethod.Binary) & IIf(inx < no_of_cols, csv_separator, "")
                     End If
                 Next
                 file.WriteLine(myString_1)

@@ -2534,7 +2534,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                 Dim code As String
                 Dim TrlinkShip As String
                 Dim cliente As Integer
-                Dim Bunzip As New MySqlCommand
+                Dim cmd As New MySqlCommand
                 Dim DHLextract As New TemplatePaqueteras
                 code = "NA"
 
@@ -2578,7 +2578,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                     Exit Sub
                 End If
 
-                Dim Bunzip As New MySqlCommand
+                Dim cmd As New MySqlCommand
 
                 My.Forms.WarehouseCancelationList.EsCancelacion = True
                 My.Forms.WarehouseCancelationList.ShowDialog()
@@ -2589,7 +2589,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                 End If
 
                 cancel_reason = My.Forms.WarehouseCancelationList.Cancel_Reason
-                Bunzip.Parameters.AddWithValue("@canceled_comments", cancel_reason)
+                cmd.Parameters.AddWithValue("@canceled_comments", cancel_reason)
 
                 Dim l As Integer
                 Dim type As Integer
@@ -2638,15 +2638,15 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
 
                         If aux = True And aux2 = True Then
                             ModelSales._updSaleOrderStatus(sale_order_id, so_detail_id, 5)
-                            Bunzip.CommandText = "UPDATE sale_order_header SET canceled_comments = @canceled_comments WHERE sale_order_id = " & sale_order_id
-                            ModelMain._InsertUpdateData(Bunzip)
+                            cmd.CommandText = "UPDATE sale_order_header SET canceled_comments = @canceled_comments WHERE sale_order_id = " & sale_order_id
+                            ModelMain._InsertUpdateData(cmd)
                         Else
 
                             If type = 1 Or type = 2 Then
                                 If (DataGridView1.Rows(x).Cells("sale_order_status_id").Value = 1 Or DataGridView1.Rows(x).Cells("sale_order_status_id").Value = 5) Then
                                     ModelSales._updSaleOrderStatus(sale_order_id, so_detail_id, 5)
-                                    Bunzip.CommandText = "UPDATE sale_order_header SET canceled_comments = @canceled_comments WHERE sale_order_id = " & sale_order_id
-                                    ModelMain._InsertUpdateData(Bunzip)
+                                    cmd.CommandText = "UPDATE sale_order_header SET canceled_comments = @canceled_comments WHERE sale_order_id = " & sale_order_id
+                                    ModelMain._InsertUpdateData(cmd)
                                 Else
 
                                     If l <> 0 Then
@@ -2664,8 +2664,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             End If
 
                                             ModelSales._updSaleOrderStatus(sale_order_id, so_detail_id, 5)
-                                            Bunzip.CommandText = "UPDATE sale_order_header SET canceled_comments = @canceled_comments WHERE sale_order_id = " & sale_order_id
-                                            ModelMain._InsertUpdateData(Bunzip)
+                                            cmd.CommandText = "UPDATE sale_order_header SET canceled_comments = @canceled_comments WHERE sale_order_id = " & sale_order_id
+                                            ModelMain._InsertUpdateData(cmd)
                                         Else
                                             MsgBox("Este pedido:" & sale_order_id & " no fue cancelado porque se cancelo la accion", MsgBoxStyle.Information, "Aviso")
                                         End If
@@ -2675,20 +2675,20 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
 
                             Else
                                 ModelSales._updSaleOrderStatus(sale_order_id, so_detail_id, 5)
-                                Bunzip.CommandText = "UPDATE sale_order_header SET canceled_comments = @canceled_comments WHERE sale_order_id = " & sale_order_id
-                                ModelMain._InsertUpdateData(Bunzip)
+                                cmd.CommandText = "UPDATE sale_order_header SET canceled_comments = @canceled_comments WHERE sale_order_id = " & sale_order_id
+                                ModelMain._InsertUpdateData(cmd)
 
                             End If
 
                             If customer = 27 Or customer = 87 Or customer = 86 Then
 
-                                Dim BunzipMeli As New MySqlCommand
-                                BunzipMeli.CommandText = "SELECT * FROM m_meliorderitem WHERE meli_oid = @meli_oid;"
-                                BunzipMeli.Parameters.AddWithValue("@meli_oid", reference)
-                                Dim ds As DataTable = ModelMain._GetDataTable(BunzipMeli)
-                                BunzipMeli.CommandText = "SELECT a.new_qty FROM mu_v_meliitemsmerchantstock AS a WHERE a_id = @item_id"
-                                BunzipMeli.Parameters.AddWithValue("@item_id", ds.Rows(0)("item_id"))
-                                Dim actualStock As String = ModelMain._execScalar(BunzipMeli)
+                                Dim cmdMeli As New MySqlCommand
+                                cmdMeli.CommandText = "SELECT * FROM m_meliorderitem WHERE meli_oid = @meli_oid;"
+                                cmdMeli.Parameters.AddWithValue("@meli_oid", reference)
+                                Dim ds As DataTable = ModelMain._GetDataTable(cmdMeli)
+                                cmdMeli.CommandText = "SELECT a.new_qty FROM mu_v_meliitemsmerchantstock AS a WHERE a_id = @item_id"
+                                cmdMeli.Parameters.AddWithValue("@item_id", ds.Rows(0)("item_id"))
+                                Dim actualStock As String = ModelMain._execScalar(cmdMeli)
                                 ModelMeli._Meli_feedback(reference, cancel_reason)
                                 System.Threading.Thread.Sleep(250)
                                 Dim num As Integer = ds.Rows.Count

@@ -16,7 +16,7 @@ Public Class WarehouseListPalletsCancelled
     Dim check As Boolean
     Dim todos As Boolean
     Dim cn As New clsConexion
-    Dim fichaini As Date
+    Dim fechaini As Date
     Dim fechafin As Date
     Dim id_almacen As Integer = 0
     Dim Batch As String = String.Empty
@@ -48,12 +48,12 @@ Public Class WarehouseListPalletsCancelled
 
             ' With nothing selected, SelectedValue is Nothing and this yields 0.
             id_almacen = Convert.ToInt32(WarehouseIdCB.SelectedValue)
-            fichaini = Me.dtpFechaInicio.Value
+            fechaini = Me.dtpFechaInicio.Value
             fechafin = Me.dtpFechaFin.Value
             Batch = SearchTxt.Text
             ' The check compares date and time, so an earlier time on the same day still counts as
             ' after.
-            If fichaini > fechafin Then
+            If fechaini > fechafin Then
                 RadMessageBox.Show("la fecha inicial no puede ser mayor a la fecha final, verifique.", "Error", MessageBoxButtons.OK, RadMessageIcon.Error)
                 Exit Sub
             Else
@@ -62,7 +62,7 @@ Public Class WarehouseListPalletsCancelled
                 ' unchecked.
                 If (chb_FilterByDate.Checked = True) Then check = True Else check = False
                 If (chb_FilterByAll.Checked = True) Then todos = True Else todos = False
-                dtPallets = cnn.GetPalletsCancelled(fichaini, fechafin, check, id_almacen, todos, Batch)
+                dtPallets = cnn.GetPalletsCancelled(fechaini, fechafin, check, id_almacen, todos, Batch)
 
                 If dtPallets.Rows.Count > 0 AndAlso dtPallets IsNot Nothing Then
                     ' The six designer columns have no bound property and stay empty, so they are

@@ -290,8 +290,8 @@ Public Class WarehouseShippingPlanList
                 Dim cellRect As Rectangle = DataGridView1.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False)
                 Dim tooltipPosition As Point = DataGridView1.PointToScreen(New Point(cellRect.X, cellRect.Y))
                 ' ToolTip.Show takes milliseconds, so 2000 keeps the tip up for 2 seconds.
-                Const displaySeconds As Integer = 2000
-                ToolTip1.Show("Nueva Fecha de Cita: " & newDate, Me, DataGridView1.PointToClient(tooltipPosition).X + (cellRect.Width / 2), DataGridView1.PointToClient(tooltipPosition).Y + cellRect.Height + 120, displaySeconds)
+                Const displayMilliseconds As Integer = 2000
+                ToolTip1.Show("Nueva Fecha de Cita: " & newDate, Me, DataGridView1.PointToClient(tooltipPosition).X + (cellRect.Width / 2), DataGridView1.PointToClient(tooltipPosition).Y + cellRect.Height + 120, displayMilliseconds)
             Else
                 ToolTip1.SetToolTip(DataGridView1, "")
             End If
