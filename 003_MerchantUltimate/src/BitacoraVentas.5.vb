@@ -257,7 +257,7 @@ Partial Public Class BitacoraVentas
     Private Sub DataGridView1_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
         If (e.RowIndex >= 0) Then
 
-            Dim earliness As String
+            Dim status As String
             Dim productEstatusNum As Integer
 
             ' Each rule first checks that its column exists, so the grid can be bound to result
@@ -265,13 +265,13 @@ Partial Public Class BitacoraVentas
             If DataGridView1.Columns("mediation_status") Is Nothing Then
 
             Else
-                earliness = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+                status = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
 
-                If earliness = "claim_opened" Or earliness = "dispute_opened" Then
+                If status = "claim_opened" Or status = "dispute_opened" Then
                     DataGridView1.Rows(e.RowIndex).Cells("sale_order_id").Style.BackColor = Color.IndianRed
-                ElseIf earliness = "claim_closed" Or earliness = "dispute_closed" Then
+                ElseIf status = "claim_closed" Or status = "dispute_closed" Then
                     DataGridView1.Rows(e.RowIndex).Cells("sale_order_id").Style.BackColor = Color.LightYellow
-                ElseIf earliness = "return_opened" Or earliness = "return_closed" Then
+                ElseIf status = "return_opened" Or status = "return_closed" Then
                     DataGridView1.Rows(e.RowIndex).Cells("sale_order_id").Style.BackColor = Color.LightSkyBlue
                 Else
                     ' Cell styles persist on the cell, so other statuses reset the colour to White
@@ -287,13 +287,13 @@ Partial Public Class BitacoraVentas
                 If IsDBNull(DataGridView1.Rows(e.RowIndex).Cells("timing").Value) Then
 
                 Else
-                    earliness = DataGridView1.Rows(e.RowIndex).Cells("timing").Value
+                    status = DataGridView1.Rows(e.RowIndex).Cells("timing").Value
 
                     ' "Vencida" shows red and "Por Vencer" shows yellow. Any other text shows
                     ' white.
-                    If earliness = "Vencida" Then
+                    If status = "Vencida" Then
                         DataGridView1.Rows(e.RowIndex).Cells("DaysDiff").Style.BackColor = Color.Red
-                    ElseIf earliness = "Por Vencer" Then
+                    ElseIf status = "Por Vencer" Then
                         DataGridView1.Rows(e.RowIndex).Cells("DaysDiff").Style.BackColor = Color.Yellow
                     Else
                         DataGridView1.Rows(e.RowIndex).Cells("DaysDiff").Style.BackColor = Color.White

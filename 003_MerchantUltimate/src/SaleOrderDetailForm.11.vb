@@ -251,7 +251,7 @@ Partial Public Class SaleOrderDetailForm
 		' Columns are matched by position: index 14 downloads the PDF and 15 the XML, so
 		' reordering grid columns changes which cell triggers which download.
 		If e.ColumnIndex = 14 Then
-			Dim gawr As Object = DataGridView3.CurrentRow.Cells("PDF").Value
+			Dim pdf As Object = DataGridView3.CurrentRow.Cells("PDF").Value
 			ObtieneDocumentos("PDF")
 		ElseIf e.ColumnIndex = 15 Then
 			Dim da As Object = DataGridView3.CurrentRow.Cells("XML").Value
