@@ -492,8 +492,7 @@ Partial Public Class BitacoraVentasCS
             ' The sale order id logged here comes from SaleOrderDetailForm's text box, not from
             ' the rows on this screen.
             _addRequestTrack(ParamsJson, Merch_Listo_Metadata, 0, SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Listo")
-            Dim createGuia As String = ""
-            Return createGuia
+            Return ""
         End Try
     End Function
 

@@ -377,9 +377,8 @@ Module ModelListoFac
         ' Only reached on failure, because a successful response returns above. Successful
         ' generate_xml calls are therefore not tracked here.
         _addRequestTrack(_data, _result, "0", sale_order_id, "Merch Listo")
-        Dim _python As String = ""
 
-        Return _python
+        Return ""
 
     End Function
     ''' <summary>

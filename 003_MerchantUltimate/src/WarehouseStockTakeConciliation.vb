@@ -172,7 +172,6 @@ Public Class WarehouseStockTakeConciliation
         Dim stocktake_id As Integer = StockTakeIDCB.SelectedValue
 
         Dim stocktake_reli As String
-        Dim slicknames As String
         Dim search_text = SearchTxt.Text
         Dim other_search As String = search_text.Replace(",", "','")
         Dim sql_filter As String = ""
@@ -186,7 +185,6 @@ Public Class WarehouseStockTakeConciliation
         End If
 
         stocktake_reli = ""
-        slicknames = ""
         Dim i As Integer = 1
 
         ' ReliDLb is disabled, so its selection is always the full list preselected when the count
@@ -383,9 +381,7 @@ Public Class WarehouseStockTakeConciliation
 
         Dim Cmd As MySqlCommand
         Dim stocktake_reli As String
-        Dim slicknames As String
         stocktake_reli = ""
-        slicknames = ""
 
         Dim i As Integer = 1
 
@@ -785,9 +781,7 @@ Public Class WarehouseStockTakeConciliation
 
         Dim Cmd As MySqlCommand
         Dim stocktake_reli As String
-        Dim slicknames As String
         stocktake_reli = ""
-        slicknames = ""
 
         Dim i As Integer = 1
 
