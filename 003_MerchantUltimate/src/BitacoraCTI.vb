@@ -581,7 +581,7 @@ Public Class BitacoraCTI
                 End If
 
                 If IsDBNull(DataGridView1.Rows(selected_row_id).Cells("shipping_recipient").Value) = True Then
-                    shipping_recipient = CStr("NA")
+                    shipping_recipient = "NA"
                 Else
                     shipping_recipient = CStr(DataGridView1.Rows(selected_row_id).Cells("shipping_recipient").Value)
                 End If
@@ -684,7 +684,7 @@ Public Class BitacoraCTI
                             ' labels_per_page, size_order and rotation come from the carrier match
                             ' above. When no carrier matches, the label is "1-1", unrotated, 2 per
                             ' page.
-                            ModelWarehouse._printLabel_Laser(CInt(sale_order_id), labels_per_page, size_order, label_rotation)
+                            ModelWarehouse._printLabel_Laser(sale_order_id, labels_per_page, size_order, label_rotation)
 
                         Else
                             MsgBox("No se pudo descargar guia pedido: " + CStr(sale_order_id), MsgBoxStyle.Information, "Aviso")
@@ -752,7 +752,7 @@ Public Class BitacoraCTI
                                 labels_per_page = 2
                             End If
 
-                            ModelWarehouse._printLabel_Laser(CInt(sale_order_id), labels_per_page, size_order, label_rotation)
+                            ModelWarehouse._printLabel_Laser(sale_order_id, labels_per_page, size_order, label_rotation)
 
                         End If
 

@@ -87,7 +87,7 @@ Partial Public Class ShippmentReturnList
             End If
 
             If weight_String >= Peso Then
-                dt = CType(weight_String, Single)
+                dt = weight_String
             End If
             If Peso > weight_String Then
                 dt = CType(Peso, Single)
