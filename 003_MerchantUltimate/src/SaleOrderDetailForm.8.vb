@@ -76,7 +76,7 @@ Partial Public Class SaleOrderDetailForm
 
             ' A printed order (status 7) can only be sent again by users with reinvoicing
             ' permission.
-            If Integer.Parse(drOrderDetail.Item("sale_order_detail_status_id").ToString) = 7 Then 'IMPRESO
+            If Integer.Parse(drOrderDetail.Item("sale_order_detail_status_id").ToString) = SaleOrderDetailStatus.Printed Then 'IMPRESO
                 If row("sales_reinvoicing") = 0 Then
                     Throw New Exception("El estatus de esta factura es Impresa. Usted no tiene permiso para enviarla.")
                 End If
