@@ -1,6 +1,6 @@
 -- Catalogues: users, warehouses, locations, statuses, types, customers/channels, carriers,
 -- suppliers and the small lookup tables the forms fill their lists from.
--- Columns are those the program reads or writes (see the SQL in 001, 002 and 003).
+-- Columns are those the program reads or writes (see the SQL in MerchantBLLWPF, MerchantBLLWinForm and MerchantUltimate).
 
 -- The program's users. Login reads the row by email/password; the row is kept in
 -- ModelUser.ds_userinfo and its columns are read across the program.

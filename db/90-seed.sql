@@ -509,7 +509,7 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('ENDPOINT_WM_PANGEA_TOKEN', 'http://127.0.0.1:8089/walmart/v3/token', NOW()),
  ('ENDPOINT_WM_PANGEA_CONFIRMSHIPPING', 'http://127.0.0.1:8089/walmart/v3/orders/', NOW()),
  ('ENDPOINT_EK_ORDERS', 'http://127.0.0.1:8089/elektra/api/oms/pvt/orders/', NOW()),
- -- the marketplace clients of 001 Marketplaces (mdl*): stand-in server
+ -- the marketplace clients of MerchantBLLWPF Marketplaces (mdl*): stand-in server
  ('ENDPOINT_ML_API', 'http://127.0.0.1:8089/mercadolibre', NOW()),
  ('MLM_CLIENT_ID_TOML', 'ml-client-local', NOW()), ('MLM_CLIENT_SECRET_TOML', 'ml-secret-local', NOW()),
  ('MLM_REFRESH_TOKEN_TOML', 'TG-ml-refresh-local', NOW()),

@@ -1,4 +1,4 @@
-' The invoicing, Excel and mail parts of 001 through the program's callers: ModelListoFac
+' The invoicing, Excel and mail parts of MerchantBLLWPF through the program's callers: ModelListoFac
 ' (Listo), SaleOrderDetailForm's AutoFactura button, BitacoraVentasCS's Excel import and the
 ' manifest mail of WarehouseEmbarque, against the stand-in server and its SMTP receiver.
 Public Class InvoicingTests

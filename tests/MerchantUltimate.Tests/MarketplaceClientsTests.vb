@@ -1,4 +1,4 @@
-' The marketplace clients of 001 through the program's callers: BitacoraVentasBalance's
+' The marketplace clients of MerchantBLLWPF through the program's callers: BitacoraVentasBalance's
 ' "ActualizarInfoML", WarehouseDeliveryOrderList's ActualizaEstatus and ModelWarehouse's label
 ' downloads, against the stand-in server. Each test makes its own orders under fresh ids.
 Public Class MarketplaceClientsTests

@@ -1,5 +1,5 @@
 // Stand-in for Amazon Selling Partner API (replaces the Login with Amazon token service and the
-// Orders API shipment confirmation) for 001 mdlAmazon.cs (GetTokenAZ, ShipmentConfirmation).
+// Orders API shipment confirmation) for MerchantBLLWPF mdlAmazon.cs (GetTokenAZ, ShipmentConfirmation).
 //
 // Settings that point here (m_configuration name -> value):
 //   ENPOINT-API-TOKEN-AMZ -> http://127.0.0.1:8089/amazon/auth/o2/token

@@ -1,5 +1,5 @@
 // Stand-in for the AMPM carrier API (replaces AMPM's quote, shipment, label and tracking services)
-// for 003 AMPM.vb (QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus, StatusAMPM).
+// for MerchantUltimate AMPM.vb (QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus, StatusAMPM).
 //
 // Settings that point here (SP_Creator_GetCarrierCredentials('AMPM') title -> value; m_configuration):
 //   UrlQuotes     -> http://127.0.0.1:8089/ampm/api/cotizacion

@@ -1,5 +1,5 @@
 // Stand-in for the AutoFactura self-invoicing portal (replaces the web portal where a customer
-// invoices his own ticket) for 001 Invoicing/clsAutoFactura.cs (Enviar), called from
+// invoices his own ticket) for MerchantBLLWPF Invoicing/clsAutoFactura.cs (Enviar), called from
 // BitacoraFacturacionListo.GridActionsAndNoConsolidado.vb, BitacoraVentasCS.AutoFacturaSend.vb,
 // SaleOrderDetailForm.OrderChangesAndAutoFactura/.ReFactura.vb and clsImportaExcel.EnviaAF.
 //

@@ -1,5 +1,5 @@
 // Stand-in for the Castores carrier API (replaces its token, quote, shipment and tracking services)
-// for 003 Castores.vb (RefreshToken, QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus) and
+// for MerchantUltimate Castores.vb (RefreshToken, QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus) and
 // ShipmentMonitorService (carrier 55).
 //
 // Settings that point here (GetCredentialsDic("CASTORES") title -> value):

@@ -1,4 +1,4 @@
-// Stand-in for the Claro Shop seller API (also Sears and Sanborns, same platform) for 001
+// Stand-in for the Claro Shop seller API (also Sears and Sanborns, same platform) for MerchantBLLWPF
 // Marketplaces/mdlClaro.cs (GetOrder -> pedidos?action=detallepedido, GetLabel -> pedidos?action=guia).
 //
 // Settings that point here (m_configuration name -> value):

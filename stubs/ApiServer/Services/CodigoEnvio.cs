@@ -1,5 +1,5 @@
-// Stand-in for the CODIGO ENVIO API (Moova's B2B API: budgets, shippings, labels) for 003
-// CodigoEnvio.vb (QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus) and 001
+// Stand-in for the CODIGO ENVIO API (Moova's B2B API: budgets, shippings, labels) for MerchantUltimate
+// CodigoEnvio.vb (QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus) and MerchantBLLWPF
 // mdlCodigoEnvio.QuoteByZip (ShippmentQuoteSKU).
 //
 // Settings that point here (GetCredentialsDic("CODIGOENVIO") title -> value):

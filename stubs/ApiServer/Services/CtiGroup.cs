@@ -1,5 +1,5 @@
 // Stand-in for the CTI Group warehouse services (replaces the CTI SOAP order service behind
-// ENDPOINT_CTIGROUP and the CargoWise CTIService.svc Order/Receipt JSON service) for 003
+// ENDPOINT_CTIGROUP and the CargoWise CTIService.svc Order/Receipt JSON service) for MerchantUltimate
 // ModelDropshippingCtiGroup.vb (_sendCti, _sendCtiCargowise, _sendCtiCargowiseOC).
 //
 // Settings that point here:

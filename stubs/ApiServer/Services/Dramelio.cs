@@ -1,5 +1,5 @@
 // Stand-in for the Dramelio marketplace API (replaces its token service and order fulfillment
-// confirmation) for 001 mdlDramelio.cs (TokenDramelio, ConfirmDramelio).
+// confirmation) for MerchantBLLWPF mdlDramelio.cs (TokenDramelio, ConfirmDramelio).
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_DRAMELIO_URL     -> http://127.0.0.1:8089/dramelio/oauth/token?username=@user&password=@password

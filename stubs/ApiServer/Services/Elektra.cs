@@ -1,5 +1,5 @@
 // Stand-in for the Elektra marketplace order API (VTEX OMS; replaces the service behind
-// ENDPOINT_EK_ORDERS) for 003 ModelElektra.vb _EK_starthandling.
+// ENDPOINT_EK_ORDERS) for MerchantUltimate ModelElektra.vb _EK_starthandling.
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_EK_ORDERS -> http://127.0.0.1:8089/elektra/api/oms/pvt/orders/   (the code appends "<ref>/start-handling")

@@ -1,4 +1,4 @@
-// Stand-in for the Elektra (VTEX) app-token login, POST api/vtexid/apptoken/login, for 001
+// Stand-in for the Elektra (VTEX) app-token login, POST api/vtexid/apptoken/login, for MerchantBLLWPF
 // Marketplaces/mdlElektra.cs Login (its GetOrder reads GET …/orders/<id> of Elektra.cs).
 //
 // Settings that point here (m_configuration name -> value):

@@ -1,5 +1,5 @@
 // Stand-in for the EnvioClick API (replaces its quotation, shipment request, tracking and DHL tracking
-// services) for 003 EnvioClick.vb (QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus,
+// services) for MerchantUltimate EnvioClick.vb (QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus,
 // GetTrackingStatusDHL) and ShipmentMonitorService (carriers 61/7/41, DHL 49/5/57).
 //
 // Settings that point here (GetCredentialsDic("ENVIOCLICK") title -> value):

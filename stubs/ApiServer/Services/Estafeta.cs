@@ -1,5 +1,5 @@
 // Stand-in for the Estafeta SOAP web services (replaces EstafetaLabel createLabel, the
-// FrecuenciaCotizador rate service and the ExecuteQuery tracking service) for 003 ModelEstafeta.vb
+// FrecuenciaCotizador rate service and the ExecuteQuery tracking service) for MerchantUltimate ModelEstafeta.vb
 // (_createEstafetaLabel, _getEstafetaRate, _getEstafetaTracking) and BitacoraVentas.GridActions.vb.
 //
 // Settings that point here (m_configuration name -> value):

@@ -1,6 +1,6 @@
 // Stand-in for FedEx (replaces the FedEx REST APIs — OAuth token, rate quotes, ship, track — and the
 // in-house FedEx proxy that ModelFedex's _getFedexRate/_createFedexLabel/_getFedexShippingStatus
-// post flat JSON to) for 003 ModelFedex.vb (GetFedexRateByZip, RefreshToken, REST_FEDEX, _get*/_create*),
+// post flat JSON to) for MerchantUltimate ModelFedex.vb (GetFedexRateByZip, RefreshToken, REST_FEDEX, _get*/_create*),
 // ShippmentReturnList.FedexQuoteAndCreateLabel.vb, BitacoraVentas.GridActions.vb,
 // SaleOrderDetailForm.LabelActionsAndReturns.vb and the Fedex carrier class.
 //

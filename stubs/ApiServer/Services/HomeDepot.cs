@@ -1,5 +1,5 @@
 // Stand-in for The Home Depot México marketplace (Dsco) shipment confirmation (replaces the service
-// behind ENDPOINT_HOME_DEPOT_CONFIRM) for 001 mdlHomeDepot.cs ConfirmHD.
+// behind ENDPOINT_HOME_DEPOT_CONFIRM) for MerchantBLLWPF mdlHomeDepot.cs ConfirmHD.
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_HOME_DEPOT_CONFIRM -> http://127.0.0.1:8089/homedepot/api/v3/order/singleShipment

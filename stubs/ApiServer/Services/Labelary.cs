@@ -1,5 +1,5 @@
 // Stand-in for the Labelary ZPL rendering web service (replaces api.labelary.com
-// /v1/printers/{dpmm}/labels/{width}x{height}/{index}/) for 003 ModelMain.vb _ZplToPdfBase64.
+// /v1/printers/{dpmm}/labels/{width}x{height}/{index}/) for MerchantUltimate ModelMain.vb _ZplToPdfBase64.
 // It renders the ZPL it is sent into a PDF: each ^FD field at its ^FO position, ^BC fields as
 // Code 128 barcodes (text and barcodes only; no graphics).
 //

@@ -1,5 +1,5 @@
 // Stand-in for the Linio label / ready-to-ship service (replaces the service behind
-// ENDPOINT_LN_GETLABEL and ENDPOINT_LN_CONFIRM_READY_TO_SHIP) for 003 ModelWarehouse.LabelDownloads.vb
+// ENDPOINT_LN_GETLABEL and ENDPOINT_LN_CONFIRM_READY_TO_SHIP) for MerchantUltimate ModelWarehouse.LabelDownloads.vb
 // (_download_LNLabel, _download_LNLabel_BETA, _download_LNLabel_update_status_mkp, _linio_update_status_mkp).
 //
 // Settings that point here (m_configuration name -> value):

@@ -1,5 +1,5 @@
 // Stand-in for the Linio Seller Center API, Action=GetOrder (replaces the Seller Center endpoint) for
-// 001 Marketplaces/mdlLinio2.cs GetOrder. (mdlLinio.GetOrder reads GET /linio/order of Linio.cs.)
+// MerchantBLLWPF Marketplaces/mdlLinio2.cs GetOrder. (mdlLinio.GetOrder reads GET /linio/order of Linio.cs.)
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_LN2_API -> http://127.0.0.1:8089/linio/sellercenter

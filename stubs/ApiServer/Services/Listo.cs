@@ -1,7 +1,7 @@
 // Stand-in for the Listo e-invoicing API (replaces its CFDI 4.0 XML generation, the private-key
 // vault signature, the certification (timbrado), the invoice export, file download, cancellation
-// and e-mail) for 003 ModelListoFac.vb, BitacoraFacturacionListo.InvoiceActions/.ListoSendAndInvoice.vb,
-// BitacoraVentasCS.ListoInvoice.vb, SaleOrderDetailForm.LabelUploadsAndListoInvoices.vb and 001
+// and e-mail) for MerchantUltimate ModelListoFac.vb, BitacoraFacturacionListo.InvoiceActions/.ListoSendAndInvoice.vb,
+// BitacoraVentasCS.ListoInvoice.vb, SaleOrderDetailForm.LabelUploadsAndListoInvoices.vb and MerchantBLLWPF
 // Invoicing/clsListo.cs.
 //
 // Settings that point here (m_configuration name -> value):

@@ -1,4 +1,4 @@
-// Stand-in for the Liverpool marketplace shipping-label service (also used for Coppel) for 001
+// Stand-in for the Liverpool marketplace shipping-label service (also used for Coppel) for MerchantBLLWPF
 // Marketplaces/mdlLiverpool.cs (GetLabel, GetLabelZPLNew).
 //
 // Settings that point here (m_configuration name -> value):

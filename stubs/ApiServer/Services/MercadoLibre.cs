@@ -1,5 +1,5 @@
 // Stand-in for Mercado Libre's shipment label download (replaces api.mercadolibre.com
-// /shipment_labels) for 003 ModelWarehouse.LabelDownloads.vb _download_MLLabel.
+// /shipment_labels) for MerchantUltimate ModelWarehouse.LabelDownloads.vb _download_MLLabel.
 //
 // Settings that point here:
 //   m_configuration ENDPOINT_ML_GETLABEL -> http://127.0.0.1:8089/mercadolibre/shipment_labels

@@ -1,4 +1,4 @@
-// Stand-in for Mercado Libre's listings (replaces api.mercadolibre.com PUT/GET /items/{id}) for 003
+// Stand-in for Mercado Libre's listings (replaces api.mercadolibre.com PUT/GET /items/{id}) for MerchantUltimate
 // ModelMeli.vb (_Meli_ItemStatusChange, _Meli_ItemStockChange), as CatPublicacionesML (Pausar,
 // Activar, StockUpd) and the cancel flow of WarehouseDeliveryOrderListByWarehouseNew call them.
 //

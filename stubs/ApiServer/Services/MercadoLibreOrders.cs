@@ -1,7 +1,7 @@
 // Stand-in for Mercado Libre's OAuth token, orders, packs and shipments (replaces api.mercadolibre.com
-// /oauth/token, /orders/{id}, /orders/{id}/feedback, /packs/{id}, /shipments/{id}) for 001
+// /oauth/token, /orders/{id}, /orders/{id}/feedback, /packs/{id}, /shipments/{id}) for MerchantBLLWPF
 // Marketplaces/mdlMercadoLibre.cs (Login, GetOrder, GetOrder2, GetShipmentInfo; its GetLabelPDF uses
-// /mercadolibre/shipment_labels of MercadoLibre.cs, which finds the shipments made here) and for 003
+// /mercadolibre/shipment_labels of MercadoLibre.cs, which finds the shipments made here) and for MerchantUltimate
 // ModelMeli.vb (_Meli_feedback, _Meli_getForceTrackingNumber; base URL ENDPOINT_MELI_API).
 //
 // Settings that point here (m_configuration name -> value):

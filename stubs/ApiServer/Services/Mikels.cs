@@ -1,6 +1,6 @@
 // Stand-in for the Mikels warehouse services (replaces the Mikels REST "Create_Delivery" service
 // behind ENPOINT_MIKELS_PROD and the Onest SOAP CREAR_PEDIDO service behind ENDPOINT_ONESTMIKELS)
-// for 003 ModelDropshippingMikels.vb (_sendMikelsRest, _sendMikels1).
+// for MerchantUltimate ModelDropshippingMikels.vb (_sendMikelsRest, _sendMikels1).
 //
 // Settings that point here (m_configuration name -> value):
 //   ENPOINT_MIKELS_PROD  -> http://127.0.0.1:8089/mikels/api/deliveries

@@ -1,5 +1,5 @@
 // Stand-in for the Naviplastic order service (replaces the service behind ENDPOINT_NAVIPLASTIC) for
-// 003 ModelDropshippingNaviplastic.vb _sendNaviplastic.
+// MerchantUltimate ModelDropshippingNaviplastic.vb _sendNaviplastic.
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_NAVIPLASTIC -> http://127.0.0.1:8089/naviplastic/pedidos

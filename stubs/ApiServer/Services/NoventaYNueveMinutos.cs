@@ -1,5 +1,5 @@
 // Stand-in for the 99 Minutos delivery API (replaces delivery.99minutos.com api/v1: rates, order
-// creation, labels, carta porte, tracking) for 003 _99Minutos.vb (QuoteList/QuoteListAsync,
+// creation, labels, carta porte, tracking) for MerchantUltimate _99Minutos.vb (QuoteList/QuoteListAsync,
 // QuoteByZip, CreateLabel, GenerateRequestCartaPorte, GetTrackingStatus, Rest_99Min) and the
 // ShipmentWarranty / ShippmentReturnList quote and order calls.
 //

@@ -1,5 +1,5 @@
 // Stand-in for the Sendex carrier API (replaces Sendex's token, quote, shipment, label and tracking
-// services) for 003 Sendex.vb (RefreshToken, QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus).
+// services) for MerchantUltimate Sendex.vb (RefreshToken, QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus).
 //
 // Settings that point here (GetCredentialsDic("SENDEX") title -> value):
 //   UrlToken      -> http://127.0.0.1:8089/sendex/api/token

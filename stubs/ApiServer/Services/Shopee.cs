@@ -1,5 +1,5 @@
 // Stand-in for the Shopee Open Platform v2 logistics calls create_shipping_document and
-// download_shipping_document for 001 Marketplaces/mdlShopee.cs (CreateShipping, GetLabel).
+// download_shipping_document for MerchantBLLWPF Marketplaces/mdlShopee.cs (CreateShipping, GetLabel).
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_SHOPEE -> http://127.0.0.1:8089/shopee

@@ -1,5 +1,5 @@
 // Stand-in for the Shopify Admin API of the seven Shopify stores (replaces
-// orders/<id>/fulfillment_orders.json and fulfillments.json) for 001 mdlDordevio, mdlRalverix,
+// orders/<id>/fulfillment_orders.json and fulfillments.json) for MerchantBLLWPF mdlDordevio, mdlRalverix,
 // mdlSoltevia, mdlTelrizo, mdlMonkey, mdlBrivanex, mdlFenvoria (GetOrdersFul, PostFull).
 //
 // Settings that point here (m_configuration name -> value), one per store suffix AK GK HZ CT LM NF JM:

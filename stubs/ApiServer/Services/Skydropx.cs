@@ -1,5 +1,5 @@
 // Stand-in for Skydropx ("SrEnvios"; replaces api.skydropx.com quotations and the Skydropx
-// radar tracking service) for 003 ModelSrEnvios.vb (_getSrEnviosQuote, QuoteByZip,
+// radar tracking service) for MerchantUltimate ModelSrEnvios.vb (_getSrEnviosQuote, QuoteByZip,
 // _getSrEnviosShippingEstatus) and BitacoraVentas.GridActions.vb.
 //
 // Settings that point here (m_configuration name -> value):

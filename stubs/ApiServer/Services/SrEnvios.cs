@@ -1,5 +1,5 @@
 // Stand-in for Skydropx shipments, labels and tracking as SrEnvios uses them (the quotations and
-// radar are Skydropx.cs) for 003 SrEnvios.vb (CreateLabel, GetTrackingStatus) and
+// radar are Skydropx.cs) for MerchantUltimate SrEnvios.vb (CreateLabel, GetTrackingStatus) and
 // ShipmentMonitorService (carriers 13/52/59).
 //
 // Settings that point here (GetCredentialsDic("SRENVIOS") title -> value):

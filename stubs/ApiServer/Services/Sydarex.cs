@@ -1,5 +1,5 @@
 // Stand-in for the Sydarex warehouse SOAP service (replaces the requestOutputBean service behind
-// ENDPOINT_SYDAREX) for 003 ModelDropshippingSydarex.vb (_sendSydarex, _sendSydarex2).
+// ENDPOINT_SYDAREX) for MerchantUltimate ModelDropshippingSydarex.vb (_sendSydarex, _sendSydarex2).
 //
 // Settings that point here (m_configuration name -> value):
 //   ENDPOINT_SYDAREX -> http://127.0.0.1:8089/sydarex/ws

@@ -1,5 +1,5 @@
 // Stand-in for the T1 Envios multi-carrier API (replaces T1's token, quote, shipment and tracking
-// services) for 003 T1Envios.vb (RefreshToken, QuoteList, CreateLabel, StatusT1).
+// services) for MerchantUltimate T1Envios.vb (RefreshToken, QuoteList, CreateLabel, StatusT1).
 //
 // Settings that point here (m_configuration name -> value; T1Envios.Login maps them to its titles):
 //   ENDPOINT_T1ENVIOS_REFRESH_TOKEN -> http://127.0.0.1:8089/t1envios/api/token

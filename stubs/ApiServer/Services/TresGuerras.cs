@@ -1,5 +1,5 @@
 // Stand-in for the Tres Guerras API (replaces its quote, documentation and tracking services) for
-// 003 TresGuerras.vb (QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus) and 001
+// MerchantUltimate TresGuerras.vb (QuoteList/QuoteListAsync, CreateLabel, GetTrackingStatus) and MerchantBLLWPF
 // mdlTresGuerras.QuoteByZip (ShippmentQuoteSKU).
 //
 // Settings that point here (GetCredentialsDic("TRESGUERRAS") title -> value):

@@ -1,6 +1,6 @@
 // Stand-in for Walmart México (replaces the label / confirm-shipping service behind ENDPOINT_WM_GETLABEL
 // and ENDPOINT_WM_CONFIRMSHIPPING, and the Walmart Marketplace (Pangea) token and order-ship API) for
-// 003 ModelWarehouse.LabelDownloads.vb _download_WMLabel_BETA and ModelWalmart.vb (_getWMToken,
+// MerchantUltimate ModelWarehouse.LabelDownloads.vb _download_WMLabel_BETA and ModelWalmart.vb (_getWMToken,
 // _getWMTokenSelfShipping, _confirmShippingWM, _confirmShippingWMSelfShipping).
 //
 // Settings that point here (m_configuration name -> value):

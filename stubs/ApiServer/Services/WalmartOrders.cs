@@ -1,4 +1,4 @@
-// Stand-in for Walmart Marketplace (Pangea) GET v3/orders?customerOrderId=… for 001
+// Stand-in for Walmart Marketplace (Pangea) GET v3/orders?customerOrderId=… for MerchantBLLWPF
 // Marketplaces/mdlWalmart.cs GetOrder (its Login uses POST /walmart/v3/token of Walmart.cs).
 //
 // Settings that point here (m_configuration name -> value):

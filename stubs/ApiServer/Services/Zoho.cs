@@ -1,4 +1,4 @@
-// Stand-in for Zoho's OAuth token service (replaces accounts.zoho.com /oauth/v2/token) for 003
+// Stand-in for Zoho's OAuth token service (replaces accounts.zoho.com /oauth/v2/token) for MerchantUltimate
 // ModelZoho.vb _RefreshZohoToken, as WarehouseWeeklyDemandExctractionsReport._NewG1 calls it.
 //
 // Settings that point here (m_configuration name -> value):
