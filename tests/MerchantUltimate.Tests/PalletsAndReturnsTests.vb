@@ -119,9 +119,9 @@ Public Class PalletsAndReturnsTests
         Raise(list.dgvPalletsList, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
 
         Dim detail As Global.MerchantBLLWinForm.DetallePallet = Application.OpenForms.OfType(Of Global.MerchantBLLWinForm.DetallePallet)().Single(Function(d) d.Pallet = batch)
+        Field(Of ComboBox)(detail, "cmbAlmacen").SelectedItem = "Sydarex Stock"
         For Each action In before.Concat({"Seleccionar", "Transferir"})
             Field(Of ComboBox)(detail, "CbmAcciones").SelectedItem = action
-            Field(Of ComboBox)(detail, "cmbAlmacen").SelectedItem = "Sydarex Stock"
             Field(Of Button)(detail, "btnAplicar").PerformClick()
         Next
         detail.Close()
