@@ -283,7 +283,7 @@ Partial Public Class AMPM
             ' conversion in SplitZplNConvertBase64.
             Dim listReturnLabels = _SplitZplNConvertBase64(rGetLabel, 102, 153)
 
-            If listReturnLabels.Count <= 0 Or listReturnLabels Is Nothing Then
+            If listReturnLabels Is Nothing OrElse listReturnLabels.Count <= 0 Then
                 Return False
             End If
 
