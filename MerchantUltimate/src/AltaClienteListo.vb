@@ -114,6 +114,11 @@ Public Class AltaClienteListo
                     _InsertUpdateData(sqlComm)
                     TexId.Text = ""
 
+                Else
+                    RadMessageBox.Show("No se ha cargado el cliente a actualizar, busque el RFC de nuevo", "Aviso",
+                                        MessageBoxButtons.OK, RadMessageIcon.Info)
+                    TexRFC.Focus()
+                    Exit Sub
                 End If
 
             End If
@@ -122,7 +127,8 @@ Public Class AltaClienteListo
 
         Catch ex As Exception
             BitacoraFacturacionListo.alta_cliente_res = False
-            Me.Close()
+            RadMessageBox.Show("No se pudo guardar el cliente: " & ex.Message, "Error",
+                                        MessageBoxButtons.OK, RadMessageIcon.Error)
 
         End Try
 
@@ -159,7 +165,7 @@ Public Class AltaClienteListo
             sqlComm.Parameters.AddWithValue("@rfc", TexRFC.Text)
             dt = _GetDataTable(sqlComm)
 
-            If Not IsNothing(dt) Then
+            If Not IsNothing(dt) AndAlso dt.Rows.Count > 0 Then
                 GroupAlta.Text = "Datos del Cliente (Actualizacion)"
                 TexName.Text = dt.Rows(0).Item("name_customer").ToString
                 TexMail.Text = dt.Rows(0).Item("mail").ToString
@@ -187,6 +193,8 @@ Public Class AltaClienteListo
             End If
 
         Catch ex As Exception
+            RadMessageBox.Show("No se pudo consultar el cliente: " & ex.Message, "Error",
+                                        MessageBoxButtons.OK, RadMessageIcon.Error)
 
         End Try
 
