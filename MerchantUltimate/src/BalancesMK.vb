@@ -166,15 +166,17 @@ Public Class BalancesMK
 
             Dim conexionSSH As New clsConexionSSH()
             Dim status As Boolean = False
+            Dim cargasOk As Boolean = True
 
             ' Each file goes up under a fixed remote name whatever its local name is. The
-            ' collections file is sent as .xls, the others as .xlsx. A failed copy only changes
-            ' its status icon, and the steps below still run.
+            ' collections file is sent as .xls, the others as .xlsx. A failed copy changes
+            ' its status icon, and the steps below are skipped.
             status = conexionSSH.CopiarArchivoSSHNew(TexMov.Text, "Movimientos.xlsx")
             If status = True Then
                 Img01.Image = My.Resources.ok_16px
             Else
                 Img01.Image = My.Resources.cancel_16px
+                cargasOk = False
             End If
             Img01.Visible = True
 
@@ -183,6 +185,7 @@ Public Class BalancesMK
                 Img02.Image = My.Resources.ok_16px
             Else
                 Img02.Image = My.Resources.cancel_16px
+                cargasOk = False
             End If
             Img02.Visible = True
 
@@ -191,6 +194,7 @@ Public Class BalancesMK
                 Img03.Image = My.Resources.ok_16px
             Else
                 Img03.Image = My.Resources.cancel_16px
+                cargasOk = False
             End If
             Img03.Visible = True
 
@@ -199,6 +203,7 @@ Public Class BalancesMK
                 Img04.Image = My.Resources.ok_16px
             Else
                 Img04.Image = My.Resources.cancel_16px
+                cargasOk = False
             End If
             Img04.Visible = True
 
@@ -207,8 +212,14 @@ Public Class BalancesMK
                 Img05.Image = My.Resources.ok_16px
             Else
                 Img05.Image = My.Resources.cancel_16px
+                cargasOk = False
             End If
             Img05.Visible = True
+
+            If Not cargasOk Then
+                MessageBox.Show("Error en el proceso de Carga/Limpiar; Contacte al administrador", "Error proceso 1", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
 
             Dim cmd As New MySqlCommand
             ' fecha_ini and fecha_fin are set only in BtnFile5_Click, before TexBill can be
@@ -220,9 +231,17 @@ Public Class BalancesMK
             ' The steps run in this order: upload, clear the period's billing rows, clean,
             ' process, then recalculate balances. Each step works on what the previous one left.
             status = conexionSSH.EjecutarLimpiar()
+            If Not status Then
+                MessageBox.Show("Error en el proceso de Carga/Limpiar; Contacte al administrador", "Error proceso 1", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
             MessageBox.Show("Limpieza Terminada Correctamente", "Archivos", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             status = conexionSSH.EjecutarProcesamineto()
+            If Not status Then
+                MessageBox.Show("Error en el proceso de Carga/Limpiar; Contacte al administrador", "Error proceso 1", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
             MessageBox.Show("Procesamiento Terminado Correctamente", "Archivos", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             Dim cmdComision As New MySqlCommand
@@ -341,10 +360,12 @@ Public Class BalancesMK
 
     ''' <summary>
     ''' Returns True when either endpoint of the new range falls inside a logged range, bounds
-    ''' included. A new range that strictly encloses a logged one returns False, because neither
-    ''' endpoint lies inside it. An empty log returns False.
+    ''' included, or when the new range encloses a logged one. Times of day are ignored. An
+    ''' empty log returns False.
     ''' </summary>
     Private Function FechasExistenEnBitacora(fechaInicio As Date, fechaFin As Date) As Boolean
+        fechaInicio = fechaInicio.Date
+        fechaFin = fechaFin.Date
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT date_inicio, date_final FROM bitacora_carga_balance_ml"
         Dim dt As DataTable = _GetDataTable(cmd)
@@ -362,6 +383,10 @@ Public Class BalancesMK
             ' Verificar si la fecha de fin está dentro del intervalo existente
             If fechaFin >= existenteInicio AndAlso fechaFin <= existenteFin Then
                 Return True ' La fecha de fin ya está contenida en un intervalo existente
+            End If
+
+            If fechaInicio <= existenteInicio AndAlso fechaFin >= existenteFin Then
+                Return True
             End If
         Next
 
