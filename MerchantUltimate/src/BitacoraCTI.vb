@@ -184,7 +184,7 @@ Public Class BitacoraCTI
                 ' text of date_created.
                 MyCmd.CommandText = MyCmd.CommandText + " AND (a.date_created like '%" + s1 + "%')"
             Else
-                MyCmd.CommandText = MyCmd.CommandText + " AND (a.date_created between '" + s1 + "' AND '" + s2 + "')"
+                MyCmd.CommandText = MyCmd.CommandText + " AND (a.date_created >= '" + s1 + "' AND a.date_created < DATE_ADD('" + s2 + "', INTERVAL 1 DAY))"
             End If
         Else
             ' With the date filter off, results are still limited to the last 2 months, never
@@ -443,9 +443,9 @@ Public Class BitacoraCTI
 
         End If
 
-        ' The name is month, day and minute with no padding or hour. Month 1, day 12, minute 5
-        ' gives bitacora_cti_1125.txt, and so does month 11, day 2, minute 5.
-        txtname = newpath + "\bitacora_cti_" + CStr(myNow.Month) + CStr(myNow.Day) + CStr(myNow.Minute) + ".txt"
+        ' The name is the zero-padded year, month, day, hour, minute and second, for example
+        ' bitacora_cti_20240112140503.txt.
+        txtname = newpath + "\bitacora_cti_" + myNow.ToString("yyyyMMddHHmmss") + ".txt"
 
         pathString = txtname
         ' File.CreateText writes UTF-8 and replaces any file already at that path.
