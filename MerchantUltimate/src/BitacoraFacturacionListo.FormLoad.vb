@@ -30,15 +30,15 @@ Partial Public Class BitacoraFacturacionListo
 
         Dim dt_customers As DataSet
         command = New MySqlCommand
-        ' Only customers listed in merchant_filter_customer_id appear. GROUP BY customer_name
-        ' merges customers that share a name into one row, so only one of their ids is offered.
+        ' Only customers listed in merchant_filter_customer_id appear. GROUP BY customer_id and
+        ' customer_name keeps customers that share a name as separate rows, each with its own id.
         command.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' 
                                 UNION SELECT
 	                                c.customer_id,
 	                                c.customer_name 
                                 FROM merchant_filter_customer_id as a
                                 INNER JOIN customer as c on (c.customer_id = a.customer_id)
-                                GROUP BY c.customer_name 
+                                GROUP BY c.customer_id, c.customer_name 
                                 ORDER BY 2;"
 
         dt_customers = ModelMain._GetDataSet(command, "ds_channel_list")
