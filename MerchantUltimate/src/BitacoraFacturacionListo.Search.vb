@@ -24,15 +24,15 @@ Partial Public Class BitacoraFacturacionListo
 		' Builds a comma-separated id list from the selected rows. For example, ids 5 and 7 give
 		' "5,7," and the next line trims it to "5,7".
 		Dim txtCustomers As String = CustomerIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("customer_id") & ","))
-		txtCustomers = txtCustomers.Substring(0, txtCustomers.Length - 1)
+		txtCustomers = txtCustomers.Substring(0, Math.Max(0, txtCustomers.Length - 1))
 		Dim txtSupplierID As String = SupplierIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("supplier_id") & ","))
-		txtSupplierID = txtSupplierID.Substring(0, txtSupplierID.Length - 1)
+		txtSupplierID = txtSupplierID.Substring(0, Math.Max(0, txtSupplierID.Length - 1))
 		Dim txtStatusID As String = StatusIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("sale_order_status_id") & ","))
-		txtStatusID = txtStatusID.Substring(0, txtStatusID.Length - 1)
+		txtStatusID = txtStatusID.Substring(0, Math.Max(0, txtStatusID.Length - 1))
 		Dim txtChannelStatus As String = ChannelStatusLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("status_name") & "','"))
-		txtChannelStatus = txtChannelStatus.Substring(0, txtChannelStatus.Length - 2)
+		txtChannelStatus = txtChannelStatus.Substring(0, Math.Max(0, txtChannelStatus.Length - 2))
 		Dim txtMediationStatus As String = MediationStatusLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("mediaton_status") & "','"))
-		txtMediationStatus = txtMediationStatus.Substring(0, txtMediationStatus.Length - 2)
+		txtMediationStatus = txtMediationStatus.Substring(0, Math.Max(0, txtMediationStatus.Length - 2))
 		' 0 adds no order-type filter. Because the value goes through CInt, only an integer is
 		' concatenated into the SQL.
 		Dim TipOrderSale As Integer = CInt(OrderTypeCB.SelectedValue.ToString)
@@ -303,7 +303,7 @@ concat(`LR`.`serie`, '-', `LR`.`folio`) as `SERIE_FOLIO`,
 				' day.
 				Cmd.CommandText = Cmd.CommandText & " AND " & OrderDate & " like '%" & FechakIni & "%'"
 			Else
-				Cmd.CommandText = Cmd.CommandText & " AND " & OrderDate & " between '" & FechakIni & "' AND '" & FechakFin & "'"
+				Cmd.CommandText = Cmd.CommandText & " AND " & OrderDate & " >= '" & FechakIni & "' AND " & OrderDate & " < DATE_ADD('" & FechakFin & "', INTERVAL 1 DAY)"
 			End If
 		Else
 			Cmd.CommandText = Cmd.CommandText & " AND " & OrderDate & " >= (DATE_SUB(CURDATE(), INTERVAL 2 MONTH))"
