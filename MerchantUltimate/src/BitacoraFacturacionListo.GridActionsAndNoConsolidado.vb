@@ -36,10 +36,9 @@ Partial Public Class BitacoraFacturacionListo
             System.IO.Directory.CreateDirectory(folder)
         End If
 
-        ' The name joins month, day and minute with no padding and no hour. January 12 at minute 5
-        ' and November 2 at minute 5 both give "1125". CreateText overwrites an existing file with
-        ' that name.
-        Dim sw As StreamWriter = File.CreateText(folder & "\cs_bitacora_ventas_" & CStr(tdt.Month) & CStr(tdt.Day) & CStr(tdt.Minute) & ".txt")
+        ' The name holds the padded year, month, day, hour, minute and second. CreateText
+        ' overwrites an existing file with that name.
+        Dim sw As StreamWriter = File.CreateText(folder & "\cs_bitacora_ventas_" & tdt.ToString("yyyyMMddHHmmss") & ".txt")
 
         Dim sPipe As String = ";"
 
@@ -123,7 +122,7 @@ Partial Public Class BitacoraFacturacionListo
             If Me.DataGridView1.Columns("mediation_status") Is Nothing Then
             Else
 
-                Dim med_status As String = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+                Dim med_status As String = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
                 If med_status = "claim_opened" Or med_status = "dispute_opened" Then
 
                     DataGridView1.Rows(e.RowIndex).Cells("sale_order_id").Style.BackColor = Color.IndianRed
@@ -177,7 +176,7 @@ Partial Public Class BitacoraFacturacionListo
             SaleOrderDetailForm.SaleOrderStatusNameTxt.Text = DataGridView1.CurrentRow.Cells("status_name").Value
 
             'First check if the value is DBnull or not
-            If IsDBNull(DataGridView1.CurrentRow.Cells("shipping_recipient").Value) Then
+            If IsDBNull(DataGridView1.CurrentRow.Cells("payment_name").Value) Then
                 SaleOrderDetailForm.PaymentNameTxt.Text = "NA"
             Else
                 SaleOrderDetailForm.PaymentNameTxt.Text = DataGridView1.CurrentRow.Cells("payment_name").Value
@@ -335,6 +334,7 @@ Partial Public Class BitacoraFacturacionListo
 
                 sequence_id = ord.Cells("sale_order_id").Value
 
+                Try
                 ref = ord.Cells("reference_order_number").Value
                 refventa = ord.Cells("customer_id").Value
 
@@ -354,9 +354,9 @@ Partial Public Class BitacoraFacturacionListo
                 If dsusr("sales_reinvoicing") = 1 Then
                     ' With reinvoicing on, the order id goes into the description, so resent items
                     ' can be told apart.
-                    gdescription = "items[0][description]=" + ref & "_" & sequence_id & "_" & ord.Cells("product_name").Value
+                    gdescription = "items[0][description]=" + WebUtility.UrlEncode(ref & "_" & sequence_id & "_" & ord.Cells("product_name").Value)
                 Else
-                    gdescription = "items[0][description]=" + ref & "_" & ord.Cells("product_name").Value
+                    gdescription = "items[0][description]=" + WebUtility.UrlEncode(ref & "_" & ord.Cells("product_name").Value)
                 End If
 
                 gprice = "items[0][price]=" & precio
@@ -370,9 +370,8 @@ Partial Public Class BitacoraFacturacionListo
                 Dim af_status As String = ord.Cells("invoice_response_str").Value.ToString
                 Dim monto_envio As Single
 
-                ' A blank or whitespace-only shipping amount counts as zero. This parse sits
-                ' outside the Try below, so an exception here ends the loop and later ticked rows
-                ' are not sent.
+                ' A blank or whitespace-only shipping amount counts as zero. An exception here is
+                ' caught by the Catch below and logged for this row only.
                 If ord.Cells("shipping_amount").Value.ToString.Trim.Length = 0 Then
                     monto_envio = 0
                 Else
@@ -423,7 +422,6 @@ Partial Public Class BitacoraFacturacionListo
                 ' character before the ref field is put in front.
                 iniciotxt = iniciotxt.Substring(0, iniciotxt.Length - 1)
                 iniciotxt = rowsalid & "&" & iniciotxt
-                Try
 
                     Dim AF As New MerchantBLLWPF.Modelos.clsAutoFactura
                     Dim resp As MerchantBLLWPF.Modelos.RespuestaAutoFactura
@@ -479,7 +477,7 @@ Partial Public Class BitacoraFacturacionListo
                     'guardar en base de datos
                     If ModelUser.ds_userinfo.Tables(0).Rows(0)("sales_reinvoicing") = 1 Then
                         Dim query_salesreinvoicing As New MySqlCommand
-                        ref = ord.Cells("reference_order_number").Value
+                        ref = Convert.ToString(ord.Cells("reference_order_number").Value)
 
                         With query_salesreinvoicing
                             ' After an exception the stored request_str is empty. response_str
