@@ -338,13 +338,14 @@ Partial Public Class BitacoraFacturacionListo
                             items_part_5 = "items[" & cont_item & "][qty]=" + quantity
 
                             If customer_id = 27 And flag_del_ship = True And Costo_Envio > 0 Then
-                                Dim auxitems_part_6 = "items[1][stock_id]=78102205"
-                                Dim auxitems_part_7 = "items[1][description]=envio"
-                                Dim auxitems_part_8 = "items[1][price]=" & (Costo_Envio / 1.16)
-                                Dim auxitems_part_9 = "items[1][discount]=0"
-                                Dim auxitems_part_10 = "items[1][qty]=1"
+                                Dim auxitems_part_6 = "items[" & (cont_item + 1) & "][stock_id]=78102205"
+                                Dim auxitems_part_7 = "items[" & (cont_item + 1) & "][description]=envio"
+                                Dim auxitems_part_8 = "items[" & (cont_item + 1) & "][price]=" & (Costo_Envio / 1.16)
+                                Dim auxitems_part_9 = "items[" & (cont_item + 1) & "][discount]=0"
+                                Dim auxitems_part_10 = "items[" & (cont_item + 1) & "][qty]=1"
 
                                 items_str = items_str + items_part_1 + "&" + items_part_2 + "&" + items_part_3 + "&" + items_part_4 + "&" + items_part_5 + "&" + auxitems_part_6 + "&" + auxitems_part_7 + "&" + auxitems_part_8 + "&" + auxitems_part_9 + "&" + auxitems_part_10 + "&"
+                                cont_item = cont_item + 1
                             Else
                                 items_str = items_str + items_part_1 + "&" + items_part_2 + "&" + items_part_3 + "&" + items_part_4 + "&" + items_part_5 + "&"
                             End If
@@ -353,6 +354,9 @@ Partial Public Class BitacoraFacturacionListo
                     Next
 
                     'Agregamos la referencia de ordenes 
+                    If reference_list.Length = 0 Then
+                        Exit Sub ' Do nothing.
+                    End If
                     reference_list = reference_list.Substring(0, reference_list.Length - 1)
 
                     If indice <> "0" And Len(indice) > 0 Then
@@ -488,12 +492,17 @@ Partial Public Class BitacoraFacturacionListo
 
             JsonRequestStr = json_request
 
-            requestGenerateXML.GetRequestStream.Write(System.Text.Encoding.UTF8.GetBytes(JsonRequestStr), 0, System.Text.Encoding.UTF8.GetBytes(JsonRequestStr).Count)
+            Using reqStream As Stream = requestGenerateXML.GetRequestStream
+                reqStream.Write(System.Text.Encoding.UTF8.GetBytes(JsonRequestStr), 0, System.Text.Encoding.UTF8.GetBytes(JsonRequestStr).Count)
+            End Using
 
             resp = requestGenerateXML.GetResponse
-            readerStream = New StreamReader(resp.GetResponseStream())
-
-            responseXML = readerStream.ReadToEnd()
+            Using resp
+                readerStream = New StreamReader(resp.GetResponseStream())
+                Using readerStream
+                    responseXML = readerStream.ReadToEnd()
+                End Using
+            End Using
             Dim responseXML_str As String = responseXML
             ' A body of 100 characters or fewer is treated as an error text and rethrown, so it is
             ' logged like any other failure.
