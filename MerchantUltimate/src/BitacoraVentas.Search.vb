@@ -38,21 +38,20 @@ Partial Public Class BitacoraVentas
         Dim date_str2 As String = String.Format("{0:yyyy-MM-dd}", dayorder2)
 
         ' Each selected id is written with a trailing comma and the last character is then cut, so
-        ' ids 5 and 9 give "5,9," and then "5,9". At least one item must be selected in each of
-        ' the list boxes. With none, the join is empty and the Substring call gets a negative
-        ' length and throws.
+        ' ids 5 and 9 give "5,9," and then "5,9". With none selected in a list box, the join
+        ' stays empty and that filter is skipped.
         Dim _
             customerIDs As String =
                     Me.CustomerIdLB.SelectedItems.Aggregate("",
                                                             Function(current, SelectItems) _
                                                                 current & SelectItems("customer_id") & ",") 'Paso 2: Acumular Los Items
-        customerIDs = customerIDs.Substring(0, customerIDs.Length - 1)
+        customerIDs = customerIDs.Substring(0, Math.Max(0, customerIDs.Length - 1))
         Dim _
             supplierIds As String =
                     Me.SupplierIdLB.SelectedItems.Aggregate("",
                                                             Function(current, SelectItems) _
                                                                 current & SelectItems("supplier_id") & ",") 'Paso 2: Acumular Los Items
-        supplierIds = supplierIds.Substring(0, supplierIds.Length - 1)
+        supplierIds = supplierIds.Substring(0, Math.Max(0, supplierIds.Length - 1))
         ' Same comma join as the customer list, but the aggregate runs twice: once for the text
         ' and once for its length. Both runs give the same string, so the result is the join minus
         ' its trailing comma; for example, 3 and 4 give 3,4.
@@ -61,22 +60,22 @@ Partial Public Class BitacoraVentas
                     Me.StatusIdLB.SelectedItems.Aggregate("",
                                                           Function(current, SelectItems) _
                                                               current & SelectItems("sale_order_status_id") & ",") _
-                                                                  .Substring(0, Me.StatusIdLB.SelectedItems.Aggregate(
+                                                                  .Substring(0, Math.Max(0, Me.StatusIdLB.SelectedItems.Aggregate(
                                                                       "",
                                                                       Function(current, SelectItems) _
                                                                           current &
                                                                           SelectItems("sale_order_status_id") & ",").
-                                                                      Length - 1)
+                                                                      Length - 1))
         Dim _
             channelStatusIds As String =
                     Me.ChannelStatusLB.SelectedItems.Aggregate("",
                                                           Function(current, SelectItems) _
-                                                              current & SelectItems("status_name") & "','").Substring(0, Me.ChannelStatusLB.SelectedItems.Aggregate(
+                                                              current & SelectItems("status_name") & "','").Substring(0, Math.Max(0, Me.ChannelStatusLB.SelectedItems.Aggregate(
                                                                       "",
                                                                       Function(current, SelectItems) _
                                                                           current &
                                                                           SelectItems("status_name") & "','").
-                                                                      Length - 2)
+                                                                      Length - 2))
         ' SelectedValue must be a numeric string or CInt throws. The value 0 is treated below as
         ' no order type filter.
         Dim _sale_order_type_id As Integer = CInt(OrderTypeCB.SelectedValue.ToString)
@@ -286,8 +285,8 @@ Partial Public Class BitacoraVentas
             If date_str1 = date_str2 Then ' Si FechaInicio  = FechaFin
                 command.CommandText = command.CommandText & " AND sod.date_add like '%" & date_str1 & "%'"
             Else
-                command.CommandText = command.CommandText & " AND sod.date_add between '" & date_str1 & "' AND '" &
-                                      date_str2 & "'" ' Buscarla entre FechaInicio Y FechaFin                    
+                command.CommandText = command.CommandText & " AND sod.date_add >= '" & date_str1 & "' AND sod.date_add < DATE_ADD('" &
+                                      date_str2 & "', INTERVAL 1 DAY)" ' Buscarla entre FechaInicio Y FechaFin                    
             End If
 
         Else ' Si no esta lleno el filtro de fechas
