@@ -35,16 +35,16 @@ Partial Public Class BitacoraVentas
         ' Selected ids are joined with a trailing comma that the next line cuts off; customers 4
         ' and 9 give "4,9," and then "4,9". Supplier and status lists are built the same way.
         Dim CustomerStr As String = CustomerIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("customer_id") & ",")
-        CustomerStr = CustomerStr.Substring(0, CustomerStr.Length - 1)
+        CustomerStr = CustomerStr.TrimEnd(","c)
         Dim SupplierStr As String = SupplierIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("supplier_id") & ",")
-        SupplierStr = SupplierStr.Substring(0, SupplierStr.Length - 1)
+        SupplierStr = SupplierStr.TrimEnd(","c)
         Dim StatusStr As String = StatusIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("sale_order_status_id") & ",")
-        StatusStr = StatusStr.Substring(0, StatusStr.Length - 1)
+        StatusStr = StatusStr.TrimEnd(","c)
         ' The separator is "','" so the pieces can sit inside one quoted SQL list. Statuses A and
         ' B give "A','B','"; cutting two characters leaves "A','B'", and the leading "('" added in
         ' the filter below completes it to ('A','B').
         Dim ChannelStatusStr As String = ChannelStatusLB.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("status_name") & "','")
-        ChannelStatusStr = ChannelStatusStr.Substring(0, ChannelStatusStr.Length - 2)
+        ChannelStatusStr = If(ChannelStatusStr.Length >= 2, ChannelStatusStr.Substring(0, ChannelStatusStr.Length - 2), "")
         ' Zero means every order type; any other value adds an equality filter on the order
         ' header.
         Dim OrderType As Integer = OrderTypeCB.SelectedValue.ToString
@@ -236,7 +236,7 @@ Partial Public Class BitacoraVentas
                 ' tracking date at any time on that day matches.
                 loccmd.CommandText &= " AND (SELECT xt.date_created FROM sale_order_tracking as xt WHERE xt.sale_order_id = soh.sale_order_id AND xt.sale_order_status_id in (6,8,10,7,2,11,12) and xt.date_created is not null ORDER BY xt.date_created ASC LIMIT 1) like '%" & StartDate & "%'"
             Else
-                loccmd.CommandText &= " AND (SELECT xt.date_created FROM sale_order_tracking as xt WHERE xt.sale_order_id = soh.sale_order_id AND xt.sale_order_status_id in (6,8,10,7,2,11,12) and xt.date_created is not null ORDER BY xt.date_created ASC LIMIT 1) between '" & StartDate & "' AND '" & EndDate & "'"
+                loccmd.CommandText &= " AND DATE((SELECT xt.date_created FROM sale_order_tracking as xt WHERE xt.sale_order_id = soh.sale_order_id AND xt.sale_order_status_id in (6,8,10,7,2,11,12) and xt.date_created is not null ORDER BY xt.date_created ASC LIMIT 1)) between '" & StartDate & "' AND '" & EndDate & "'"
             End If
         Else
             ' Without a date filter the list is limited to orders first assigned within the last
