@@ -29,22 +29,22 @@ Partial Public Class BitacoraVentas
         ' Joins the selected customer ids into a comma list for an IN clause. For example, ids 5
         ' and 9 give "5,9,", and the next line trims the trailing comma to leave "5,9".
         Dim customer_id = CustomerIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("customer_id") & ","))
-        customer_id = customer_id.Substring(0, customer_id.Length - 1)
+        customer_id = customer_id.Substring(0, Math.Max(0, customer_id.Length - 1))
 
         ' Same comma-list building as the customer ids, here for supplier ids.
         Dim supplier_id = SupplierIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("supplier_id") & ","))
-        supplier_id = supplier_id.Substring(0, supplier_id.Length - 1)
+        supplier_id = supplier_id.Substring(0, Math.Max(0, supplier_id.Length - 1))
 
         ' Same comma-list building, here for sale order status ids, which filter the line status
         ' and not the header status.
         Dim status_id = StatusIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("sale_order_status_id") & ","))
-        status_id = status_id.Substring(0, status_id.Length - 1)
+        status_id = status_id.Substring(0, Math.Max(0, status_id.Length - 1))
 
         ' Channel statuses are text, so each name is followed by "','" instead of a comma. For "A"
         ' and "B" this gives "A','B','", and dropping the last two characters leaves "A','B'". The
         ' filter below opens the list with "('" to complete it as ('A','B').
         Dim substatus_id = ChannelStatusLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("status_name") & "','"))
-        substatus_id = substatus_id.Substring(0, substatus_id.Length - 2)
+        substatus_id = substatus_id.Substring(0, Math.Max(0, substatus_id.Length - 2))
         ' A value of 0 leaves the order type unfiltered, as the check further down shows.
         Dim saleordertypeid As Integer = CInt(OrderTypeCB.SelectedValue.ToString)
         ' The keyword text is used twice below. Its comma-separated parts are matched exactly, and
@@ -245,7 +245,7 @@ Partial Public Class BitacoraVentas
             If datevar2 = datevar2final Then
                 cmd.CommandText = cmd.CommandText & " AND (SELECT xt.date_created FROM stock_move_bitacora_ventas_enero_agosto_2022 as xt WHERE xt.sale_order_id = soh.sale_order_id ORDER BY xt.date_created ASC LIMIT 1) like '%" & datevar2 & "%'"
             Else
-                cmd.CommandText = cmd.CommandText & " AND (SELECT xt.date_created FROM stock_move_bitacora_ventas_enero_agosto_2022 as xt WHERE xt.sale_order_id = soh.sale_order_id ORDER BY xt.date_created ASC LIMIT 1) between '" & datevar2 & "' AND '" & datevar2final & "'"
+                cmd.CommandText = cmd.CommandText & " AND DATE((SELECT xt.date_created FROM stock_move_bitacora_ventas_enero_agosto_2022 as xt WHERE xt.sale_order_id = soh.sale_order_id ORDER BY xt.date_created ASC LIMIT 1)) between '" & datevar2 & "' AND '" & datevar2final & "'"
             End If
         Else
             ' When the date checkbox is off, only lines first assigned within two months before
