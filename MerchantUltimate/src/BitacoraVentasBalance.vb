@@ -100,16 +100,15 @@ Public Class BitacoraVentasBalance
         Dim dtFrom As String = String.Format("{0:yyyy-MM-dd}", dtFromPicker)
         Dim dtToPicker As Date = Convert.ToDateTime(DateTimePicker2.Text)
         Dim dtTo As String = String.Format("{0:yyyy-MM-dd}", dtToPicker)
-        ' Every list must have at least one selected item. With none selected, Aggregate returns
-        ' "" and the next Substring gets length -1 and throws.
+        ' With no item selected in a list, Aggregate returns "" and that list adds no filter.
         Dim customerId As String = CustomerIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("customer_id") & ","))
-        customerId = customerId.Substring(0, customerId.Length - 1)
+        customerId = customerId.Substring(0, Math.Max(customerId.Length - 1, 0))
         Dim supplierId As String = SupplierIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("supplier_id") & ","))
-        supplierId = supplierId.Substring(0, supplierId.Length - 1)
+        supplierId = supplierId.Substring(0, Math.Max(supplierId.Length - 1, 0))
         Dim statusId As String = StatusIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("sale_order_status_id") & ","))
-        statusId = statusId.Substring(0, statusId.Length - 1)
+        statusId = statusId.Substring(0, Math.Max(statusId.Length - 1, 0))
         Dim statusMlList As String = ChannelStatusLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("status_name") & "','"))
-        statusMlList = statusMlList.Substring(0, statusMlList.Length - 2)
+        statusMlList = statusMlList.Substring(0, Math.Max(statusMlList.Length - 2, 0))
         Dim orderTypeId As Integer = CInt(OrderTypeCB.SelectedValue.ToString())
         Dim search_str As String = SearchTxt.Text
 
@@ -567,7 +566,7 @@ Public Class BitacoraVentasBalance
         End If
 
         ' -- Aqui escribimos los registros en un archivo de texto delimitado por ; --
-        Dim fs = System.IO.File.CreateText(path_folder & "\bitacora_ventas_balance_" & currentTime.Month & currentTime.Day & currentTime.Minute & ".txt")
+        Dim fs = System.IO.File.CreateText(path_folder & "\bitacora_ventas_balance_" & currentTime.ToString("yyyyMMdd_HHmmss") & ".txt")
         Dim delimiter As String = ";"
         Dim val As String
         Dim lastColumn As Integer = DataGridView1.Columns.Count - 1
@@ -817,7 +816,7 @@ Public Class BitacoraVentasBalance
                     If CBool(r.Cells("chk").Value) Then
 
                         saleOdrId = r.Cells("sale_order_id").Value
-                        referenceOrderNumber = r.Cells("reference_order_number").Value
+                        referenceOrderNumber = Convert.ToString(r.Cells("reference_order_number").Value)
                         customerId = r.Cells("customer_id").Value
 
                         ' A null tracking number becomes "0".
@@ -827,7 +826,7 @@ Public Class BitacoraVentasBalance
                             trackingNo = r.Cells("tracking_number").Value
                         End If
 
-                        shippingCarrierName = r.Cells("carrier_name").Value
+                        shippingCarrierName = Convert.ToString(r.Cells("carrier_name").Value)
 
                         ' Each customer_id picks its own marketplace model. Rows whose customer_id
                         ' is not listed are skipped. A new model instance, and a Login call where
