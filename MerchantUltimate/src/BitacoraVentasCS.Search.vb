@@ -21,22 +21,22 @@ Partial Class BitacoraVentasCS
         Dim CustomerIDSelected = CustomerIdLB.SelectedItems.Aggregate("", Function(ByVal current As String, ByVal SelectItems As Telerik.WinControls.UI.RadListDataItem) current + (SelectItems("customer_id") & ","))
         ' Removes exactly one trailing comma. The separator appended above must stay one character
         ' long.
-        CustomerIDSelected = CustomerIDSelected.Substring(0, CustomerIDSelected.Length - 1)
+        If CustomerIDSelected.Length > 0 Then CustomerIDSelected = CustomerIDSelected.Substring(0, CustomerIDSelected.Length - 1)
 
         Dim SupplierSelected = SupplierIdLB.SelectedItems.Aggregate("", Function(ByVal current As String, ByVal SelectItems As Telerik.WinControls.UI.RadListDataItem) current + (SelectItems("supplier_id") & ","))
-        SupplierSelected = SupplierSelected.Substring(0, SupplierSelected.Length - 1)
+        If SupplierSelected.Length > 0 Then SupplierSelected = SupplierSelected.Substring(0, SupplierSelected.Length - 1)
 
         Dim StatusIdSelected = StatusIdLB.SelectedItems.Aggregate("", Function(ByVal current As String, ByVal SelectItems As Telerik.WinControls.UI.RadListDataItem) current + (SelectItems("sale_order_status_id") & ","))
-        StatusIdSelected = StatusIdSelected.Substring(0, StatusIdSelected.Length - 1)
+        If StatusIdSelected.Length > 0 Then StatusIdSelected = StatusIdSelected.Substring(0, StatusIdSelected.Length - 1)
 
         ' Channel statuses are text, so each name is followed by "','". For example, A and B build
         ' "A','B','". Dropping the last two characters leaves "A','B'", and the filter wraps that
         ' as ('A','B').
         Dim ChannelStatusSelected = ChannelStatusLB.SelectedItems.Aggregate("", Function(ByVal current As String, ByVal SelectItems As Telerik.WinControls.UI.RadListDataItem) current + (SelectItems("status_name") & "','"))
-        ChannelStatusSelected = ChannelStatusSelected.Substring(0, ChannelStatusSelected.Length - 2)
+        If ChannelStatusSelected.Length > 0 Then ChannelStatusSelected = ChannelStatusSelected.Substring(0, ChannelStatusSelected.Length - 2)
 
         Dim MedStatusSelected = MediationStatusLB.SelectedItems.Aggregate("", Function(ByVal current As String, ByVal SelectItems As Telerik.WinControls.UI.RadListDataItem) current + (SelectItems("mediaton_status") & "','"))
-        MedStatusSelected = MedStatusSelected.Substring(0, MedStatusSelected.Length - 2)
+        If MedStatusSelected.Length > 0 Then MedStatusSelected = MedStatusSelected.Substring(0, MedStatusSelected.Length - 2)
 
         ' Zero adds no order type filter.
         Dim OrderTypeIdValue = CInt(OrderTypeCB.SelectedValue.ToString)
@@ -273,7 +273,7 @@ GROUP BY PP.sale_order_id),0))                                                AS
                 ' day is included.
                 cmd.CommandText += " AND sod.date_add like '%" & FechaD & "%'"
             Else
-                cmd.CommandText += " AND sod.date_add between '" & FechaD & "' AND '" & FechaF & "'"
+                cmd.CommandText += " AND sod.date_add >= '" & FechaD & "' AND sod.date_add < DATE_ADD('" & FechaF & "', INTERVAL 1 DAY)"
             End If
         Else
             ' With the date filter off, results are still limited to lines added since two months
