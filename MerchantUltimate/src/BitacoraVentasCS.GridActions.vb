@@ -32,10 +32,9 @@ Partial Public Class BitacoraVentasCS
         Dim Ruta As String = "C:\MerchantExport"
         If Not System.IO.Directory.Exists(Ruta) Then System.IO.Directory.CreateDirectory(Ruta)
 
-        ' The name joins month, day and minute with no padding or hour. For example, 7 March at
-        ' 10:05 gives "cs_bitacora_ventas_375.txt", and the same minute on another hour or day
-        ' overwrites it.
-        Dim sw As StreamWriter = File.CreateText(Ruta & "\cs_bitacora_ventas_" & fecha.Month() & fecha.Day() & fecha.Minute() & ".txt")
+        ' The name joins year, month, day, hour, minute and second, each padded. For example,
+        ' 7 March 2024 at 10:05:09 gives "cs_bitacora_ventas_20240307100509.txt".
+        Dim sw As StreamWriter = File.CreateText(Ruta & "\cs_bitacora_ventas_" & fecha.ToString("yyyyMMddHHmmss") & ".txt")
         Dim Delimitador As String = ";"
         Dim linea As String = ""
         Dim i As Integer = 0
@@ -91,7 +90,7 @@ Partial Public Class BitacoraVentasCS
         If DataGridView1.Columns("mediation_status") Is Nothing Then
         Else
 
-            MEDIATION_STATUS = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+            MEDIATION_STATUS = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
 
             ' Only the order id cell is coloured. Other statuses leave its current colour in
             ' place.
