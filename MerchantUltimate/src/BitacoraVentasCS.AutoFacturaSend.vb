@@ -139,7 +139,7 @@ Partial Public Class BitacoraVentasCS
                             sales_account_product_ = "items[" & conta_.ToString & "][stock_id]=" & category_id
 
                             If dr_user("sales_reinvoicing") = 1 Then
-                                reference_ = "items[" & conta_.ToString & "][description]=" & reference_order_number & "_" & sale_order_id & "_" & product_name
+                                reference_ = "items[" & conta_.ToString & "][description]=" & reference_order_number & "_" & sale_order_id & "_" & WebUtility.UrlEncode(product_name)
                             Else
                                 reference_ = "items[" & conta_.ToString & "][description]=" & reference_order_number & "_" & product_name
                             End If
@@ -152,13 +152,14 @@ Partial Public Class BitacoraVentasCS
                             ' customer_id is 27, the user chose to include shipping, and the row's
                             ' shipping amount is above zero.
                             If customer_id = 27 And Incluir_envio = True And costo_shop > 0 Then
-                                Dim sales_account_product_envio = "items[" & "1" & "][stock_id]=" & "78102205"
-                                Dim reference_envio = "items[" & "1" & "][description]=" & "envio"
+                                conta_ += 1
+                                Dim sales_account_product_envio = "items[" & conta_.ToString & "][stock_id]=" & "78102205"
+                                Dim reference_envio = "items[" & conta_.ToString & "][description]=" & "envio"
                                 ' The shipping amount is divided by 1.16 the same way as item
                                 ' prices, so 58 becomes 50.
-                                Dim account_price_envio = "items[" & "1" & "][price]=" & costo_shop / 1.16
-                                Dim discount_envio = "items[" & "1" & "][discount]=" & "0"
-                                Dim qty_envio = "items[" & "1" & "][qty]=" & "1"
+                                Dim account_price_envio = "items[" & conta_.ToString & "][price]=" & costo_shop / 1.16
+                                Dim discount_envio = "items[" & conta_.ToString & "][discount]=" & "0"
+                                Dim qty_envio = "items[" & conta_.ToString & "][qty]=" & "1"
 
                                 Lista_entidades &= sales_account_product_ & "&" & reference_ & "&" & account_price_ & "&" & discount & "&" & qty_ & "&" & sales_account_product_envio & "&" & reference_envio & "&" & account_price_envio & "&" & discount_envio & "&" & qty_envio & "&"
                             Else
@@ -172,6 +173,9 @@ Partial Public Class BitacoraVentasCS
 
                     ' Drops the trailing "_" left by the loop. For example, orders 101 and 102
                     ' build "101_102_", which becomes "101_102".
+                    If reference_order_number_consolidada.Length = 0 Then
+                        Exit Sub
+                    End If
                     reference_order_number_consolidada = reference_order_number_consolidada.Substring(0, reference_order_number_consolidada.Length - 1)
 
                     ' The index is added only when the input is neither "0" nor empty. A cancelled
@@ -341,9 +345,9 @@ Partial Public Class BitacoraVentasCS
 
                 sales_account_product_ = "items[0][stock_id]=" & category_id
                 If dr_user("sales_reinvoicing") = 1 Then
-                    reference_ = "items[0][description]=" & reference_order_number & "_" & sale_order_id & "_" & row.Cells("product_name").Value
+                    reference_ = "items[0][description]=" & reference_order_number & "_" & sale_order_id & "_" & WebUtility.UrlEncode(product_name)
                 Else
-                    reference_ = "items[0][description]=" & reference_order_number & "_" & row.Cells("product_name").Value
+                    reference_ = "items[0][description]=" & reference_order_number & "_" & WebUtility.UrlEncode(product_name)
                 End If
 
                 account_price_ = "items[0][price]=" & precio
@@ -519,9 +523,9 @@ Partial Public Class BitacoraVentasCS
 
                 sales_account_product_ = "items[0][stock_id]=" & category_id
                 If dr_user("sales_reinvoicing") = 1 Then
-                    reference_ = "items[0][description]=" & reference_order_number & "_" & sale_order_id & "_" & row.Cells("product_name").Value
+                    reference_ = "items[0][description]=" & reference_order_number & "_" & sale_order_id & "_" & WebUtility.UrlEncode(product_name)
                 Else
-                    reference_ = "items[0][description]=" & reference_order_number & "_" & row.Cells("product_name").Value
+                    reference_ = "items[0][description]=" & reference_order_number & "_" & WebUtility.UrlEncode(product_name)
                 End If
 
                 account_price_ = "items[0][price]=" & precio
