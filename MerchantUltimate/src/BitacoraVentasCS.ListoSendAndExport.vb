@@ -110,7 +110,7 @@ Partial Public Class BitacoraVentasCS
                             itemstock = "items[" & CStr(indexRow) & "][stock_id]=" & strCategory
                             If dr("sales_reinvoicing") = 1 Then
                                 ' en el caso de las cancunes es necesario tener un origen y un destino de la factura, clasificado como cabecera_dsicriminador
-                                fieldDescripcion = "items[" & CStr(indexRow) & "][description]=" & strReferenceForMessage & "_" & strOrderID & "_" & strItemName
+                                fieldDescripcion = "items[" & CStr(indexRow) & "][description]=" & strReferenceForMessage & "_" & strOrderID & "_" & WebUtility.UrlEncode(strItemName)
                             Else
                                 'en el caso de las facturas genericas no es necesario esa info, para aligerar la descripcion
                                 fieldDescripcion = "items[" & CStr(indexRow) & "][description]=" & strReferenceForMessage & "_" & strItemName
@@ -123,13 +123,14 @@ Partial Public Class BitacoraVentasCS
                             ' chose to include shipping and the row has a positive shipping
                             ' amount.
                             If intcustomerID = 27 And incluirEnvio = True And valorEnvio > 0 Then
-                                deitemEnvio = "items[1][stock_id]=78102205"
-                                desdcripcionEnvio = "items[1][description]=envio"
+                                indexRow = indexRow + 1
+                                deitemEnvio = "items[" & CStr(indexRow) & "][stock_id]=78102205"
+                                desdcripcionEnvio = "items[" & CStr(indexRow) & "][description]=envio"
                                 ' The shipping amount also has the 16% IVA removed, e.g. 58
                                 ' becomes 50.
-                                precioEnvio = "items[1][price]=" & CStr(valorEnvio / 1.16)
-                                valordescuentoEnvio = "items[1][discount]=0"
-                                Cantidadenvio = "items[1][qty]=1"
+                                precioEnvio = "items[" & CStr(indexRow) & "][price]=" & CStr(valorEnvio / 1.16)
+                                valordescuentoEnvio = "items[" & CStr(indexRow) & "][discount]=0"
+                                Cantidadenvio = "items[" & CStr(indexRow) & "][qty]=1"
                                 strOnReference = strOnReference & itemstock & "&" & fieldDescripcion & "&" & ItemPrice & "&" & ItemDiscount & "&" & ItemQty & "&" & deitemEnvio & "&" & desdcripcionEnvio & "&" & _
                                                                  precioEnvio & "&" & valordescuentoEnvio & "&" & Cantidadenvio & "&"
                             Else
@@ -138,8 +139,12 @@ Partial Public Class BitacoraVentasCS
                             indexRow = indexRow + 1
                         End If
                     Next
+                    If merchReferencesForAF.Length = 0 Then
+                        RadMessageBox.Show("No hay lineas seleccionadas.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Info)
+                        Exit Sub
+                    End If
                     ' Drops the trailing "_" added after each order id, e.g. "101_102_" becomes
-                    ' "101_102". With no checked rows the string is empty and Substring throws.
+                    ' "101_102". With no checked rows the send stops before this point.
                     merchReferencesForAF = merchReferencesForAF.Substring(0, merchReferencesForAF.Length - 1)
                     Dim Referencia As String
                     ' InputBox returns "" on Cancel, so cancelling the index prompt means the
@@ -159,6 +164,7 @@ Partial Public Class BitacoraVentasCS
                     'armamos el string de todo el request que mandaremos
                     strOnReference = Referencia + "&" + strOnReference
                     Dim cmd As New MySqlCommand
+                    Dim filasInsertadas As New List(Of Integer)
                     Try
                         ' Every checked order gets its own autofactura_request row, and all of
                         ' them share the same consolidated request_str.
@@ -174,6 +180,7 @@ Partial Public Class BitacoraVentasCS
                                 cmd.Parameters.AddWithValue("@reference_order_number", strReferenceForMessage)
                                 cmd.Parameters.AddWithValue("@request_str", strOnReference)
                                 _InsertUpdateData(cmd)
+                                filasInsertadas.Add(row.Index)
                             End If
                         Next
                         ' The upper bound is 2, so the array holds three cells: references, status
@@ -187,7 +194,7 @@ Partial Public Class BitacoraVentasCS
                     Catch ex As Exception
                         'actualizando campo de respuesta
                         For Each row As DataGridViewRow In DataGridView1.Rows
-                            If CBool(row.Cells("chk").Value) = True Then
+                            If CBool(row.Cells("chk").Value) = True AndAlso Not filasInsertadas.Contains(row.Index) Then
                                 strOrderID = row.Cells("sale_order_id").Value
                                 strReferenceForMessage = row.Cells("reference_order_number").Value
                                 'INSERTAMOS AUTOFACTURA_REQUEST
@@ -207,6 +214,9 @@ Partial Public Class BitacoraVentasCS
                         strArr(1) = "ERROR"
                         strArr(2) = ex.Message
                         WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(strArr)
+                        RadMessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, RadMessageIcon.Error)
+                        WarehouseDeliveryOrderListLog.Show()
+                        Exit Sub
                     End Try
                 Case DialogResult.No
                     NoConsolidado_LISTO(lineas, command)
@@ -216,14 +226,14 @@ Partial Public Class BitacoraVentasCS
         Else
             NoConsolidado_LISTO(lineas, command)
         End If
-        ' Also shown after the Catch branch has logged an error.
+        ' Not shown after the Catch branch has logged an error.
         RadMessageBox.Show("Proceso Termino con Exito.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Info)
         WarehouseDeliveryOrderListLog.Show()
     End Sub
 
     Private Sub btnExportarListo_Click(sender As Object, e As EventArgs) Handles btnExportarListo.Click
-        ' The file name uses month, day and minute without padding, e.g. March 5 at minute 7 gives
-        ' "357". Different times can therefore produce the same name.
+        ' The file name uses year, month, day, hour, minute and second, each padded, e.g. March 5
+        ' 2024 at 14:07:09 gives "20240305140709".
         Dim dirTemp = Date.Now
         Dim rutacarpeta As String = ("C:\MerchantExport")
         If Directory.Exists(rutacarpeta) = False Then
@@ -337,7 +347,7 @@ Partial Public Class BitacoraVentasCS
                 Dim exportaa As New Exporta_dt_to_excel
 
                 ' GeneraExcel reports failure by returning False rather than throwing.
-                Dim res_excel As Boolean = exportaa.GeneraExcel(archivotxt, rutacarpeta & "\" & "Archivo_para_facturar_listo_" & dirTemp.Month & dirTemp.Day & dirTemp.Minute & ".xlsx")
+                Dim res_excel As Boolean = exportaa.GeneraExcel(archivotxt, rutacarpeta & "\" & "Archivo_para_facturar_listo_" & dirTemp.ToString("yyyyMMddHHmmss") & ".xlsx")
                 If res_excel = False Then
                     MsgBox(" Error al generar el archivo, consulta a tu area de IT")
                     Exit Sub
@@ -349,9 +359,10 @@ Partial Public Class BitacoraVentasCS
             ' calcu is the loop counter at the time of the error and points to the column block or
             ' line being filled.
             MsgBox(" Error: " & calcu.ToString & ex.Message)
+            Exit Sub
         End Try
 
-        ' Reached after a caught exception too, since the Catch does not exit.
+        ' Reached only when no exception was caught, since the Catch exits.
         MsgBox("Se exporto correctamente")
         System.Diagnostics.Process.Start("C:\MerchantExport")
 
