@@ -288,7 +288,7 @@ Partial Public Class BitacoraVentasCS
                             ' copy, not the raw service XML.
                             xmlFirma = xmlFirma.Replace("00000000000000000000", "30001000000400002434")
                             Dim SignLibrerias As AtributosResponseGenerateSignUsingPrivateKey = Generate_sign_using_private_key(xmlFirma)
-                            If Not SignLibrerias.Signature = "" Then
+                            If SignLibrerias IsNot Nothing AndAlso Not SignLibrerias.Signature = "" Then
 
                                 '---CertificarFirma-------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------'
 
@@ -300,6 +300,10 @@ Partial Public Class BitacoraVentasCS
                                 Dim xmllocal As String = str
                                 Dim stringToHash As String = SignLibrerias.Signature
                                 AtributosRftcCertify = GenerateCertify(dataencode, xmllocal, stringToHash)
+                                If AtributosRftcCertify Is Nothing OrElse AtributosRftcCertify.Invoice Is Nothing Then
+                                    RadMessageBox.Show("No se pudo certificar la factura.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
+                                    Return
+                                End If
                                 Dim statesUlt As String = AtributosRftcCertify.Status
                                 id_invUlt = AtributosRftcCertify.Invoice.Id
                                 client_nameUlt = AtributosRftcCertify.Invoice.ClientName
@@ -322,9 +326,11 @@ Partial Public Class BitacoraVentasCS
 
                             Else
                                 RadMessageBox.Show("No se pudo obtener la Firma.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
+                                Return
                             End If
                         Else
                             RadMessageBox.Show("No se pudo generar el XML.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
+                            Return
                         End If
 
                         'UPDATE FOLIO
@@ -411,11 +417,10 @@ Partial Public Class BitacoraVentasCS
 
                     _InsertUpdateData(cmd)
                     value = New String() {sale_order_id, "OK", reference_order_number}
+                    WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(value)
 
                 End If
             Next
-            value = New String() {sale_order_id, "OK", reference_order_number}
-            WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(value)
 
             RadMessageBox.Show("Proceso Termino con Exito.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Info)
             WarehouseDeliveryOrderListLog.Show()
@@ -473,10 +478,14 @@ Partial Public Class BitacoraVentasCS
             ParamsJson = json_request
             ' The body is sent as UTF-8 bytes, and its length is the byte count, not the character
             ' count.
-            myHttpWebRequest.GetRequestStream().Write(System.Text.Encoding.UTF8.GetBytes(ParamsJson), 0, System.Text.Encoding.UTF8.GetBytes(ParamsJson).Count())
+            Using reqStream As Stream = myHttpWebRequest.GetRequestStream()
+                reqStream.Write(System.Text.Encoding.UTF8.GetBytes(ParamsJson), 0, System.Text.Encoding.UTF8.GetBytes(ParamsJson).Count())
+            End Using
             myHttpWebResponse = DirectCast(myHttpWebRequest.GetResponse(), HttpWebResponse)
-            Dim sr As New StreamReader(myHttpWebResponse.GetResponseStream())
-            Merch_Listo_Metadata = sr.ReadToEnd()
+            Using sr As New StreamReader(myHttpWebResponse.GetResponseStream())
+                Merch_Listo_Metadata = sr.ReadToEnd()
+            End Using
+            myHttpWebResponse.Close()
 
             ' A body of 100 characters or fewer is thrown as an exception, so the catch below
             ' shows it as the error text, logs it and returns "". The caller treats "" as failure.
