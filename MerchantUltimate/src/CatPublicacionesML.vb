@@ -320,8 +320,8 @@ Public Class CatPublicacionesML
             ' Checkbox cells that were never ticked hold Nothing, which this test treats as False.
             If DataGridView1.Rows(i).Cells("chk").Value Then
                 ItemIDMkp = DataGridView1.Rows(i).Cells("item_id").Value
-                my_onhand = DataGridView1.Rows(i).Cells("qty_available").Value
-                item_id = DataGridView1.Rows(i).Cells("product_id").Value
+                If IsDBNull(DataGridView1.Rows(i).Cells("qty_available").Value) Then my_onhand = 0 Else my_onhand = DataGridView1.Rows(i).Cells("qty_available").Value
+                If IsDBNull(DataGridView1.Rows(i).Cells("product_id").Value) Then item_id = 0 Else item_id = DataGridView1.Rows(i).Cells("product_id").Value
 
                 ' A listing without a variation is sent with variation "0".
                 If IsDBNull((DataGridView1.Rows(i).Cells("variation_id").Value)) Then vt_var = "0" Else vt_var = DataGridView1.Rows(i).Cells("variation_id").Value
@@ -392,9 +392,9 @@ Public Class CatPublicacionesML
             System.IO.Directory.CreateDirectory(storePath)
         End If
 
-        ' The file name uses month, day and minute with no separators or hour. For example, 3/5 at
-        ' x:07 gives "357". CreateText overwrites any existing file with the same name.
-        Dim fname As String = storePath & "\lista_publicaciones_ml_" & DATX.Month & DATX.Day & DATX.Minute & ".txt"
+        ' The file name uses the full date and time down to the second. For example, 2024-03-05 at
+        ' 14:07:09 gives "20240305_140709". CreateText overwrites any existing file with the same name.
+        Dim fname As String = storePath & "\lista_publicaciones_ml_" & DATX.ToString("yyyyMMdd_HHmmss") & ".txt"
         Dim objwriter As System.IO.StreamWriter = System.IO.File.CreateText(fname)
         Dim separador = ";"
         Dim ultimaColumna As Integer = (DataGridView1.Columns.Count - 1)
