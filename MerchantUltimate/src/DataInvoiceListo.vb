@@ -4,12 +4,7 @@ Imports Telerik.WinControls.UI
 Public Class DataInvoiceListo
 
     Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
-        If CmbFormaPago.Text = "" Then
-            MsgBox("Debe de seleccionar un opción", MsgBoxStyle.Information)
-        Else
-            BitacoraFacturacionListo.FormaPago = CmbFormaPago.Text.Substring(0, 2)
-            Me.Close()
-        End If
+        Me.Close()
     End Sub
 
     Private Sub BtnAceptar_Click(sender As Object, e As EventArgs) Handles BtnAceptar.Click
