@@ -39,15 +39,17 @@ Public Class InventoryPrintLocation
             Directory.CreateDirectory(CarpetaExistePDF)
         End If
 
-        ' The stamp joins month, day, minute and second without padding, so 5 March at 14:09:02
-        ' gives "3592". The hour is not part of it.
-        Nombre_PDF = CarpetaExistePDF & "\IMPRESION_UBICACIONES_PASILLO_ " & Me.CmbPasillo.Text & "_" & fechaDespliegePDF.Month & fechaDespliegePDF.Day & fechaDespliegePDF.Minute & fechaDespliegePDF.Second & ".pdf"
+        ' The stamp joins year, month, day, hour, minute and second, so 5 March 2024 at
+        ' 14:09:02 gives "20240305140902".
+        Nombre_PDF = CarpetaExistePDF & "\IMPRESION_UBICACIONES_PASILLO_ " & Me.CmbPasillo.Text & "_" & fechaDespliegePDF.ToString("yyyyMMddHHmmss") & ".pdf"
+        Dim fsPDF As FileStream = Nothing
 
         Try
             ' FileMode.Create overwrites a file of the same name. FileShare.None makes the open
             ' fail while another program holds the file, which is the case the Catch message
             ' describes.
-            writer = PdfWriter.GetInstance(doc, New FileStream(Nombre_PDF, FileMode.Create, FileAccess.Write, FileShare.None))
+            fsPDF = New FileStream(Nombre_PDF, FileMode.Create, FileAccess.Write, FileShare.None)
+            writer = PdfWriter.GetInstance(doc, fsPDF)
 
             doc.Open()
 
@@ -122,6 +124,8 @@ Public Class InventoryPrintLocation
             ' Only a Nothing result stops here. An empty table goes on and produces one page with
             ' only the header and the footer.
             If IsNothing(dtInfo) Then
+                contentByte.EndText()
+                doc.Close()
                 MsgBox("Sin registros encontrados", MsgBoxStyle.Information)
                 Return
             End If
@@ -132,9 +136,9 @@ Public Class InventoryPrintLocation
 
             Dim contador3 As Integer
             Dim contador4 As Integer = 1
-            ' A first row on level "6" goes onto the page already opened above. A first row on any
-            ' other level closes that page before the row is added.
-            Dim yanterior As String = "6"
+            Dim bFinEnSalto As Boolean = False
+            ' The first row's level goes onto the page already opened above.
+            Dim yanterior As String = If(dtInfo.Rows.Count > 0, dtInfo.Rows(0)("y").ToString, "6")
 
             For Each xRow As DataRow In dtInfo.Rows
 
@@ -158,8 +162,8 @@ Public Class InventoryPrintLocation
                     contentByte.EndText()
                     doc.NewPage()
                     contentByte.BeginText()
-                    ' This is the same exit check used by the other two page breaks.
-                    If contador4 = dtInfo.Rows.Count Then
+                    ' The current row is still to be added, so this ends the loop only when no row is left.
+                    If contador > dtInfo.Rows.Count Then
                         Exit For
                     End If
                     gif.ScaleAbsolute(450.0F, 90.0F)
@@ -209,7 +213,8 @@ Public Class InventoryPrintLocation
                     contentByte.EndText()
                     doc.NewPage()
                     contentByte.BeginText()
-                    If contador4 = dtInfo.Rows.Count Then
+                    If contador = dtInfo.Rows.Count Then
+                        bFinEnSalto = True
                         Exit For
                     End If
                     gif.ScaleAbsolute(450.0F, 90.0F)
@@ -240,7 +245,8 @@ Public Class InventoryPrintLocation
                     contentByte.EndText()
                     doc.NewPage()
                     contentByte.BeginText()
-                    If contador4 = dtInfo.Rows.Count Then
+                    If contador = dtInfo.Rows.Count Then
+                        bFinEnSalto = True
                         Exit For
                     End If
                     gif.ScaleAbsolute(450.0F, 90.0F)
@@ -265,9 +271,9 @@ Public Class InventoryPrintLocation
 
             Next
 
-            ' The trailing table and footer are added only when contador4 differs from the row
-            ' count.
-            If contador4 = dtInfo.Rows.Count Then
+            ' The trailing table and footer are added only when the loop did not end at a page
+            ' break.
+            If bFinEnSalto Then
 
 
             Else
@@ -297,6 +303,7 @@ Public Class InventoryPrintLocation
             ' ends up with this same message.
             MsgBox("Error al crear el PDF, verifique que el Documento no se encuentre abierto", MsgBoxStyle.Critical)
         Finally
+            If fsPDF IsNot Nothing Then fsPDF.Dispose()
             contentByte = Nothing
             writer = Nothing
             doc = Nothing
@@ -327,7 +334,7 @@ Public Class InventoryPrintLocation
             Directory.CreateDirectory(CarpetaExistePDF)
         End If
 
-        Nombre_PDF = CarpetaExistePDF & "\IMPRESION_GENERICO_" & Me.CmbPasillo.Text & "_" & fechaDespliegePDF.Month & fechaDespliegePDF.Day & fechaDespliegePDF.Minute & fechaDespliegePDF.Second & ".pdf"
+        Nombre_PDF = CarpetaExistePDF & "\IMPRESION_GENERICO_" & Me.CmbPasillo.Text & "_" & fechaDespliegePDF.ToString("yyyyMMddHHmmss") & ".pdf"
 
         Try
             writer = PdfWriter.GetInstance(doc, New FileStream(Nombre_PDF, FileMode.Create, FileAccess.Write, FileShare.None))
