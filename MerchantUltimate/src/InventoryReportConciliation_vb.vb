@@ -22,7 +22,7 @@ Public Class InventoryReportConciliation_vb
 
         Dim expRepColec As New Exporta_dt_to_excel
         ' Define la ruta del archivo
-        Dim rutaArchivo As String = carpetaDestino & "\" & "Concilizacion_Inventario_" & fechaActual.Month & fechaActual.Day & fechaActual.Minute & ".xlsx"
+        Dim rutaArchivo As String = carpetaDestino & "\" & "Concilizacion_Inventario_" & fechaActual.ToString("yyyyMMddHHmmss") & ".xlsx"
         ' dt is the table from the last search and stays Nothing until one has run.
         Dim resuTitulo As Boolean = expRepColec.GeneraExcel(dt, rutaArchivo)
 
