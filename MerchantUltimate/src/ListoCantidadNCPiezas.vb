@@ -1,7 +1,7 @@
 Imports Telerik.WinControls
 Public Class ListoCantidadNCPiezas
     Private Sub BtnAceptar_Click(sender As Object, e As EventArgs) Handles BtnAceptar.Click
-        If TexCantidadNC.Text = "" Then
+        If TexCantidadNC.Text = "" OrElse Not IsNumeric(TexCantidadNC.Text) Then
             MsgBox("Debe de introducir una cantidad valida", MsgBoxStyle.Information)
             Return
         End If
