@@ -99,7 +99,7 @@ Public Class GeneralCarrier
 
     ''' <summary>
     ''' Header, detail and tracking rows are written in one transaction. Any exception cancels all
-    ''' three, and the Sub returns normally.
+    ''' three, and the exception is passed on to the caller.
     ''' </summary>
     Public Sub CreaDevolucion(sale_order_id As String,
                               current_status As Integer,
@@ -153,6 +153,7 @@ Public Class GeneralCarrier
 
         Catch ex As Exception
             Tran.Cancela()
+            Throw
         End Try
     End Sub
 
