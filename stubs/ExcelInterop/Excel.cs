@@ -35,7 +35,7 @@ namespace Microsoft.Office.Interop.Excel
 
         public void SaveAs(object Filename) => book.SaveAs((string)Filename);
 
-        public void Close()
+        public void Close(object SaveChanges = null)
         {
             book.Dispose();
         }

@@ -171,7 +171,7 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
           .Columns.Cast(Of DataGridViewColumn).Skip(1).ToList().ForEach(Sub(x) x.ReadOnly = True)
         End With
       Catch ex As Exception
-
+        MsgBox($"Error Inesperado: {ex.Message}", MsgBoxStyle.Critical, "Error")
       End Try
     End Sub
 
@@ -209,7 +209,7 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
     ''' <summary>
     ''' An empty status is stored as "CREATED". An empty date, or the "0001-01-01 00:00:00"
     ''' placeholder that callers use when no event date exists, is replaced by the current local
-    ''' time. Errors are swallowed.
+    ''' time. Errors are shown to the user.
     ''' </summary>
     Private Sub InsertStatus(lastStatus As String, lastDate As String, carrier_name As String, sale_order_id As String, tracking_number As String)
       Try
@@ -222,7 +222,7 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
         qry.Parameters.AddWithValue("@tracking_number", tracking_number)
         _execScalar(qry)
       Catch ex As Exception
-
+        MsgBox($"No se pudo guardar el estatus del SO {sale_order_id}: {ex.Message}", MsgBoxStyle.Critical, "Error")
       End Try
     End Sub
 
@@ -231,9 +231,11 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
     ''' 0-based. Hidden columns such as SOD and the checkbox column are exported too.
     ''' </summary>
     Public Sub ExportDataGridViewToExcel(outputPath As String)
+      Dim excelApp As Excel.Application = Nothing
+      Dim excelWorkbook As Excel.Workbook = Nothing
       Try
-        Dim excelApp As Excel.Application = New Excel.Application()
-        Dim excelWorkbook As Excel.Workbook = excelApp.Workbooks.Add()
+        excelApp = New Excel.Application()
+        excelWorkbook = excelApp.Workbooks.Add()
         Dim excelWorksheet As Excel.Worksheet = DirectCast(excelWorkbook.Sheets(1), Excel.Worksheet)
 
         ' Escribir los encabezados de columna en la hoja de cálculo
@@ -250,11 +252,12 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
 
         ' Guardar el archivo de Excel
         excelWorkbook.SaveAs(outputPath)
-        excelWorkbook.Close()
-        excelApp.Quit()
         MessageBox.Show("Datos exportados a Excel correctamente.", "Exportación completada", MessageBoxButtons.OK, MessageBoxIcon.Information)
       Catch ex As Exception
         MessageBox.Show($"Ocurrio un error exportando a Excel. {ex.Message}", "Exportación Fallida", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      Finally
+        If excelWorkbook IsNot Nothing Then excelWorkbook.Close(False)
+        If excelApp IsNot Nothing Then excelApp.Quit()
       End Try
     End Sub
 
@@ -346,8 +349,6 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
           carrier = New Castores With {.Order = order}
           Dim response As JObject = Await carrier.GetTrackingStatus
           INSERTSTATUS_lastStatus = response("data")?("shipments")?(0)?("shipment_history")?(0)?("estatus")
-          Dim bytes As Byte() = System.Text.Encoding.Default.GetBytes(INSERTSTATUS_lastStatus)
-          INSERTSTATUS_lastStatus = System.Text.Encoding.Default.GetString(bytes)
           INSERTSTATUS_lastDate = Date.Parse(response("data")?("shipments")?(0)?("shipment_history")?(0)?("created_at").ToString).ToString("yyyy-MM-dd HH:mm:ss")
 
           If INSERTSTATUS_lastDate Is Nothing AndAlso INSERTSTATUS_lastStatus Is Nothing Then
@@ -414,7 +415,7 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
           carrier = New Sendex With {.Order = order}
           Dim response As JObject = Await carrier.GetTrackingStatus
           ' An expired token stops this order before any parsing.
-          If response.Root.Contains("Access token expired") Then
+          If response.ToString().Contains("Access token expired") Then
             MsgBox("El token para Sendex expiró. Intentelo de nuevo en 5 minutos", MsgBoxStyle.Exclamation, "Advertencia")
             Return
           End If
@@ -471,7 +472,7 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
           ' tracking number.
           Dim DHL As New EnvioClick With {.Order = order}
           Dim response As JObject = Await DHL.GetTrackingStatusDHL
-          INSERTSTATUS_lastStatus = response("data")?("events")?(order.tracking_number).OrderByDescending(Function(obj) Date.Parse(obj("eventDateTime").ToString)).FirstOrDefault?("eventDescription").ToString
+          INSERTSTATUS_lastStatus = response("data")?("events")?(order.tracking_number)?.OrderByDescending(Function(obj) Date.Parse(obj("eventDateTime").ToString)).FirstOrDefault?("eventDescription").ToString
           If INSERTSTATUS_lastStatus Is Nothing Then
             MsgBox("No se encontro un estatus en la API", MsgBoxStyle.Exclamation, "Advertencia")
             Return
