@@ -14,6 +14,7 @@ Module ModelDropshippingCtiGroup
         Dim oXmlResponse As New Xml.XmlDocument
         Dim ctis As String
         Dim resultado_1, resultado_0, result_0 As String
+        Dim response As System.Net.WebResponse = Nothing
         Dim estadoWbGuardado As Boolean = True
         Dim activeField() As String
         Dim command As New MySqlConnector.MySqlCommand
@@ -36,23 +37,23 @@ Module ModelDropshippingCtiGroup
             ' units ordered. For example, P_quantity 2 with quantity 3 sends 6.
             For v_i As Integer = 0 To KitItems.Tables(0).Rows.Count - 1
                 resultado_0 += "<tem:Items>
-                                    <tem:sku>" & LCase(KitItems.Tables(0).Rows(v_i)("P_kit_product_id")) & "</tem:sku>
+                                    <tem:sku>" & EscapeXmlValue(LCase(KitItems.Tables(0).Rows(v_i)("P_kit_product_id"))) & "</tem:sku>
                                     <tem:quantity>" & KitItems.Tables(0).Rows(v_i)("P_quantity") * quantity & "</tem:quantity>
                                 </tem:Items>"
             Next
         Else
 
             resultado_0 += "<tem:Items>
-                                    <tem:sku>" & product_id & "</tem:sku>
+                                    <tem:sku>" & EscapeXmlValue(product_id) & "</tem:sku>
                                     <tem:quantity>" & quantity & "</tem:quantity>
                                 </tem:Items>"
 
         End If
 
         resultado_0 += "</tem:items>
-                        <tem:tracking_number>" & tracking_number & "</tem:tracking_number>
+                        <tem:tracking_number>" & EscapeXmlValue(tracking_number) & "</tem:tracking_number>
                         <tem:tracking>" & base64_tracking_number & "</tem:tracking>
-                        <tem:carrier>" & carrier_name & "</tem:carrier>
+                        <tem:carrier>" & EscapeXmlValue(carrier_name) & "</tem:carrier>
                         </tem:pedido>
                     </tem:InsertarPedidos>
                 </soapenv:Body>
@@ -87,7 +88,7 @@ Module ModelDropshippingCtiGroup
             oPostStream.Close()
 
             ' Enviar y obtener respuesta
-            Dim response As System.Net.WebResponse = oPostRequest.GetResponse()
+            response = oPostRequest.GetResponse()
             ' Preparar lector para respuesta
             Dim stream As System.IO.Stream = response.GetResponseStream()
             Dim resXML As System.IO.StreamReader = New System.IO.StreamReader(stream)
@@ -141,6 +142,7 @@ Module ModelDropshippingCtiGroup
             estadoWbGuardado = False
             Return estadoWbGuardado
         Catch ex As Exception
+            If response IsNot Nothing Then response.Close()
             _addRequestTrack(resultado_0, ex.ToString, "0", sale_order_id, "CTI")
             activeField = {sale_order_id, "ERROR", ex.ToString}
             My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
@@ -312,6 +314,10 @@ Module ModelDropshippingCtiGroup
                                        chain As System.Security.Cryptography.X509Certificates.X509Chain,
                                        sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
         Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
+    End Function
+
+    Private Function EscapeXmlValue(value As Object) As String
+        Return System.Security.SecurityElement.Escape(Convert.ToString(value))
     End Function
 
     ''' <summary>
