@@ -13,6 +13,7 @@ Imports RestSharp
 Imports System.IO
 Imports System.Text
 Imports System.Text.RegularExpressions
+Imports System.Globalization
 
 Module ModelDropshippingMikels
 
@@ -32,8 +33,8 @@ Module ModelDropshippingMikels
     ''' </summary>
     Public Function _sendMikelsRest(doctoReferencia, sale_order_id, fecha_creacion, tracking_number, seller_sku, quantity, carrier, codebar)
 
-        Dim fecha_expiracion As Date = DateTime.Now
-        fecha_expiracion = fecha_expiracion.ToString("dd/MM/yyyy")
+        Dim fecha_actual As Date = DateTime.Now
+        Dim fecha_expiracion As String = fecha_actual.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
         Dim q_mikels_endpoint As New MySqlCommand
         q_mikels_endpoint.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENPOINT_MIKELS_PROD';"
         ' This lookup and the next run outside the Try, so their exceptions reach the caller with
@@ -126,14 +127,17 @@ Module ModelDropshippingMikels
 
             ' The length is the UTF-8 byte count, not the character count. "México" is 6
             ' characters but 7 bytes.
-            request.GetRequestStream().Write(Encoding.UTF8.GetBytes(request_str), 0, Encoding.UTF8.GetBytes(request_str).Count())
+            Using request_stream As Stream = request.GetRequestStream()
+                request_stream.Write(Encoding.UTF8.GetBytes(request_str), 0, Encoding.UTF8.GetBytes(request_str).Count())
+            End Using
 
             ' A non-success HTTP status throws WebException here, which the general Catch logs.
-            Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
-
-
-            Dim sr As New IO.StreamReader(response.GetResponseStream())
-            Dim xmldata As String = sr.ReadToEnd()
+            Dim xmldata As String
+            Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
+                Using sr As New IO.StreamReader(response.GetResponseStream())
+                    xmldata = sr.ReadToEnd()
+                End Using
+            End Using
             Dim jsondata As String = xmldata
             ' Invalid JSON throws here. An empty reply gives Nothing, so reading TransactionCode
             ' throws instead. Both cases end in the Catch below.
@@ -171,8 +175,8 @@ Module ModelDropshippingMikels
         request_str &= "<destinoColonia>Centro Norte</destinoColonia>"
         request_str &= "<destinoDireccion>Calle Uno 100</destinoDireccion>"
         request_str &= "<anexo2>" & tracking_number & "</anexo2>"
-        request_str &= "<doctoFecha>20/03/2018</doctoFecha>"
-        request_str &= "<doctoFechaVigencia>20/03/2018</doctoFechaVigencia>"
+        request_str &= "<doctoFecha>" & DateTime.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture) & "</doctoFecha>"
+        request_str &= "<doctoFechaVigencia>" & DateTime.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture) & "</doctoFechaVigencia>"
         request_str &= "<doctoReferencia>FENVEVIA" & doctoReferencia & "</doctoReferencia>"
         request_str &= "<destinoNombre>Lormelix</destinoNombre>"
         request_str &= "<destinoContacto>Lormelix</destinoContacto>"
@@ -233,9 +237,13 @@ Module ModelDropshippingMikels
             requestStream.Close()
             Dim response As WebResponse
             response = Request.GetResponse
-            requestStream = response.GetResponseStream()
-            Dim sr As StreamReader = New StreamReader(requestStream)
-            Dim a = sr.ReadToEnd()
+            Dim a As String
+            Using response
+                requestStream = response.GetResponseStream()
+                Using sr As StreamReader = New StreamReader(requestStream)
+                    a = sr.ReadToEnd()
+                End Using
+            End Using
             ' The raw reply is stored before parsing, so even replies that cannot be parsed are
             ' recorded.
             _addRequestTrack(log_request_str, a, doctoReferencia, sale_order_id, "Mikels")
