@@ -25,12 +25,16 @@ Module ModelDropshippingNaviplastic
         myReq.ContentType = "application/json"
         Try
 
-            Dim myWriter As Stream = myReq.GetRequestStream
-            myWriter.Write(Encoding.UTF8.GetBytes(strParams), 0, Encoding.UTF8.GetByteCount(strParams))
+            Using myWriter As Stream = myReq.GetRequestStream
+                myWriter.Write(Encoding.UTF8.GetBytes(strParams), 0, Encoding.UTF8.GetByteCount(strParams))
+            End Using
 
-            Dim myRes As HttpWebResponse = myReq.GetResponse()
-            Dim stReader As IO.StreamReader = New StreamReader(myRes.GetResponseStream)
-            Dim data As String = stReader.ReadToEnd
+            Dim data As String
+            Using myRes As HttpWebResponse = myReq.GetResponse()
+                Using stReader As IO.StreamReader = New StreamReader(myRes.GetResponseStream)
+                    data = stReader.ReadToEnd
+                End Using
+            End Using
 
             ' Logged before parsing, so the raw reply is kept even if it is not valid JSON.
             _addRequestTrack(strParams, data, "0", sale_order_id, "Naviplastic")
