@@ -59,7 +59,7 @@ Module ModelDropshippingSydarex
         soapEnv += "</direccion>"
         ' Everything up to here is a fixed pickup address. Only the order id and the lines after
         ' it vary per order.
-        soapEnv += "<idPedido>" & sale_order_id & "</idPedido>"
+        soapEnv += "<idPedido>" & _xmlText(sale_order_id) & "</idPedido>"
 
 
         If is_kit Then
@@ -71,7 +71,7 @@ Module ModelDropshippingSydarex
                 soapEnv += "<partidaList>"
                 soapEnv += "<cantidad>" & (KitItems.Tables(0).Rows(i)("P_quantity") * quantity) & "</cantidad>"
                 soapEnv += "<idPartida>" & (i + 1) & "</idPartida>"
-                soapEnv += "<skuId>" & LCase(KitItems.Tables(0).Rows(i)("seller_sku")) & "</skuId>"
+                soapEnv += "<skuId>" & _xmlText(LCase(KitItems.Tables(0).Rows(i)("seller_sku"))) & "</skuId>"
                 soapEnv += "</partidaList>"
             Next
 
@@ -81,7 +81,7 @@ Module ModelDropshippingSydarex
             soapEnv += "<cantidad>" & quantity & "</cantidad>"
             soapEnv += "<idPartida>1</idPartida>"
             ' SKUs are sent in lower case, here after the "ñ" to "n" swap.
-            soapEnv += "<skuId>" & LCase(seller_sku) & "</skuId>"
+            soapEnv += "<skuId>" & _xmlText(LCase(seller_sku)) & "</skuId>"
             soapEnv += "</partidaList>"
 
         End If
@@ -101,8 +101,8 @@ Module ModelDropshippingSydarex
             soapEnv += "<guiaPdf>" & base64_tracking_number & "</guiaPdf>"
         End If
 
-        soapEnv += "<guia>" & tracking_number & "</guia>"
-        soapEnv += "<claveTransporte>" & carrier_name & "</claveTransporte>"
+        soapEnv += "<guia>" & _xmlText(tracking_number) & "</guia>"
+        soapEnv += "<claveTransporte>" & _xmlText(carrier_name) & "</claveTransporte>"
         soapEnv += "<referenciaSalidaCliente></referenciaSalidaCliente>"
         soapEnv += "<salidaPrioridad>1</salidaPrioridad>"
         soapEnv += "</output>"
@@ -140,43 +140,44 @@ Module ModelDropshippingSydarex
             stream.Close()
             ' GetResponse throws a WebException for non-success HTTP statuses, so service faults
             ' reach the first Catch instead of the "OK" check.
-            Dim webResponse As System.Net.WebResponse = Request.GetResponse()
+            Using webResponse As System.Net.WebResponse = Request.GetResponse()
 
-            stream = webResponse.GetResponseStream()
-            Dim sr As System.IO.StreamReader = New System.IO.StreamReader(stream)
+                stream = webResponse.GetResponseStream()
+                Dim sr As System.IO.StreamReader = New System.IO.StreamReader(stream)
 
-            Dim strResult As String
+                Dim strResult As String
 
-            strResult = sr.ReadToEnd()
+                strResult = sr.ReadToEnd()
 
-            ' The raw response is stored before it is parsed, so it is kept even when parsing or
-            ' the lookup of "return" fails.
-            Call _addRequestTrack(soapEnv, strResult, "0", sale_order_id, "Sydarex")
+                ' The raw response is stored before it is parsed, so it is kept even when parsing or
+                ' the lookup of "return" fails.
+                Call _addRequestTrack(soapEnv, strResult, "0", sale_order_id, "Sydarex")
 
-            mySOAP.LoadXml(strResult)
+                mySOAP.LoadXml(strResult)
 
-            ' If the response has no "return" element, Item(0) is Nothing. The
-            ' NullReferenceException that follows is logged by the general Catch.
-            Dim responseString As String = mySOAP.GetElementsByTagName("return").Item(0).InnerXml
+                ' If the response has no "return" element, Item(0) is Nothing. The
+                ' NullReferenceException that follows is logged by the general Catch.
+                Dim responseString As String = mySOAP.GetElementsByTagName("return").Item(0).InnerXml
 
 
-            ' Only an exact "OK" counts as success. Any other text is shown to staff as the error
-            ' message.
-            If responseString <> "OK" Then
-                msg(0) = sale_order_id
-                msg(1) = "ERROR"
-                msg(2) = responseString
-                Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-                response = False
-            Else
-                response = True
-            End If
+                ' Only an exact "OK" counts as success. Any other text is shown to staff as the error
+                ' message.
+                If responseString <> "OK" Then
+                    msg(0) = sale_order_id
+                    msg(1) = "ERROR"
+                    msg(2) = responseString
+                    Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
+                    response = False
+                Else
+                    response = True
+                End If
 
-            stream.Close()
-            sr.Close()
-            webResponse.Close()
+                stream.Close()
+                sr.Close()
+                webResponse.Close()
 
-            Return response
+                Return response
+            End Using
 
         Catch ex As System.Net.WebException
 
@@ -256,7 +257,7 @@ Module ModelDropshippingSydarex
         soapEnv += "<telefonoContacto1>55555555</telefonoContacto1>"
         soapEnv += "<telefonoContacto2>555555555</telefonoContacto2>"
         soapEnv += "</direccion>"
-        soapEnv += "<idPedido>" & sale_order_id & "</idPedido>"
+        soapEnv += "<idPedido>" & _xmlText(sale_order_id) & "</idPedido>"
 
 
         If is_kit Then
@@ -265,7 +266,7 @@ Module ModelDropshippingSydarex
                 soapEnv += "<partidaList>"
                 soapEnv += "<cantidad>" & (KitItems.Tables(0).Rows(i)("P_quantity") * quantity) & "</cantidad>"
                 soapEnv += "<idPartida>" & (i + 1) & "</idPartida>"
-                soapEnv += "<skuId>" & LCase(KitItems.Tables(0).Rows(i)("seller_sku")) & "</skuId>"
+                soapEnv += "<skuId>" & _xmlText(LCase(KitItems.Tables(0).Rows(i)("seller_sku"))) & "</skuId>"
                 soapEnv += "</partidaList>"
             Next
 
@@ -274,7 +275,7 @@ Module ModelDropshippingSydarex
             soapEnv += "<partidaList>"
             soapEnv += "<cantidad>" & quantity & "</cantidad>"
             soapEnv += "<idPartida>1</idPartida>"
-            soapEnv += "<skuId>" & LCase(seller_sku) & "</skuId>"
+            soapEnv += "<skuId>" & _xmlText(LCase(seller_sku)) & "</skuId>"
             soapEnv += "</partidaList>"
 
         End If
@@ -292,8 +293,8 @@ Module ModelDropshippingSydarex
             soapEnv += "<guiaPdf>" & base64_tracking_number & "</guiaPdf>"
         End If
 
-        soapEnv += "<guia>" & tracking_number & "</guia>"
-        soapEnv += "<claveTransporte>" & carrier_name & "</claveTransporte>"
+        soapEnv += "<guia>" & _xmlText(tracking_number) & "</guia>"
+        soapEnv += "<claveTransporte>" & _xmlText(carrier_name) & "</claveTransporte>"
         soapEnv += "<referenciaSalidaCliente></referenciaSalidaCliente>"
         soapEnv += "<salidaPrioridad>1</salidaPrioridad>"
         soapEnv += "</output>"
@@ -323,38 +324,39 @@ Module ModelDropshippingSydarex
             Dim stream As System.IO.Stream = Request.GetRequestStream()
             stream.Write(bytes, 0, bytes.Length)
             stream.Close()
-            Dim webResponse As System.Net.WebResponse = Request.GetResponse()
+            Using webResponse As System.Net.WebResponse = Request.GetResponse()
 
-            stream = webResponse.GetResponseStream()
-            Dim sr As System.IO.StreamReader = New System.IO.StreamReader(stream)
+                stream = webResponse.GetResponseStream()
+                Dim sr As System.IO.StreamReader = New System.IO.StreamReader(stream)
 
-            Dim strResult As String
+                Dim strResult As String
 
-            strResult = sr.ReadToEnd()
+                strResult = sr.ReadToEnd()
 
-            ' The "SYDAREX2" tag keeps these tracks apart from those written by _sendSydarex.
-            Call _addRequestTrack(soapEnv, strResult, "0", sale_order_id, "SYDAREX2")
+                ' The "SYDAREX2" tag keeps these tracks apart from those written by _sendSydarex.
+                Call _addRequestTrack(soapEnv, strResult, "0", sale_order_id, "SYDAREX2")
 
-            mySOAP.LoadXml(strResult)
+                mySOAP.LoadXml(strResult)
 
-            Dim responseString As String = mySOAP.GetElementsByTagName("return").Item(0).InnerXml
+                Dim responseString As String = mySOAP.GetElementsByTagName("return").Item(0).InnerXml
 
 
-            If responseString <> "OK" Then
-                msg(0) = sale_order_id
-                msg(1) = "ERROR"
-                msg(2) = responseString
-                Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-                response = False
-            Else
-                response = True
-            End If
+                If responseString <> "OK" Then
+                    msg(0) = sale_order_id
+                    msg(1) = "ERROR"
+                    msg(2) = responseString
+                    Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
+                    response = False
+                Else
+                    response = True
+                End If
 
-            stream.Close()
-            sr.Close()
-            webResponse.Close()
+                stream.Close()
+                sr.Close()
+                webResponse.Close()
 
-            Return response
+                Return response
+            End Using
 
         Catch ex As System.Net.WebException
 
@@ -386,6 +388,10 @@ Module ModelDropshippingSydarex
     ''' </summary>
     Private Function ValidateServerCertificate(ByVal sender As Object, ByVal certification As System.Security.Cryptography.X509Certificates.X509Certificate, ByVal chain As System.Security.Cryptography.X509Certificates.X509Chain, ByVal sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
         Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
+    End Function
+
+    Private Function _xmlText(ByVal value As Object) As String
+        Return System.Security.SecurityElement.Escape("" & value)
     End Function
 
 End Module
