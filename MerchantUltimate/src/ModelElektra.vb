@@ -28,14 +28,17 @@ Module ModelElektra
             myReq.ContentType = "application/json"
             Dim strParams = ""
 
-            Dim myWriter As Stream = myReq.GetRequestStream
-            myWriter.Write(Encoding.UTF8.GetBytes(strParams), 0, Encoding.UTF8.GetBytes(strParams).Count)
+            Using myWriter As Stream = myReq.GetRequestStream
+                myWriter.Write(Encoding.UTF8.GetBytes(strParams), 0, Encoding.UTF8.GetBytes(strParams).Count)
+            End Using
 
-            Dim myRes As HttpWebResponse = myReq.GetResponse()
-            Dim stReader As IO.StreamReader = New StreamReader(myRes.GetResponseStream)
-            Dim data As String = stReader.ReadToEnd
+            Using myRes As HttpWebResponse = myReq.GetResponse()
+                Using stReader As IO.StreamReader = New StreamReader(myRes.GetResponseStream)
+                    Dim data As String = stReader.ReadToEnd
 
-            decodedDoc = data
+                    decodedDoc = data
+                End Using
+            End Using
 
 
         Catch ex As Exception
