@@ -23,6 +23,8 @@ Module ModelEstafeta
         Dim myXmlDoc As New Xml.XmlDocument
         Dim bytes As Byte()
         Dim xml, respuesta, tracking_number As String
+        myHttpWebResponse = Nothing
+        reader = Nothing
 
         Dim dt_is_kit As Integer
 
@@ -223,6 +225,9 @@ Module ModelEstafeta
             MsgBox("Ocurrio un error al enviar WS Estafeta: " & ex.ToString)
             tracking_number = "0"
             Return tracking_number
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If myHttpWebResponse IsNot Nothing Then myHttpWebResponse.Close()
         End Try
 
     End Function
@@ -240,6 +245,8 @@ Module ModelEstafeta
         Dim myXmlDoc As New Xml.XmlDocument
         Dim bytes As Byte()
         Dim xml, respuesta As String
+        myHttpWebResponse = Nothing
+        reader = Nothing
 
         xml = "<soapenv:Envelope xmlns:soapenv=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:est=""http://www.estafeta.com/"">
                    <soapenv:Header/>
@@ -318,6 +325,9 @@ Module ModelEstafeta
             ' Every exception is shown as the same notice and ends in Nothing, including network
             ' and parse errors. A failure before the response is read leaves no log entry.
             MsgBox("No se pudo consultar informacion de tarifas Estafeta", 64, "Aviso") : Return Nothing
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If myHttpWebResponse IsNot Nothing Then myHttpWebResponse.Close()
         End Try
 
     End Function
