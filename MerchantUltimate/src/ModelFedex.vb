@@ -41,16 +41,18 @@ Module ModelFedex
             httpWebRequest.Method = "POST"
             httpWebRequest.ContentType = "application/json"
 
-            Dim streamWriter As Stream = httpWebRequest.GetRequestStream()
-            ' The body is sent as UTF-8. The count is in bytes, not characters, so accented text
-            ' is written in full.
-            streamWriter.Write(Text.Encoding.UTF8.GetBytes(strParams), 0, Text.Encoding.UTF8.GetByteCount(strParams))
+            Using streamWriter As Stream = httpWebRequest.GetRequestStream()
+                ' The body is sent as UTF-8. The count is in bytes, not characters, so accented text
+                ' is written in full.
+                streamWriter.Write(Text.Encoding.UTF8.GetBytes(strParams), 0, Text.Encoding.UTF8.GetByteCount(strParams))
+            End Using
 
-            Dim httpResponse As HttpWebResponse = httpWebRequest.GetResponse()
-
-            Dim streamReader As New StreamReader(httpResponse.GetResponseStream())
-            Dim result As String = streamReader.ReadToEnd()
-            Return result
+            Using httpResponse As HttpWebResponse = httpWebRequest.GetResponse()
+                Using streamReader As New StreamReader(httpResponse.GetResponseStream())
+                    Dim result As String = streamReader.ReadToEnd()
+                    Return result
+                End Using
+            End Using
 
         Catch ex As Exception
             Return "0"
@@ -72,14 +74,16 @@ Module ModelFedex
             httpWebRequest.Method = "POST"
             httpWebRequest.ContentType = "application/json"
 
-            Dim streamWriter As Stream = httpWebRequest.GetRequestStream()
-            streamWriter.Write(Text.Encoding.UTF8.GetBytes(strParams), 0, Text.Encoding.UTF8.GetByteCount(strParams))
+            Using streamWriter As Stream = httpWebRequest.GetRequestStream()
+                streamWriter.Write(Text.Encoding.UTF8.GetBytes(strParams), 0, Text.Encoding.UTF8.GetByteCount(strParams))
+            End Using
 
-            Dim httpResponse As HttpWebResponse = httpWebRequest.GetResponse()
-
-            Dim streamReader As New StreamReader(httpResponse.GetResponseStream())
-            Dim result As String = streamReader.ReadToEnd()
-            Return result
+            Using httpResponse As HttpWebResponse = httpWebRequest.GetResponse()
+                Using streamReader As New StreamReader(httpResponse.GetResponseStream())
+                    Dim result As String = streamReader.ReadToEnd()
+                    Return result
+                End Using
+            End Using
 
         Catch ex As Exception
             Return "0"
@@ -103,14 +107,16 @@ Module ModelFedex
             httpWebRequest.Method = "POST"
             httpWebRequest.ContentType = "application/json"
 
-            Dim streamWriter As Stream = httpWebRequest.GetRequestStream()
-            streamWriter.Write(Text.Encoding.UTF8.GetBytes(strParams), 0, Text.Encoding.UTF8.GetByteCount(strParams))
+            Using streamWriter As Stream = httpWebRequest.GetRequestStream()
+                streamWriter.Write(Text.Encoding.UTF8.GetBytes(strParams), 0, Text.Encoding.UTF8.GetByteCount(strParams))
+            End Using
 
-            Dim httpResponse As HttpWebResponse = httpWebRequest.GetResponse()
-
-            Dim streamReader As New StreamReader(httpResponse.GetResponseStream())
-            Dim result As String = streamReader.ReadToEnd()
-            Return result
+            Using httpResponse As HttpWebResponse = httpWebRequest.GetResponse()
+                Using streamReader As New StreamReader(httpResponse.GetResponseStream())
+                    Dim result As String = streamReader.ReadToEnd()
+                    Return result
+                End Using
+            End Using
 
         Catch ex As Exception
             Return "0"
