@@ -355,10 +355,14 @@ Module ModelListoFac
 
             ' The byte count, not the character count, is written, so non-ASCII text in
             ' descriptions or names is sent whole.
-            request.GetRequestStream().Write(System.Text.Encoding.UTF8.GetBytes(_data), 0, System.Text.Encoding.UTF8.GetBytes(_data).Count)
-            Dim response As HttpWebResponse = request.GetResponse()
-            Dim sr As New StreamReader(response.GetResponseStream())
-            _result = sr.ReadToEnd()
+            Using reqStream As Stream = request.GetRequestStream()
+                reqStream.Write(System.Text.Encoding.UTF8.GetBytes(_data), 0, System.Text.Encoding.UTF8.GetBytes(_data).Count)
+            End Using
+            Using response As HttpWebResponse = request.GetResponse()
+                Using sr As New StreamReader(response.GetResponseStream())
+                    _result = sr.ReadToEnd()
+                End Using
+            End Using
 
             ' Any response of 100 characters or fewer counts as a failure. It is thrown, caught
             ' below, logged, and the function returns "". The caller reads "" as "could not
