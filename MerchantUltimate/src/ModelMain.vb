@@ -101,6 +101,7 @@ Module ModelMain
 
         Try
             StartLoc = InStr(1, HtmlBody, StartString)              'Get starting point of relevant data
+            If StartLoc = 0 Then Return ""
             TempBody = HtmlBody.Substring(StartLoc)                 'Make a new string with relevant information after start position
             EndLoc = InStr(1, TempBody, EndString)                  'Find end position of relevant information
             ' InStr is 1-based and Substring is 0-based. For HtmlBody "ab<x>hi</x>", start "<x>"
@@ -308,12 +309,13 @@ Module ModelMain
         Try
             Dim url As String = _execScalar(New MySqlCommand("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_LABELARY';"))
 
-            Dim responseApi = _ApiHandler(url, Method.POST, New Dictionary(Of String, String) From {
-                {"Accept", If(pdfOrOctet, "application/pdf", "application/octet-stream")},
-                {"Content-Type", "application/x-www-form-urlencoded"}
-                }, Nothing, zpl)
+            Dim client = New RestClient(url)
+            Dim request = New RestRequest("", Method.POST)
+            request.AddHeader("Accept", If(pdfOrOctet, "application/pdf", "application/octet-stream"))
+            request.AddParameter("application/x-www-form-urlencoded", zpl, ParameterType.RequestBody)
+            Dim responseApi = client.Execute(request)
 
-            ' If _ApiHandler returned Nothing, reading RawBytes throws and this function returns
+            ' If no bytes came back, converting RawBytes throws and this function returns
             ' Nothing.
             Dim response As IRestResponse = responseApi
 
