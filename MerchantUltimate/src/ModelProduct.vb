@@ -127,6 +127,7 @@ Module ModelProduct
                             `width`, 
                             `length`, 
                             `upc`,
+                            `is_kit`,
                             `package_quantity`,
                             `avoid_packing_count`,
                             `box_weight`, 
@@ -143,7 +144,7 @@ Module ModelProduct
                             @product_name,
                             @seller_sku,
                             @seller_sku,
-                            @seller_sku,
+                            @partnumber,
                             @cost_tax_inc,
                             @cost_tax_exc,
                             @discount,
@@ -161,6 +162,7 @@ Module ModelProduct
                             @width,
                             @length,
                             @upc,
+                            @is_kit,
                             @package_quantity,
                             @avoid_packing_count,
                             @box_weight,
@@ -192,6 +194,8 @@ Module ModelProduct
         myCommand.Parameters.AddWithValue("@width", width)
         myCommand.Parameters.AddWithValue("@length", lenght)
         myCommand.Parameters.AddWithValue("@upc", upc)
+        myCommand.Parameters.AddWithValue("@is_kit", is_kit)
+        myCommand.Parameters.AddWithValue("@partnumber", partnumber)
         myCommand.Parameters.AddWithValue("@package_quantity", package_quantity)
         myCommand.Parameters.AddWithValue("@avoid_packing_count", avoid_packing_count)
         myCommand.Parameters.AddWithValue("@box_weight", box_weight)
