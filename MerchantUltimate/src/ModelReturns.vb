@@ -86,6 +86,7 @@ Module ModelReturns
             cn.Termina()
         Catch ex As Exception
             cn.Cancela()
+            Throw
         End Try
 
 
@@ -132,8 +133,8 @@ Module ModelReturns
 
         _InsertUpdateData(oSQLCmd)
 
-        ' This rewrites current_status. With status 2 it also restamps date_received on every
-        ' update.
+        ' This rewrites current_status. With status 2 it also sets date_received if it is not yet
+        ' set.
         Call _updReturnStatus(current_status, id_return)
 
         ' Every update appends a track row, even if the status did not change.
@@ -142,11 +143,11 @@ Module ModelReturns
 
     Public Sub _updReturnStatus(ByVal current_status, ByVal id_return)
         Dim oSQLCmd As New MySqlCommand
-        ' date_received is set only for status 2. It is overwritten with NOW() on each call with
-        ' that status.
+        ' date_received is set only for status 2. It is set to NOW() only while it is still
+        ' empty.
         If current_status = 2 Then
             oSQLCmd.CommandText = "UPDATE merchantu.return SET" &
-                                  "`date_received` = NOW(), " &
+                                  "`date_received` = IFNULL(`date_received`, NOW()), " &
                                   "`current_status` = @current_status" &
                                   " WHERE id_return = @id_return"
         Else
