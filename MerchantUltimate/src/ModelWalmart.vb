@@ -18,23 +18,28 @@ Module ModelWalmart
         Dim httpResponse As HttpWebResponse
         Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_WM_PANGEA_TOKEN';"
-        Dim authURL As String = ModelMain._execScalar(cmd)
-        Dim json As String
-        httpWebRequest = WebRequest.Create(authURL)
-        httpWebRequest.Accept = "application/json"
-        httpWebRequest.Headers("Authorization") = "Basic <WALMART_BASIC_AUTH>"
-        httpWebRequest.ContentType = "application/x-www-form-urlencoded"
-        httpWebRequest.Headers("WM_QOS.CORRELATION_ID") = "1234hfvgtr"
-        httpWebRequest.Headers("WM_SVC.NAME") = "Walmart Marketplace"
-        httpWebRequest.Headers("WM_MARKET") = "MX"
-        httpWebRequest.Method = "POST"
-        Dim postData = "grant_type=client_credentials"
         Try
+            Dim authURL As String = ModelMain._execScalar(cmd)
+            Dim json As String
+            httpWebRequest = WebRequest.Create(authURL)
+            httpWebRequest.Accept = "application/json"
+            httpWebRequest.Headers("Authorization") = "Basic <WALMART_BASIC_AUTH>"
+            httpWebRequest.ContentType = "application/x-www-form-urlencoded"
+            httpWebRequest.Headers("WM_QOS.CORRELATION_ID") = "1234hfvgtr"
+            httpWebRequest.Headers("WM_SVC.NAME") = "Walmart Marketplace"
+            httpWebRequest.Headers("WM_MARKET") = "MX"
+            httpWebRequest.Method = "POST"
+            Dim postData = "grant_type=client_credentials"
             With httpWebRequest
-                .GetRequestStream().Write(System.Text.Encoding.UTF8.GetBytes(postData), 0, System.Text.Encoding.UTF8.GetByteCount(postData))
+                Using requestStream = .GetRequestStream()
+                    requestStream.Write(System.Text.Encoding.UTF8.GetBytes(postData), 0, System.Text.Encoding.UTF8.GetByteCount(postData))
+                End Using
                 httpResponse = httpWebRequest.GetResponse()
-                Dim streamReader = New StreamReader(httpResponse.GetResponseStream())
-                json = streamReader.ReadToEnd()
+                Using httpResponse
+                    Using streamReader = New StreamReader(httpResponse.GetResponseStream())
+                        json = streamReader.ReadToEnd()
+                    End Using
+                End Using
                 Dim jsonObject As JObject = JObject.Parse(json)
                 ' A missing access_token gives Len 0 and falls to "0", the same as a failed
                 ' request.
@@ -58,23 +63,28 @@ Module ModelWalmart
         Dim httpResponse As HttpWebResponse
         Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_WM_PANGEA_TOKEN';"
-        Dim authURL As String = ModelMain._execScalar(cmd)
-        Dim json As String
-        httpWebRequest = WebRequest.Create(authURL)
-        httpWebRequest.Accept = "application/json"
-        httpWebRequest.Headers("Authorization") = "Basic <WALMART_SELFSHIPPING_BASIC_AUTH>"
-        httpWebRequest.ContentType = "application/x-www-form-urlencoded"
-        httpWebRequest.Headers("WM_QOS.CORRELATION_ID") = "1234hfvgtr"
-        httpWebRequest.Headers("WM_SVC.NAME") = "Walmart Marketplace"
-        httpWebRequest.Headers("WM_MARKET") = "MX"
-        httpWebRequest.Method = "POST"
-        Dim postData = "grant_type=client_credentials"
         Try
+            Dim authURL As String = ModelMain._execScalar(cmd)
+            Dim json As String
+            httpWebRequest = WebRequest.Create(authURL)
+            httpWebRequest.Accept = "application/json"
+            httpWebRequest.Headers("Authorization") = "Basic <WALMART_SELFSHIPPING_BASIC_AUTH>"
+            httpWebRequest.ContentType = "application/x-www-form-urlencoded"
+            httpWebRequest.Headers("WM_QOS.CORRELATION_ID") = "1234hfvgtr"
+            httpWebRequest.Headers("WM_SVC.NAME") = "Walmart Marketplace"
+            httpWebRequest.Headers("WM_MARKET") = "MX"
+            httpWebRequest.Method = "POST"
+            Dim postData = "grant_type=client_credentials"
             With httpWebRequest
-                .GetRequestStream().Write(System.Text.Encoding.UTF8.GetBytes(postData), 0, System.Text.Encoding.UTF8.GetByteCount(postData))
+                Using requestStream = .GetRequestStream()
+                    requestStream.Write(System.Text.Encoding.UTF8.GetBytes(postData), 0, System.Text.Encoding.UTF8.GetByteCount(postData))
+                End Using
                 httpResponse = httpWebRequest.GetResponse()
-                Dim streamReader = New StreamReader(httpResponse.GetResponseStream())
-                json = streamReader.ReadToEnd()
+                Using httpResponse
+                    Using streamReader = New StreamReader(httpResponse.GetResponseStream())
+                        json = streamReader.ReadToEnd()
+                    End Using
+                End Using
                 Dim jsonObject As JObject = JObject.Parse(json)
                 If Len(jsonObject.SelectToken("access_token")) > 5 Then
                     Return CStr(jsonObject.SelectToken("access_token"))
@@ -161,6 +171,7 @@ Module ModelWalmart
                     ' numeric code. Any other description returns False without writing a row to
                     ' pcg_request.
                     If Response.StatusDescription = "Accepted" Then
+                        responseStr = Response.Content
                         'Guardar request response PAQ
                         mConexion.EjecutaConsulta("INSERT INTO pcg_request (request_str, response_str, purchase_order_id, sale_order_id, date_created, source) VALUES (@request_str, @response_str, @purchase_order_id, @sale_order_id, NOW(), 'WalMart')", {New MySqlConnector.MySqlParameter("@request_str", strConsult), New MySqlConnector.MySqlParameter("@response_str", If(responseStr, "")), New MySqlConnector.MySqlParameter("@purchase_order_id", reference_order_number), New MySqlConnector.MySqlParameter("@sale_order_id", sale_order_id)}, CommandType.Text)
                         Return True
@@ -261,14 +272,19 @@ Module ModelWalmart
                 Dim mConexion As New MerchantBLLWPF.Modelos.clsConexion
 
                 Try
-                    httpWebRequest.GetRequestStream().Write(System.Text.Encoding.UTF8.GetBytes(postData), 0, System.Text.Encoding.UTF8.GetByteCount(postData))
+                    Using requestStream = httpWebRequest.GetRequestStream()
+                        requestStream.Write(System.Text.Encoding.UTF8.GetBytes(postData), 0, System.Text.Encoding.UTF8.GetByteCount(postData))
+                    End Using
 
                     ' GetResponse throws a WebException for error statuses, so reaching the next
                     ' line means the call succeeded. Failures are logged with ex.Message in the
                     ' Catch instead.
                     httpResponse = httpWebRequest.GetResponse()
-                    Dim streamReader = New StreamReader(httpResponse.GetResponseStream())
-                    json = streamReader.ReadToEnd()
+                    Using httpResponse
+                        Using streamReader = New StreamReader(httpResponse.GetResponseStream())
+                            json = streamReader.ReadToEnd()
+                        End Using
+                    End Using
                     'Guardar request response PAQ
                     mConexion.EjecutaConsulta("INSERT INTO pcg_request (request_str, response_str, purchase_order_id, sale_order_id, date_created, source) VALUES (@request_str, @response_str, @purchase_order_id, @sale_order_id, NOW(), 'WalMart')", {New MySqlConnector.MySqlParameter("@request_str", postData), New MySqlConnector.MySqlParameter("@response_str", json), New MySqlConnector.MySqlParameter("@purchase_order_id", reference_order_number), New MySqlConnector.MySqlParameter("@sale_order_id", sale_order_id)}, CommandType.Text)
                     Return True
