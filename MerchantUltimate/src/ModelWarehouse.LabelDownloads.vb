@@ -67,6 +67,7 @@ Partial Module ModelWarehouse
                 End If
                 Dim image = PdfEdit.Drawing.XImage.FromFile("C:\MerchantExport\barcodes\bc_0" & sale_order_id & ".jpg")
                 gfx.DrawImage(image, New Point(x, 10))
+                image.Dispose()
                 gfx.DrawString("SKU: " & product_id, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 65))
                 gfx.DrawString("SELLER_SKU: " & seller_sku, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 75))
                 gfx.DrawString("QTY: " & quantity, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 85))

@@ -124,6 +124,8 @@ namespace PdfEdit.Drawing
         private XImage(Sharp.Drawing.XImage inner) { Inner = inner; }
 
         public static XImage FromFile(string path) => new XImage(Sharp.Drawing.XImage.FromFile(path));
+
+        public void Dispose() => Inner.Dispose();
     }
 
     public class XGraphics : IDisposable
