@@ -6,7 +6,7 @@ Partial Module ModelWarehouse
 
     ''' <summary>
     ''' Returns the label as Base64, or "0" on any failure, with nothing logged to the grid. A label
-    ''' already stored for the order takes priority over the one just fetched.
+    ''' already stored for the order takes priority over a new one.
     ''' </summary>
     Public Function _downloadB64_CSLabel(sale_order_id As String, reference_order_number As String, product_id As Integer, seller_sku As String, quantity As Integer, carrier_name As String, customer_id As Integer)
         Dim myCmd As New MySqlCommand
@@ -28,22 +28,25 @@ Partial Module ModelWarehouse
             myCmd.Parameters.AddWithValue("@sale_order_id", sale_order_id)
             tracking_number = _execScalar(myCmd)
 
+            myCmd.CommandText = "SELECT tracking_base64 FROM sale_order_tracking_number WHERE sale_order_id =@sale_order_id;"
+            myCmd.Parameters.Clear()
+            myCmd.Parameters.AddWithValue("@sale_order_id", sale_order_id)
+            response_database = _execScalar(myCmd)
+            ' A stored label that is neither empty nor "0" is returned as is, without asking for a
+            ' new one. Nothing is then written to disk or inserted, so each order keeps its first
+            ' stored label.
+            If Not String.IsNullOrEmpty(response_database) And response_database <> "0" Then
+                Return response_database
+            End If
+
             response = Guia_Claro_y.GetLabel(reference_order_number, customer_id, sale_order_id, carrier_name, tracking_number)
             If response Is Nothing Then Return "0"
             If response IsNot Nothing Then
-                myCmd.CommandText = "SELECT tracking_base64 FROM sale_order_tracking_number WHERE sale_order_id =@sale_order_id;"
-                myCmd.Parameters.Clear()
-                myCmd.Parameters.AddWithValue("@sale_order_id", sale_order_id)
-                response_database = _execScalar(myCmd)
-                ' A stored label that is neither empty nor "0" is returned as is. The fetched
-                ' response is then discarded, and nothing is written to disk or inserted, so each
-                ' order keeps its first stored label.
-                If Not String.IsNullOrEmpty(response_database) And response_database <> "0" Then
-                    Return response_database
-                End If
                 ' The PDF copy is written and then read back, so the stored and returned Base64 is
-                ' exactly what is on disk. This folder is never created here, so if it is missing,
-                ' the write throws and the function returns "0".
+                ' exactly what is on disk. The folder is created here if it is missing.
+                If Not Directory.Exists(_Folder) Then
+                    Directory.CreateDirectory(_Folder)
+                End If
                 File.WriteAllBytes(Path.Combine(_Folder, fileName), Convert.FromBase64String(response))
                 Threading.Thread.Sleep(500)
                 Base64String = Convert.ToBase64String(File.ReadAllBytes(Path.Combine(_Folder, fileName)))
