@@ -270,8 +270,7 @@ Partial Module ModelWarehouse
         ' PREPARE CUSTOMER NAME
         Dim supplierAcronym As String
         Dim supplierNameFull As String
-        ' Unlike the single-item label, ids 96, 100 and 102 have no branch here, so kit labels for
-        ' them print "OT".
+        ' Same ids and acronyms as the single-item label; any other id prints "OT".
         If customer_id = 14 Then
             supplierAcronym = "GP"
             supplierNameFull = "Groupon"
@@ -293,6 +292,15 @@ Partial Module ModelWarehouse
         ElseIf customer_id = 81 Then
             supplierAcronym = "WM"
             supplierNameFull = "Walmart"
+        ElseIf customer_id = 96 Then
+            supplierAcronym = "EK"
+            supplierNameFull = "Elektra"
+        ElseIf customer_id = 100 Then
+            supplierAcronym = "LP"
+            supplierNameFull = "LiverPool"
+        ElseIf customer_id = 102 Then
+            supplierAcronym = "CP"
+            supplierNameFull = "Coppel"
         Else
             supplierAcronym = "OT"
             supplierNameFull = "Groupon"
