@@ -103,7 +103,7 @@ Public Class ProductStockUpdateCSVfrm
             Exit Sub
         End If
 
-        Dim reader As StreamReader = New StreamReader(_filename)
+        Using reader As StreamReader = New StreamReader(_filename)
         _line = ""
 
         If System.IO.File.Exists(_filename) Then
@@ -116,7 +116,7 @@ Public Class ProductStockUpdateCSVfrm
                 list = Split(_line, _separator)
 
                 ' The first line is always taken as a header and is never looked up.
-                If _counter = 1 Then 'ignore the table header
+                If _counter = 1 OrElse UBound(list) < 2 Then 'ignore the table header
                 Else
                     Dim _lcmd As New MySqlCommand
                     Dim _lds As DataSet
@@ -174,6 +174,7 @@ Public Class ProductStockUpdateCSVfrm
         Else
             MsgBox("Ocurrio un error al abrir archivo.", MsgBoxStyle.Critical, "Error")
         End If
+        End Using
 
 
     End Sub
