@@ -267,7 +267,7 @@ Public Class ProductWarranty_detail
                     ' All values become strings: the checkbox starts as "False" and quantities as
                     ' text. Later code relies on VB conversion of these strings. The twelve values
                     ' fill columns chk through qty_onhand_CTI.
-                    Dim ro As String() = New String() {False, row("sale_order_id"), row("sale_order_detail_id"), row("product_id"), row("kit_product_id"), row("seller_sku"), row("product_name"), qty_sod, qty, qty_for_kit, qty_available_Sydarex, qty_onhand_CTI}
+                    Dim ro As String() = New String() {False, row("sale_order_id").ToString(), row("sale_order_detail_id").ToString(), row("product_id").ToString(), row("kit_product_id").ToString(), row("seller_sku").ToString(), row("product_name").ToString(), qty_sod, qty, qty_for_kit, qty_available_Sydarex, qty_onhand_CTI}
                     DataGridProductWarranty.Rows.Add(ro)
 
                 Next
@@ -328,7 +328,7 @@ Public Class ProductWarranty_detail
             Dim newValue As String = e.FormattedValue.ToString()
 
             ' Validar el valor de la celda
-            If Not IsValidValue(newValue) Then
+            If Not IsValidValue(newValue) OrElse Integer.Parse(newValue) <= 0 Then
                 ' Si el valor no es válido, cancelar la edición y mostrar un mensaje de error
                 DataGridProductWarranty.Rows(e.RowIndex).ErrorText = "El valor no es válido"
                 ' Cancelling keeps the cell in edit mode until a valid value is entered.
@@ -342,8 +342,7 @@ Public Class ProductWarranty_detail
 
                     ' Si el nuevo valor es mayor, cancelar la edición y mostrar un mensaje de error
                     DataGridProductWarranty.Rows(e.RowIndex).ErrorText = "El valor tiene que ser menor o igual"
-                    ' Zero and negative numbers pass both checks, since they parse and are not
-                    ' greater than the current value.
+                    ' Zero and negative numbers are already rejected by the first check.
                     e.Cancel = True
                 Else
                     ' Si el valor es válido, borrar cualquier mensaje de error
