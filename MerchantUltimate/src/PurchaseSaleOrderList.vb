@@ -35,7 +35,7 @@ Public Class PurchaseSaleOrderList
         End With
 
         ' Tipo de Ordenes
-        cmd2.CommandText = "SELECT 1 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' UNION SELECT sale_order_type_id,order_sale_name FROM sale_order_type ORDER BY 2;"
+        cmd2.CommandText = "SELECT 0 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' UNION SELECT sale_order_type_id,order_sale_name FROM sale_order_type ORDER BY 2;"
         Dim ds3 As DataSet = ModelMain._GetDataSet(cmd2, "ds_sale_order_type_list")
 
         With OrderTypeCB
@@ -161,9 +161,9 @@ Public Class PurchaseSaleOrderList
 				)
 			)) > 0)"
         ElseIf Inventory0RB.IsChecked Then
-            ' Same subquery as the "Con Inventario" branch; a NULL sum fails <= 0 too, so products
-            ' with no stock rows are not listed here.
-            cmd.CommandText = cmd.CommandText & " AND ((SELECT
+            ' Same subquery as the "Con Inventario" branch; a NULL sum counts as 0, so products
+            ' with no stock rows are listed here.
+            cmd.CommandText = cmd.CommandText & " AND (IFNULL((SELECT
 			sum(`pi_x6`.`quantity`)
 		FROM
 			`mu_v_product_to_location` `pi_x6`
@@ -181,7 +181,7 @@ Public Class PurchaseSaleOrderList
 				AND (
 					`pi_x6`.`product_id` = `a`.`product_id`
 				)
-			)) <=0 )"
+			)), 0) <=0 )"
         End If
 
         If ConOCRB.IsChecked Then
@@ -424,6 +424,11 @@ Public Class PurchaseSaleOrderList
             ' A checkbox cell that was never touched holds Nothing, which VB converts to False, so
             ' the row is skipped.
             If DataGridView1.Rows(index).Cells("chk").Value Then
+                If CInt(DataGridView1.Rows(index).Cells("quantity").Value) <= 0 Then
+                    MsgBox("La ""cantidad"" de producto no puede ser menor a cero, verifiquelo por favor", MsgBoxStyle.Critical)
+                    DataGridView1.Rows(index).Selected = True
+                    Exit Sub
+                End If
                 ' Cost and quantity come from the checked rows only. A DBNull in either cell
                 ' throws here.
                 total = total + (DataGridView1.Rows(index).Cells("cost_tax_inc").Value * DataGridView1.Rows(index).Cells("quantity").Value)
@@ -436,8 +441,8 @@ Public Class PurchaseSaleOrderList
         ' Se agrega la canticad de dias que desea posponer la SO
         Dim _due_date As Date = Date.Now.AddDays(1)
 
-        ' "hh" is a 12-hour hour with no AM/PM marker, so 15:30 is written as 03:30:00.
-        Dim _due_date_str As String = String.Format("{0:yyyy-MM-dd hh:mm:ss}", _due_date)
+        ' "HH" is a 24-hour hour, so 15:30 is written as 15:30:00.
+        Dim _due_date_str As String = String.Format("{0:yyyy-MM-dd HH:mm:ss}", _due_date)
 
         'Generamos OC...
         Dim _sale_number As Integer = ModelPurchase._addPurchaseOderHeader(1, total, sub_total, _supplier_id, "", "", 3, "", _due_date_str, "")
@@ -445,8 +450,8 @@ Public Class PurchaseSaleOrderList
 
         ' Registramos el detalle de la orden de compra
         For i As Integer = 0 To DataGridView1.Rows.Count - 1
-            ' The header already exists when these checks run, so a rejected row ends the loop
-            ' with the header and all earlier rows already written.
+            ' The header already exists when these checks run; checked quantities were validated
+            ' before it was created.
             If DataGridView1.Rows(i).Cells("chk").Value Then
                 _product_id = DataGridView1.Rows(i).Cells("product_id").Value
                 _reference_sale_number = ""
@@ -520,7 +525,11 @@ Public Class PurchaseSaleOrderList
         Dim _product_id As Integer
         Dim _quantity As Integer
 
-        ' SelectedItem is Nothing until an action is picked, and reading .Text then throws.
+        ' SelectedItem is Nothing until an action is picked.
+        If ActionMerchantCB.SelectedItem Is Nothing Then
+            MsgBox("Debe seleccionar una accion", MsgBoxStyle.Information, "Alerta")
+            Exit Sub
+        End If
         Dim _MerchantAction As String = ActionMerchantCB.SelectedItem.Text
         If _MerchantAction = "Dropshipping" Then
             WarehouseDeliveryOrderListDropshippingWarehouseList.ShowDialog()
@@ -572,9 +581,9 @@ Public Class PurchaseSaleOrderList
         If Not IO.Directory.Exists(FileDirectory) Then
             IO.Directory.CreateDirectory(FileDirectory)
         End If
-        ' Month, day and minute are joined unpadded, e.g. March 5 at 09:07 gives picking_357.txt.
-        ' Different times can give the same name, and CreateText overwrites an existing file.
-        Dim sw As IO.StreamWriter = IO.File.CreateText(FileDirectory & "\" & "picking_" & d.Month & d.Day & d.Minute & ".txt")
+        ' Full date and time to the second, e.g. March 5 2024 at 09:07:03 gives
+        ' picking_20240305_090703.txt. CreateText overwrites an existing file.
+        Dim sw As IO.StreamWriter = IO.File.CreateText(FileDirectory & "\" & "picking_" & d.ToString("yyyyMMdd_HHmmss") & ".txt")
         Dim delimiter As String
         Dim ColumnasMaximo, i As Integer
         Dim myString As String
