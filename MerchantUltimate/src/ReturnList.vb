@@ -429,10 +429,9 @@ Public Class ReturnList
         '-- creo el archivo
         Dim file As System.IO.StreamWriter
 
-        ' The name joins month, day and minute with no separators. For example, month 1, day 12,
-        ' minute 5 and month 11, day 2, minute 5 both give "returns_1125.txt". CreateText
+        ' The name holds the full date and time, down to the millisecond. CreateText
         ' overwrites an existing file of the same name.
-        file = System.IO.File.CreateText(TempFolder & "\returns_" & current_time.Month & current_time.Day & current_time.Minute & ".txt")
+        file = System.IO.File.CreateText(TempFolder & "\returns_" & current_time.ToString("yyyyMMdd_HHmmss_fff") & ".txt")
 
         '-- variables
         Dim csv_separator As String = ";"
@@ -503,8 +502,9 @@ Public Class ReturnList
         operacion = ActionMerchantCB.SelectedItem.Text
 
         If operacion = "IngresarInventario" Then
-            ' ReturnsLocationList is expected to set selected_location_id. The field is not reset
-            ' here, so it still holds the last warehouse chosen in this form.
+            ' ReturnsLocationList is expected to set selected_location_id. The field is reset
+            ' here, so closing the dialog without a choice leaves it at 0.
+            selected_location_id = 0
             ReturnsLocationList.ShowDialog()
 
             If selected_location_id = 0 Then
@@ -604,7 +604,11 @@ Public Class ReturnList
                         End If
                     Next
                     alpha_level = 0
+                Else
+                    Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
         Else
             MsgBox("Donde esta tu honor.... basura!!!", MsgBoxStyle.Information, "Aviso")
