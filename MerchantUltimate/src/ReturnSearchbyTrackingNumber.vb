@@ -288,6 +288,7 @@ Public Class ReturnSearchbyTrackingNumber
         ' Index 7 is id_return and index 0 is sale_order_id, as laid out in _search. Users may
         ' drag columns around (AllowUserToOrderColumns), but that changes DisplayIndex, not
         ' ColumnIndex, so these tests still hold. Any other column does nothing.
+        If e.RowIndex < 0 Then Return
         If (e.ColumnIndex = 7) Then
             Dim id_return As Integer
 
@@ -465,7 +466,7 @@ Public Class ReturnSearchbyTrackingNumber
             ' then do nothing.
             If (DataGridView1.Columns("mediation_status") Is Nothing) Then
             Else
-                Dim medstatus As String = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+                Dim medstatus As String = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
 
                 ' Open claims and disputes are shown in red, closed ones in yellow, and returns
                 ' (open or closed) in blue. Any other status, including '', is shown in white.
