@@ -180,7 +180,7 @@ Public Class ReturnsIncidents
 								INNER JOIN product P ON D.product_id = P.product_id
 								INNER JOIN supplier SU ON P.supplier_id = SU.supplier_id
 								LEFT JOIN sale_order_header SOH ON H.sale_order_id = SOH.sale_order_id
-								INNER JOIN sale_order_detail as sod on sod.sale_order_id = SOH.sale_order_id
+								LEFT JOIN sale_order_detail as sod on sod.sale_order_id = SOH.sale_order_id AND sod.product_id = D.product_id
 								INNER JOIN customer C ON SOH.customer_id = C.customer_id
 								INNER JOIN sale_order_status SS ON SOH.sale_order_status_id = SS.sale_order_status_id
 								LEFT JOIN location L ON D.location_id = L.location_id
@@ -448,11 +448,13 @@ Public Class ReturnsIncidents
 
             Dim cmd As New MySqlCommand
             ' When one return shows on several ticked rows, the update and the tracking insert run
-            ' once per ticked row.
+            ' only once for that return.
+            Dim doneReturns As New HashSet(Of Integer)
             For Each cr As DataGridViewRow In DataGridView1.Rows
                 ' An untouched checkbox cell holds Nothing, which counts as False here.
                 If cr.Cells("chk").Value Then
                     id_return = cr.Cells("id_return").Value
+                    If Not doneReturns.Add(id_return) Then Continue For
                     soid = cr.Cells("sale_order_id").Value
 
                     ' The same command is reused for every row, so the parameters are cleared
