@@ -9,6 +9,10 @@ Public Class SaleOrderDetailChangeChannelStatus
         ' means no order was passed.
         Dim sale_order_id As Integer = CInt(SaleOrderIDTxt.Text)
         ' The value is one of the fixed channel statuses listed in the designer.
+        If NewChannelStatus.SelectedItem Is Nothing Then
+            MsgBox("No se selecciono un estatus del canal", MsgBoxStyle.Information, "Aviso")
+            Exit Sub
+        End If
         Dim new_channel_status As String = NewChannelStatus.SelectedItem.Text
 
         If sale_order_id <> 0 Then
