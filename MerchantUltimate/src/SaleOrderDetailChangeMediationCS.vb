@@ -12,7 +12,11 @@ Public Class SaleOrderDetailChangeMediationCS
         ' no order was set.
         _SaleOrderId = SaleOrderIdLbl.Text
         _ReferenceOrderNumber = ReferenceOrderNumberLbl.Text
-        ' Status and area need a selection before saving, since SelectedItem is read unchecked.
+        ' Status and area need a selection before saving.
+        If StatusCSCB.SelectedItem Is Nothing OrElse AreaCB.SelectedItem Is Nothing Then
+            MsgBox("Seleccione un estatus y un area", vbInformation, "Aviso")
+            Exit Sub
+        End If
         _Status = StatusCSCB.SelectedItem.Text
         _realReason = RealReasonTxt.Text
         _area = AreaCB.SelectedItem.Text
