@@ -31,7 +31,7 @@ Public Class SaleOrderDetailChangePayForm
             new_command.Parameters.AddWithValue("@payment_id", payment_id)
             new_command.Parameters.AddWithValue("@sale_order_id", saleOrderIdSelect)
             ModelMain._InsertUpdateData(new_command)
-            SaleOrderDetailForm.PaymentNameTxt.Text = payment_id
+            SaleOrderDetailForm.PaymentNameTxt.Text = NewPaymentForm.SelectedItem.Text
             Me.Dispose()
         Else
             MsgBox("No se seleccino un pedido de venta", MsgBoxStyle.Information, "Aviso")
