@@ -109,7 +109,7 @@ Partial Public Class SaleOrderDetailForm
         ds_from = ModelMain._GetDataSet(MySqlCommand, "info_from")
         Dim request As HttpWebRequest
         Dim response As HttpWebResponse = Nothing
-        Dim reader As StreamReader
+        Dim reader As StreamReader = Nothing
 
 
         Dim data As String
@@ -119,24 +119,24 @@ Partial Public Class SaleOrderDetailForm
             & "                        ""length"":""" & myLength & """, " & vbCrLf _
             & "                        ""width"":""" & myWidth & """, " & vbCrLf _
             & "                        ""height"":""" & myHeight & """, " & vbCrLf _
-            & "                        ""shipper_name"":""" & myShipperName & """, " & vbCrLf _
-            & "                        ""shipper_phone"":""" & myShipperPhone & """, " & vbCrLf _
-            & "                        ""shipper_streetlines"":""" & calles & """, " & vbCrLf _
-            & "                        ""shipper_city"":""" & myShipperCity & """, " & vbCrLf _
-            & "                        ""shipper_statecode"":""" & myShipperState & """," & vbCrLf _
-            & "                        ""shipper_zipcode"":""" & myShipperZipCode & """," & vbCrLf _
-            & "                        ""shipping_recipient"":""" & ds_from.Tables(0).Rows(0)("contact_name") & """," & vbCrLf _
-            & "                        ""shipping_company"":""" & ds_from.Tables(0).Rows(0)("company") & """," & vbCrLf _
-            & "                        ""shipping_phone"":""" & ds_from.Tables(0).Rows(0)("contact_phone") & """," & vbCrLf _
-            & "                        ""shipping_address1"":""" & ds_from.Tables(0).Rows(0)("address_1") & """," & vbCrLf _
+            & "                        ""shipper_name"":""" & JsonText(myShipperName) & """, " & vbCrLf _
+            & "                        ""shipper_phone"":""" & JsonText(myShipperPhone) & """, " & vbCrLf _
+            & "                        ""shipper_streetlines"":""" & JsonText(calles) & """, " & vbCrLf _
+            & "                        ""shipper_city"":""" & JsonText(myShipperCity) & """, " & vbCrLf _
+            & "                        ""shipper_statecode"":""" & JsonText(myShipperState) & """," & vbCrLf _
+            & "                        ""shipper_zipcode"":""" & JsonText(myShipperZipCode) & """," & vbCrLf _
+            & "                        ""shipping_recipient"":""" & JsonText(ds_from.Tables(0).Rows(0)("contact_name")) & """," & vbCrLf _
+            & "                        ""shipping_company"":""" & JsonText(ds_from.Tables(0).Rows(0)("company")) & """," & vbCrLf _
+            & "                        ""shipping_phone"":""" & JsonText(ds_from.Tables(0).Rows(0)("contact_phone")) & """," & vbCrLf _
+            & "                        ""shipping_address1"":""" & JsonText(ds_from.Tables(0).Rows(0)("address_1")) & """," & vbCrLf _
             & "                        ""shipping_address2"":"" ""," & vbCrLf _
-            & "                        ""comments"":""" & ds_from.Tables(0).Rows(0)("address_2") & """," & vbCrLf _
-            & "                        ""shipping_city"":""" & ds_from.Tables(0).Rows(0)("city") & """," & vbCrLf _
+            & "                        ""comments"":""" & JsonText(ds_from.Tables(0).Rows(0)("address_2")) & """," & vbCrLf _
+            & "                        ""shipping_city"":""" & JsonText(ds_from.Tables(0).Rows(0)("city")) & """," & vbCrLf _
             & "                        ""shippinig_statecode"":""DF""," & vbCrLf _
-            & "                        ""shipping_zipcode"":""" & ds_from.Tables(0).Rows(0)("zipcode") & """," & vbCrLf _
-            & "                        ""reference_order_number"":""" & ReferenceOrderTxt.Text & """," & vbCrLf _
-            & "                        ""sale_order_id"":""" & SaleOrderIdTxt.Text & """," & vbCrLf _
-            & "                        ""user_id"":""" & MDIParent1.UserID_lbl.Text & """                  " & vbCrLf _
+            & "                        ""shipping_zipcode"":""" & JsonText(ds_from.Tables(0).Rows(0)("zipcode")) & """," & vbCrLf _
+            & "                        ""reference_order_number"":""" & JsonText(ReferenceOrderTxt.Text) & """," & vbCrLf _
+            & "                        ""sale_order_id"":""" & JsonText(SaleOrderIdTxt.Text) & """," & vbCrLf _
+            & "                        ""user_id"":""" & JsonText(MDIParent1.UserID_lbl.Text) & """                  " & vbCrLf _
             & "                        }"
 
         Try
@@ -148,7 +148,9 @@ Partial Public Class SaleOrderDetailForm
             request = WebRequest.Create(url_label)
             request.Method = "POST"
             request.ContentType = "application/json"
-            request.GetRequestStream().Write(Encoding.UTF8.GetBytes(data), 0, Encoding.UTF8.GetBytes(data).Count)
+            Using requestStream As Stream = request.GetRequestStream()
+                requestStream.Write(Encoding.UTF8.GetBytes(data), 0, Encoding.UTF8.GetBytes(data).Count)
+            End Using
 
 
             response = request.GetResponse()
@@ -182,8 +184,16 @@ Partial Public Class SaleOrderDetailForm
         Catch ex As Exception
             MsgBox("Ocurrio un problema: " + ex.Message(), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
             Exit Sub
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Sub
+
+    Private Function JsonText(value As Object) As String
+        Dim quoted As String = JsonConvert.ToString(Convert.ToString(value))
+        Return quoted.Substring(1, quoted.Length - 2)
+    End Function
 
 
 #End Region
@@ -312,7 +322,7 @@ Partial Public Class SaleOrderDetailForm
         If e.ColumnIndex = 2 Then
             Dim sale_order_id As String = SaleOrderIdTxt.Text
             Dim tracking_number As String = DataGridViewReturnLabel.CurrentRow.Cells("tracking_number").Value
-            Dim carrier_name As String = DataGridViewReturnLabel.CurrentRow.Cells("tracking_number").Value
+            Dim carrier_name As String = DataGridViewReturnLabel.CurrentRow.Cells("carrier_name").Value
             ModelSales._getBase64TrackingLabel(sale_order_id, tracking_number, carrier_name)
 
         End If
@@ -332,7 +342,7 @@ Partial Public Class SaleOrderDetailForm
             trackingNumber = TrackingNumberTxt.Text
         End If
 
-        If trackingNumber = "0" Then
+        If trackingNumber = "0" OrElse String.IsNullOrEmpty(trackingNumber) Then
             Exit Sub
         End If
 
@@ -377,6 +387,10 @@ Partial Public Class SaleOrderDetailForm
                 trackingNumber = InputBox("Ingresar el numero de seguimiento (sin espacio ni guiones)",
                                           "Numero de Seguimiento")
             End While
+
+            If String.IsNullOrEmpty(trackingNumber) Then
+                Return
+            End If
 
             Dim frmArc As New WarehouseCancelationList()
             frmArc.EsCancelacion = False
@@ -473,9 +487,10 @@ Partial Public Class SaleOrderDetailForm
 
                 wdt_Tabla_Consulta = ModelMain._GetDataTable(MySqlCommand4)
 
+                Dim trackingKey As Object = Nothing
                 For i As Integer = 0 To wdt_Tabla_Consulta.Rows.Count - 1
                     If ForwardLabelsGridView.CurrentRow.Index = i Then
-                        key = wdt_Tabla_Consulta.Rows(i)("key")
+                        trackingKey = wdt_Tabla_Consulta.Rows(i)("key")
                         Exit For
                     End If
 
@@ -483,14 +498,14 @@ Partial Public Class SaleOrderDetailForm
 
                 _loadForwardLabels()
 
-                If IsDBNull(key) Or IsNothing(key) Then
+                If IsDBNull(trackingKey) Or IsNothing(trackingKey) Then
                     MsgBox("Esta no se encuentra o fue archivada.", MsgBoxStyle.Information, "aviso")
                     Exit Sub
                 End If
 
                 MySqlCommand.CommandText = "DELETE FROM sale_order_tracking_number WHERE sale_order_id = @sale_order_id" &
                                            " And tracking_number = @tracking_number and `key`= @key;"
-                MySqlCommand.Parameters("@key").Value = key
+                MySqlCommand.Parameters("@key").Value = trackingKey
                 ModelMain._InsertUpdateData(MySqlCommand)
 
             End If
