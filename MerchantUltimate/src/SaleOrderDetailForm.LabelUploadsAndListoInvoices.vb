@@ -34,16 +34,20 @@ Partial Public Class SaleOrderDetailForm
             Dim BinaryData As Byte()
             ' The whole PDF is read into memory and stored as Base64, so the stored text is about
             ' four thirds the file size. For example, a 300 KB file becomes about 400 KB.
-            Dim objFilestream As New System.IO.FileStream(filename, System.IO.FileMode.Open)
-            ReDim BinaryData(objFilestream.Length)
-            objFilestream.Read(BinaryData, 0, objFilestream.Length)
-            objFilestream.Close()
+            Using objFilestream As New System.IO.FileStream(filename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                ReDim BinaryData(objFilestream.Length - 1)
+                objFilestream.Read(BinaryData, 0, objFilestream.Length)
+                objFilestream.Close()
+            End Using
             Dim pdfLabel As String = Convert.ToBase64String(BinaryData)
 
             Dim tracking_number As String
 			Do
 				tracking_number = InputBox("Ingresar el numero de seguimiento (sin espacio ni guiones)", "Numero de Seguimiento")
 			Loop While IsNothing(tracking_number)
+			If String.IsNullOrEmpty(tracking_number) Then
+				Throw New Exception("No ingreso ningun numero de seguimiento.")
+			End If
 
 			Dim carrier_selection As WarehouseCancelationList = New WarehouseCancelationList()
 			carrier_selection.EsCancelacion = False
@@ -197,7 +201,7 @@ Partial Public Class SaleOrderDetailForm
 
             Dim BinaryData As Byte()
             Dim objFilestream As New System.IO.FileStream(filename, System.IO.FileMode.Open)
-            ReDim BinaryData(objFilestream.Length)
+            ReDim BinaryData(objFilestream.Length - 1)
             objFilestream.Read(BinaryData, 0, objFilestream.Length)
             objFilestream.Close()
             Dim pdfLabel As String = Convert.ToBase64String(BinaryData)
@@ -206,6 +210,9 @@ Partial Public Class SaleOrderDetailForm
 			Do
 				tracking_number = InputBox("Ingresar el numero de seguimiento (sin espacio ni guiones)", "Numero de Seguimiento")
 			Loop While IsNothing(tracking_number)
+			If String.IsNullOrEmpty(tracking_number) Then
+				Throw New Exception("No ingreso ningun numero de seguimiento.")
+			End If
 
 			Dim carrier_selection As WarehouseCancelationList = New WarehouseCancelationList()
 			carrier_selection.EsCancelacion = False
@@ -314,8 +321,11 @@ Partial Public Class SaleOrderDetailForm
 			request.ContentType = "application/json"
 			response = request.GetResponse
 
-			Dim reader As IO.StreamReader = New IO.StreamReader(response.GetResponseStream())
-			data = reader.ReadToEnd
+			Using response
+				Using reader As IO.StreamReader = New IO.StreamReader(response.GetResponseStream())
+					data = reader.ReadToEnd
+				End Using
+			End Using
 
 			Dim postsJSON As String = data
 			Dim Atributos As AtributosResponseGetFilesIds = JsonConvert.DeserializeObject(Of AtributosResponseGetFilesIds)(postsJSON)
