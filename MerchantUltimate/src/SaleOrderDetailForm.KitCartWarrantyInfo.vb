@@ -192,7 +192,9 @@ WHERE 1=1 AND e.shipping_id_number = @shipping_id;
             Dim DTItemsCount As Integer = DTItems.Rows.Count
             ' When the cart has no lines, the grid keeps whatever it showed before.
             If DTItemsCount > 0 Then
+                DataGridViewCart.DataSource = Nothing
                 DataGridViewCart.Rows.Clear()
+                DataGridViewCart.Columns.Clear()
                 ' With AutoGenerateColumns off, only the columns set up below are shown. Query
                 ' columns without a matching DataPropertyName stay out of the grid.
                 DataGridViewCart.AutoGenerateColumns = False
@@ -226,7 +228,7 @@ WHERE 1=1 AND e.shipping_id_number = @shipping_id;
 
                 DataGridViewCart.Columns(3).Name = "status_name"
                 DataGridViewCart.Columns(3).HeaderText = "EstatusMerchant"
-                DataGridViewCart.Columns(3).DataPropertyName = "status_name"
+                DataGridViewCart.Columns(3).DataPropertyName = "sale_order_detail_status_name"
                 DataGridViewCart.Columns(3).ReadOnly = True
                 DataGridViewCart.Columns(3).Width = 50
 
@@ -394,14 +396,14 @@ WHERE 1=1 AND e.shipping_id_number = @shipping_id;
 
                 DataGridViewCart.Columns(29).Name = "cost_tax_inc"
                 DataGridViewCart.Columns(29).HeaderText = "cost_tax_inc"
-                DataGridViewCart.Columns(29).DataPropertyName = "cost_tax_inc"
+                DataGridViewCart.Columns(29).DataPropertyName = "product_unit_cost_tax_inc"
                 DataGridViewCart.Columns(29).Width = 10
                 DataGridViewCart.Columns(29).ReadOnly = True
                 DataGridViewCart.Columns(29).Visible = False
 
                 DataGridViewCart.Columns(30).Name = "cost_tax_exc"
                 DataGridViewCart.Columns(30).HeaderText = "cost_tax_exc"
-                DataGridViewCart.Columns(30).DataPropertyName = "cost_tax_exc"
+                DataGridViewCart.Columns(30).DataPropertyName = "product_cost_tax_exc"
                 DataGridViewCart.Columns(30).Width = 10
                 DataGridViewCart.Columns(30).ReadOnly = True
                 DataGridViewCart.Columns(30).Visible = False
@@ -415,7 +417,7 @@ WHERE 1=1 AND e.shipping_id_number = @shipping_id;
 
                 DataGridViewCart.Columns(32).Name = "sale_order_status_id"
                 DataGridViewCart.Columns(32).HeaderText = "sale_order_status_id"
-                DataGridViewCart.Columns(32).DataPropertyName = "sale_order_status_id"
+                DataGridViewCart.Columns(32).DataPropertyName = "sale_order_detail_status_id"
                 DataGridViewCart.Columns(32).Width = 10
                 DataGridViewCart.Columns(32).ReadOnly = True
                 DataGridViewCart.Columns(32).Visible = False
