@@ -232,7 +232,7 @@ Partial Public Class SaleOrderDetailForm
                             Left Join `user` AS b ON a.user_id = b.user_id
                             Left Join `sale_order_header` AS c on a.sale_order_warranty_id=c.sale_order_id
                             Left Join `sale_order_status` AS d on c.sale_order_status_id=d.sale_order_status_id
-                            WHERE a.sale_order_origen_warranty_id = " & _sale_order_id & " ORDER BY b.date_add DESC;"
+                            WHERE a.sale_order_origen_warranty_id = " & _sale_order_id & " ORDER BY a.sale_order_warranty_id DESC;"
 
         Dim dt As DataTable = _GetDataTable(cmd)
         Dim _Counter As Integer
