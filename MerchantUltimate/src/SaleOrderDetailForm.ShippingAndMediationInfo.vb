@@ -41,18 +41,19 @@ Partial Public Class SaleOrderDetailForm
                           e.multiguia_flag,
                           c.category_id
 from `merchantu`.`sale_order_detail` `a` left join `merchantu`.`sale_order_status` `b` on `a`.`sale_order_status_id` = `b`.`sale_order_status_id` left join `merchantu`.`product` `c` on `a`.`product_id` = `c`.`product_id` left join `merchantu`.`supplier` `d` on `c`.`supplier_id` = `d`.`supplier_id` left join `merchantu`.`sale_order_header` `e` on `a`.`sale_order_id` = `e`.`sale_order_id` left join `merchantu`.`customer` `f` on `e`.`customer_id` = `f`.`customer_id` join `merchantu`.`user` `g` on `e`.`user_id` = `g`.`user_id`
-        join `merchantu`.`sale_order_type` `h` on `h`.`sale_order_type_id` = `e`.`sale_order_type_id` AND e.sale_order_id=@sale_order_id"
+        join `merchantu`.`sale_order_type` `h` on `h`.`sale_order_type_id` = `e`.`sale_order_type_id` AND e.sale_order_id=@sale_order_id AND a.product_id=@product_id"
         cmd.Parameters.AddWithValue("@sale_order_id", sale_order_id)
+        cmd.Parameters.AddWithValue("@product_id", product_id)
         Dim dt As DataTable = ModelMain._GetDataTable(cmd)
         Dim rcount As Integer
-        rcount = dt.Rows.Count
+        rcount = If(dt Is Nothing, 0, dt.Rows.Count)
         If rcount <= 0 Then
             ' With no row for this order, the shipping tab is removed rather than shown empty.
             MainTab.TabPages.RemoveByKey("TabPage6")
         Else
-            ' The query returns one row per detail line of the order and has no ORDER BY. Only the
-            ' first row is read, so dimensions, weight and category come from whichever product
-            ' the server returns first.
+            ' The query returns the detail lines of the order for the given product and has no
+            ' ORDER BY. Only the first row is read, so dimensions, weight and category come from
+            ' that product.
             If IsDBNull(dt.Rows(0).Item("shipping_recipient")) = True Then
                 TxtShippingRecipient.Text = ""
             Else
