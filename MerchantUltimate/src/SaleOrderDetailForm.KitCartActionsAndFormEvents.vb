@@ -170,9 +170,8 @@ Partial Public Class SaleOrderDetailForm
 
             Dim newDate = Date.Now.AddDays(1)
 
-            ' The delivery date is set to one day after now. "hh" is a 12-hour field with no AM/PM
-            ' marker, so a run at 15:30 gives a time part of 03:30:00.
-            date_delivery_prev = String.Format("{0:yyyy-MM-dd hh:mm:ss}", newDate)
+            ' The delivery date is set to one day after now, with a 24-hour time part.
+            date_delivery_prev = String.Format("{0:yyyy-MM-dd HH:mm:ss}", newDate)
 
             ' Each checked row creates two purchase orders. The first uses fixed arguments and
             ' zero costs. The second uses the form's supplier and costs. Both are linked to the
@@ -326,9 +325,14 @@ Partial Public Class SaleOrderDetailForm
             Dim IsKitInt As Integer
 
 
-            ' Rows are handled in grid order, and a kit row ends the whole handler. If rows 1 and
-            ' 2 are plain items and row 3 is a kit, rows 1 and 2 are already put on hold, and no
-            ' success message is shown.
+            ' Rows are handled in grid order. Any checked kit row ends the whole handler before
+            ' any row is put on hold, and no success message is shown.
+            For Row As Integer = 0 To DataGridViewCart.Rows.Count - 1
+                If CBool(DataGridViewCart.Rows(Row).Cells.Item("chk").Value) AndAlso CInt(DataGridViewCart.Rows(Row).Cells.Item("is_kit").Value) = 1 Then
+                    MsgBox("Este carrito no se puede poner en HOLD, use la pestaña de Kit")
+                    Exit Sub
+                End If
+            Next
             For Row As Integer = 0 To DataGridViewCart.Rows.Count - 1
                 If CBool(DataGridViewCart.Rows(Row).Cells.Item("chk").Value) Then
 
@@ -387,8 +391,13 @@ Partial Public Class SaleOrderDetailForm
             Dim stockmvttype As Integer = 31 ' Esta es la stock_mvt_reason_id para producto de regreso de HOLD a STOCK
             Dim employeIdInt As Integer = 1
 
-            ' As with OnHold, a kit row stops the loop, and earlier checked rows have already been
-            ' released.
+            ' As with OnHold, a checked kit row stops the handler before any row is released.
+            For Row As Integer = 0 To DataGridViewCart.Rows.Count - 1
+                If CBool(DataGridViewCart.Rows(Row).Cells.Item("chk").Value) AndAlso CInt(DataGridViewCart.Rows(Row).Cells.Item("is_kit").Value) = 1 Then
+                    MsgBox("Este carrito no se puede poner en UNHOLD, use la pestaña de Kit")
+                    Exit Sub
+                End If
+            Next
             For Row As Integer = 0 To DataGridViewCart.Rows.Count - 1
                 If CBool(DataGridViewCart.Rows(Row).Cells.Item("chk").Value) Then
                     SaleOrderId = DataGridViewCart.Rows(Row).Cells.Item("sale_order_id").Value
@@ -457,7 +466,7 @@ Partial Public Class SaleOrderDetailForm
                     ' minute boundary can get different values.
                     newDate = Date.Now.AddDays(1)
 
-                    date_delivery_prev = String.Format("{0:yyyy-MM-dd hh:mm:ss}", newDate)
+                    date_delivery_prev = String.Format("{0:yyyy-MM-dd HH:mm:ss}", newDate)
                     PurchaseId = ModelPurchase._addPurchaseOderHeader(1, costTaxIncl, costTaxExc, SupplierIdInt, "", "", 3, "", date_delivery_prev, "")
 
                     ' A failed header is reported per row and the loop continues. The closing
