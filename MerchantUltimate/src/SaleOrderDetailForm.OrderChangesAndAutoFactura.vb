@@ -89,7 +89,7 @@ Partial Public Class SaleOrderDetailForm
 
         ' The whole PDF is read into memory and base64 encoded, which grows it by about 4/3. For
         ' example, a 300 KB file becomes about 400 KB of text in tracking_base64.
-        Dim fs As New FileStream(Pdf_filename, FileMode.Open)
+        Dim fs As New FileStream(Pdf_filename, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim b(fs.Length - 1) As Byte
         fs.Read(b, 0, fs.Length)
         fs.Close()
@@ -400,7 +400,7 @@ Partial Public Class SaleOrderDetailForm
 
             Fecha = SaleOrderId
             Nombre = "items[0][stock_id]=" & ItemCode
-            Dim Descripcion = "items[0][description]=" & referencenumber & "_" & SaleOrderId & "_" & myOrderList_row("description")
+            Dim Descripcion = "items[0][description]=" & Uri.EscapeDataString(referencenumber & "_" & SaleOrderId & "_" & myOrderList_row("description").ToString)
             Dim Precio = "items[0][price]=" & PrecioSinIva
             Dim Descuento = "items[0][discount]=0"
             Dim Qty = "items[0][qty]=" & Cantidad
@@ -432,7 +432,7 @@ Partial Public Class SaleOrderDetailForm
                 Dim ShippingItem3 = "items[1][discount]=0"
                 Dim ShippingItem4 = "items[1][qty]=1"
                 Request1 = Nombre & "&" & Descripcion & "&" & Precio & "&" & Descuento & "&" & Qty & "&" & Shippingitem0 & "&" & Shippingitem1 & "&" & Shippingitem2 & "&" & ShippingItem3 & "&" & ShippingItem4 & "&"
-                Dim Head As String = "ref=" & referencenumber & "_" & Fecha
+                Dim Head As String = "ref=" & Uri.EscapeDataString(referencenumber & "_" & Fecha)
                 ' This drops the trailing "&" before the ref prefix is added. Example:
                 ' "ref=R1_123&items[0][stock_id]=...&items[0][qty]=2". Fecha holds the sale order
                 ' id, so ref is the reference number, "_", then the order id.
@@ -441,7 +441,7 @@ Partial Public Class SaleOrderDetailForm
             Else
                 Request1 = Nombre & "&" & Descripcion & "&" & Precio & "&" & Descuento & "&" & Qty & "&"
 
-                Dim Head As String = "ref=" & referencenumber & "_" & Fecha
+                Dim Head As String = "ref=" & Uri.EscapeDataString(referencenumber & "_" & Fecha)
                 Request1 = Request1.Substring(0, Request1.Length - 1)
                 Request1 = Head & "&" & Request1
             End If
