@@ -97,9 +97,9 @@ Partial Public Class SaleOrderDetailForm
             If row("sales_reinvoicing") = 1 Then
                 ' Reinvoicing descriptions also carry sale_order_id, so repeated sends for the
                 ' same reference can be told apart.
-                item_description = "items[0][description]=" & referenceOrderNumber & "_" & sale_order_id & "_" & drOrderDetail.Item("description")
+                item_description = "items[0][description]=" & HttpUtility.UrlEncode(referenceOrderNumber & "_" & sale_order_id & "_" & drOrderDetail.Item("description"))
             Else
-                item_description = "items[0][description]=" & referenceOrderNumber & "_" & drOrderDetail.Item("description")
+                item_description = "items[0][description]=" & HttpUtility.UrlEncode(referenceOrderNumber & "_" & drOrderDetail.Item("description"))
             End If
 
             item_price = "items[0][price]=" & sale_unit_price
@@ -140,7 +140,7 @@ Partial Public Class SaleOrderDetailForm
 
                 str_form_data = item_stock_id & "&" & item_description & "&" & item_price & "&" & item_discount & "&" & item_qty & "&" & item_stock_id_shipping & "&" & item_description_shipping & "&" & item_price_shipping & "&" & item_discount_shipping & "&" & item_qty_shipping & "&"
 
-                Dim ref As String = "ref=" & referenceOrderNumber & "_" & _orderRefund & "_R"
+                Dim ref As String = "ref=" & HttpUtility.UrlEncode(referenceOrderNumber & "_" & _orderRefund & "_R")
                 ' Drops the trailing "&". The ref is then put first, giving for example
                 ' "ref=ABC_123_R&items[0][stock_id]=...".
                 str_form_data = str_form_data.Substring(0, str_form_data.Length() - 1)
@@ -153,7 +153,7 @@ Partial Public Class SaleOrderDetailForm
 
                 str_form_data = item_stock_id & "&" & item_description & "&" & item_price & "&" & item_discount & "&" & item_qty & "&"
 
-                Dim ref As String = "ref=" & referenceOrderNumber & "_" & _orderRefund & "_R"
+                Dim ref As String = "ref=" & HttpUtility.UrlEncode(referenceOrderNumber & "_" & _orderRefund & "_R")
                 str_form_data = str_form_data.Substring(0, str_form_data.Length() - 1)
 
                 str_form_data = ref & "&" & str_form_data
