@@ -99,7 +99,7 @@ Partial Public Class SaleOrderDetailForm
                 If product_qty > 1 Then
                     Dim updown As Integer
                     Do
-                        updown = InputBox("¿Cuantas piezas desea asignar?", "Numero de Piezas")
+                        Integer.TryParse(InputBox("¿Cuantas piezas desea asignar?", "Numero de Piezas"), updown)
                     Loop While (IsNothing(updown))
                     If updown > 0 Then
                         If updown > product_qty Then
@@ -122,6 +122,10 @@ Partial Public Class SaleOrderDetailForm
 
                 If asignar_warehouse_id = 0 Then
                     MsgBox("No se selecciono ningun almacen", MsgBoxStyle.Critical, "Error")
+                    Exit Sub
+                End If
+                If WarrantyDataGridView.Rows.Count <= 0 Then
+                    MsgBox("Aun no se genera guia de Garantia, no se puede asignar.", MsgBoxStyle.Information, "Aviso")
                     Exit Sub
                 End If
                 ' The tracking number from the first warranty row replaces the one read from
@@ -319,7 +323,7 @@ Partial Public Class SaleOrderDetailForm
                     Loop While (IsNothing(sellerskuItem))
 
                     Do
-                        updown = InputBox("¿Cuantas piezas desea asignar?", "Numero de Piezas")
+                        Integer.TryParse(InputBox("¿Cuantas piezas desea asignar?", "Numero de Piezas"), updown)
                     Loop While (IsNothing(updown))
 
                     ' The count must be at least 1; zero or negative values stop the process.
@@ -336,7 +340,7 @@ Partial Public Class SaleOrderDetailForm
                     If dataRecord.Length > 0 Then
                         ' From here on, seller_sku holds the component's SKU, and that is what is
                         ' sent to the partners. sellerskuItem, the typed id, is what drives the
-                        ' location lookup and most stock updates.
+                        ' location lookup and the stock updates.
                         seller_sku = dataRecord(0)("seller_sku")
 
                         componentsDataSet = ModelWarehouse._getLocation(asignar_warehouse_id, sellerskuItem, updown) 'Se obtiene la ubicacion, se usará la primer ubicación, puesto que se deberia de contar con el inventario
@@ -439,7 +443,7 @@ Partial Public Class SaleOrderDetailForm
                             ' The local kit branch only updates stock and prints the kit label
                             ' with the one collected location. Order status and dropshipping are
                             ' not updated here.
-                            ModelStock._ProductStockUpdate(seller_sku, updown, 8, sale_order_id, sale_order_detail_id, kit_location_id, 18)
+                            ModelStock._ProductStockUpdate(sellerskuItem, updown, 8, sale_order_id, sale_order_detail_id, kit_location_id, 18)
 
                             ModelWarehouse._getPTK_KIT_Laser_2(sale_order_id, sale_order_detail_id, customer_id, reference_order, seller_sku, product_name, vendor, sale_date, product_qty, carrier, tracking_number, payment_method, kitItemsDataSet, LugaresKL)
 
@@ -470,7 +474,11 @@ Partial Public Class SaleOrderDetailForm
     Private Sub Button15_Click(sender As Object, e As EventArgs) Handles Button15.Click
 
         Dim comments As String = TxtSaleOrderComments.Text
-        ' A comment type must be selected. A missing selection throws here before any validation.
+        ' A comment type must be selected. A missing selection stops here before any other validation.
+        If CommentTypeCB.SelectedValue Is Nothing Then
+            MsgBox("Por favor seleccione el tipo de comentario", MsgBoxStyle.Information, "Aviso")
+            Exit Sub
+        End If
         Dim comments_type As String = CommentTypeCB.SelectedValue.ToString()
 
         ' At least 4 characters are required, so "ok." (3) is rejected. Empty or missing text
