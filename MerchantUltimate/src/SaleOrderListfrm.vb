@@ -456,9 +456,9 @@ Public Class SaleOrderListfrm
             System.IO.Directory.CreateDirectory(dirName)
         End If
 
-        ' The name joins month, day and minute without padding. For example, March 5 at minute 7
-        ' gives "SOlisting_357.txt". CreateText overwrites any existing file with the same name.
-        Dim _text As System.IO.StreamWriter = System.IO.File.CreateText(dirName & "\" & "SOlisting_" & _dateTime.Month & _dateTime.Day & _dateTime.Minute & ".txt")
+        ' The name carries the padded year, month, day, hour, minute, second and millisecond.
+        ' CreateText overwrites any existing file with the same name.
+        Dim _text As System.IO.StreamWriter = System.IO.File.CreateText(dirName & "\" & "SOlisting_" & _dateTime.ToString("yyyyMMddHHmmssfff") & ".txt")
 
         Dim _separator As String = ";"
         ' This includes the check column at index 0. Both the header and each row start with "chk"
