@@ -44,7 +44,7 @@ Public Class Sendex
         {"chiapas", "CS"},
         {"chihuahua", "CH"},
         {"ciudad de mexico", "DF"},
-        {"Coahuila", "CO"},
+        {"coahuila", "CO"},
         {"colima", "CL"},
         {"durango", "DG"},
         {"estado de mexico", "EM"},
