@@ -62,9 +62,9 @@ Partial Public Class ShipmentWarranty
                 ' Spaces are removed before the text is converted to Decimal, so "1 250.00"
                 ' becomes 1250.00. Text that still isn't numeric throws.
                 totalPricingActual = DataGridViewSrEnvios.Rows(x).Cells("total_pricing").Value.ToString.Replace(" ", String.Empty)
-                ' A running minimum of zero means no price is held yet, so the current row becomes
+                ' On the first row no price is held yet, so the current row becomes
                 ' the new minimum.
-                If totalPricingAux <> 0 Then
+                If x <> 0 Then
                     ' The comparison is strict, so when prices tie, the earliest row keeps the
                     ' highlight. With 150, 120 and 120, row 1 is marked.
                     If totalPricingActual < totalPricingAux Then
