@@ -143,12 +143,16 @@ Partial Public Class ShipmentWarranty
 
 
             Dim Bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(requestString)
-            request.GetRequestStream.Write(Bytes, 0, Bytes.Length)
+            Using reqStream As IO.Stream = request.GetRequestStream()
+                reqStream.Write(Bytes, 0, Bytes.Length)
+            End Using
             ' Request data 
-            Dim response As HttpWebResponse = request.GetResponse()
-            Dim reader As New IO.StreamReader(response.GetResponseStream())
-            ' Response 
-            responseString = reader.ReadToEnd()
+            Using response As HttpWebResponse = request.GetResponse()
+                Using reader As New IO.StreamReader(response.GetResponseStream())
+                    ' Response 
+                    responseString = reader.ReadToEnd()
+                End Using
+            End Using
 
             Dim myResponse As String = responseString
 
