@@ -601,45 +601,49 @@ Partial Public Class ShipmentWarranty
 
             ' Cash on delivery and insurance are always sent as off, and both countries are fixed
             ' to MEX. packageSize takes the volumetric band.
-            data = "{""apikey"": """ & ApiKey & """,
-                        ""deliveryType"": """ & id_rate & """,
-                        ""packageSize"": """ & CalculatePhysical & """,  
-                        ""notes"": """ & ShipmentNotes & """,
+            data = "{""apikey"": """ & JsonText(ApiKey) & """,
+                        ""deliveryType"": """ & JsonText(id_rate) & """,
+                        ""packageSize"": """ & JsonText(CalculatePhysical) & """,  
+                        ""notes"": """ & JsonText(ShipmentNotes) & """,
                         ""cahsOnDelivery"": ""False"",
                         ""amountCash"": ""0"",
                         ""SecurePackage"": ""false"",
                         ""amountSecure"": ""0"",
                         ""receivedId"": """",
                         ""origin"": {
-                             ""sender"": """ & ShipmentName & """,
-                             ""nameSender"": """ & ShipmentName & """,
-                             ""lastNameSender"": """ & ShipmentName & """,
-                             ""emailSender"":""" & ShipmentEmail & """,
-                             ""phoneSender"": """ & ShipmentPhone & """,
-                             ""addressOrigin"": """ & ShipmentAddres & """,
-                             ""numberOrigin"": """ & ShipmentAddres2 & """,
-                             ""codePostalOrigin"": """ & ShipmentZipCode & """,
+                             ""sender"": """ & JsonText(ShipmentName) & """,
+                             ""nameSender"": """ & JsonText(ShipmentLast) & """,
+                             ""lastNameSender"": """ & JsonText(ShipmentLast2) & """,
+                             ""emailSender"":""" & JsonText(ShipmentEmail) & """,
+                             ""phoneSender"": """ & JsonText(ShipmentPhone) & """,
+                             ""addressOrigin"": """ & JsonText(ShipmentAddres) & """,
+                             ""numberOrigin"": """ & JsonText(ShipmentAddres2) & """,
+                             ""codePostalOrigin"": """ & JsonText(ShipmentZipCode) & """,
                              ""country"": ""MEX""},
                         ""destination"": {
-                             ""receiver"": """ & ShipmentNameReceiv & """,
-                             ""nameReceiver"": """ & ShipmentLastReceiv & """,
-                             ""lastNameReceiver"": """ & ShipmentLast2Receiv & """,
-                             ""emailReceiver"": """ & ShipmentEmailReceiv & """,
-                             ""phoneReceiver"": """ & ShipmentPhoneReceiv & """,
-                             ""addressDestination"": """ & ShipmentAddresReceiv & """,
-                             ""numberDestination"": """ & ShipmentAddres2Receiv & """,
-                             ""codePostalDestination"": """ & ShipmentZipCodeReceiv & """,
+                             ""receiver"": """ & JsonText(ShipmentNameReceiv) & """,
+                             ""nameReceiver"": """ & JsonText(ShipmentLastReceiv) & """,
+                             ""lastNameReceiver"": """ & JsonText(ShipmentLast2Receiv) & """,
+                             ""emailReceiver"": """ & JsonText(ShipmentEmailReceiv) & """,
+                             ""phoneReceiver"": """ & JsonText(ShipmentPhoneReceiv) & """,
+                             ""addressDestination"": """ & JsonText(ShipmentAddresReceiv) & """,
+                             ""numberDestination"": """ & JsonText(ShipmentAddres2Receiv) & """,
+                             ""codePostalDestination"": """ & JsonText(ShipmentZipCodeReceiv) & """,
                              ""country"": ""MEX""}
                      }"
 
             ' The byte count of the UTF-8 encoding is used, not the string length, because
             ' accented characters take more than one byte.
-            ShipmentRequestLotte.GetRequestStream().Write(Encoding.UTF8.GetBytes(data), 0, Encoding.UTF8.GetBytes(data).Count)
+            Using request_stream As IO.Stream = ShipmentRequestLotte.GetRequestStream()
+                request_stream.Write(Encoding.UTF8.GetBytes(data), 0, Encoding.UTF8.GetBytes(data).Count)
+            End Using
             ' GetResponse throws WebException for error status codes, so a rejected request
             ' reaches the Catch with only the exception message, not the courier's response body.
             response = CType(ShipmentRequestLotte.GetResponse(), HttpWebResponse)
-            Dim sr As New IO.StreamReader(response.GetResponseStream)
-            responseText = sr.ReadToEnd()
+            Using sr As New IO.StreamReader(response.GetResponseStream)
+                responseText = sr.ReadToEnd()
+            End Using
+            response.Close()
 
             Dim oItem As String = responseText
 
@@ -665,10 +669,12 @@ Partial Public Class ShipmentWarranty
                 response_rs_label = _99Minutos_getLabel_Base64(response_guia_99min)
 
                 ' A label under 100 characters is treated as empty. The courier order already
-                ' exists at this point, but nothing is saved to the database and no request track
-                ' is logged.
+                ' exists at this point, so the request track is logged before returning.
                 If Len(response_rs_label) < 100 Then
                     MsgBox("No se pudo generar guia: Documento Vacio", MsgBoxStyle.Critical, "Error")
+                    Dim logged_label_data As String = data
+                    If Not String.IsNullOrEmpty(ApiKey) AndAlso data IsNot Nothing Then logged_label_data = data.Replace(ApiKey, "********")
+                    _addRequestTrack(logged_label_data, responseText, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch 99Min")
                     Return False
                 End If
 
@@ -757,6 +763,11 @@ Partial Public Class ShipmentWarranty
 
         End Try
 
+    End Function
+
+    Private Function JsonText(value As Object) As String
+        Dim quoted As String = JsonConvert.ToString(Convert.ToString(value))
+        Return quoted.Substring(1, quoted.Length - 2)
     End Function
 
 
