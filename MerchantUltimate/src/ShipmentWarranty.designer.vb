@@ -263,6 +263,7 @@ Partial Class ShipmentWarranty
         Me.cbototalguias.Items.Add(RadListDataItem16)
         Me.cbototalguias.Items.Add(RadListDataItem17)
         Me.cbototalguias.Items.Add(RadListDataItem18)
+        Me.cbototalguias.Items.Add(New Telerik.WinControls.UI.RadListDataItem("19"))
         Me.cbototalguias.Items.Add(RadListDataItem19)
         Me.cbototalguias.Items.Add(RadListDataItem20)
         Me.cbototalguias.Items.Add(RadListDataItem21)
