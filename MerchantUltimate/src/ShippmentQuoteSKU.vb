@@ -126,7 +126,7 @@ Public Class ShippmentQuoteSKU
                                                         .warehouse_id = ShipmentFormCB.SelectedValue.ToString()
                                                        }
 
-            Dim oOrder = New RequiredCarriersProps With {.shipping_city = price, .shipping_state = state, .shipping_zipcode = ToPostalcode, .weight = weight,
+            Dim oOrder = New RequiredCarriersProps With {.shipping_city = TxtShippingCity.Text, .shipping_state = TxtShippingState.Text, .shipping_zipcode = ToPostalcode, .weight = weight,
                     .length = lenght, .width = width, .height = heigth, .multipack_items = New List(Of Product)}
             'fedex
             Dim FedexRate As String() = ModelFedex.GetFedexRateByZip(dictFedex, "FEDEX_EXPRESS_SAVER")
