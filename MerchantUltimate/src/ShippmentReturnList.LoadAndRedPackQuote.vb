@@ -198,15 +198,15 @@ Partial Public Class ShippmentReturnList
             guias.Add(guia)
 
 
-            ' The coverage request carries only zip codes. Here the warehouse zip is the origin
-            ' and the customer zip is the destination.
+            ' The coverage request carries only zip codes. Here the customer zip is the origin
+            ' and the warehouse zip is the destination.
             Dim guiascobertura As New Guia()
             Dim guiasremitente As New Direccion()
-            guiasremitente.codigoPostal = Integer.Parse(row_sent_info("zipcode").ToString)
+            guiasremitente.codigoPostal = Integer.Parse(info_from.Rows(0)("shipping_zipcode").ToString)
             guiasremitente.codigoPostalSpecified = True
 
             Dim guiasconsignatario As New Direccion()
-            guiasconsignatario.codigoPostal = Integer.Parse(info_from.Rows(0)("shipping_zipcode").ToString)
+            guiasconsignatario.codigoPostal = Integer.Parse(row_sent_info("zipcode").ToString)
             guiasconsignatario.codigoPostalSpecified = True
 
             guiascobertura.remitente = guiasremitente
@@ -218,7 +218,7 @@ Partial Public Class ShippmentReturnList
             ' Serialized before the next lines replace it, so the log keeps the coverage request
             ' as it was sent.
             jsonSend = JsonConvert.SerializeObject(guiascobertura)
-            _addRequestTrack(jsonSend, JsonConvert.SerializeObject(guias), "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Cobertura RedPack")
+            _addRequestTrack(jsonSend, JsonConvert.SerializeObject(guiasc), "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Cobertura RedPack")
             guiascobertura = guiasc(0)
 
             Dim redpack_respuesta_to As Boolean = False
