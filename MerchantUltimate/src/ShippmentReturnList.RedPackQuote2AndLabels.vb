@@ -52,7 +52,7 @@ Partial Public Class ShippmentReturnList
             altoCaja = CType(SaleOrderDetailForm.ShipperHeightTxt.Text, Single)
             anchoCaja = CType(SaleOrderDetailForm.ShipperWidthTxt.Text, Single)
             largoCaja = CType(SaleOrderDetailForm.ShipperLengthTxt.Text, Single)
-            Peso = CType(SaleOrderDetailForm.ShipperWeightTxt.Text, Integer)
+            Peso = CType(Math.Ceiling(CType(SaleOrderDetailForm.ShipperWeightTxt.Text, Single)), Integer)
             vol_peso = (altoCaja * anchoCaja * largoCaja / 5000)
             weight_String = vol_peso.ToString("0.00")
 
@@ -189,10 +189,10 @@ Partial Public Class ShippmentReturnList
 
             guiaCobertura = New wsRedPack.Guia
             guiaCobertura.remitente = New wsRedPack.Direccion
-            guiaCobertura.remitente.codigoPostal = Integer.Parse(dtrw1.Item("zipcode").ToString)
+            guiaCobertura.remitente.codigoPostal = Integer.Parse(info_from.Rows(0).Item("shipping_zipcode").ToString)
             guiaCobertura.remitente.codigoPostalSpecified = True
             guiaCobertura.consignatario = New wsRedPack.Direccion
-            guiaCobertura.consignatario.codigoPostal = Integer.Parse(info_from.Rows(0).Item("shipping_zipcode").ToString)
+            guiaCobertura.consignatario.codigoPostal = Integer.Parse(dtrw1.Item("zipcode").ToString)
             guiaCobertura.consignatario.codigoPostalSpecified = True
             Dim vGuiaCobertura As New List(Of wsRedPack.Guia)
             vGuiaCobertura.Add(guiaCobertura)
