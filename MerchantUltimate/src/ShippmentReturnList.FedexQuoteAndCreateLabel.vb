@@ -15,27 +15,27 @@ Partial Public Class ShippmentReturnList
     ''' DataGridViewSrEnvios.
     ''' </summary>
     Private Sub _fedex_quote(info_to As Object)
-        If IsDBNull(SaleOrderDetailForm.ShipperNameTxt.Text) Or IsNothing(SaleOrderDetailForm.ShipperNameTxt.Text) Then
+        If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperNameTxt.Text) Then
             MsgBox("Complete campo Destinatario")
             Exit Sub
         End If
         Dim to_personname As String = SaleOrderDetailForm.ShipperNameTxt.Text
-        If IsDBNull(SaleOrderDetailForm.ShipperAddressLine1Txt.Text) Then
+        If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperAddressLine1Txt.Text) Then
             MsgBox("Complete campo Calle")
             Exit Sub
         End If
         Dim to_streetlines As String = SaleOrderDetailForm.ShipperAddressLine1Txt.Text
-        If IsDBNull(SaleOrderDetailForm.ShipperAddressLine2Txt.Text) Then
+        If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperAddressLine2Txt.Text) Then
             MsgBox("Complete campo Numero Exterior")
             Exit Sub
         End If
         Dim to_streetlines2 As String = SaleOrderDetailForm.ShipperAddressLine2Txt.Text
-        If IsDBNull(SaleOrderDetailForm.ShipperZipCodeTxt.Text) Then
+        If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperZipCodeTxt.Text) Then
             MsgBox("Complete campo Codigo Postal")
             Exit Sub
         End If
         Dim to_postalcode As String = SaleOrderDetailForm.ShipperZipCodeTxt.Text
-        If IsDBNull(SaleOrderDetailForm.ShipperStateTxt.Text) Then
+        If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperStateTxt.Text) Then
             MsgBox("Complete campo Estado")
             Exit Sub
         End If
@@ -48,19 +48,19 @@ Partial Public Class ShippmentReturnList
         End If
 
         Dim to_city As String
-        If IsDBNull(SaleOrderDetailForm.ShipperCityTxt.Text) Then
+        If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperCityTxt.Text) Then
             MsgBox("Complete campo Ciudad")
             Exit Sub
         Else
             to_city = SaleOrderDetailForm.ShipperCityTxt.Text
         End If
 
-        If IsDBNull(SaleOrderDetailForm.ShipperNeighborhoodTxt.Text) Then
+        If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperNeighborhoodTxt.Text) Then
             MsgBox("Complete campo Colonia")
             Exit Sub
         End If
         Dim to_stateorprovincecode1 As String = SaleOrderDetailForm.ShipperNeighborhoodTxt.Text
-        If IsDBNull(SaleOrderDetailForm.ShipperPhoneTxt.Text) Then
+        If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperPhoneTxt.Text) Then
             MsgBox("Complete campo Telefono")
             Exit Sub
         End If
@@ -134,6 +134,8 @@ Partial Public Class ShippmentReturnList
             ' follows and only that row is added.
             If fedexresp.SelectToken("error") = "1" Then
                 MsgBox("No se pudo cotizar Lormelix-Fedex: " & msg_fedex, MsgBoxStyle.Critical, "Error")
+                'record for requests traking
+                ModelMain._addRequestTrack(infoFedex, resp_fedex_request, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Fedex")
                 'here add fedex FEDEX_2_DAY_FREIGHT to get the price
                 infoFedex = "{""weight"":""" & customerIndex & """, 
                     ""length"":""" & customerLength & """, 
@@ -156,7 +158,7 @@ Partial Public Class ShippmentReturnList
                     Dim resp_fedex_request2Days As String = ModelFedex._getFedexRate(infoFedex)
                     Dim fedexresp2Days As JObject = JObject.Parse(resp_fedex_request2Days)
                     If fedexresp2Days.SelectToken("error") = "1" Then
-                        Dim msg_fedex2Days As String = fedexresp.SelectToken("msg").ToString()
+                        Dim msg_fedex2Days As String = fedexresp2Days.SelectToken("msg").ToString()
                         MsgBox("No se pudo cotizar Lormelix-Fedex: " & msg_fedex2Days, MsgBoxStyle.Critical, "Error")
                     Else
 
@@ -177,9 +179,9 @@ Partial Public Class ShippmentReturnList
                 ' Values are placed by position, so the order must match the grid's column order.
                 Dim fila_fedex As String() = New String() {False, "Fedex FENVEVIA", "FEDEX_EXPRESS_SAVER", "5", fedexresp.SelectToken("amount"), "x1"}
                 DataGridViewSrEnvios.Rows.Add(fila_fedex)
+                'record for requests traking
+                ModelMain._addRequestTrack(infoFedex, resp_fedex_request, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Fedex")
             End If
-            'record for requests traking
-            ModelMain._addRequestTrack(infoFedex, resp_fedex_request, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Fedex")
         Catch ex As Exception
             MsgBox("No se pudo cotizar Lormelix-Fedex: " & ex.Message, MsgBoxStyle.Critical, "Error")
             'record for requests traking
@@ -214,6 +216,7 @@ Partial Public Class ShippmentReturnList
         ' Throws if the order id text is not an integer.
         orderId = CInt(SaleOrderDetailForm.SaleOrderIdTxt.Text)
 
+        _SelectedCarrier = Nothing
         Select Case idRate
             Case "1"
                 _SelectedCarrier = _Fedex
@@ -222,7 +225,7 @@ Partial Public Class ShippmentReturnList
             Case "19"
                 _SelectedCarrier = _99Minutos
             ' Select Case branches do not fall through, so "42" and "46" run empty branches and
-            ' leave _SelectedCarrier as it was; only "47" assigns _AMPM.
+            ' leave _SelectedCarrier as Nothing; only "47" assigns _AMPM.
             Case "42"
             Case "46"
             Case "47"
@@ -236,9 +239,8 @@ Partial Public Class ShippmentReturnList
                 End If
         End Select
 
-        ' Catches ids that matched nothing and carrier fields never assigned. _SelectedCarrier is
-        ' a field, so with nothing checked (idRate stays "0") it keeps any carrier chosen on an
-        ' earlier click.
+        ' Catches ids that matched nothing, no row checked (idRate stays "0") and carrier fields
+        ' never assigned. _SelectedCarrier is cleared before the Select Case on every click.
         If _SelectedCarrier Is Nothing Then
             Return
         End If
@@ -246,9 +248,8 @@ Partial Public Class ShippmentReturnList
         _SelectedCarrier.Order.ServiceType = serviceType
         _SelectedCarrier.Order.FinalCarrier = carrier
         _SelectedCarrier.Order.FinalCarrierId = idRate
-        ' Throws if the chosen row's total_pricing is not numeric. With no row chosen the amount
-        ' is still "0", but the method has already returned at that point unless an earlier
-        ' carrier is kept.
+        ' Throws if the chosen row's total_pricing is not numeric. With no row chosen the method
+        ' has already returned at that point.
         _SelectedCarrier.Order.AmountQuote = Double.Parse(amount)
         _SelectedCarrier.Order.UpdateHeader = 0
 
