@@ -154,12 +154,14 @@ Partial Public Class ShippmentReturnList
             Dim byteCount As Integer = byteData.Count
             postStream = lc_request.GetRequestStream()
             postStream.Write(byteData, 0, byteCount)
+            postStream.Close()
 
             ' GetResponse throws a WebException on an error status, so those responses reach the
             ' Catch and are logged as the exception message.
             lc_response = lc_request.GetResponse()
             lc_reader = New IO.StreamReader(lc_response.GetResponseStream())
             lc_result = lc_reader.ReadToEnd()
+            lc_reader.Close()
 
             Dim json As String = lc_result
             Dim lc_jobject As JObject = JObject.Parse(json)
@@ -187,6 +189,9 @@ Partial Public Class ShippmentReturnList
         Catch ex As Exception
             lc_result = ex.Message
             _addRequestTrack(lc_parameters, lc_result, "0", sale_order_id, "Merch 99Min")
+        Finally
+            If postStream IsNot Nothing Then postStream.Close()
+            If lc_response IsNot Nothing Then lc_response.Close()
         End Try
     End Sub
 End Class
