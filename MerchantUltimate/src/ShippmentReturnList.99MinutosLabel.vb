@@ -457,13 +457,16 @@ Partial Public Class ShippmentReturnList
 
             ' The length passed is the UTF-8 byte count, not the string length, so accented
             ' characters in names and addresses do not cut the body short.
-            request2.GetRequestStream().Write(contentAsByteArray, 0, Encoding.UTF8.GetBytes(content2).Count())
+            Using requestStream2 As Stream = request2.GetRequestStream()
+                requestStream2.Write(contentAsByteArray, 0, Encoding.UTF8.GetBytes(content2).Count())
+            End Using
             ' HttpWebRequest throws on a non-success status, so the Catch then logs the exception
             ' text rather than the service's response body.
-            Dim response2 As HttpWebResponse = request2.GetResponse()
-
-            reader2 = New StreamReader(response2.GetResponseStream)
-            respstring2 = reader2.ReadToEnd
+            Using response2 As HttpWebResponse = request2.GetResponse()
+                reader2 = New StreamReader(response2.GetResponseStream)
+                respstring2 = reader2.ReadToEnd
+                reader2.Close()
+            End Using
 
             Dim requestText = respstring2
             Dim oPackageResponse2 As AttributesRespuestaEtiqueta99Minutos = JsonConvert.DeserializeObject(Of AttributesRespuestaEtiqueta99Minutos)(requestText)
