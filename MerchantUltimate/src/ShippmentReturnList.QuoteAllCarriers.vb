@@ -25,6 +25,9 @@ Partial Public Class ShippmentReturnList
             _order = New Models.DB.RequiredCarriersProps(_transientDT)
         Else
             RadMessageBox.Show("No pudo cargar la indormación del pedido, intentelo de nuevo.", "Error al cargar la orden", MessageBoxButtons.OK, RadMessageIcon.Error)
+            Button1.Enabled = True
+            btnCreateLabel.Enabled = True
+            Return
         End If
 
         _transientDT = ModelMain._GetDataTable(New MySqlCommand("select * from warehouse where warehouse_id = 34"))
@@ -32,6 +35,9 @@ Partial Public Class ShippmentReturnList
             _sender = New Models.DB.TableWarehouse(_transientDT)
         Else
             RadMessageBox.Show("No pudo cargar la indormación del almacen, intentelo de nuevo.", "Error al cargar almacen", MessageBoxButtons.OK, RadMessageIcon.Error)
+            Button1.Enabled = True
+            btnCreateLabel.Enabled = True
+            Return
         End If
 
         _quoteList.Clear()
@@ -46,7 +52,15 @@ Partial Public Class ShippmentReturnList
         Next
 
         ' Esperar todas las cotizaciones y extraer los resultados
-        Dim results = Await Task.WhenAll(quoteTasks)
+        Dim results As List(Of String())()
+        Try
+            results = Await Task.WhenAll(quoteTasks)
+        Catch ex As Exception
+            RadMessageBox.Show("No se pudieron obtener las cotizaciones, intentelo de nuevo.", "Error al cotizar", MessageBoxButtons.OK, RadMessageIcon.Error)
+            Button1.Enabled = True
+            btnCreateLabel.Enabled = True
+            Return
+        End Try
 
         quotes.Clear()
 
