@@ -5,7 +5,7 @@ Imports Telerik.WinControls.UI
 Public Class ShippmentTracking
     Public tracking_number As String
     Public Sub ShimppmentTracking_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        If tracking_number <> " " Then
+        If Not String.IsNullOrWhiteSpace(tracking_number) Then
             _loadShippmentTracking()
         End If
     End Sub
@@ -16,8 +16,8 @@ Public Class ShippmentTracking
         ' of stacking new columns on the old ones.
         DGTracking.Columns.Clear()
         DGTracking.DataSource = Nothing
-        ' GROUP BY status_name gives at most one row per status, with the newest dates first.
-        newCommand.CommandText = "SELECT * FROM `sale_order_tracking_history` where tracking_number = @tracking_number " & vbTab & "GROUP BY  status_name ORDER BY date_tracking DESC"
+        ' Keeping only the row with the latest date_tracking for each status_name gives the newest row per status, with the newest dates first.
+        newCommand.CommandText = "SELECT * FROM `sale_order_tracking_history` h where h.tracking_number = @tracking_number " & vbTab & "AND h.date_tracking = (SELECT MAX(x.date_tracking) FROM `sale_order_tracking_history` x WHERE x.tracking_number = @tracking_number AND x.status_name = h.status_name) ORDER BY h.date_tracking DESC"
         newCommand.Parameters.AddWithValue("@tracking_number", tracking_number)
 
         Dim dsTracking = _GetDataSet(newCommand, "ds_tracking")
