@@ -717,10 +717,10 @@ Public Class T1Envios
                         Dim responseQuote = JsonConvert.DeserializeObject(Of ResponseRates)(response.Content)
                         Return responseQuote
                     Case HttpStatusCode.Unauthorized
-                        RefreshTokenAsync()
+                        RefreshToken()
                     Case HttpStatusCode.InternalServerError
                         If response.Content.Contains("Expired token") Then
-                            RefreshTokenAsync()
+                            RefreshToken()
                         End If
                 End Select
             Next
