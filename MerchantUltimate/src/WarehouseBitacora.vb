@@ -108,8 +108,8 @@ Public Class WarehouseBitacora
         End With
 
         DateTimePicker1.Value = DateTime.Now.AddDays(0)
-        ' The end date defaults to tomorrow so that a range starting today also covers today's
-        ' movements, given the midnight bound used in the date filter.
+        ' The end date defaults to tomorrow, so a range starting today also covers today's
+        ' movements.
         DateTimePicker2.Value = DateTime.Now.AddDays(+1)
 
 
@@ -302,9 +302,9 @@ Public Class WarehouseBitacora
             If sFechaInicio = sFechaFin Then
                 SearchCmd.CommandText &= " AND (a.date_created like '%" & sFechaInicio & "%')"
             Else
-                ' MySQL compares a datetime against 'yyyy-MM-dd' as midnight of that day. For
-                ' 2024-03-01 to 2024-03-05, movements later than 2024-03-05 00:00:00 fall outside.
-                SearchCmd.CommandText &= " AND (a.date_created between '" & sFechaInicio & "' AND '" & sFechaFin & "')"
+                ' MySQL compares a datetime against 'yyyy-MM-dd' as midnight of that day, so the
+                ' upper bound is midnight of the day after the end date, which keeps the whole last day.
+                SearchCmd.CommandText &= " AND (a.date_created >= '" & sFechaInicio & "' AND a.date_created < DATE_ADD('" & sFechaFin & "', INTERVAL 1 DAY))"
             End If
         Else
             SearchCmd.CommandText &= " AND (a.date_created >= (DATE_SUB(CURDATE(), INTERVAL 2 MONTH)))"
@@ -567,10 +567,10 @@ Public Class WarehouseBitacora
         If System.IO.Directory.Exists(folder) = False Then
             System.IO.Directory.CreateDirectory(folder)
         End If
-        ' The name is built from month, day and minute with no separators. For example, 5 March at
-        ' 10:07 gives "bitacora_ventas_357.txt". Different moments can produce the same name, and
-        ' CreateText overwrites an existing file.
-        filepath = folder & "\bitacora_ventas_" & today.Month & today.Day & today.Minute & ".txt"
+        ' The name is built from the full date and time down to the second. For example, 5 March
+        ' 2024 at 10:07:15 gives "bitacora_ventas_20240305_100715.txt". CreateText overwrites an
+        ' existing file.
+        filepath = folder & "\bitacora_ventas_" & today.ToString("yyyyMMdd_HHmmss") & ".txt"
         sw = System.IO.File.CreateText(filepath)
         ColumnDelimiter = ";"
         Dim LastColumn As Integer
