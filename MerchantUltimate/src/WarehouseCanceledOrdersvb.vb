@@ -105,6 +105,11 @@ Public Class WarehouseCanceledOrdersvb
                         If _itsShippped(tn_trck) Then
                             Throw New Exception("Guia Duplicada/Embarcada")
                         End If
+                        For Each gridRow As DataGridViewRow In Me.DataGridView1.Rows
+                            If tn_trck.Equals(gridRow.Cells(5).Value) Then
+                                Throw New Exception("Guia Duplicada")
+                            End If
+                        Next
                         mysqlCmd.CommandText = "SELECT
 	                                        sod.sale_order_id,
 	                                        sod.sale_order_status_id,
@@ -209,24 +214,26 @@ Public Class WarehouseCanceledOrdersvb
                                 End If
                             End If
                             If is_alert = True Then
-                                If is_kit = 1 Then
-                                    Dim Items As DataSet = _getKitItems(ds.Rows(0)("product_id"))
-                                    For Each kit_Items As DataRow In Items.Tables.Item(0).Rows
-                                        row = {kit_Items("P_kit_product_id"), kit_Items("seller_sku"), kit_Items("product_name"), kit_Items("P_quantity") * ds.Rows(0)("quantity"), SOID, tn_trck}
-                                        Me.DataGridView1.Rows.Add(row)
-                                        counter = counter + 1
-                                    Next
-                                Else
-                                    For Each SO_Items As DataRow In ds.Rows
+                                For Each SO_Items As DataRow In ds.Rows
+                                    If SO_Items("is_kit") = 1 Then
+                                        Dim Items As DataSet = _getKitItems(SO_Items("product_id"))
+                                        For Each kit_Items As DataRow In Items.Tables.Item(0).Rows
+                                            row = {kit_Items("P_kit_product_id"), kit_Items("seller_sku"), kit_Items("product_name"), kit_Items("P_quantity") * SO_Items("quantity"), SOID, tn_trck}
+                                            Me.DataGridView1.Rows.Add(row)
+                                            counter = counter + 1
+                                        Next
+                                    Else
                                         row = {SO_Items("product_id"), SO_Items("seller_sku"), SO_Items("product_name"), SO_Items("quantity"), SOID, tn_trck}
                                         Me.DataGridView1.Rows.Add(row)
                                         counter = counter + 1
-                                    Next
-                                End If
+                                    End If
+                                Next
                                 Me.ErrorLbl.Text = ""
                                 Me.TrackingNumberTXT.Text = ""
                                 Me.TrackingNumberTXT.Focus()
 
+                            Else
+                                Throw New Exception("Guia no cancelada")
                             End If
                         Else
                             SOID = dt.Rows(0)("sale_order_id")
@@ -258,24 +265,26 @@ Public Class WarehouseCanceledOrdersvb
                                 End If
                             End If
                             If is_alert = True Then
-                                If is_kit = 1 Then
-                                    Dim Items As DataSet = _getKitItems(dt.Rows(0)("product_id"))
-                                    For Each kit_Items As DataRow In Items.Tables.Item(0).Rows
-                                        row = {kit_Items("P_kit_product_id"), kit_Items("seller_sku"), kit_Items("product_name"), kit_Items("P_quantity") * dt.Rows(0)("quantity"), SOID, tn_trck}
-                                        Me.DataGridView1.Rows.Add(row)
-                                        counter = counter + 1
-                                    Next
-                                Else
-                                    For Each SO_Items As DataRow In dt.Rows
+                                For Each SO_Items As DataRow In dt.Rows
+                                    If SO_Items("is_kit") = 1 Then
+                                        Dim Items As DataSet = _getKitItems(SO_Items("product_id"))
+                                        For Each kit_Items As DataRow In Items.Tables.Item(0).Rows
+                                            row = {kit_Items("P_kit_product_id"), kit_Items("seller_sku"), kit_Items("product_name"), kit_Items("P_quantity") * SO_Items("quantity"), SOID, tn_trck}
+                                            Me.DataGridView1.Rows.Add(row)
+                                            counter = counter + 1
+                                        Next
+                                    Else
                                         row = {SO_Items("product_id"), SO_Items("seller_sku"), SO_Items("product_name"), SO_Items("quantity"), SOID, tn_trck}
                                         Me.DataGridView1.Rows.Add(row)
                                         counter = counter + 1
-                                    Next
-                                End If
+                                    End If
+                                Next
 
                                 Me.ErrorLbl.Text = ""
                                 Me.TrackingNumberTXT.Text = ""
                                 Me.TrackingNumberTXT.Focus()
+                            Else
+                                Throw New Exception("Guia no cancelada")
                             End If
                         End If
                 End Select
@@ -363,6 +372,10 @@ Public Class WarehouseCanceledOrdersvb
     End Function
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If DataGridView1.Rows.Count - If(DataGridView1.AllowUserToAddRows, 1, 0) <= 0 Then
+            Me.ErrorLbl.Text = "Sin articulos escaneados"
+            Exit Sub
+        End If
         Dim batch As String = ""
         Dim warehouse_id As String
         Dim QuantityPieces As Integer = 0
@@ -425,6 +438,7 @@ Public Class WarehouseCanceledOrdersvb
         Me.ErrorLbl.Text = ""
         Me.TrackingNumberTXT.Text = ""
         Me.TrackingNumberTXT.Focus()
+        If HeaderID <> 0 Then Me.DataGridView1.Rows.Clear()
         MsgBox("Pallet de Cancelacion: " & HeaderID, vbInformation)
     End Sub
 
