@@ -232,6 +232,7 @@ Public Class WarehouseCycleInventory
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     Private Sub _AddPalletCount()
@@ -499,7 +500,11 @@ Public Class WarehouseCycleInventory
                 product_id = row("product_id")
                 seller_sku = row("seller_sku")
                 quantity = row("quantity")
-                in_stock = row("in_stock")
+                If IsDBNull(row("in_stock")) Then
+                    in_stock = 0
+                Else
+                    in_stock = row("in_stock")
+                End If
                 customer_name = row("customer_name")
 
                 ' Values follow DataGridView2's column order; the first value fills the check box
@@ -593,11 +598,10 @@ Public Class WarehouseCycleInventory
                                                      DateTime.Now.AddDays(0))
     End Sub
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        ' Column 1 is the Sku column. This lookup always uses warehouse 34, whatever warehouse is
-        ' selected.
+        ' Column 1 is the Sku column. This lookup uses the selected warehouse.
         If e.ColumnIndex = 1 Then
             Dim SearchCodeBarTxt As String = DataGridView1.CurrentRow.Cells("codebar").Value
-            Dim warehouse_id As String = "34"
+            Dim warehouse_id As String = LocationIdCB.SelectedValue.ToString
             _searchDelayedOrders(SearchCodeBarTxt, warehouse_id)
         End If
     End Sub
@@ -628,6 +632,7 @@ Public Class WarehouseCycleInventory
                 SOString = SOString.Substring(0, SOString.Length - 1)
             End If
 
+            If DataGridView1.Rows.Count = 0 Then Exit Sub
             ' Replaces any list already on the row rather than adding to it.
             DataGridView1.Rows(index).Cells("pending_so_list").Value = SOString.ToString
             DataGridView1.Rows(index).Cells("pending_quantity_list").Value = qty.ToString
@@ -698,10 +703,12 @@ Public Class WarehouseCycleInventory
             ' Both catalogue files must exist in dbtmp, though only ProductDB.csv is loaded here.
             If Not pFileExist Then
                 MsgBox("No se puede habilitar modo Offline, ProductDB no encontrado", MsgBoxStyle.Exclamation)
+                ChkOffline.Checked = False
                 Exit Sub
             End If
             If Not lFileExist Then
                 MsgBox("No se puede habilitar modo Offline, LocationsDB no encontrado", MsgBoxStyle.Exclamation)
+                ChkOffline.Checked = False
                 Exit Sub
             End If
             ' Delayed orders need the database, so that option is switched off and locked while
@@ -712,6 +719,7 @@ Public Class WarehouseCycleInventory
             ' HDR=No reads the first CSV line as data and gives the columns no names, so rows are
             ' read by position.
             Dim ProvideName = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\MerchantExport\dbtmp\;Extended Properties=""text;HDR=No;FMT=Delimited"";"
+            dssample.Tables.Clear()
             Using da = New OleDbDataAdapter("select * from [ProductDB.csv]", ProvideName)
                 da.Fill(dssample)
             End Using
