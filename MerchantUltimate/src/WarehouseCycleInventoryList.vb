@@ -198,7 +198,8 @@ Public Class WarehouseCycleInventoryList
 	                            p.codebar,
 	                            SUM(ci.quantity) as 'sum_qty',
 	                            u.user_name,
-	                            ci.date_created
+	                            ci.date_created,
+                                w.warehouse_id
                             FROM
 	                            cycle_inventory as ci
                             INNER JOIN product as p on (p.product_id = ci.product_id)
@@ -283,9 +284,9 @@ Public Class WarehouseCycleInventoryList
             GroupBox2.Text = "Resultado: " + CType(number, String) + " registros"
 
             DataGridView1.AutoGenerateColumns = False
-            ' Eleven text columns plus the check column inserted at 0 make twelve. Indexes 1 to 11
+            ' Twelve text columns plus the check column inserted at 0 make thirteen. Indexes 1 to 12
             ' follow the SELECT order, and each DataPropertyName must match a column alias.
-            DataGridView1.ColumnCount = 11
+            DataGridView1.ColumnCount = 12
 
             Dim colChk As New DataGridViewCheckBoxColumn()
             colChk.HeaderText = ""
@@ -362,6 +363,13 @@ Public Class WarehouseCycleInventoryList
             DataGridView1.Columns(11).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
             DataGridView1.Columns(11).ReadOnly = True
 
+            DataGridView1.Columns(12).Name = "warehouse_id"
+            DataGridView1.Columns(12).HeaderText = "warehouse_id"
+            DataGridView1.Columns(12).DataPropertyName = "warehouse_id"
+            DataGridView1.Columns(12).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
+            DataGridView1.Columns(12).ReadOnly = True
+            DataGridView1.Columns(12).Visible = False
+
             DataGridView1.DataSource = ds_ci.Tables(0)
         End If
 
@@ -385,6 +393,14 @@ Public Class WarehouseCycleInventoryList
 
         warehouse_id_b = WarehouseIDCB.SelectedValue.ToString
         location_id_b = ""
+        Dim location_names As New List(Of String)
+        For Each row In LocationNameLB.SelectedItems
+            location_id_b += row.Row.ItemArray(0) & "','"
+            location_names.Add(CStr(row.Row.ItemArray(0)))
+        Next
+        If location_id_b.Length >= 2 Then
+            location_id_b = location_id_b.Substring(0, location_id_b.Length - 2)
+        End If
         CIBatchTxt_b = CIBatchTxt.Text
         Dim cmd_ci As New MySqlCommand
         Dim ds_ci As DataSet
@@ -416,7 +432,8 @@ Public Class WarehouseCycleInventoryList
         Dim x As String = ""
         If Len(location_id_b) > 0 And location_id_b <> "0" Then
             If location_id_b <> "--Todos--'" And location_id_b <> "--Todos--" Then
-                cmd_ci.CommandText += " AND (ci.location_name in ('" & location_id_b & "))"
+                Dim string_location_find = _AddInParameters(cmd_ci, "location", location_names.ToArray())
+                cmd_ci.CommandText += " AND (ci.location_name in (" & string_location_find & "))"
             End If
         End If
 
@@ -540,7 +557,7 @@ Public Class WarehouseCycleInventoryList
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         ' Column 0 is the check box, so only a double-click on the batch column opens the detail.
-        ' The warehouse_id cell read below is created only by _SearchByBatch.
+        ' The warehouse_id cell read below is created by both search modes.
         If e.ColumnIndex.Equals(1) Then
             Dim cycle_inventory_batch = CType(DataGridView1.CurrentRow.Cells("batch").Value, String)
             Dim warehouse_id_b = CType(DataGridView1.CurrentRow.Cells("warehouse_id").Value, String)
@@ -571,6 +588,10 @@ Public Class WarehouseCycleInventoryList
                         batch = batch & DataGridView1.Rows(i).Cells("batch").Value & ","
                     End If
                 Next
+                If batch.Length = 0 Then
+                    MsgBox("No hay registros seleccionados para exportar.", vbInformation + vbOKOnly)
+                    Exit Sub
+                End If
                 batch = batch.Substring(0, batch.Length - 1)
                 _CycleInventoryListDetailCSV(batch, warehouse_id_csv)
             End If
