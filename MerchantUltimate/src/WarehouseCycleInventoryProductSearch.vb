@@ -157,6 +157,7 @@ Public Class WarehouseCycleInventoryProductSearch
 
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         ' Both search paths must name their columns "product_id" and "quantity_label", because the
         ' cells are looked up here by those names. The value sent to the barcode box is the
         ' product_id cell, even though it is stored in seller_sku.
