@@ -109,14 +109,14 @@ Partial Public Class WarehouseDeliveryOrderList
         ''Acciones
         Dim tbl3 As New DataTable
         ' This list has no placeholder row. If no action is active for this form, the table is
-        ' empty and setting SelectedIndex to 0 throws ArgumentOutOfRangeException.
+        ' empty and no row is selected.
         cSuppliercustomerlist.CommandText = "select action_name from merchant_action where action_active = 1 and action_form = 'WarehouseDeliveryOrderList' order by action_order;"
         tbl3 = _GetDataTable(cSuppliercustomerlist)
         With ActionMerchantCB
             .DataSource = tbl3
             .DisplayMember = "action_name"
             .ValueMember = "action_name"
-            .SelectedIndex = 0
+            If tbl3 IsNot Nothing Then .SelectedIndex = 0
         End With
 
         '' ------------ Inicio DATATABLE Carrier
