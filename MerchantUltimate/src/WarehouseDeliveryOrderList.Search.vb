@@ -41,29 +41,28 @@ Partial Public Class WarehouseDeliveryOrderList
         For Each drview In CustomerIdLB.SelectedItems
             customer_id += drview.Row.ItemArray(0) & ","
         Next
-        ' Drops the trailing comma, so "3,7," becomes "3,7". With nothing selected the string is
-        ' empty, and Substring then gets a length of -1 and throws. Each of these list boxes
-        ' therefore needs a selection. Values must not contain commas, because the lists are split
-        ' on commas again when the filters are added.
-        customer_id = customer_id.Substring(0, customer_id.Length - 1)
+        ' Drops the trailing comma, so "3,7," becomes "3,7". With nothing selected the string
+        ' stays empty and that filter is not added. Values must not contain commas, because the
+        ' lists are split on commas again when the filters are added.
+        If customer_id.Length > 0 Then customer_id = customer_id.Substring(0, customer_id.Length - 1)
 
         For Each drview In SupplierIdLB.SelectedItems
             supplier_id += drview.Row.ItemArray(0) & ","
         Next
 
-        supplier_id = supplier_id.Substring(0, supplier_id.Length - 1)
+        If supplier_id.Length > 0 Then supplier_id = supplier_id.Substring(0, supplier_id.Length - 1)
 
         For Each drview In StatusIdLB.SelectedItems
             StatusId += drview.Row.ItemArray(0) & ","
         Next
 
-        StatusId = StatusId.Substring(0, StatusId.Length - 1)
+        If StatusId.Length > 0 Then StatusId = StatusId.Substring(0, StatusId.Length - 1)
 
         For Each drview In ChannelStatusLB.SelectedItems
             ChannelStatus += drview.Row.ItemArray(0) & "','"
         Next
 
-        ChannelStatus = ChannelStatus.Substring(0, ChannelStatus.Length - 2)
+        If ChannelStatus.Length > 0 Then ChannelStatus = ChannelStatus.Substring(0, ChannelStatus.Length - 2)
         ' The SelectedValue text is converted implicitly to Integer, so a non-numeric value throws
         ' here. 0 means no order type filter.
         ordertypeid = OrderTypeCB.SelectedValue.ToString
@@ -72,7 +71,7 @@ Partial Public Class WarehouseDeliveryOrderList
         For Each drview In cbshippingtype.SelectedItems
             shippinType += drview.Row.ItemArray(0) & ","
         Next
-        shippinType = shippinType.Substring(0, shippinType.Length - 1)
+        If shippinType.Length > 0 Then shippinType = shippinType.Substring(0, shippinType.Length - 1)
         order_id = SearchTxt.Text
         cmd = New MySqlCommand
         ' Columns are rebuilt on every search. Clearing both first makes the column count, the
@@ -377,13 +376,13 @@ soh.shipping_type,
         If carrierName <> "--Todos--" Then
 
             cmd.Parameters.AddWithValue("@carrierName", "%" & carrierName & "%")
-            cmd.CommandText = cmd.CommandText & " AND carrier_name like @carrierName"
+            cmd.CommandText = cmd.CommandText & " AND (case when ((`soh`.`shipment_provider` = '') or isnull(`soh`.`shipment_provider`)) then convert((select `s`.`carrier_name` from `shipping_label_info` `s` where (`s`.`sale_order_id` = `soh`.`sale_order_id`) order by `s`.`date_created` desc limit 1) using utf8) when (`sod`.`sale_order_status_id` in (6, 8, 2) and `soh`.`customer_id` <> 81) then convert(if((`soh`.`shipment_provider` = 'custom'), convert((select `s`.`carrier_name` from `shipping_label_info` `s` where (`s`.`sale_order_id` = `soh`.`sale_order_id`) order by `s`.`date_created` desc limit 1) using utf8), `soh`.`shipment_provider`) using utf8) else (case when ((`soh`.`customer_id` = 23) or (`soh`.`customer_id` = 80) or (`soh`.`customer_id` = 27) or (`soh`.`customer_id` = 53)) then `soh`.`shipment_provider` when (`soh`.`customer_id` = 81) then `carrier`.`carrier_name` else `carrier`.`carrier_name` end) end) like @carrierName"
         End If
 
         ' Both branches sum stock over warehouses 28, 11, 34 and 51. The qty_available column also
         ' counts warehouse 1, so the filter and that column can disagree. SUM over no matching
-        ' rows gives NULL, and NULL is neither > 0 nor <= 0. A product with no location rows is
-        ' therefore excluded by either option.
+        ' rows gives NULL, and NULL is neither > 0 nor <= 0. The no-inventory option reads NULL
+        ' as 0, so a product with no location rows is excluded only by the in-stock option.
         If Inventory1RB.IsChecked Then
             'Aqui vamos a buscar productos que si tengan inventario:
             cmd.CommandText = cmd.CommandText & " AND ((SELECT
@@ -402,7 +401,7 @@ soh.shipping_type,
 
         ElseIf Inventory0RB.IsChecked Then
             'Aqui vamos a buscar productos que no tengan inventario:
-            cmd.CommandText = cmd.CommandText & " AND ((SELECT
+            cmd.CommandText = cmd.CommandText & " AND (IFNULL((SELECT
 			    sum(`pi_x6`.`quantity`)
 		    FROM
 			    `mu_v_product_to_location` `pi_x6`
@@ -414,7 +413,7 @@ soh.shipping_type,
 					    `pi_x6`.`warehouse_id` IN (28, 11,34,51)
 				    AND 
 					    `pi_x6`.`product_id` = `p`.`product_id`
-			    ) <=0 )"
+			    ), 0) <=0 )"
         End If
 
 
@@ -439,6 +438,7 @@ soh.shipping_type,
             If sdateStar > sDateFinally Then
                 DateTimePicker1.Value = Today
                 DateTimePicker2.Value = Today
+                Windows.Forms.Application.UseWaitCursor = False
                 RadMessageBox.Show("La fecha final debe ser posterior a la inicial.", "Fecha incorrecta", MessageBoxButtons.OK, RadMessageIcon.Error)
                 Return
             End If
@@ -458,10 +458,10 @@ soh.shipping_type,
 
                 cmd.CommandText = cmd.CommandText & " AND sod.date_add like '%" & sdateStar & "%'"
             Else
-                ' If date_add holds times, the end string compares as midnight. Lines added later
-                ' on the final day then fall outside the range. The strings come from formatted
+                ' The range ends before the day after the end date, so lines added at any time on
+                ' the final day are included. The strings come from formatted
                 ' Date values, so they contain only digits and dashes.
-                cmd.CommandText = cmd.CommandText & " AND sod.date_add between '" & sdateStar & "' AND '" & sDateFinally & "'"
+                cmd.CommandText = cmd.CommandText & " AND sod.date_add >= '" & sdateStar & "' AND sod.date_add < DATE_ADD('" & sDateFinally & "', INTERVAL 1 DAY)"
             End If
 
         Else
