@@ -199,7 +199,7 @@ Public Class BitacoraVentasBalance
             If dtFrom = dtTo Then
                 cmd.CommandText = cmd.CommandText & " AND (a.date_add like '%" & dtFrom & "%')"
             Else
-                cmd.CommandText = cmd.CommandText & " AND (a.date_add between '" & dtFrom & "' AND '" & dtTo & "')"
+                cmd.CommandText = cmd.CommandText & " AND (a.date_add >= '" & dtFrom & "' AND a.date_add < DATE_ADD('" & dtTo & "', INTERVAL 1 DAY))"
             End If
         Else
             ' Without a date filter, results still go back only two months from today.
