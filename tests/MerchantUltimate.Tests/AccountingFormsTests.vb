@@ -102,6 +102,37 @@ Public Class AccountingFormsTests
         Assert.Equal("2023-08-01|2023-08-31|PROCESADO", Sql("SELECT CONCAT(date_inicio, '|', date_final, '|', status) FROM bitacora_carga_balance_ml"))
     End Sub
 
+    ' BalancesMK "Limpiar y Cargar" for August 2023 while the files do not reach the SSH host (none
+    ' runs here): the month's billing rows stay.
+    <Fact>
+    Public Sub FailedUploadKeepsTheMonthsBilling()
+        Dim bill As String = IO.Path.Combine(IO.Path.GetTempPath(), "BILL_" & n & ".xlsx")
+        IO.File.WriteAllText(bill, "")
+        Sql("INSERT INTO m_bml_billing (Fecha_del_cargo, reference_order_number, monto) VALUES ('2023-08-15', @p0, 10)", n)
+        ' On the culture MDIParent1_Load gives the program (the period's start is read as dd/MM/yyyy).
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-MX")
+        Try
+            Using d As New Dialogs With {.FileName = bill}
+                Dim form = Forms.BalancesMK
+                form.Show()
+                form.CmbAño.SelectedIndex = 1
+                form.CmbMes.SelectedIndex = 7
+                form.BtnFile5.PerformClick()
+                form.TexMov.Text = bill
+                form.TexLib.Text = bill
+                form.TexTrans.Text = bill
+                form.TexCobr.Text = bill
+                form.BtnLimpiar.PerformClick()
+                form.Close()
+                Assert.Equal({"Error en el proceso de Carga/Limpiar; Contacte al administrador"}, d.Shown)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal("1", Sql("SELECT COUNT(*) FROM m_bml_billing WHERE reference_order_number = @p0", n))
+    End Sub
+
     ' The order (116) is paid once an advance (50) and a pay note (66) cover it.
     <Fact>
     Public Sub PayNoteThatCoversTheOrderMarksItPaid()
