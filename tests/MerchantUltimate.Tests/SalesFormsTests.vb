@@ -202,6 +202,28 @@ Public Class SalesFormsTests
         Next
     End Sub
 
+    ' BitacoraVentas from yesterday to today, with no supplier chosen: a line added this morning
+    ' is listed.
+    <Fact>
+    Public Sub SalesLogRangeTakesInTheWholeLastDay()
+        NewProduct()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id) VALUES (@p0, 27, 1, 1)", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, sale_order_status_id, quantity, date_add) VALUES (@p0, @p0, 1, 1, CONCAT(CURDATE(), ' 09:30:00'))", n)
+        Dim form As New Global.MerchantUltimate.BitacoraVentas
+        Using New Dialogs()
+            form.Show()
+            form.CustomerIdLB.SelectedIndex = 0
+            form.SupplierIdLB.ClearSelected()
+            form.SearchTxt.Text = n.ToString()
+            form.DateTimePicker1.Value = Today.AddDays(-1)
+            form.DateTimePicker2.Value = Today
+            form.chb_FilterByDate.Checked = True
+            form.Button3.PerformClick()
+            Assert.Equal({n.ToString()}, form.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("sale_order_id").Value)).ToArray())
+        End Using
+        form.Close()
+    End Sub
+
     ' ReturnList "Eliminar": only an alpha-level login unlocks it.
     <Fact>
     Public Sub OnlyAnAlphaLevelLoginUnlocks()
@@ -223,7 +245,7 @@ Public Class SalesFormsTests
 
     ' An order to ship: one line of a 2 kg box to Culiacan (80000).
     Private Sub NewOrderToShip()
-        NewProduct()
+        Dim product = NewProduct()
         Sql("UPDATE product SET weight = 2, height = 20, width = 30, length = 40 WHERE product_id = @p0", n)
         Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, reference_order_number, shipping_recipient, shipping_address1, shipping_address2, shipping_city, shipping_state, shippinig_statecode, shipping_zipcode, shipping_phone) " &
             "VALUES (@p0, 27, CONCAT('REF-', @p0), 'Juan Perez', 'Calle 1 100', 'Centro', 'Culiacan', 'Sinaloa', 'SIN', '80000', '6671234567')", n)
