@@ -102,6 +102,27 @@ Public Class AccountingFormsTests
         Assert.Equal("2023-08-01|2023-08-31|PROCESADO", Sql("SELECT CONCAT(date_inicio, '|', date_final, '|', status) FROM bitacora_carga_balance_ml"))
     End Sub
 
+    ' BalancesMK "Procesar" once August is logged: a range that starts on its last day (the picker
+    ' keeps the time of day) or that encloses it is refused.
+    <Fact>
+    Public Sub BalanceOverALoggedMonthIsRefused()
+        Sql("DELETE FROM bitacora_carga_balance_ml")
+        Sql("INSERT INTO bitacora_carga_balance_ml (date_inicio, date_final, status, user_id) VALUES ('2023-08-01', '2023-08-31', 'PROCESADO', 1)")
+        Using boxes As New MessageBoxes
+            Dim form = Forms.BalancesMK
+            form.Show()
+            form.BtnProcesar.Enabled = True
+            For Each range In {({New Date(2023, 8, 31, 14, 0, 0), New Date(2023, 9, 30)}), ({New Date(2023, 7, 1), New Date(2023, 9, 30)})}
+                form.dtpfechainicio.Value = range(0)
+                form.dtpfechafin.Value = range(1)
+                form.BtnProcesar.PerformClick()
+            Next
+            form.Close()
+            Assert.Equal({"Error", "Error"}, boxes.Shown)
+        End Using
+        Assert.Equal("1", Sql("SELECT COUNT(*) FROM bitacora_carga_balance_ml"))
+    End Sub
+
     ' BalancesMK "Limpiar y Cargar" for August 2023 while the files do not reach the SSH host (none
     ' runs here): the month's billing rows stay.
     <Fact>
