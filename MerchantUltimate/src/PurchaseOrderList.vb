@@ -131,7 +131,7 @@ Public Class PurchaseOrderList
             If _fecha1 = _fecha2 Then
                 _sqlCmd.CommandText = _sqlCmd.CommandText & " AND date_add like '%" & _fecha1 & "%'"
             Else
-                _sqlCmd.CommandText = _sqlCmd.CommandText & " AND date_add between '" & _fecha1 & "' AND '" & _fecha2 & "'"
+                _sqlCmd.CommandText = _sqlCmd.CommandText & " AND date_add >= '" & _fecha1 & "' AND date_add < DATE_ADD('" & _fecha2 & "', INTERVAL 1 DAY)"
             End If
         End If
 
