@@ -116,13 +116,12 @@ Public Class WarehousePurchaseOrderList
 
         If d1 <> "0" And d2 <> "0" Then
 
-            ' BETWEEN with a bare date ends at midnight of the end day, so equal dates use LIKE to
-            ' match the whole day. For the same reason the default today-to-tomorrow range covers
-            ' all of today.
+            ' Equal dates use LIKE to match the whole day. A range ends before the day after its end
+            ' date, so it takes in all of the end day.
             If d1 = d2 Then
                 cmd.CommandText &= " AND a.date_add like '%" & d1 & "%'"
             Else
-                cmd.CommandText &= " AND a.date_add between '" & d1 & "' AND '" & d2 & "'"
+                cmd.CommandText &= " AND a.date_add >= '" & d1 & "' AND a.date_add < DATE_ADD('" & d2 & "', INTERVAL 1 DAY)"
             End If
 
         End If
