@@ -224,6 +224,24 @@ Public Class SalesFormsTests
         form.Close()
     End Sub
 
+    ' BitacoraVentasCS "Buscar" over two days with no customer chosen: a line added during the
+    ' last day of the range is listed.
+    <Fact>
+    Public Sub SalesLogSearchListsTheLastDaysLines()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id, reference_order_number, shipping_id_number, mediation_status) VALUES (@p0, 27, 1, 1, CONCAT('REF-', @p0), '', '')", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity, date_add) VALUES (@p0, @p0, 1002, 1, CURDATE() + INTERVAL 10 HOUR)", n)
+        Dim form As New Global.MerchantUltimate.BitacoraVentasCS
+        form.Show()
+        form.CustomerIdLB.ClearSelected()
+        form.chb_FilterByDate.Checked = True
+        form.DateTimePicker1.Value = Today.AddDays(-1)
+        form.DateTimePicker2.Value = Today
+        form.SearchTxt.Text = n.ToString()
+        form.Button3.PerformClick()
+        Assert.Equal({n.ToString()}, form.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("sale_order_id").Value)).ToArray())
+        form.Close()
+    End Sub
+
     ' ReturnList "Eliminar": only an alpha-level login unlocks it.
     <Fact>
     Public Sub OnlyAnAlphaLevelLoginUnlocks()
