@@ -99,6 +99,28 @@ Public Class InvoicingTests
                      Sql("SELECT GROUP_CONCAT(CONCAT_WS('|', reference_order_number, serie, folio, UUID, IFNULL(invoice_date, '-')) ORDER BY id SEPARATOR ', ') FROM invoice_info WHERE reference_order_number IN (CONCAT('X', @p0), CONCAT('Y', @p0))", n))
     End Sub
 
+    ' BitacoraVentasCS "Enviar AF", one consolidated ticket of two ticked orders of customer 27 with
+    ' their shipping: AutoFactura registers both products and both shipping lines (2 x 100 + 2 x 50).
+    <Fact>
+    Public Sub ConsolidatedTicketKeepsEachShippingLine()
+        For Each id In {n, n + 1}
+            Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id, reference_order_number, shipping_id_number, mediation_status) VALUES (@p0, 27, 1, 1, CONCAT('REF-', @p0), '', '')", id)
+            Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity, unit_price_tax_inc, shipping_amount, date_add) VALUES (@p0, @p0, 1002, 1, 116, 58, NOW())", id)
+        Next
+        Dim form As New Global.MerchantUltimate.BitacoraVentasCS
+        form.Show()
+        form.SearchTxt.Text = n & "," & (n + 1)
+        form.Button3.PerformClick()
+        For Each row As DataGridViewRow In form.DataGridView1.Rows
+            row.Cells("chk").Value = True
+        Next
+        Using d As New Dialogs("Yes", "OK") With {.Answer = "0"}
+            form.Button1.PerformClick()
+        End Using
+        form.Close()
+        Assert.EndsWith(" total 348.00", Sql("SELECT response_str FROM autofactura_request WHERE sale_order_id = @p0", n))
+    End Sub
+
     ' WarehouseEmbarque closing a CASTORES batch: the manifest is mailed (SMTP stand-in) to the
     ' warehouse list, with the user in copy and the batch's tracking numbers.
     <Fact>
