@@ -491,6 +491,22 @@ Public Class StartTests
         End Using
     End Sub
 
+    ' "Cancelacion Factura" backed out of in DataInvoiceListo (a reason chosen, then Cancelar): the
+    ' invoice stays issued.
+    <Fact>
+    Public Sub CancellationBackedOutOfLeavesTheInvoice()
+        ListoOrder(so, 20, 1001, 1, 116D)
+        Aplicar("Fac. Listo Global", Nothing, so)
+        Dim backOut = Sub(f As Form)
+                          Dim data = TryCast(f, Global.MerchantUltimate.DataInvoiceListo)
+                          If data Is Nothing Then Return
+                          data.CmbFormaPago.SelectedIndex = 1
+                          data.BtnCancelar.PerformClick()
+                      End Sub
+        Aplicar("Cancelacion Factura", backOut, so)
+        Assert.Equal(so & "|Publico General|116.00|1", Invoices(so))
+    End Sub
+
     ' Kit tab, Aplicar with OnHold on an order with no shipping id (as Ventas > Nueva makes it):
     ' the line goes on hold.
     <Fact>
