@@ -74,7 +74,7 @@ Public Class CatPendingOrders
             System.IO.Directory.CreateDirectory(storePath)
         End If
 
-        Dim fname As String = storePath & "\pedidos_pendientes_" & DATX.Month & DATX.Day & DATX.Minute & ".txt"
+        Dim fname As String = storePath & "\pedidos_pendientes_" & DATX.ToString("yyyyMMddHHmmss") & ".txt"
         Dim objwriter As System.IO.StreamWriter = System.IO.File.CreateText(fname)
         Dim separador = ";"
         Dim ultimaColumna As Integer = (DataGridView1.Columns.Count - 1)
