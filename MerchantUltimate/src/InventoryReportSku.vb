@@ -42,7 +42,7 @@ Public Class InventoryReportSku
         Dim fechaActual As DateTime = DateTime.Now
         Dim carpetaDestino As String = "C:\MerchantExport"
         If Not System.IO.Directory.Exists(carpetaDestino) Then System.IO.Directory.CreateDirectory(carpetaDestino)
-        Dim rutaArchivo As String = carpetaDestino & "\" & "Captura_Sku_" & fechaActual.Month & fechaActual.Day & fechaActual.Minute & ".xlsx"
+        Dim rutaArchivo As String = carpetaDestino & "\" & "Captura_Sku_" & fechaActual.ToString("yyyyMMddHHmmss") & ".xlsx"
         If New MerchantBLLWinForm.Exporta_dt_to_excel().GeneraExcel(DataGridView1.DataSource, rutaArchivo) Then
             Process.Start(rutaArchivo)
         Else
