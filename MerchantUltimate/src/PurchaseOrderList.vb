@@ -274,10 +274,10 @@ Public Class PurchaseOrderList
             System.IO.Directory.CreateDirectory(pathCustomFolder)
         End If
 
-        ' The name is built from month, day and minute with no padding or hour. For example March
-        ' 9 at 14:05 gives purchaselist_395.txt. CreateText overwrites a file that already has
-        ' that name.
-        Dim SW As System.IO.StreamWriter = System.IO.File.CreateText(pathCustomFolder & "\" & "purchaselist_" & _fecha.Month & _fecha.Day & _fecha.Minute & ".txt")
+        ' The name is built from the date and time down to the second, each part padded. For
+        ' example March 9 2024 at 14:05:02 gives purchaselist_20240309140502.txt. CreateText
+        ' overwrites a file that already has that name.
+        Dim SW As System.IO.StreamWriter = System.IO.File.CreateText(pathCustomFolder & "\" & "purchaselist_" & _fecha.ToString("yyyyMMddHHmmss") & ".txt")
         'Write Headers
         Dim delimiter As String = ";"
         Dim TotalColsMinus As Integer = DataGridView1.Columns.Count - 1
