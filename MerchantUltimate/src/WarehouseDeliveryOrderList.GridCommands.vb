@@ -297,9 +297,10 @@ Partial Public Class WarehouseDeliveryOrderList
         If (Not System.IO.Directory.Exists(folderPath)) Then
             System.IO.Directory.CreateDirectory(folderPath)
         End If
-        ' Month, day and minute are joined without padding, so 5 March at 10:07 gives
-        ' "picking_357.txt". File.CreateText overwrites a file that already has that name.
-        pathString = folderPath + "\" + "picking" & "_" & d.Month & d.Day & d.Minute & ".txt"
+        ' The date and time down to the second are joined padded, so 5 March 2024 at 10:07:09
+        ' gives "picking_20240305100709.txt". File.CreateText overwrites a file that already has
+        ' that name.
+        pathString = folderPath + "\" + "picking" & "_" & d.ToString("yyyyMMddHHmmss") & ".txt"
 
         Dim filePath As StreamWriter = File.CreateText(pathString)
 
