@@ -191,9 +191,10 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         End If
 
         Dim file As System.IO.StreamWriter
-        ' The name joins month, day and minute with no padding and no hour, e.g. 4 March at
-        ' 10:05 gives picking_345.txt. CreateText overwrites any file already under that name.
-        file = System.IO.File.CreateText(Path & "\picking_" & CurrentDate.Month & CurrentDate.Day & CurrentDate.Minute & ".txt")
+        ' The name joins the date and time down to the second, padded, e.g. 4 March 2024 at
+        ' 10:05:09 gives picking_20240304100509.txt. CreateText overwrites any file already under
+        ' that name.
+        file = System.IO.File.CreateText(Path & "\picking_" & CurrentDate.ToString("yyyyMMddHHmmss") & ".txt")
 
         Dim delimitador As String
         delimitador = ";"
