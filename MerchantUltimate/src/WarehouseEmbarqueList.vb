@@ -141,7 +141,7 @@ Public Class WarehouseEmbarqueList
         End If
 
         Dim n As Integer = DataGridView1.Columns.Count - 1
-        Using objStreamWriter As System.IO.StreamWriter = System.IO.File.CreateText(dir & "\embarques_" & strDate.Month & strDate.Day & strDate.Minute & ".txt")
+        Using objStreamWriter As System.IO.StreamWriter = System.IO.File.CreateText(dir & "\embarques_" & strDate.ToString("yyyyMMddHHmmss") & ".txt")
             Dim s_row As String = ""
             For i As Integer = 0 To n
                 s_row += Replace(DataGridView1.Columns(i).Name, ";", "") & IIf(i < n, ";", "")
