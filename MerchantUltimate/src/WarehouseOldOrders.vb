@@ -456,10 +456,9 @@ Public Class WarehouseOldOrders
         If Not Directory.Exists(Ruta) Then
             Directory.CreateDirectory(Ruta)
         End If
-        ' The name is month, day and minute with no padding or hour, e.g. 3 May 10:07 gives
-        ' "delayed_537.txt". Exports in the same minute of different hours get the same name, and
-        ' CreateText overwrites the existing file.
-        Dim Archivo As StreamWriter = File.CreateText(Ruta & "\delayed_" & FechaRecepcion.Month & FechaRecepcion.Day & FechaRecepcion.Minute & ".txt")
+        ' The name is the date and time down to the second, padded, e.g. 3 May 2024 10:07:09 gives
+        ' "delayed_20240503100709.txt". CreateText overwrites an existing file of that name.
+        Dim Archivo As StreamWriter = File.CreateText(Ruta & "\delayed_" & FechaRecepcion.ToString("yyyyMMddHHmmss") & ".txt")
         Dim Column As Integer
 
         Dim Delimitador As String = ";"
