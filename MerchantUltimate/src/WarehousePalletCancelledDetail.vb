@@ -119,9 +119,9 @@ Public Class WarehousePalletCancelledDetail
         dgvPalletDetail.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
         dgvPalletDetail.SelectAll()
         Dim dataobj As DataObject = dgvPalletDetail.GetClipboardContent()
-        ' Month, day and minute are joined without separators, so type A, batch 12, on March 5 at
-        ' minute 7 gives Detalle_A-12357.csv.
-        File.WriteAllText(exportDir + "\Detalle_" + Tipos & ("-" & Pallets & fecha.Month & fecha.Day & fecha.Minute) & ".csv", dataobj.GetText(TextDataFormat.CommaSeparatedValue))
+        ' The date and time down to the second follow the batch, padded, so type A, batch 12, on
+        ' March 5 2024 at 10:07:09 gives Detalle_A-1220240305100709.csv.
+        File.WriteAllText(exportDir + "\Detalle_" + Tipos & ("-" & Pallets & fecha.ToString("yyyyMMddHHmmss")) & ".csv", dataobj.GetText(TextDataFormat.CommaSeparatedValue))
         MsgBox("Se exporto correctamente")
         Process.Start("C:\MerchantExport")
     End Sub
