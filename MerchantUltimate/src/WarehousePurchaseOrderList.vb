@@ -271,9 +271,10 @@ Public Class WarehousePurchaseOrderList
         End If
 
         Dim objStreamWriter As StreamWriter
-        ' The name is month, day and minute with no padding, so month 3, day 12, minute 5 gives
-        ' purchaselist_3125.txt. CreateText overwrites any existing file with that name.
-        objStreamWriter = File.CreateText(dir & "\purchaselist_" & strDate.Month & strDate.Day & strDate.Minute & ".txt")
+        ' The name is the date and time down to the second, padded, so 12 March 2024 at 10:05:09
+        ' gives purchaselist_20240312100509.txt. CreateText overwrites any existing file with that
+        ' name.
+        objStreamWriter = File.CreateText(dir & "\purchaselist_" & strDate.ToString("yyyyMMddHHmmss") & ".txt")
 
         Dim strSeparator As String
         strSeparator = ";"
