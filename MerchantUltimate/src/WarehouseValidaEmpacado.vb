@@ -937,10 +937,9 @@ Public Class WarehouseValidaEmpacado
 
         If System.IO.Directory.Exists(path) = False Then System.IO.Directory.CreateDirectory(path)
 
-        ' The file name joins month, day and minute without padding. Month 1, day 15, minute 3 and
-        ' month 11, day 5, minute 3 both give "1153", and CreateText overwrites an existing file
-        ' of that name.
-        Dim objWriter As System.IO.StreamWriter = System.IO.File.CreateText(path & "\pedidos_Escaneados_" & today_.Month & today_.Day & today_.Minute & ".txt")
+        ' The file name joins the date and time down to the second, padded, e.g.
+        ' "20240115100309", and CreateText overwrites an existing file of that name.
+        Dim objWriter As System.IO.StreamWriter = System.IO.File.CreateText(path & "\pedidos_Escaneados_" & today_.ToString("yyyyMMddHHmmss") & ".txt")
         Dim divider As String = ";"
         Dim cellValue As String
         Dim i, colCont As Integer
