@@ -26,11 +26,10 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         Dim fecha_fin As Date = Convert.ToDateTime(DateTimePicker2.Text)
         Dim finstring As String = String.Format("{0:yyyy-MM-dd}", fecha_fin)
 
-        ' The trailing comma is cut with Substring. With no customer selected the string is empty,
-        ' and Substring(0, -1) throws. At least one item must be selected in every list joined
-        ' this way.
+        ' The trailing comma is cut with Substring. With nothing selected in a list joined this
+        ' way its string stays empty and adds no filter.
         customerSelect = CustomerIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("customer_id") & ","))
-        customerSelect = customerSelect.Substring(0, customerSelect.Length - 1)
+        If customerSelect.Length > 0 Then customerSelect = customerSelect.Substring(0, customerSelect.Length - 1)
 
         supplierSelect = ""
         Dim supplierIds As New List(Of Object)
@@ -41,13 +40,13 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
             supplierSelect += row.Row.ItemArray(0) & ","
             supplierIds.Add(row.Row.ItemArray(0))
         Next row
-        supplierSelect = supplierSelect.Substring(0, supplierSelect.Length - 1)
+        If supplierSelect.Length > 0 Then supplierSelect = supplierSelect.Substring(0, supplierSelect.Length - 1)
 
         statusselect = StatusIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("sale_order_status_id") & ","))
-        statusselect = statusselect.Substring(0, statusselect.Length - 1)
+        If statusselect.Length > 0 Then statusselect = statusselect.Substring(0, statusselect.Length - 1)
 
         status_name = ChannelStatusLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("status_name") & "','"))
-        status_name = status_name.Substring(0, status_name.Length - 2)
+        If status_name.Length > 0 Then status_name = status_name.Substring(0, status_name.Length - 2)
 
 
         ' The selected value must convert to an integer. 0 means no warehouse filter.
@@ -57,10 +56,10 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
 
         shipping_type = ""
         shipping_type = cbshippingtype.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("shipping_type") & ","))
-        shipping_type = shipping_type.Substring(0, shipping_type.Length - 1)
+        If shipping_type.Length > 0 Then shipping_type = shipping_type.Substring(0, shipping_type.Length - 1)
 
         purchaseOrderType = DLTypeOrder.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("order_sale_name") & ","))
-        purchaseOrderType = purchaseOrderType.Substring(0, purchaseOrderType.Length - 1)
+        If purchaseOrderType.Length > 0 Then purchaseOrderType = purchaseOrderType.Substring(0, purchaseOrderType.Length - 1)
 
 
         str_searchtxt = SearchTxt.Text
