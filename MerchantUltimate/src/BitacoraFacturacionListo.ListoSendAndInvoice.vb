@@ -68,9 +68,9 @@ Partial Public Class BitacoraFacturacionListo
                 If (data_user.Item("sales_reinvoicing") = 1) Then
                     ' Reinvoicing descriptions insert sale_order_id, e.g. R1_55_Shirt. Otherwise
                     ' the description is R1_Shirt.
-                    items_part_2 = "items[0][description]=" + reference_order_number + "_" + sale_order_id + "_" & row.Cells("product_name").Value
+                    items_part_2 = "items[0][description]=" + reference_order_number + "_" + sale_order_id + "_" & WebUtility.UrlEncode(row.Cells("product_name").Value)
                 Else
-                    items_part_2 = "items[0][description]=" + reference_order_number + "_" & row.Cells("product_name").Value
+                    items_part_2 = "items[0][description]=" + reference_order_number + "_" & WebUtility.UrlEncode(row.Cells("product_name").Value)
                 End If
 
                 ' Concatenating a Single uses the current culture's decimal separator.
@@ -327,9 +327,9 @@ Partial Public Class BitacoraFacturacionListo
 
                             items_part_1 = "items[" & cont_item & "][stock_id]=" + category_id
                             If data_user.Item("sales_reinvoicing") = 1 Then
-                                items_part_2 = "items[" & cont_item & "][description]=" + reference_order_number + "_" + sale_order_id + "_" + product_name
+                                items_part_2 = "items[" & cont_item & "][description]=" + reference_order_number + "_" + sale_order_id + "_" + WebUtility.UrlEncode(product_name)
                             Else
-                                items_part_2 = "items[" & cont_item & "][description]=" + reference_order_number + "_" + product_name
+                                items_part_2 = "items[" & cont_item & "][description]=" + reference_order_number + "_" + WebUtility.UrlEncode(product_name)
                             End If
                             ' price is a String here, so the quotient is formatted with the
                             ' current culture's decimal separator.
