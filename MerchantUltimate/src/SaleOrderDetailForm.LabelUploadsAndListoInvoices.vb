@@ -200,7 +200,7 @@ Partial Public Class SaleOrderDetailForm
 			End With
 
             Dim BinaryData As Byte()
-            Dim objFilestream As New System.IO.FileStream(filename, System.IO.FileMode.Open)
+            Dim objFilestream As New System.IO.FileStream(filename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             ReDim BinaryData(objFilestream.Length - 1)
             objFilestream.Read(BinaryData, 0, objFilestream.Length)
             objFilestream.Close()
