@@ -77,6 +77,27 @@ Public Class InvoicingTests
         Assert.Equal("ref=AF" & n & "_" & n & "&items[0][stock_id]=52141500", Sql("SELECT SUBSTRING_INDEX(request_str, '&items[0][description]', 1) FROM autofactura_request WHERE sale_order_id = @p0 LIMIT 1", n))
     End Sub
 
+    ' A product name with "&" in it reaches the AutoFactura ticket whole, as its line's description.
+    <Fact>
+    Public Sub AutoFacturaTicketKeepsAProductNameWithAnAmpersand()
+        Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, category_id) VALUES (@p0, 1, 'Cable HDMI & adaptador', CONCAT('SKU-', @p0), '52141500')", n)
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, reference_order_number) VALUES (@p0, 27, CONCAT('AF', @p0))", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id) VALUES (@p0, @p0, 1, 116, 2)", n)
+        Dim form As New Global.MerchantUltimate.SaleOrderDetailForm
+        form.SaleOrderIdTxt.Text = n
+        form.ReferenceOrderTxt.Text = "AF" & n
+        Using d As New Dialogs("No", "OK")
+            Raise(form, "Button11_Click", form.BtnAutofactura, EventArgs.Empty)
+            Assert.Contains("El pedido esta listo para ser facturado.", d.Shown)
+        End Using
+        form.Dispose()
+        Using wc As New Net.WebClient
+            wc.Encoding = Text.Encoding.UTF8
+            Dim ticket = Newtonsoft.Json.Linq.JObject.Parse(wc.DownloadString(Sql("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_IXVARIOAUTOFACTURA'") & "tickets/AF" & n & "_" & n))
+            Assert.Equal("AF" & n & "_" & n & "_Cable HDMI & adaptador", CStr(ticket("items")(0)("description")))
+        End Using
+    End Sub
+
     ' BitacoraVentasCS "Importar Excel": AutoFactura's invoices in an .xlsx the user picks go to
     ' invoice_info.
     <Fact>
