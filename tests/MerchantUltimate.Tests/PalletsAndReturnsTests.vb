@@ -282,6 +282,38 @@ Public Class PalletsAndReturnsTests
         list.Close()
     End Sub
 
+    ' A warranty label uploaded on the order's Garantia tab (BtnGuiasGarantia: the PDF, its tracking
+    ' number, the carrier) is stored as the PDF file is, byte for byte.
+    <Fact>
+    Public Sub WarrantyLabelIsStoredAsItsPdf()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number) VALUES (@p0, 27, 1, CONCAT('G-', @p0))", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity) VALUES (@p0, 1001, 1)", n)
+        Sql("INSERT INTO sale_order_warranty (sale_order_id, warranty_type_id, comments, user_id) VALUES (@p0, 1, 'Llego roto', 1)", n)
+        Forms.SaleOrderDetailForm = Nothing
+        Dim order = Forms.SaleOrderDetailForm
+        order.SaleOrderIdTxt.Text = n
+        order.ProductIdTXT.Text = 1001
+        order.ReferenceOrderTxt.Text = "G-" & n
+        Dim pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "GT" & n & ".pdf")
+        IO.File.WriteAllText(pdf, "%PDF-1.4 guia de garantia")
+        Dim carrier As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler carrier.Tick, Sub()
+                                     For Each f In Application.OpenForms.OfType(Of Global.MerchantUltimate.WarehouseCancelationList)().ToList()
+                                         f.ListBox1.SelectedValue = 1
+                                         f.Button1.PerformClick()
+                                     Next
+                                 End Sub
+        Using boxes As New Dialogs With {.FileName = pdf, .Answer = "GT" & n}
+            order.Show()
+            order.MainTab.SelectedTab = order.TabPage4
+            order.BtnGuiasGarantia.PerformClick()
+            Assert.Contains("Se cargo correctamente documento.", boxes.Shown)
+        End Using
+        carrier.Dispose()
+        order.Close()
+        Assert.Equal(Convert.ToBase64String(IO.File.ReadAllBytes(pdf)), Sql("SELECT tracking_base64 FROM sale_order_tracking_number WHERE sale_order_id = @p0 AND label_type = 3", n))
+    End Sub
+
     ' A return label uploaded on the order's Guia Retorno tab (btnGuiasRetorno: the PDF, its tracking
     ' number, the carrier) is listed by Sincronizar devoluciones, which creates its return; the order,
     ' having a return, is no longer listed. Recepción de paquete (return_header) receives it once.
