@@ -243,6 +243,23 @@ Public Class StartTests
         Assert.Equal("TRK" & so, Sql("SELECT tracking_number FROM sale_order_header WHERE sale_order_id = @p0", so))
     End Sub
 
+    ' Cancelling the tracking-number box leaves the order's tracking number as it was.
+    <Fact>
+    Public Sub OrderDetailKeepsTheTrackingNumberWhenItsBoxIsCancelled()
+        Dim form = OpenOrder()
+        Sql("UPDATE sale_order_header SET tracking_number = 'TRK1' WHERE sale_order_id = @p0", so)
+        Dim answer = Sub(f As Form)
+                         If f.Modal AndAlso f IsNot form AndAlso f.Controls.OfType(Of TextBox).Any() Then f.CancelButton.PerformClick()
+                     End Sub
+        Using New Dialogs(answer)
+            form.Show()
+            form.BtnChangeTrackingNumber.Visible = True
+            form.BtnChangeTrackingNumber.PerformClick()
+            form.Close()
+        End Using
+        Assert.Equal("TRK1", Sql("SELECT tracking_number FROM sale_order_header WHERE sale_order_id = @p0", so))
+    End Sub
+
     ' The payment-form button: the payment added in the payments dialog becomes the order's
     ' payments and its header's payment form.
     <Fact>
