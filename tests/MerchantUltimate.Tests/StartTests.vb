@@ -260,6 +260,18 @@ Public Class StartTests
         Assert.Equal("TRK1", Sql("SELECT tracking_number FROM sale_order_header WHERE sale_order_id = @p0", so))
     End Sub
 
+    ' Opened from the cart's second line, the shipping tab shows that line's product measures.
+    <Fact>
+    Public Sub OrderDetailShowsTheShippingMeasuresOfItsLine()
+        Dim form = OpenOrder()
+        form.ProductIdTXT.Text = 1003
+        Using New Dialogs()
+            form.Show()
+            Assert.Equal(Sql("SELECT CONCAT(length, '|', width, '|', height) FROM product WHERE product_id = 1003"), form.LenghtTXT.Text & "|" & form.WidthTXT.Text & "|" & form.HeightTXT.Text)
+            form.Close()
+        End Using
+    End Sub
+
     ' The payment-form button: the payment added in the payments dialog becomes the order's
     ' payments and its header's payment form.
     <Fact>
