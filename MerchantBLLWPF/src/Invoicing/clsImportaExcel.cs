@@ -86,13 +86,13 @@ namespace MerchantBLLWPF.Modelos
             foreach (var pedido in pedidos)
             {
                 string referencia = pedido.First()["reference_order_number"].ToString().Trim();
-                StringBuilder datos = new StringBuilder("ref=" + referencia + "_" + pedido.Key);
+                StringBuilder datos = new StringBuilder("ref=" + Uri.EscapeDataString(referencia + "_" + pedido.Key));
                 int i = 0;
                 foreach (DataRow r in pedido)
                 {
                     double precio = Numero(r["unit_price_tax_inc"].ToString()) / 1.16;
                     datos.Append("&items[" + i + "][stock_id]=" + r["category_id"].ToString().Trim());
-                    datos.Append("&items[" + i + "][description]=" + referencia + "_" + r["product_name"].ToString().Trim());
+                    datos.Append("&items[" + i + "][description]=" + Uri.EscapeDataString(referencia + "_" + r["product_name"].ToString().Trim()));
                     datos.Append("&items[" + i + "][price]=" + Math.Round(precio, 4).ToString(CultureInfo.InvariantCulture));
                     datos.Append("&items[" + i + "][discount]=0");
                     datos.Append("&items[" + i + "][qty]=" + r["quantity"].ToString().Trim());
