@@ -272,6 +272,26 @@ Public Class StartTests
         End Using
     End Sub
 
+    ' Cart OnHold with a kit line among the ticked ones puts none of the lines on hold.
+    <Fact>
+    Public Sub CartOnHoldWithAKitLineHoldsNoLine()
+        Dim form = OpenOrder()
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity, date_add) VALUES (@p0 + 2, @p0, 1005, 1, NOW())", so)
+        Sql("UPDATE sale_order_header SET tracking_number = CONCAT('TRK', @p0) WHERE sale_order_id = @p0", so)
+        Using dialogs As New Dialogs()
+            form.Show()
+            form.MainTab.SelectedTab = form.TabPage3
+            For Each r As DataGridViewRow In form.DataGridViewCart.Rows
+                r.Cells("chk").Value = True
+            Next
+            form.ActionCartCB.SelectedIndex = 1
+            form.BtnAsignarCarrito.PerformClick()
+            Assert.Contains(dialogs.Shown, Function(m) m.Contains("use la pestaña de Kit"))
+            form.Close()
+        End Using
+        Assert.Equal("0", Sql("SELECT COUNT(*) FROM sale_order_detail WHERE sale_order_id = @p0 AND sale_order_status_id = 3", so))
+    End Sub
+
     ' The payment-form button: the payment added in the payments dialog becomes the order's
     ' payments and its header's payment form.
     <Fact>
