@@ -113,9 +113,9 @@ Partial Public Class ShippmentReturnList
             volumetricoFloat = (altoCm * anchoCm * largoCm) / 5000
             ' Rounds to two decimals by formatting and parsing back, so 1.4322 becomes 1.43.
             volumetrico = CSng(volumetricoFloat.ToString("0.00"))
-            ' Peso is an Integer, so a fractional weight is rounded to whole kilos here, before
+            ' Peso is an Integer, so a fractional weight is rounded up to whole kilos here, before
             ' the comparison with the volumetric weight.
-            Me.Peso = SaleOrderDetailForm.ShipperWeightTxt.Text
+            Me.Peso = Math.Ceiling(CSng(SaleOrderDetailForm.ShipperWeightTxt.Text))
 
             ' Values above 120 and up to 200 are sent as 119. Values above 200 pass unchanged, and
             ' text that does not parse becomes 0. A fraction is rounded because Alto is an
