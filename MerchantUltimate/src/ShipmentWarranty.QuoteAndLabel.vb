@@ -102,6 +102,9 @@ Partial Public Class ShipmentWarranty
             _order = New RequiredCarriersProps(_transientDT)
         Else
             Telerik.WinControls.RadMessageBox.Show("No pudo cargar la indormación del pedido, intentelo de nuevo.", "Error al cargar la orden", MessageBoxButtons.OK, Telerik.WinControls.RadMessageIcon.Error)
+            Button1.Enabled = True
+            btnCreateLabel.Enabled = True
+            Return
         End If
 
         Dim warehouseCommand As New MySqlCommand("select * from warehouse where warehouse_id = @warehouse_id")
@@ -111,6 +114,9 @@ Partial Public Class ShipmentWarranty
             _sender = New TableWarehouse(_transientDT)
         Else
             Telerik.WinControls.RadMessageBox.Show("No pudo cargar la indormación del almacen, intentelo de nuevo.", "Error al cargar almacen", MessageBoxButtons.OK, Telerik.WinControls.RadMessageIcon.Error)
+            Button1.Enabled = True
+            btnCreateLabel.Enabled = True
+            Return
         End If
 
         _quoteList.Clear()
@@ -119,7 +125,15 @@ Partial Public Class ShipmentWarranty
             UpdateProps(_carrier)
             quoteTasks.Add(_carrier.QuoteListAsync())
         Next
-        Dim results = Await Task.WhenAll(quoteTasks)
+        Dim results As List(Of String())()
+        Try
+            results = Await Task.WhenAll(quoteTasks)
+        Catch ex As Exception
+            Telerik.WinControls.RadMessageBox.Show("No se pudieron obtener las cotizaciones, intentelo de nuevo.", "Error al cotizar", MessageBoxButtons.OK, Telerik.WinControls.RadMessageIcon.Error)
+            Button1.Enabled = True
+            btnCreateLabel.Enabled = True
+            Return
+        End Try
         For Each _quotes As List(Of String()) In results
             If _quotes IsNot Nothing Then
                 _quoteList.AddRange(_quotes)
