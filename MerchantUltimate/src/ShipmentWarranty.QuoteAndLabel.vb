@@ -174,6 +174,7 @@ Partial Public Class ShipmentWarranty
             End If
         Next
 
+        _SelectedCarrier = Nothing
         Select Case idRate
             Case "1"
                 _SelectedCarrier = _Fedex
