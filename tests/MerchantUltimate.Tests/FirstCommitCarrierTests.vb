@@ -38,6 +38,16 @@ Partial Public Class CarrierTests
         Assert.Equal("DOCUMENTADA", New Global.MerchantUltimate.TemplatePaqueteras()._Paqueteras("SENDEX", tracking, so))
     End Function
 
+    ' The destination state goes to Sendex as its code, whatever its letter case.
+    <Fact>
+    Public Async Function SendexLabelSendsTheStateCodeOfCoahuila() As Task
+        Dim sendex = Prepare(Of Sendex)()
+        sendex.Order.shipping_state = "Coahuila"
+
+        CreateLabel(sendex, (Await sendex.QuoteListAsync()).Single())
+        Assert.Contains("""stateOrProvinceCode"":""CO""", CStr(Sql("SELECT request_str FROM pcg_request WHERE sale_order_id = @p0 AND source = 'Merch - Guia Sendex' ORDER BY id DESC LIMIT 1", so)))
+    End Function
+
     ' T1Envios quotes several carriers; the label is registered under the chosen one.
     <Fact>
     Public Sub T1EnviosQuoteRenewsTheExpiredTokenThenLabel()
