@@ -64,6 +64,17 @@ Partial Public Class CarrierTests
         Assert.Equal("FEDEX T1|STANDARD|50", Sql("SELECT CONCAT(l.carrier_name, '|', l.service_type, '|', h.carrier_id) FROM shipping_label_info l JOIN sale_order_header h ON h.sale_order_id = l.sale_order_id WHERE l.sale_order_id = @p0", so))
     End Sub
 
+    ' As ShippmentReturnList quotes every carrier at once: the awaited quote renews the refused
+    ' token before its second try.
+    <Fact>
+    Public Async Function T1EnviosAwaitedQuoteRenewsTheExpiredToken() As Task
+        Sql("UPDATE m_configuration SET value = 't1-token-expired' WHERE name = 'TOKEN_T1ENVIOS'")
+        Dim t1 = Prepare(Of T1Envios)()
+
+        Dim quotes = Await t1.QuoteListAsync()
+        Assert.Contains(quotes, Function(q) q(1) = "FEDEX T1" AndAlso q(2) = "STANDARD")
+    End Function
+
     <Fact>
     Public Async Function NinetyNineMinutosUnknownGuideHasNoTracking() As Task
         Dim minutos As New _99Minutos With {.Order = New MerchantUltimate.Models.DB.RequiredCarriersProps With {.tracking_number = "0000000000"}}
