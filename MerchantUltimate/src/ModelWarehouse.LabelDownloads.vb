@@ -224,6 +224,7 @@ Partial Module ModelWarehouse
 
                 Dim image = PdfEdit.Drawing.XImage.FromFile("C:\MerchantExport\barcodes\bc_0" & sale_order_id & ".jpg")
                 gfx.DrawImage(image, New Point(x, 10))
+                image.Dispose()
                 gfx.DrawString("SKU: " & product_id, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 45))
                 gfx.DrawString("SELLER_SKU: " & seller_sku, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 55))
                 gfx.DrawString("QTY: " & quantity, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 65))
@@ -285,6 +286,7 @@ Partial Module ModelWarehouse
 
                 Dim image = PdfEdit.Drawing.XImage.FromFile("C:\MerchantExport\barcodes\bc_0" & sale_order_id & ".jpg")
                 gfx.DrawImage(image, New Point(x, 10))
+                image.Dispose()
                 gfx.DrawString("SKU: " & product_id, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 75))
                 gfx.DrawString("SELLER_SKU: " & seller_sku, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 85))
                 gfx.DrawString("QTY: " & quantity, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 95))
