@@ -29,7 +29,9 @@ Partial Module ModelWarehouse
                 Dim gfx As PdfEdit.Drawing.XGraphics = PdfEdit.Drawing.XGraphics.FromPdfPage(pagePDF)
                 ' The stamp sits 170 points from the right edge (at the left edge on narrow labels).
                 Dim x As Integer = Math.Max(10, CInt(pagePDF.Width.Point) - 170)
-                gfx.DrawImage(PdfEdit.Drawing.XImage.FromFile("C:\MerchantExport\barcodes\bc_0" & sale_order_id & ".jpg"), New Point(x, 10))
+                Dim image = PdfEdit.Drawing.XImage.FromFile("C:\MerchantExport\barcodes\bc_0" & sale_order_id & ".jpg")
+                gfx.DrawImage(image, New Point(x, 10))
+                image.Dispose()
                 gfx.DrawString("SKU: " & product_id, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 62))
                 gfx.DrawString("SELLER_SKU: " & seller_sku, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 72))
                 gfx.DrawString("QTY: " & quantity, font, PdfEdit.Drawing.XBrushes.Black, New Point(x, 82))
