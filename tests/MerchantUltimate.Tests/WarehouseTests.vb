@@ -125,6 +125,25 @@ Public Class WarehouseTests
         Assert.Contains("Total: 1", text)
     End Sub
 
+    ' A kit's pick ticket, as a kit warranty prints it: the channel code is the single-item
+    ' label's (Elektra, 96: EK) and the ticked component is listed at its location.
+    <Fact>
+    Public Sub KitPickTicketNamesTheChannelAndTheComponent()
+        Dim kit As New DataTable
+        For Each columna As String In {"seller_sku", "product_name", "supplier_name", "P_quantity"}
+            kit.Columns.Add(columna)
+        Next
+        kit.Rows.Add("LIC-001", "Producto", "Proveedor", 2)
+        Dim items As New DataSet
+        items.Tables.Add(kit)
+
+        ModelWarehouse._getPTK_KIT_Laser_2(so, so, 96, "EK" & so, "LIC-001", "Kit", "Proveedor", Today, 1, "FEDEX", "TRK" & so, "Juan", items, New ArrayList From {"A-01"})
+
+        Dim text As String = PdfText(IO.File.ReadAllBytes(Printed("ptk_0" & so & ".pdf")), 1)
+        Assert.Contains(vbLf & "EK" & vbLf, text)
+        Assert.Contains("A-01", text)
+    End Sub
+
     ' WarehouseDeliveryOrderListByWarehouseNew as the older version's copy: its Load fills its own
     ' lists, Buscar fills its grid, and its Aplicar ships the ticked line.
     <Fact>
