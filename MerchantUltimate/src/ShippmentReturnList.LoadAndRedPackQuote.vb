@@ -48,9 +48,8 @@ Partial Public Class ShippmentReturnList
                 ' Spaces are removed before the price text is converted to Decimal. Text that does
                 ' not convert throws.
                 CNewCost = DataGridViewSrEnvios.Rows(count).Cells("total_pricing").Value.ToString().Replace(" ", String.Empty)
-                ' A cost of zero counts as unset, so a zero-priced row is replaced by the next row
-                ' and is never kept as cheapest.
-                If CMinCost <> 0 Then
+                ' On the first row no cost is held yet, so that row becomes the minimum.
+                If count <> 0 Then
                     ' The strict comparison keeps the first row among equal prices.
                     If CNewCost < CMinCost Then
                         CMinCost = CNewCost
