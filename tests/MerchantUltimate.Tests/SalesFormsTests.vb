@@ -333,4 +333,23 @@ Public Class SalesFormsTests
         Assert.Equal("AMPM|2", Sql("SELECT CONCAT(carrier_name, '|', shipment_type) FROM shipping_label_info WHERE sale_order_id = @p0", n))
     End Sub
 
+    ' Cotizar marks the cheapest quote of the warranty and the return label dialogs
+    ' (_getCheaper): a quote that costs nothing, listed first, is the cheapest.
+    <Fact>
+    Public Sub AQuoteThatCostsNothingIsMarkedCheapest()
+        Dim grids = {Forms.ShipmentWarranty.DataGridViewSrEnvios, Forms.ShippmentReturnList.DataGridViewSrEnvios}
+        For Each grid In grids
+            grid.Rows.Add(False, "FEDEX", "FEDEX_EXPRESS_SAVER", "1", "0", "1")
+            grid.Rows.Add(False, "AMPM", "TERRESTRE", "3", "150", "47")
+        Next
+        Forms.ShipmentWarranty._getCheaper()
+        Forms.ShippmentReturnList._getCheaper()
+        For Each grid In grids
+            Assert.Equal(System.Drawing.Color.LightGreen, grid.Rows(0).DefaultCellStyle.BackColor)
+            Assert.NotEqual(System.Drawing.Color.LightGreen, grid.Rows(1).DefaultCellStyle.BackColor)
+        Next
+        Forms.ShipmentWarranty = Nothing
+        Forms.ShippmentReturnList = Nothing
+    End Sub
+
 End Class
