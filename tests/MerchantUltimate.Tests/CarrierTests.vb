@@ -108,6 +108,17 @@ Partial Public Class CarrierTests
         Assert.Equal("Guia Generada", CStr(events(0)("status")))
     End Function
 
+    ' CreaDevolucion: a return that can't be written (no carrier 999999) is rolled back whole and
+    ' its caller is told, so the label is not reported as opening a return.
+    <Fact>
+    Public Sub AReturnThatCannotBeWrittenFailsItsCaller()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number) VALUES (@p0, 27, 1, CONCAT('REF-', @p0))", so)
+        Sql("INSERT INTO shipping_label_info (sale_order_id, tracking_number, carrier_name, user_id) VALUES (@p0, CONCAT('F', @p0), 'AMPM', 1)", so)
+        Dim carrier As New MerchantUltimate.Models.Interfaces.GeneralCarrier()
+        Assert.ThrowsAny(Of Exception)(Sub() carrier.CreaDevolucion(so, 1, 8, 999999, 1002, "D" & so, "", 1))
+        Assert.Equal("0", Sql("SELECT COUNT(*) FROM return_header WHERE sale_order_id = @p0", so))
+    End Sub
+
     <Fact>
     Public Async Function SrEnviosUnknownGuideHasNoTracking() As Task
         Credentials("SRENVIOS", 13, "ApiToken", "srenvios-token-local", "UrlTracking", "/skydropx/v1/tracking/#trackingNumber")
