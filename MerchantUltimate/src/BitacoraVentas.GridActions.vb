@@ -30,12 +30,9 @@ Partial Public Class BitacoraVentas
             Directory.CreateDirectory(dirName)
         End If
 
-        Dim monthStr As Integer = thisDate1.Month
-        Dim dayStr As Integer = thisDate1.Day
-        Dim minuteStr As Integer = thisDate1.Minute
-        ' Parts are not zero-padded, so 7 March at 09:05 gives "375" and the file
-        ' "bitacora_ventas_375.txt". File.CreateText replaces any existing file with that name.
-        Dim filename As String = dirName & "\" & "bitacora_ventas_" & monthStr & dayStr & minuteStr & ".txt"
+        ' 7 March 2024 at 09:05:30 gives "bitacora_ventas_20240307090530.txt". File.CreateText
+        ' replaces any existing file with that name.
+        Dim filename As String = dirName & "\" & "bitacora_ventas_" & thisDate1.ToString("yyyyMMddHHmmss") & ".txt"
 
         Dim file1 As StreamWriter = File.CreateText(filename)
 
