@@ -365,7 +365,7 @@ Module ModelMain
     End Function
     ''' <summary>
     ''' Writes the ticked rows of a list (check box in column 0) to a ';'-separated text file
-    ''' C:\MerchantExport\&lt;fileName&gt;_&lt;month day minute&gt;.txt, headed by the column names, and
+    ''' C:\MerchantExport\&lt;fileName&gt;_&lt;yyyyMMddHHmmss&gt;.txt, headed by the column names, and
     ''' opens the folder.
     ''' </summary>
     Public Sub _ExportCheckedRows(grid As DataGridView, fileName As String)
@@ -376,7 +376,7 @@ Module ModelMain
         End If
 
         Dim delimiter As String = ";"
-        Dim SW As System.IO.StreamWriter = System.IO.File.CreateText(pathCustomFolder & "\" & fileName & "_" & _fecha.Month & _fecha.Day & _fecha.Minute & ".txt")
+        Dim SW As System.IO.StreamWriter = System.IO.File.CreateText(pathCustomFolder & "\" & fileName & "_" & _fecha.ToString("yyyyMMddHHmmss") & ".txt")
         SW.WriteLine(String.Join(delimiter, grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name.Replace(delimiter, ""))))
         For Each row As DataGridViewRow In grid.Rows
             If row.Cells(0).Value Then
@@ -415,14 +415,14 @@ Module ModelMain
         Return ds.Tables(0)
     End Function
     ''' <summary>
-    ''' The grid's rows as an Excel book C:\MerchantExport\&lt;fileName&gt;_&lt;month day minute&gt;.xlsx,
+    ''' The grid's rows as an Excel book C:\MerchantExport\&lt;fileName&gt;_&lt;yyyyMMddHHmmss&gt;.xlsx,
     ''' opened once written; with nothing to write, a message says so.
     ''' </summary>
     Public Sub _ExportGridToExcel(grid As DataGridView, fileName As String)
         Dim strDate As DateTime = DateTime.Now
         Dim dir As String = "C:\MerchantExport"
         If Not System.IO.Directory.Exists(dir) Then System.IO.Directory.CreateDirectory(dir)
-        Dim ruta As String = dir & "\" & fileName & "_" & strDate.Month & strDate.Day & strDate.Minute & ".xlsx"
+        Dim ruta As String = dir & "\" & fileName & "_" & strDate.ToString("yyyyMMddHHmmss") & ".xlsx"
         If New MerchantBLLWinForm.Exporta_dt_to_excel().GeneraExcel(grid.DataSource, ruta) Then
             Process.Start(ruta)
         Else
