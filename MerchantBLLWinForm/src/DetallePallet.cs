@@ -358,10 +358,7 @@ namespace MerchantBLLWinForm
             this.dgvPalletDetail.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText;
             this.dgvPalletDetail.SelectAll();
             DataObject dataObj = this.dgvPalletDetail.GetClipboardContent();
-            // The name joins month, day and minute with no separators and no hour. Jan 15 at
-            // minute 3 and Nov 5 at minute 3 both give "1153", and WriteAllText overwrites the
-            // earlier file.
-            System.IO.File.WriteAllText(path + @"\Detalle_" + Tipo + "-" + Pallet + dt.Month.ToString() + dt.Day.ToString() + dt.Minute.ToString() + ".csv", dataObj.GetText(TextDataFormat.CommaSeparatedValue));
+            System.IO.File.WriteAllText(path + @"\Detalle_" + Tipo + "-" + Pallet + dt.ToString("yyyyMMddHHmmss") + ".csv", dataObj.GetText(TextDataFormat.CommaSeparatedValue));
             Interaction.MsgBox("Se exporto correctamente", MsgBoxStyle.OkOnly, null);
             System.Diagnostics.Process.Start(path);
 
@@ -658,7 +655,7 @@ namespace MerchantBLLWinForm
             this.dgvPalletDetail.SelectAll();
             DataObject dataObj = this.dgvPalletDetail.GetClipboardContent();
             dgvPalletDetail.Columns.Insert(0, selectionColumn);
-            System.IO.File.WriteAllText(path + @"\Detalle_" + Tipo + "-" + Pallet + dt.Month.ToString() + dt.Day.ToString() + dt.Minute.ToString() + ".csv", dataObj.GetText(TextDataFormat.CommaSeparatedValue));
+            System.IO.File.WriteAllText(path + @"\Detalle_" + Tipo + "-" + Pallet + dt.ToString("yyyyMMddHHmmss") + ".csv", dataObj.GetText(TextDataFormat.CommaSeparatedValue));
             Interaction.MsgBox("Se exporto correctamente", MsgBoxStyle.OkOnly, null);
             System.Diagnostics.Process.Start(path);
 
