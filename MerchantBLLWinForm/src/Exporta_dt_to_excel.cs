@@ -39,7 +39,7 @@ namespace MerchantBLLWinForm
         }
 
         /// <summary>
-        /// La tabla como C:\MerchantExport\&lt;nombre&gt;_&lt;mes día minuto&gt;.xlsx y la carpeta abierta;
+        /// La tabla como C:\MerchantExport\&lt;nombre&gt;_&lt;yyyyMMddHHmmss&gt;.xlsx y la carpeta abierta;
         /// sin tabla que escribir, un aviso. titulo: el de los avisos.
         /// </summary>
         public void ExportaAMerchantExport(DataTable dt, string nombre, string titulo)
@@ -47,7 +47,7 @@ namespace MerchantBLLWinForm
             DateTime fecha = DateTime.Now;
             string path = @"C:\MerchantExport";
             if (!Directory.Exists(path)) Directory.CreateDirectory(path);
-            if (GeneraExcel(dt, path + @"\" + nombre + "_" + fecha.Month.ToString() + fecha.Day.ToString() + fecha.Minute.ToString() + ".xlsx") == false)
+            if (GeneraExcel(dt, path + @"\" + nombre + "_" + fecha.ToString("yyyyMMddHHmmss") + ".xlsx") == false)
             {
                 RadMessageBox.Show("Sin resultados para exportar.", titulo, MessageBoxButtons.OK, RadMessageIcon.Info);
                 return;
