@@ -229,7 +229,7 @@ Public Class OutboundFormsTests
     End Sub
 
     ' Destrucción Fiscal, Aplicar (ExportarDetalle): with nothing ticked it is refused; the ticked
-    ' destruction's pallet lines are written to C:\MerchantExport\df_detail_<month day minute>.xlsx.
+    ' destruction's pallet lines are written to C:\MerchantExport\df_detail_<yyyyMMddHHmmss>.xlsx.
     <Fact>
     Public Sub FiscalDestructionListExportsTheLinesOfTheTickedDestruction()
         Dim id As String = Sql("INSERT INTO destruccion_fiscal_header (status_id, referencia_interna, user_id) VALUES (1, @p0, 1); SELECT LAST_INSERT_ID();", tag)
@@ -253,7 +253,7 @@ Public Class OutboundFormsTests
                 ' Opening the folder afterwards: Mono's shell-execute fails.
             End Try
         End Using
-        Dim file As String = {before, Now}.Select(Function(d) "C:\MerchantExport\df_detail_" & d.Month & d.Day & d.Minute & ".xlsx").Last(Function(f) IO.File.Exists(f) AndAlso IO.File.GetLastWriteTime(f) >= before.AddSeconds(-1))
+        Dim file As String = Enumerable.Range(0, CInt((Now - before).TotalSeconds) + 2).Select(Function(s) "C:\MerchantExport\df_detail_" & before.AddSeconds(s).ToString("yyyyMMddHHmmss") & ".xlsx").Last(Function(f) IO.File.Exists(f))
         Using book As New ClosedXML.Excel.XLWorkbook(file)
             Dim sheet = book.Worksheet(1)
             Assert.Equal(2, sheet.LastRowUsed().RowNumber())
