@@ -82,7 +82,7 @@ Public Class DropshippingTests
         form.SearchTxt.Text = CStr(n)
         form.Button3.PerformClick()
         Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Clear()
-        ' On the culture MDIParent1_Load gives the program (the Mikels sender reads back a dd/MM/yyyy date).
+        ' On the culture MDIParent1_Load gives the program.
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-MX")
         Try
