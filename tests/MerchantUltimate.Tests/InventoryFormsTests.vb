@@ -254,6 +254,28 @@ Public Class InventoryFormsTests
         Assert.Contains("FOLIO 1", text)
     End Sub
 
+    ' An aisle whose first location is on level 3 and the next on level 2: level 3 fills the first
+    ' sheet, FOLIO 1, and level 2 the next, FOLIO 2.
+    <Fact>
+    Public Sub LocationSheetStartsWithTheFirstLevelOfTheAisle()
+        Dim aisle As String = "Q" & id
+        Sql("INSERT INTO inventories_locations (warehouse_id, LOCATION, PASILLO, y, OrderID) VALUES (11, @p0, @p1, 3, 2), (11, @p2, @p1, 2, 1)", "L3-" & id, aisle, "L2-" & id)
+        Dim f = Open(Forms.InventoryPrintLocation)
+        f.CmbAlmacen.Text = "11-SYDAREX"
+        f.CmbPasillo.Text = aisle
+        f.TexFolio.Text = "1"
+        Using New Dialogs
+            f.BtnImprimir.PerformClick()
+        End Using
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        Dim reader As New iTextSharp.text.pdf.PdfReader(IO.Directory.GetFiles(".", "*IMPRESION_UBICACIONES_PASILLO_ " & aisle & "_*.pdf").Single())
+        Assert.Equal(2, reader.NumberOfPages)
+        Dim first As String = iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(reader, 1, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy())
+        Assert.Contains("FOLIO 1", first)
+        Assert.Contains("L3-" & id, first)
+    End Sub
+
     ' WarehouseShippingPlanList opens the plan; the new date is what it flags as 'Changed'.
     <Fact>
     Public Sub ShippingPlanDetailSavesTheNewAppointmentDate()
