@@ -192,6 +192,35 @@ Public Class PalletsAndReturnsTests
         form.Close()
     End Sub
 
+    ' Cancelaciones (WarehouseCanceledOrdersvb): a cancelled order's kit line is listed as its
+    ' components and its other line as it is; a second scan of the guide adds nothing; the button
+    ' saves the lines once as a cancelled pallet and empties the list.
+    <Fact>
+    Public Sub CancelledGuideIsListedOnceWithItsKitAndSavedAsAPallet()
+        NewProduct(n, 1)
+        NewProduct(n + 1, 1)
+        NewProduct(n + 2, 2)
+        Sql("UPDATE product SET is_kit = 1 WHERE product_id = @p0", n)
+        Sql("INSERT INTO product_kit (product_id, kit_product_id, quantity) VALUES (@p0, @p0 + 1, 3)", n)
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number, tracking_number, shipping_status) VALUES (@p0, 27, 1, CONCAT('R-', @p0), CONCAT('CX', @p0), 'cancelled')", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, sale_order_status_id) VALUES (@p0, @p0, 2, 5), (@p0, @p0 + 2, 1, 5)", n)
+
+        Dim form As New Global.MerchantUltimate.WarehouseCanceledOrdersvb
+        Using boxes As New Dialogs
+            form.Show()
+            For scans As Integer = 1 To 2
+                form.TrackingNumberTXT.Text = "CX" & n
+                Raise(form, "TrackingNumberTXT_KeyPress", form, New KeyPressEventArgs(ChrW(Keys.Return)))
+            Next
+            Assert.Equal("Guia Duplicada", form.ErrorLbl.Text)
+            Raise(form, "Button1_Click", form, EventArgs.Empty)
+            Assert.Equal(0, form.DataGridView1.Rows.Count)
+            Dim id As String = boxes.Shown.Single(Function(t) t.StartsWith("Pallet de Cancelacion: ")).Substring(23)
+            Assert.Equal((n + 1) & "|6;" & (n + 2) & "|1", Sql("SELECT GROUP_CONCAT(CONCAT_WS('|', sku, cantidad) ORDER BY id SEPARATOR ';') FROM pallet_detail WHERE id_pallet_header = @p0", id))
+        End Using
+        form.Close()
+    End Sub
+
     ' Listado de pallets, Almacén: the list offers the warehouses; a pallet is found under its own
     ' warehouse and not under another.
     <Fact>
