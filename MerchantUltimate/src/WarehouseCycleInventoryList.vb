@@ -251,14 +251,13 @@ Public Class WarehouseCycleInventoryList
         End If
 
         If date1_b_p <> "0" And date2_t_p <> "0" Then
-            ' Equal From and To would make the half-open range below empty, so a single day is
-            ' matched as text against date_created instead.
+            ' Equal From and To match a single day as text against date_created.
             If (date1_b_p = date2_t_p) Then
                 cmd_ci.CommandText += " AND (ci.date_created like '%" + date1_b_p + "%')"
             Else
-                ' To is exclusive, so From on day 1 and To on day 3 return rows from days 1 and 2
-                ' only.
-                cmd_ci.CommandText += " AND (ci.date_created >= '" & date1_b_p & "' AND ci.date_created < '" & date2_t_p & "')"
+                ' The range ends before the day after To, so From on day 1 and To on day 3 return
+                ' rows from days 1 to 3.
+                cmd_ci.CommandText += " AND (ci.date_created >= '" & date1_b_p & "' AND ci.date_created < DATE_ADD('" & date2_t_p & "', INTERVAL 1 DAY))"
             End If
         Else
             cmd_ci.CommandText += " AND (ci.date_created >= (DATE_SUB(CURDATE(), INTERVAL 2 MONTH)))"
@@ -454,7 +453,7 @@ Public Class WarehouseCycleInventoryList
             If (date1_b_p = date2_t_p) Then
                 cmd_ci.CommandText += " AND (ci.date_created like '%" & date1_b_p & "%')"
             Else
-                cmd_ci.CommandText += " AND (ci.date_created >= '" & date1_b_p & "' AND ci.date_created < '" & date2_t_p & "')"
+                cmd_ci.CommandText += " AND (ci.date_created >= '" & date1_b_p & "' AND ci.date_created < DATE_ADD('" & date2_t_p & "', INTERVAL 1 DAY))"
             End If
         Else
             cmd_ci.CommandText += " AND (ci.date_created >= (DATE_SUB(CURDATE(), INTERVAL 2 MONTH)))"
