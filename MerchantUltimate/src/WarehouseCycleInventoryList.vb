@@ -690,10 +690,9 @@ Public Class WarehouseCycleInventoryList
             End If
             'EXPORTAR
             Dim exportar As New MerchantBLLWinForm.Exporta_dt_to_excel
-            ' The name joins the unpadded month, day and minute, so month 3, day 14, minute 5
-            ' gives "ci_detail_3145.xls". The hour is not part of the name, so an export at the
-            ' same minute an hour later gets the same name.
-            If exportar.GeneraExcel(ds, Path.Combine(strExportPath, strReportName & "_" & D.Month & D.Day & D.Minute & ".xls")) = False Then
+            ' The name carries the date and time to the second, so 14 March 2024 at 10:05:09 gives
+            ' "ci_detail_20240314100509.xls".
+            If exportar.GeneraExcel(ds, Path.Combine(strExportPath, strReportName & "_" & D.ToString("yyyyMMddHHmmss") & ".xls")) = False Then
                 MsgBox(" Error al generar el archivo, consulta a tu area de IT")
                 Exit Sub
             Else
