@@ -223,13 +223,13 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
 
                     sConsultagrid.CommandText &= " Left Join(SELECT xt.sale_order_id, MAX(xt.date_created) as 'date_created'
                                                           From sale_order_tracking As xt
-                                                          Where xt.date_created between '" & iniciostring & "' AND '" & finstring & "' And xt.sale_order_status_id in (" & status_cmd & ") group by xt.sale_order_id) as sot ON sot.sale_order_id = sod.sale_order_id WHERE 1=1"
+                                                          Where xt.date_created >= '" & iniciostring & "' AND xt.date_created < DATE_ADD('" & finstring & "', INTERVAL 1 DAY) And xt.sale_order_status_id in (" & status_cmd & ") group by xt.sale_order_id) as sot ON sot.sale_order_id = sod.sale_order_id WHERE 1=1"
                 End If
 
             Else
                 sConsultagrid.CommandText &= " Left Join(SELECT xt.sale_order_id, MAX(xt.date_created) as 'date_created'
                                                           From sale_order_tracking As xt
-                                                          Where xt.date_created between '" & iniciostring & "' AND '" & finstring & "' And xt.sale_order_status_id in (" & status_cmd & ") group by xt.sale_order_id) as sot ON sot.sale_order_id = sod.sale_order_id WHERE 1=1"
+                                                          Where xt.date_created >= '" & iniciostring & "' AND xt.date_created < DATE_ADD('" & finstring & "', INTERVAL 1 DAY) And xt.sale_order_status_id in (" & status_cmd & ") group by xt.sale_order_id) as sot ON sot.sale_order_id = sod.sale_order_id WHERE 1=1"
             End If
         Else
             sConsultagrid.CommandText &= " Left Join(SELECT xt.sale_order_id, MAX(xt.date_created) as 'date_created'
@@ -365,7 +365,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
             If iniciostring = finstring Then
                 sConsultagrid.CommandText &= " AND sot.date_created like '%" & iniciostring & "%'"
             Else
-                sConsultagrid.CommandText &= " AND sot.date_created between '" & iniciostring & "' AND '" & finstring & "'"
+                sConsultagrid.CommandText &= " AND sot.date_created >= '" & iniciostring & "' AND sot.date_created < DATE_ADD('" & finstring & "', INTERVAL 1 DAY)"
             End If
 
         Else
