@@ -67,7 +67,7 @@ Public Class SaleOrderListfrm
         End With
 
         '4 - Order Type
-        _cmd.CommandText = "SELECT 1 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' UNION " &
+        _cmd.CommandText = "SELECT 0 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' UNION " &
                            "SELECT sale_order_type_id,order_sale_name FROM sale_order_type " &
                            "ORDER BY 2;"
 
