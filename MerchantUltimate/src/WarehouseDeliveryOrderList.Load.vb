@@ -95,7 +95,7 @@ Partial Public Class WarehouseDeliveryOrderList
 
         '' ------------ Inicio DATATABLE ORDER TYPE
         Dim tbl2 As New DataTable
-        cSuppliercustomerlist.CommandText = "SELECT 1 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' " &
+        cSuppliercustomerlist.CommandText = "SELECT 0 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' " &
                                 "UNION SELECT sale_order_type_id,order_sale_name FROM sale_order_type ORDER BY 2;"
         tbl2 = _GetDataTable(cSuppliercustomerlist)
         With OrderTypeCB
