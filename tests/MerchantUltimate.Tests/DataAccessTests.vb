@@ -80,4 +80,12 @@ Public Class DataAccessTests
         Assert.Equal("0", Sql("SELECT COUNT(*) FROM return_detail WHERE trackingNumber_return = @p0", "D" & (n + 1)))
     End Sub
 
+    ' ReturnsForm "Guardar" on a return already received: the receipt date stays.
+    <Fact>
+    Public Sub ReceivedDateStaysWhenAReceivedReturnIsSavedAgain()
+        Dim id As String = Sql("INSERT INTO `return` (product_id, tracking_number, current_status, date_received, user_id) VALUES (1001, @p0, 2, '2026-01-05 09:30:00', 1);SELECT LAST_INSERT_ID()", "T" & n)
+        ModelReturns._updReturnStatus(2, id)
+        Assert.Equal("2026-01-05 09:30:00|2", Sql("SELECT CONCAT(DATE_FORMAT(date_received, '%Y-%m-%d %H:%i:%s'), '|', current_status) FROM `return` WHERE id_return = @p0", id))
+    End Sub
+
 End Class
