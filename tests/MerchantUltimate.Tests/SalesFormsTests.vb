@@ -85,6 +85,24 @@ Public Class SalesFormsTests
         Assert.Equal("Mesa " & n & "|1|232.0000|200.0000|4.500|1", Sql("SELECT CONCAT(product_name, '|', supplier_id, '|', cost_tax_inc, '|', cost_tax_exc, '|', weight, '|', active) FROM product WHERE seller_sku = @p0", "M-" & n))
     End Sub
 
+    ' A new kit keeps its kit flag and its own part number.
+    <Fact>
+    Public Sub NewKitIsSavedWithItsPartNumber()
+        Using boxes As New Dialogs
+            Dim form As New Global.MerchantUltimate.ProductFormfrm
+            form.TXTProductID.Text = "0"
+            form.EsNuevo = True
+            form.Show()
+            form.ProductNameTxt.Text = "Juego " & n
+            form.SellerSkuTxt.Text = "J-" & n
+            form.PartNumberTxt.Text = "PN-" & n
+            form.IsKitChk.Checked = True
+            form.SupplierIdCB.SelectedValue = 1
+            form.BtnSave.PerformClick()
+        End Using
+        Assert.Equal("PN-" & n & "|1", Sql("SELECT CONCAT(partnumber, '|', is_kit) FROM product WHERE seller_sku = @p0", "J-" & n))
+    End Sub
+
     ' Opened from a list: the product is loaded, and saving keeps what the card does not show.
     <Fact>
     Public Sub ProductOpenedFromAListIsUpdated()
