@@ -260,6 +260,37 @@ Public Class SalesFormsTests
         form.Close()
     End Sub
 
+    ' ReturnList "IngresarInventario": the stock goes in once, where the dialog chose; closing the
+    ' dialog without a choice the next time puts nothing in.
+    <Fact>
+    Public Sub ReturnStockGoesInOnlyWhereAWarehouseWasChosen()
+        Dim id As String = Sql("INSERT INTO `return` (product_id, seller_sku, reference_order_number, channel_id, tracking_number, carrier_id, current_status, reason_id, merchandise_state_id, quantity, user_id, date_created) VALUES (1001, 'LIC-001', CONCAT('R-', @p0), 1, CONCAT('RL', @p0), 47, 1, 1, 1, 1, 1, NOW());SELECT LAST_INSERT_ID()", n)
+        Dim stock As String = "SELECT IFNULL(SUM(quantity), 0) FROM product_location WHERE product_id = 1001"
+        Dim before As Integer = CInt(Sql(stock))
+        Dim form = Forms.ReturnList
+        form.Show()
+        form.SearchTxt.Text = "RL" & n
+        For Each chosen In {True, False}
+            form.Button3.PerformClick()
+            form.DataGridView1.Rows(0).Cells("chk").Value = True
+            form.ActionMerchantCB.SelectedIndex = form.ActionMerchantCB.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.Text = "IngresarInventario")
+            Dim pick As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler pick.Tick, Sub()
+                                      For Each f In Application.OpenForms.OfType(Of Global.MerchantUltimate.ReturnsLocationList)().ToList()
+                                          If chosen Then f.Button1.PerformClick() Else f.Close()
+                                      Next
+                                  End Sub
+            Using boxes As New Dialogs("Yes", "OK")
+                form.Button2.PerformClick()
+                Assert.Equal(If(chosen, "Se aplicaron los cambios correctamente", "No se selecciono ningun almacen"), boxes.Shown.Last())
+            End Using
+            pick.Dispose()
+        Next
+        form.Close()
+        Assert.Equal(before + 1, CInt(Sql(stock)))
+        Assert.Equal("5", Sql("SELECT current_status FROM `return` WHERE id_return = @p0", id))
+    End Sub
+
     ' ReturnList "Eliminar": only an alpha-level login unlocks it.
     <Fact>
     Public Sub OnlyAnAlphaLevelLoginUnlocks()
