@@ -50,6 +50,30 @@ Public Class ProgramModulesTests
         Assert.Equal("General|Cambio de Sku:1 -> 2", Sql("SELECT CONCAT(c.comment_type, '|', a.comments) FROM sale_order_comments AS a INNER JOIN `user` AS b ON a.user_id = b.user_id INNER JOIN comment_type AS c ON a.comment_type_id = c.comment_type_id WHERE a.sale_order_id = @p0", so))
     End Sub
 
+    ' PurchaseSaleOrderList "Crear OC" under "--Todos--" types: a checked line without quantity
+    ' stops it before any purchase order is written.
+    <Fact>
+    Public Sub PurchaseOrderIsNotStartedWhenACheckedLineHasNoQuantity()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, sale_order_type_id, reference_order_number, shipping_id_number) VALUES (@p0, 27, 1, 3, CONCAT('PO-', @p0), '')", so)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, sale_order_status_id, quantity, date_add) VALUES (@p0, @p0, 1001, 1, 2, NOW()), (@p0 + 1, @p0, 1005, 1, 0, NOW())", so)
+        Dim headers As String = Sql("SELECT COUNT(*) FROM purchase_order_header")
+        Dim form = Forms.PurchaseSaleOrderList
+        Using boxes As New Dialogs("OK")
+            form.Show()
+            form.SearchTxt.Text = "PO-" & so
+            form.CBSupplier_id.SelectedValue = 1
+            form.Button3.PerformClick()
+            Assert.Equal(2, form.DataGridView1.Rows.Count)
+            For Each row As DataGridViewRow In form.DataGridView1.Rows
+                row.Cells("chk").Value = True
+            Next
+            form.Button2.PerformClick()
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("no puede ser menor a cero"))
+            form.Close()
+        End Using
+        Assert.Equal(headers, Sql("SELECT COUNT(*) FROM purchase_order_header"))
+    End Sub
+
     ' PurchaseSaleOrderList "Crear OC" and PurchaseOrderList "Cancelar".
     <Fact>
     Public Sub CancelledPurchaseOrderReleasesOnlyItsPendingSaleLines()
