@@ -37,23 +37,23 @@ Module ModelDropshippingCtiGroup
             ' units ordered. For example, P_quantity 2 with quantity 3 sends 6.
             For v_i As Integer = 0 To KitItems.Tables(0).Rows.Count - 1
                 resultado_0 += "<tem:Items>
-                                    <tem:sku>" & EscapeXmlValue(LCase(KitItems.Tables(0).Rows(v_i)("P_kit_product_id"))) & "</tem:sku>
+                                    <tem:sku>" & _xmlText(LCase(KitItems.Tables(0).Rows(v_i)("P_kit_product_id"))) & "</tem:sku>
                                     <tem:quantity>" & KitItems.Tables(0).Rows(v_i)("P_quantity") * quantity & "</tem:quantity>
                                 </tem:Items>"
             Next
         Else
 
             resultado_0 += "<tem:Items>
-                                    <tem:sku>" & EscapeXmlValue(product_id) & "</tem:sku>
+                                    <tem:sku>" & _xmlText(product_id) & "</tem:sku>
                                     <tem:quantity>" & quantity & "</tem:quantity>
                                 </tem:Items>"
 
         End If
 
         resultado_0 += "</tem:items>
-                        <tem:tracking_number>" & EscapeXmlValue(tracking_number) & "</tem:tracking_number>
+                        <tem:tracking_number>" & _xmlText(tracking_number) & "</tem:tracking_number>
                         <tem:tracking>" & base64_tracking_number & "</tem:tracking>
-                        <tem:carrier>" & EscapeXmlValue(carrier_name) & "</tem:carrier>
+                        <tem:carrier>" & _xmlText(carrier_name) & "</tem:carrier>
                         </tem:pedido>
                     </tem:InsertarPedidos>
                 </soapenv:Body>
@@ -314,10 +314,6 @@ Module ModelDropshippingCtiGroup
                                        chain As System.Security.Cryptography.X509Certificates.X509Chain,
                                        sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
         Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
-    End Function
-
-    Private Function EscapeXmlValue(value As Object) As String
-        Return System.Security.SecurityElement.Escape(Convert.ToString(value))
     End Function
 
     ''' <summary>

@@ -390,8 +390,4 @@ Module ModelDropshippingSydarex
         Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
     End Function
 
-    Private Function _xmlText(ByVal value As Object) As String
-        Return System.Security.SecurityElement.Escape("" & value)
-    End Function
-
 End Module

@@ -429,4 +429,12 @@ Module ModelMain
             MsgBox("Sin resultados para exportar", MsgBoxStyle.Information)
         End If
     End Sub
+
+    ''' <summary>
+    ''' The value as text for an XML element, with &amp;, &lt;, &gt;, quotes and apostrophes escaped.
+    ''' </summary>
+    Public Function _xmlText(ByVal value As Object) As String
+        Return System.Security.SecurityElement.Escape("" & value)
+    End Function
+
 End Module
