@@ -431,6 +431,17 @@ Module ModelMain
     End Sub
 
     ''' <summary>
+    ''' Nothing and DBNull become an empty JSON string. Any other value is converted with CStr and
+    ''' returned quoted and escaped, so it can be placed directly into the hand-built JSON.
+    ''' </summary>
+    Public Function JsonText(value As Object) As String
+        If value Is Nothing OrElse TypeOf value Is DBNull Then
+            Return JsonConvert.ToString(String.Empty)
+        End If
+        Return JsonConvert.ToString(CStr(value))
+    End Function
+
+    ''' <summary>
     ''' The value as text for an XML element, with &amp;, &lt;, &gt;, quotes and apostrophes escaped.
     ''' </summary>
     Public Function _xmlText(ByVal value As Object) As String

@@ -119,24 +119,24 @@ Partial Public Class SaleOrderDetailForm
             & "                        ""length"":""" & myLength & """, " & vbCrLf _
             & "                        ""width"":""" & myWidth & """, " & vbCrLf _
             & "                        ""height"":""" & myHeight & """, " & vbCrLf _
-            & "                        ""shipper_name"":""" & JsonText(myShipperName) & """, " & vbCrLf _
-            & "                        ""shipper_phone"":""" & JsonText(myShipperPhone) & """, " & vbCrLf _
-            & "                        ""shipper_streetlines"":""" & JsonText(calles) & """, " & vbCrLf _
-            & "                        ""shipper_city"":""" & JsonText(myShipperCity) & """, " & vbCrLf _
-            & "                        ""shipper_statecode"":""" & JsonText(myShipperState) & """," & vbCrLf _
-            & "                        ""shipper_zipcode"":""" & JsonText(myShipperZipCode) & """," & vbCrLf _
-            & "                        ""shipping_recipient"":""" & JsonText(ds_from.Tables(0).Rows(0)("contact_name")) & """," & vbCrLf _
-            & "                        ""shipping_company"":""" & JsonText(ds_from.Tables(0).Rows(0)("company")) & """," & vbCrLf _
-            & "                        ""shipping_phone"":""" & JsonText(ds_from.Tables(0).Rows(0)("contact_phone")) & """," & vbCrLf _
-            & "                        ""shipping_address1"":""" & JsonText(ds_from.Tables(0).Rows(0)("address_1")) & """," & vbCrLf _
+            & "                        ""shipper_name"":" & JsonText(myShipperName) & ", " & vbCrLf _
+            & "                        ""shipper_phone"":" & JsonText(myShipperPhone) & ", " & vbCrLf _
+            & "                        ""shipper_streetlines"":" & JsonText(calles) & ", " & vbCrLf _
+            & "                        ""shipper_city"":" & JsonText(myShipperCity) & ", " & vbCrLf _
+            & "                        ""shipper_statecode"":" & JsonText(myShipperState) & "," & vbCrLf _
+            & "                        ""shipper_zipcode"":" & JsonText(myShipperZipCode) & "," & vbCrLf _
+            & "                        ""shipping_recipient"":" & JsonText(ds_from.Tables(0).Rows(0)("contact_name")) & "," & vbCrLf _
+            & "                        ""shipping_company"":" & JsonText(ds_from.Tables(0).Rows(0)("company")) & "," & vbCrLf _
+            & "                        ""shipping_phone"":" & JsonText(ds_from.Tables(0).Rows(0)("contact_phone")) & "," & vbCrLf _
+            & "                        ""shipping_address1"":" & JsonText(ds_from.Tables(0).Rows(0)("address_1")) & "," & vbCrLf _
             & "                        ""shipping_address2"":"" ""," & vbCrLf _
-            & "                        ""comments"":""" & JsonText(ds_from.Tables(0).Rows(0)("address_2")) & """," & vbCrLf _
-            & "                        ""shipping_city"":""" & JsonText(ds_from.Tables(0).Rows(0)("city")) & """," & vbCrLf _
+            & "                        ""comments"":" & JsonText(ds_from.Tables(0).Rows(0)("address_2")) & "," & vbCrLf _
+            & "                        ""shipping_city"":" & JsonText(ds_from.Tables(0).Rows(0)("city")) & "," & vbCrLf _
             & "                        ""shippinig_statecode"":""DF""," & vbCrLf _
-            & "                        ""shipping_zipcode"":""" & JsonText(ds_from.Tables(0).Rows(0)("zipcode")) & """," & vbCrLf _
-            & "                        ""reference_order_number"":""" & JsonText(ReferenceOrderTxt.Text) & """," & vbCrLf _
-            & "                        ""sale_order_id"":""" & JsonText(SaleOrderIdTxt.Text) & """," & vbCrLf _
-            & "                        ""user_id"":""" & JsonText(MDIParent1.UserID_lbl.Text) & """                  " & vbCrLf _
+            & "                        ""shipping_zipcode"":" & JsonText(ds_from.Tables(0).Rows(0)("zipcode")) & "," & vbCrLf _
+            & "                        ""reference_order_number"":" & JsonText(ReferenceOrderTxt.Text) & "," & vbCrLf _
+            & "                        ""sale_order_id"":" & JsonText(SaleOrderIdTxt.Text) & "," & vbCrLf _
+            & "                        ""user_id"":" & JsonText(MDIParent1.UserID_lbl.Text) & "                  " & vbCrLf _
             & "                        }"
 
         Try
@@ -189,11 +189,6 @@ Partial Public Class SaleOrderDetailForm
             If response IsNot Nothing Then response.Close()
         End Try
     End Sub
-
-    Private Function JsonText(value As Object) As String
-        Dim quoted As String = JsonConvert.ToString(Convert.ToString(value))
-        Return quoted.Substring(1, quoted.Length - 2)
-    End Function
 
 
 #End Region

@@ -601,34 +601,34 @@ Partial Public Class ShipmentWarranty
 
             ' Cash on delivery and insurance are always sent as off, and both countries are fixed
             ' to MEX. packageSize takes the volumetric band.
-            data = "{""apikey"": """ & JsonText(ApiKey) & """,
-                        ""deliveryType"": """ & JsonText(id_rate) & """,
-                        ""packageSize"": """ & JsonText(CalculatePhysical) & """,  
-                        ""notes"": """ & JsonText(ShipmentNotes) & """,
+            data = "{""apikey"": " & JsonText(ApiKey) & ",
+                        ""deliveryType"": " & JsonText(id_rate) & ",
+                        ""packageSize"": " & JsonText(CalculatePhysical) & ",  
+                        ""notes"": " & JsonText(ShipmentNotes) & ",
                         ""cahsOnDelivery"": ""False"",
                         ""amountCash"": ""0"",
                         ""SecurePackage"": ""false"",
                         ""amountSecure"": ""0"",
                         ""receivedId"": """",
                         ""origin"": {
-                             ""sender"": """ & JsonText(ShipmentName) & """,
-                             ""nameSender"": """ & JsonText(ShipmentLast) & """,
-                             ""lastNameSender"": """ & JsonText(ShipmentLast2) & """,
-                             ""emailSender"":""" & JsonText(ShipmentEmail) & """,
-                             ""phoneSender"": """ & JsonText(ShipmentPhone) & """,
-                             ""addressOrigin"": """ & JsonText(ShipmentAddres) & """,
-                             ""numberOrigin"": """ & JsonText(ShipmentAddres2) & """,
-                             ""codePostalOrigin"": """ & JsonText(ShipmentZipCode) & """,
+                             ""sender"": " & JsonText(ShipmentName) & ",
+                             ""nameSender"": " & JsonText(ShipmentLast) & ",
+                             ""lastNameSender"": " & JsonText(ShipmentLast2) & ",
+                             ""emailSender"":" & JsonText(ShipmentEmail) & ",
+                             ""phoneSender"": " & JsonText(ShipmentPhone) & ",
+                             ""addressOrigin"": " & JsonText(ShipmentAddres) & ",
+                             ""numberOrigin"": " & JsonText(ShipmentAddres2) & ",
+                             ""codePostalOrigin"": " & JsonText(ShipmentZipCode) & ",
                              ""country"": ""MEX""},
                         ""destination"": {
-                             ""receiver"": """ & JsonText(ShipmentNameReceiv) & """,
-                             ""nameReceiver"": """ & JsonText(ShipmentLastReceiv) & """,
-                             ""lastNameReceiver"": """ & JsonText(ShipmentLast2Receiv) & """,
-                             ""emailReceiver"": """ & JsonText(ShipmentEmailReceiv) & """,
-                             ""phoneReceiver"": """ & JsonText(ShipmentPhoneReceiv) & """,
-                             ""addressDestination"": """ & JsonText(ShipmentAddresReceiv) & """,
-                             ""numberDestination"": """ & JsonText(ShipmentAddres2Receiv) & """,
-                             ""codePostalDestination"": """ & JsonText(ShipmentZipCodeReceiv) & """,
+                             ""receiver"": " & JsonText(ShipmentNameReceiv) & ",
+                             ""nameReceiver"": " & JsonText(ShipmentLastReceiv) & ",
+                             ""lastNameReceiver"": " & JsonText(ShipmentLast2Receiv) & ",
+                             ""emailReceiver"": " & JsonText(ShipmentEmailReceiv) & ",
+                             ""phoneReceiver"": " & JsonText(ShipmentPhoneReceiv) & ",
+                             ""addressDestination"": " & JsonText(ShipmentAddresReceiv) & ",
+                             ""numberDestination"": " & JsonText(ShipmentAddres2Receiv) & ",
+                             ""codePostalDestination"": " & JsonText(ShipmentZipCodeReceiv) & ",
                              ""country"": ""MEX""}
                      }"
 
@@ -763,11 +763,6 @@ Partial Public Class ShipmentWarranty
 
         End Try
 
-    End Function
-
-    Private Function JsonText(value As Object) As String
-        Dim quoted As String = JsonConvert.ToString(Convert.ToString(value))
-        Return quoted.Substring(1, quoted.Length - 2)
     End Function
 
 

@@ -547,15 +547,4 @@ Partial Public Class ShippmentReturnList
 xit:
     End Function
 
-    ''' <summary>
-    ''' Nothing and DBNull become an empty JSON string. Any other value is converted with CStr and
-    ''' returned quoted and escaped, so it can be placed directly into the hand-built JSON.
-    ''' </summary>
-    Private Shared Function JsonText(value As Object) As String
-        If value Is Nothing OrElse TypeOf value Is DBNull Then
-            Return JsonConvert.ToString(String.Empty)
-        End If
-        Return JsonConvert.ToString(CStr(value))
-    End Function
-
 End Class
