@@ -12,13 +12,14 @@ Public Class WarehouseDeliveryOrderListDropshippingWarehouseList
             .DataSource = ds_warehouse_list.Tables(0)
             .DisplayMember = "reference"
             .ValueMember = "warehouse_id"
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Dispose closes the dialog, so the choice reaches the caller only through
         ' WarehouseDeliveryOrderList.dropshipping_warehouse_id.
+        If WarehouseIdCB.SelectedValue Is Nothing Then Exit Sub
         Dim val As String = WarehouseIdCB.SelectedValue.ToString()
         WarehouseDeliveryOrderList.dropshipping_warehouse_id = CInt(val)
         Me.Dispose()
