@@ -204,6 +204,9 @@ Public Class WarehouseEmbarque
                                 tracking_number = TrackingNumberTXT.Text
                             End If
                         End If
+                        If tracking_number Is Nothing Then
+                            Throw New Exception("Guia Invalida")
+                        End If
                         Exit Select
                     Case 42 'WEBI
                         If TrackingNumberTXT.Text.Length = 36 Then
@@ -244,6 +247,8 @@ Public Class WarehouseEmbarque
                         If Not TrackingNumberTXT.Text.Length < 17 Then
                             tracking_number = TrackingNumberTXT.Text
                             tracking_number = TrackingNumberTXT.Text.Replace("!%", "")
+                        Else
+                            Throw New Exception("Guia Invalida")
                         End If
 
                         Exit Select
@@ -253,6 +258,8 @@ Public Class WarehouseEmbarque
                         If TrackingNumberTXT.Text.Length = 25 Then
                             tracking_number = TrackingNumberTXT.Text
                             tracking_number = TrackingNumberTXT.Text.Replace(" ", "")
+                        Else
+                            Throw New Exception("Guia Invalida")
                         End If
                         Exit Select
                     Case Else
@@ -595,7 +602,7 @@ Public Class WarehouseEmbarque
             For Each row As DataGridViewRow In DataGridView1.Rows
                 For Each cell As DataGridViewCell In row.Cells
                     ' Commas inside a value become semicolons so each value stays one CSV field.
-                    batch_line += cell.Value.ToString().Replace(",", ";") & ","
+                    batch_line += Convert.ToString(cell.Value).Replace(",", ";") & ","
                 Next
 
                 batch_line += vbCrLf
@@ -651,6 +658,7 @@ Public Class WarehouseEmbarque
         BatchTxt.Text = Batch & String.Format("{0:yyyyMMdd}", Date.Now.AddDays(0))
 
         DataGridView2.DataSource = Nothing
+        DataGridView2.Rows.Clear()
     End Sub
 
     Private Sub DataGridView1_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs) Handles DataGridView1.UserDeletingRow
