@@ -12,9 +12,11 @@ Public Class WarehouseEmbarqueRetailBoxes
         Dim CantidadMaxima As Integer
 
         CodebarText = CodebarLbl.Text
-        ' Implicit conversion; empty or non-numeric text throws InvalidCastException.
-        CartonQuantity = CartonQuantityTxt.Text
-        MasterCartonQuantity = MasterCartonQuantityTxt.Text
+        ' Quantities typed by the user are parsed; empty or non-numeric text stops the handler.
+        If Not Integer.TryParse(CartonQuantityTxt.Text, CartonQuantity) OrElse Not Integer.TryParse(MasterCartonQuantityTxt.Text, MasterCartonQuantity) Then
+            MsgBox("La cantidad no es valida")
+            Exit Sub
+        End If
 
         CantidadLineaOrden = TotalQuantityRequestedLbl.Text
         CantidadLineaOrdenRegistrada = ScannedQuantityLbl.Text
