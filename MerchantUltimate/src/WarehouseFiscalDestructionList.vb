@@ -73,9 +73,9 @@ Public Class WarehouseFiscalDestructionList
         Next
 
 
-        ' This drops the trailing comma, so "1,3," becomes "1,3". It relies on at least one status
-        ' being selected in DFStatusLB.
-        InClause = InClause.Substring(0, InClause.Length - 1)
+        ' This drops the trailing comma, so "1,3," becomes "1,3". With no status selected it stays
+        ' empty and, as with --Todos--, no status filter is added.
+        If InClause.Length > 0 Then InClause = InClause.Substring(0, InClause.Length - 1)
         MyGoSearch = New MySqlCommand
         ' Columns are cleared before each search so repeated searches do not keep adding columns.
         DataGridView1.Columns.Clear()
@@ -118,7 +118,7 @@ Public Class WarehouseFiscalDestructionList
             MyGoSearch.CommandText = MyGoSearch.CommandText & " AND (dfh.id_df IN (" & ListFiltered & ") OR dfh.referencia_interna like @find OR dfh.referencia_externa like @find)"
         End If
 
-        If (InClause <> "0") Then
+        If (InClause <> "0" And InClause <> "") Then
             MyGoSearch.CommandText = MyGoSearch.CommandText & " AND (dfh.status_id in (" & InClause & "))"
         End If
 
@@ -216,7 +216,7 @@ Public Class WarehouseFiscalDestructionList
 
             DataGridView1.Columns(7).Name = "fecha_modificacion"
             DataGridView1.Columns(7).HeaderText = "FechaModificacion"
-            DataGridView1.Columns(7).DataPropertyName = "fecha_modificacion"
+            DataGridView1.Columns(7).DataPropertyName = "date_adjusted"
             DataGridView1.Columns(7).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
             DataGridView1.Columns(7).ReadOnly = True
 
