@@ -93,6 +93,7 @@ Public Class WarehouseListPalletsCancelled
                         dgvPalletsList.Columns("Id Recibio").Visible = False
                     End If
                 Else
+                    dgvPalletsList.DataSource = Nothing
                     RadMessageBox.Show("Sin resultados de la búsqueda", "Info", MessageBoxButtons.OK, RadMessageIcon.Info)
                 End If
             End If
@@ -117,8 +118,8 @@ Public Class WarehouseListPalletsCancelled
             If dtPalletDetail IsNot Nothing AndAlso dtPalletDetail.Rows.Count > 0 Then
                 Dim newDetail As MerchantBLLWinForm.DetallePallet
                 newDetail = New MerchantBLLWinForm.DetallePallet(dtPalletDetail, Batch, tipo)
-                newDetail.Show()
                 newDetail.StartPosition = FormStartPosition.CenterParent
+                newDetail.Show(Me)
             Else
                 RadMessageBox.Show("Sin resultados de la búsqueda", "Info", MessageBoxButtons.OK, RadMessageIcon.Info)
             End If
