@@ -10,10 +10,11 @@ Public Class WarehouseOperadorEnRuta
             .DataSource = ds.Tables(0)
             .DisplayMember = "fullname"
             .ValueMember = "operador_id"
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If OperadorIdCB.SelectedValue Is Nothing Then Exit Sub
         Dim str_operador_id As String = OperadorIdCB.SelectedValue.ToString()
         ' The choice must be stored on WarehousePurchaseOrderList before Dispose closes this
         ' dialog; CInt expects a numeric operador_id.
