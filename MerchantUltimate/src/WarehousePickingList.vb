@@ -61,8 +61,8 @@ Public Class WarehousePickingList
 
         ' cont counts distinct orders. The status columns count joined detail rows, not orders.
         ' avance is the number of detail rows in Empacado, Embarcado, Cancelado, Devuelto or
-        ' Garantia, divided by cont, times 100. FORMAT returns it as text with 2 decimals, e.g. 3
-        ' such rows over 4 orders gives "75.00". Because the joins are inner joins, an order with
+        ' Garantia, divided by all detail rows, times 100. FORMAT returns it as text with 2 decimals,
+        ' e.g. 3 such rows out of 4 gives "75.00". Because the joins are inner joins, an order with
         ' no matching customer, product, supplier, warehouse or user row is left out.
         MyCmd.CommandText = "SELECT
 	                            pl.batch,
@@ -77,7 +77,7 @@ Public Class WarehousePickingList
 	                            COUNT( CASE WHEN sos.status_name = 'Impresa' THEN 1 ELSE NULL END ) AS 'Impresos',
 	                            COUNT( CASE WHEN sos.status_name = 'Empacado' THEN 1 ELSE NULL END ) AS 'Empacados',
 	                            COUNT( CASE WHEN sos.status_name = 'Embarcado' THEN 1 ELSE NULL END ) AS 'Embarcados',
-	                            format((COUNT( CASE WHEN sos.status_name = 'Empacado' OR sos.status_name = 'Embarcado' OR sos.status_name = 'Cancelado' OR sos.status_name = 'Devuelto' OR sos.status_name = 'Garantia'  THEN 1 ELSE NULL END ) / count( DISTINCT sod.sale_order_id )) * 100,2) as 'avance'
+	                            format((COUNT( CASE WHEN sos.status_name = 'Empacado' OR sos.status_name = 'Embarcado' OR sos.status_name = 'Cancelado' OR sos.status_name = 'Devuelto' OR sos.status_name = 'Garantia'  THEN 1 ELSE NULL END ) / COUNT(*)) * 100,2) as 'avance'
                             FROM
 	                            picking_list AS pl
 	                            INNER JOIN sale_order_detail AS sod ON ( sod.sale_order_id = pl.sale_order_id )
