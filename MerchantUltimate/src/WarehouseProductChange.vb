@@ -70,9 +70,13 @@ Public Class WarehouseProductChange
         Dim location_id As Integer = CInt(LocationNameCB.SelectedValue.ToString)
         Dim _stock_actual, _stock_new As Integer
         Dim comments As String = CommentsTxt.Text
-        ' Stock is taken from the figure shown when Validar was clicked, not read again before
-        ' saving.
-        _stock_actual = CInt(CurrentStockTxt.Text)
+        ' Stock is read again before saving, not taken from the figure shown when Validar was
+        ' clicked.
+        _stock_actual = _getStockbyLocation(product_idORG, location_id, qty_requested)
+        If _stock_actual < qty_requested Then
+            MsgBox("Back Off!!! ...El sku que intenta cambiar no tiene suficiente stock")
+            Exit Sub
+        End If
         Dim _cpp1n, _cpp2n, _cpp3n As Decimal
         _cpp1n = CDec(CPP1NewTxt.Text)
         _cpp2n = CDec(CPP2NewTxt.Text)
@@ -84,7 +88,7 @@ Public Class WarehouseProductChange
             Exit Sub
         Else
             'Funcion para agregar al stock al nuevo sku
-            If _ProductStockUpdate(product_idNew, qty_requested, 9, "0", comments, location_id, location_id) = False Then
+            If _ProductStockUpdate(product_idNew, _getStockbyLocation(product_idNew, location_id, qty_requested) + qty_requested, 9, "0", comments, location_id, location_id) = False Then
                 MsgBox("UPS! algo salio mal... pero no te preocupes, un ejercito de simios voladores ya fue alertado y pronto lo resolveran.", MsgBoxStyle.Critical, "Error")
                 Exit Sub
             Else
