@@ -11,13 +11,14 @@ Public Class WarehousePurchaseOrderRecLocationList
             .DataSource = ds_whlist.Tables(0)
             .DisplayMember = "location_ref_name"
             .ValueMember = "location_id"
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim location As String
         ' SelectedValue holds location_id because ValueMember is set on load.
+        If WarehouseIdCB.SelectedValue Is Nothing Then Exit Sub
         location = WarehouseIdCB.SelectedValue.ToString()
         WarehousePurchaseOrderForm.location_id = CInt(location)
         Me.Dispose()
