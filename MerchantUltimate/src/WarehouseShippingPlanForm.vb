@@ -65,7 +65,7 @@ Public Class WarehouseShippingPlanForm
             Exit Sub
         End If
 
-        Dim sr As New StreamReader(filename)
+        Using sr As New StreamReader(filename)
         Dim currentRow As String = ""
 
         If File.Exists(filename) Then
@@ -109,6 +109,7 @@ Public Class WarehouseShippingPlanForm
 
             End While
         End If
+        End Using
 
         ' AllowUserToAddRows is off, so RowCount is exactly the number of imported items.
         GroupBox2.Text = "Items: " & DataGridView1.RowCount
@@ -137,14 +138,23 @@ Public Class WarehouseShippingPlanForm
         SourceID = SourceListCB.SelectedValue
         ShipmentID = ShipmentIDTxt.Text
         Comments = CommentsTxt.Text
-        ' These two lists start with no selection, so SelectedItem is Nothing and ToString throws
-        ' unless the line and final site are picked first.
+        ' These two lists start with no selection, so the save stops with a message unless the
+        ' line and final site are picked first.
+        If TransportNameCB.SelectedItem Is Nothing OrElse DestinationFListCB.SelectedItem Is Nothing Then
+            MsgBox("Seleccione la linea de transporte y el destino final", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         TransportName = TransportNameCB.SelectedItem.ToString
         FinalDestination = DestinationFListCB.SelectedItem.ToString
 
 
         If Len(ShipmentID) < 4 Then
             MsgBox("Escriba el ID de Envio de la plataforma", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+
+        If Not File.Exists(fileName) Then
+            MsgBox("Importe el archivo CSV antes de guardar", MsgBoxStyle.Critical)
             Exit Sub
         End If
 
