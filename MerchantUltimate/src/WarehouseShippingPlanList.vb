@@ -95,7 +95,7 @@ Public Class WarehouseShippingPlanList
             For p = 0 To searchParts.Length - 1
                 If p > 0 Then search_ma &= ","
                 search_ma &= "@sid" & p
-                cmd.Parameters.AddWithValue("@sid" & p, searchParts(p))
+                cmd.Parameters.AddWithValue("@sid" & p, searchParts(p).Trim())
             Next
             cmd.CommandText += " AND (sph.shipment_id IN (" & search_ma & ")) "
             cmd.CommandText += " OR (sph.shipment_id IN (" & search_ma & ")) "
@@ -269,7 +269,7 @@ Public Class WarehouseShippingPlanList
     Private Sub DataGridView1_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
         If e.ColumnIndex = 8 Then
             Dim row As DataGridViewRow = DataGridView1.Rows(e.RowIndex)
-            Dim valor1 As String = row.Cells(14).Value.ToString()
+            Dim valor1 As String = row.Cells(17).Value.ToString()
 
             If valor1 = "Changed" Then
                 ' Aplica el formato que necesitas aquí
@@ -284,9 +284,9 @@ Public Class WarehouseShippingPlanList
 
     Private Sub DataGridView1_CellMouseEnter(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellMouseEnter
         If e.ColumnIndex = 8 AndAlso e.RowIndex >= 0 Then
-            Dim status As String = DataGridView1.Rows(e.RowIndex).Cells(14).Value.ToString()
+            Dim status As String = DataGridView1.Rows(e.RowIndex).Cells(17).Value.ToString()
             If status = "Changed" Then
-                Dim newDate As String = DataGridView1.Rows(e.RowIndex).Cells(15).Value.ToString()
+                Dim newDate As String = DataGridView1.Rows(e.RowIndex).Cells(18).Value.ToString()
                 Dim cellRect As Rectangle = DataGridView1.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False)
                 Dim tooltipPosition As Point = DataGridView1.PointToScreen(New Point(cellRect.X, cellRect.Y))
                 ' ToolTip.Show takes milliseconds, so 2000 keeps the tip up for 2 seconds.
