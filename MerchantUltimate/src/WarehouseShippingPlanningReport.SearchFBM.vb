@@ -402,7 +402,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									SUM(CASE WHEN sod.date_add >= CURDATE() - INTERVAL 4 WEEK THEN sod.quantity ELSE 0 END) AS 'sum_meli',
 
 								(
-									SUM(CASE WHEN sod.date_add >= CURDATE() - INTERVAL 4 WEEK THEN sod.quantity ELSE 0 END) * 100 / ( SELECT SUM(sod_inner.quantity)
+									SUM(CASE WHEN sod.date_add >= CURDATE() - INTERVAL 4 WEEK THEN sod.quantity ELSE 0 END) * 100 / ( SUM(CASE WHEN sod.date_add >= CURDATE() - INTERVAL 4 WEEK THEN sod.quantity ELSE 0 END) + IFNULL(( SELECT SUM(sod_inner.quantity)
 											FROM sale_order_detail AS sod_inner
 											INNER JOIN sale_order_header AS soh_inner 
 													ON soh_inner.sale_order_id = sod_inner.sale_order_id
@@ -411,7 +411,7 @@ Partial Public Class WarehouseShippingPlanningReport
 													AND soh_inner.sale_order_type_id IN (1,3)
 													AND sod_inner.date_add >= CURDATE() - INTERVAL 4 WEEK
 													AND soh_inner.customer_id != 27
-													AND sod_inner.product_id = sod.product_id)
+													AND sod_inner.product_id = sod.product_id),0) )
 								) as 'percent_meli'				
 				
 						
@@ -470,7 +470,7 @@ Partial Public Class WarehouseShippingPlanningReport
         DataGridView1.AutoGenerateColumns = False
         ' ColumnCount creates plain text columns first. The checkbox inserted at index 0 then
         ' shifts them, so every index below is counted after that shift and starts at 1.
-        DataGridView1.ColumnCount = 44
+        DataGridView1.ColumnCount = 43
 
         'first column with checkboxes
         Dim ColumnCheckBox As New DataGridViewCheckBoxColumn()
