@@ -417,7 +417,7 @@ Partial Class WarehouseShippingPlanningReport
 								SUM(CASE WHEN sod.date_add >= CURDATE() - INTERVAL 4 WEEK THEN sod.quantity ELSE 0 END) AS 'sum_amazon',
 
 								(
-									SUM(CASE WHEN sod.date_add >= CURDATE() - INTERVAL 4 WEEK THEN sod.quantity ELSE 0 END) * 100 / ( SELECT SUM(sod_inner.quantity)
+									SUM(CASE WHEN sod.date_add >= CURDATE() - INTERVAL 4 WEEK THEN sod.quantity ELSE 0 END) * 100 / ( SUM(CASE WHEN sod.date_add >= CURDATE() - INTERVAL 4 WEEK THEN sod.quantity ELSE 0 END) + IFNULL(( SELECT SUM(sod_inner.quantity)
 											FROM sale_order_detail AS sod_inner
 											INNER JOIN sale_order_header AS soh_inner 
 													ON soh_inner.sale_order_id = sod_inner.sale_order_id
@@ -426,7 +426,7 @@ Partial Class WarehouseShippingPlanningReport
 													AND soh_inner.sale_order_type_id IN (1,3)
 													AND sod_inner.date_add >= CURDATE() - INTERVAL 4 WEEK
 													AND soh_inner.customer_id != 53
-													AND sod_inner.product_id = sod.product_id)
+													AND sod_inner.product_id = sod.product_id),0))
 								) as 'percent_amazon'				
 				
 						
