@@ -57,7 +57,7 @@ Partial Public Class WarehouseShippingPlanningReport
                         ' Empty cells still write an empty field, so every row keeps the header's
                         ' column count.
                         Dim cellValue As Object = If(row.Cells(i).Value, String.Empty)
-                        writer.Write(cellValue)
+                        writer.Write(Convert.ToString(cellValue).Replace(",", ";"))
                     Next
                     writer.WriteLine()
                 End If
