@@ -139,6 +139,7 @@ Public Class WarehouseStockTake
                 Using dad As OleDbDataAdapter = New OleDbDataAdapter("SELECT * FROM [LocationDB.csv]", sConnectionString)
                     dad.Fill(ds1)
                 End Using
+                LocationNameCB.Items.Clear()
                 For Each row As DataRow In ds1.Tables(0).Rows
                     ' LocationDB.csv columns: 0 warehouse, 1 aisle, 2 x, 3 y (level), 4 z. The
                     ' names built below follow the same part order as the online query for each
@@ -435,6 +436,8 @@ Public Class WarehouseStockTake
                         End If
 
 
+                    Else
+                        _LoadPreviusLocationData(Me.LocationTXT.Text)
                     End If
                 End If
                 LocationTXT.ReadOnly = True
@@ -824,7 +827,7 @@ Public Class WarehouseStockTake
         __cmd_delete.CommandText = "DELETE FROM stocktake_detail WHERE stocktake_id = @stocktake_id AND location_name = @location_name;"
         __cmd_delete.Parameters.AddWithValue("@stocktake_id", _stocktake_id)
         __cmd_delete.Parameters.AddWithValue("@location_name", _location_name)
-        _InsertUpdateData(__cmd_delete)
+        If ChkOffline.Checked = False Then _InsertUpdateData(__cmd_delete)
 
         For Each row As DataGridViewRow In DataGridView1.Rows
             Dim location_name As String = row.Cells("location_name").Value.ToString
@@ -985,14 +988,16 @@ Public Class WarehouseStockTake
 
 
             ' Only ProductDB and LocationDB are checked, not AisleDB. On a missing file the method
-            ' returns without loading dssample and without unticking the box.
+            ' unticks the box and returns without loading dssample.
             If ProductsDBFileExists = False Then
                 MsgBox("No se puede habilitar modo Offline, ProductDB no encontrado", 48)
+                ChkOffline.Checked = False
                 Exit Sub
             End If
 
             If LocationDBFileExists = False Then
                 MsgBox("No se puede habilitar modo Offline, LocationsDB no encontrado", 48)
+                ChkOffline.Checked = False
                 Exit Sub
             End If
 
