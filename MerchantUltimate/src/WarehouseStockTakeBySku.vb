@@ -37,7 +37,7 @@ Public Class WarehouseStockTakeBySku
 	                                p.codebar 
                                 FROM
 	                                product AS p
-                                WHERE (p.codebar = '" & _searchEscaped & "') OR (p.product_id = '" & _searchEscaped & "') OR (p.seller_sku = '" & _searchEscaped & "')"
+                                WHERE (p.codebar = '" & _searchEscaped & "') OR (CAST(p.product_id AS CHAR) = '" & _searchEscaped & "') OR (p.seller_sku = '" & _searchEscaped & "')"
                 ds = _GetDataSet(Sql, "ds1")
                 numrows = ds.Tables(0).Rows.Count
 
