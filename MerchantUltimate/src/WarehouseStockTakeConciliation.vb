@@ -76,7 +76,8 @@ Public Class WarehouseStockTakeConciliation
 
             Cmd.CommandText = "SELECT `name`,warehouse_id,stocktake_status_id FROM stocktake_header WHERE stocktake_id = " & stocktake_id & ";"
             stockTake = _GetDataSet(Cmd, "ds_1")
-            ' Exactly one header row is expected for the selected id.
+            ' The placeholder id 0 has no header row. Any other selected id has exactly one.
+            If stockTake.Tables(0).Rows.Count = 0 Then Exit Sub
             stockTakeName = stockTake.Tables(0).Rows(0)("name")
             warehouseID = stockTake.Tables(0).Rows(0)("warehouse_id")
             stockTakeStatusID = stockTake.Tables(0).Rows(0)("stocktake_status_id")
@@ -548,6 +549,9 @@ Public Class WarehouseStockTakeConciliation
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
+        ' The whole count is loaded first, so the rows confirmed and processed are all of it.
+        SearchTxt.Text = ""
+        _SearchGroupedBySku()
 
         Dim msgb = MsgBox("Confirmar si desea aplicar estos cambios al inventrio", MsgBoxStyle.YesNo, "Aviso")
 
@@ -944,9 +948,11 @@ Public Class WarehouseStockTakeConciliation
     End Sub
 
     Private Sub LevelCB_SelectedValueChanged(sender As Object, e As EventArgs) Handles LevelCB.SelectedValueChanged
-        ' This runs only in state 2. Binding LocationListCB below fires its own change event
-        ' before FlagLbl becomes 3, so no location search runs during the bind.
-        If FlagLbl.Text = 2 Then
+        ' This runs in state 2 or 3. The state is set back to 2 first, so binding LocationListCB
+        ' below fires its own change event before FlagLbl becomes 3 and no location search runs
+        ' during the bind.
+        If FlagLbl.Text >= 2 AndAlso LevelCB.SelectedItem IsNot Nothing Then
+            FlagLbl.Text = 2
             Dim warehouse_id As Integer
             Dim aisle As String
             Dim level As String
@@ -1027,7 +1033,11 @@ Public Class WarehouseStockTakeConciliation
     Private Sub _PreviusLocation()
         Dim current_locationID = LocationListCB.SelectedIndex
         Try
-            LocationListCB.SelectedIndex = (current_locationID - 1)
+            If current_locationID > 0 Then
+                LocationListCB.SelectedIndex = (current_locationID - 1)
+            Else
+                MsgBox("No hay mas ubicaciones en la lista")
+            End If
         Catch ex As Exception
             MsgBox("No hay mas ubicaciones en la lista")
         End Try
