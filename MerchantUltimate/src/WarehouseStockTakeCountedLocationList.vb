@@ -77,9 +77,9 @@ Public Class WarehouseStockTakeCountedLocationList
         Dim _NoConteo As Integer
         Dim _stocktake_id As Integer
 
-        _stocktake_id = StockTakeIDCB.SelectedValue
+        _stocktake_id = DataGridView1.CurrentRow.Cells("stocktake_id").Value
 
-        ' An id of 0 means the '---' entry is selected.
+        ' An id of 0 means the row's location has no count in the selected stock-take.
         If _stocktake_id = "0" Then
             MsgBox("Mijo, esta ubicacion no tiene conteo, no hay nada que mostrar")
         Else
