@@ -27,6 +27,9 @@ Public Class WarehouseStockTakeDetailByCounting
         ' The flag is set only after binding, so the SelectedValueChanged events raised by setting
         ' DataSource and SelectedIndex during load are ignored.
         FlagLBL.Text = 1
+        If ds_userinfo.Tables(0).Rows(0).Item("warehouse_id") <> 0 Then
+            WarehouseIdCB_SelectedValueChanged(WarehouseIdCB, EventArgs.Empty)
+        End If
     End Sub
 
     Private Sub WarehouseIdCB_SelectedValueChanged(sender As Object, e As EventArgs) Handles WarehouseIdCB.SelectedValueChanged
@@ -55,7 +58,7 @@ Public Class WarehouseStockTakeDetailByCounting
                     .DataSource = dt.Tables(0)
                     .DisplayMember = "stocktake_name"
                     .ValueMember = "stocktake_id"
-                    .SelectedIndex = 0
+                    If .Items.Count > 0 Then .SelectedIndex = 0
                 End With
 
                 'Carga los datos en ubicaciones
