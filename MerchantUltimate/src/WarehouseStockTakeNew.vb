@@ -47,11 +47,21 @@ Public Class WarehouseStockTakeNew
 
         Dim warehouse_id As Integer = WarehouseIdCB.SelectedValue
         Dim user_id As Integer = MDIParent1.UserID_lbl.Text
-        Dim no_count As Integer = NoCountCB.SelectedItem
+        Dim no_count As Integer = Val(CStr(NoCountCB.SelectedItem))
         Dim name As Object = StockTakeNameTxt.Text
         Dim comments As Object = StockTakeCommentsTxt.Text
         Dim stocktake_type As Integer = StockTakeTypeCB.SelectedValue
         Dim rel_stktk As Integer
+
+        If warehouse_id = 0 Then
+            MsgBox("Seleccione un almacen", MsgBoxStyle.Critical, "Aviso")
+            Return
+        End If
+
+        If no_count = 0 Then
+            MsgBox("Seleccione el numero de conteo", MsgBoxStyle.Critical, "Aviso")
+            Return
+        End If
 
         If _Exist(warehouse_id, no_count) = True Then
             MsgBox("No se puede crear, ya existe el mismo numero de conteo para ese almacen", MsgBoxStyle.Critical, "Aviso")
