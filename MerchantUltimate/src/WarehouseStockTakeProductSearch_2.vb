@@ -166,6 +166,8 @@ Public Class WarehouseStockTakeProductSearch_2
         Dim upcStr As String
         Dim rowIndexStr As String
 
+        If e.RowIndex < 0 Then Exit Sub
+
         SourceFormStr = Me.SourceFormLbl.Text
         rowIndexStr = Me.GridRowIndexLbl.Text
 
