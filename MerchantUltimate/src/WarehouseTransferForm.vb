@@ -661,9 +661,14 @@ Public Class WarehouseTransferForm
             Dim line_id As Integer = DataGridView1.Rows(i).Cells("line_id").Value
             Dim source_location As Integer = DataGridView1.Rows(i).Cells("source_location_id").Value
             Dim destination_location As Integer = DataGridView1.Rows(i).Cells("destination_location_id").Value
+            ' Lines for the same product and source are checked against their combined quantity.
+            Dim li_total_qty As Integer = 0
+            For k As Integer = 0 To i
+                If CInt(DataGridView1.Rows(k).Cells("product_id").Value) = prod_id AndAlso CInt(DataGridView1.Rows(k).Cells("source_location_id").Value) = source_location Then li_total_qty += CInt(DataGridView1.Rows(k).Cells("quantity").Value)
+            Next
             '    VALIDATE STOCK
             If ds_userinfo.Tables(0).Rows(0).Item("warehouse_changestock") = 1 Then
-                If _inStock(prod_id, source_location, qty) Then
+                If _inStock(prod_id, source_location, li_total_qty) Then
                     '  validation succes
                 Else
                     MsgBox("No se puede realizar esta transferencia porque no hay suficiente inventario en el origen: " + seller_sku, vbOKOnly)
