@@ -44,9 +44,9 @@ Public Class WarehouseTransferList
             ' beside the ones defined here.
             DataGridView1.AutoGenerateColumns = False
 
-            ' Nine text columns plus the checkbox inserted at index 0 give ten columns, indices 0
-            ' to 9. The text columns shift to 1–9, which is why index 9 is valid below.
-            DataGridView1.ColumnCount = 9
+            ' Ten text columns plus the checkbox inserted at index 0 give eleven columns, indices 0
+            ' to 10. The text columns shift to 1–10, which is why index 10 is valid below.
+            DataGridView1.ColumnCount = 10
 
             Dim checkboxColumn As New DataGridViewCheckBoxColumn
             checkboxColumn.HeaderText = ""
@@ -86,35 +86,35 @@ Public Class WarehouseTransferList
             DataGridView1.Columns(5).ReadOnly = True
 
 
-            DataGridView1.Columns(5).Name = "source_location_reference"
-            DataGridView1.Columns(5).HeaderText = "Origen"
-            DataGridView1.Columns(5).DataPropertyName = "source_location_reference"
-            DataGridView1.Columns(5).Width = 70
-            DataGridView1.Columns(5).ReadOnly = True
-
-            DataGridView1.Columns(6).Name = "destination_location_reference"
-            DataGridView1.Columns(6).HeaderText = "Destino"
-            DataGridView1.Columns(6).DataPropertyName = "destination_location_reference"
+            DataGridView1.Columns(6).Name = "source_location_reference"
+            DataGridView1.Columns(6).HeaderText = "Origen"
+            DataGridView1.Columns(6).DataPropertyName = "source_location_reference"
             DataGridView1.Columns(6).Width = 70
             DataGridView1.Columns(6).ReadOnly = True
 
-            DataGridView1.Columns(7).Name = "date_created"
-            DataGridView1.Columns(7).HeaderText = "Creacion"
-            DataGridView1.Columns(7).DataPropertyName = "date_created"
+            DataGridView1.Columns(7).Name = "destination_location_reference"
+            DataGridView1.Columns(7).HeaderText = "Destino"
+            DataGridView1.Columns(7).DataPropertyName = "destination_location_reference"
             DataGridView1.Columns(7).Width = 70
             DataGridView1.Columns(7).ReadOnly = True
 
-            DataGridView1.Columns(8).Name = "comments"
-            DataGridView1.Columns(8).HeaderText = "Comentarios"
-            DataGridView1.Columns(8).DataPropertyName = "comments"
+            DataGridView1.Columns(8).Name = "date_created"
+            DataGridView1.Columns(8).HeaderText = "Creacion"
+            DataGridView1.Columns(8).DataPropertyName = "date_created"
             DataGridView1.Columns(8).Width = 70
             DataGridView1.Columns(8).ReadOnly = True
 
-            DataGridView1.Columns(9).Name = "user_fullname"
-            DataGridView1.Columns(9).HeaderText = "CreadoPor"
-            DataGridView1.Columns(9).DataPropertyName = "user_fullname"
+            DataGridView1.Columns(9).Name = "comments"
+            DataGridView1.Columns(9).HeaderText = "Comentarios"
+            DataGridView1.Columns(9).DataPropertyName = "comments"
             DataGridView1.Columns(9).Width = 70
             DataGridView1.Columns(9).ReadOnly = True
+
+            DataGridView1.Columns(10).Name = "user_fullname"
+            DataGridView1.Columns(10).HeaderText = "CreadoPor"
+            DataGridView1.Columns(10).DataPropertyName = "user_fullname"
+            DataGridView1.Columns(10).Width = 70
+            DataGridView1.Columns(10).ReadOnly = True
 
             DataGridView1.DataSource = mSQLDtsp.Tables(0)
 
