@@ -339,9 +339,9 @@ Public Class WarehouseWeeklyDemandExctractionsReport
 
         For i As Integer = 0 To RowCount Step 1
             If CBool(DataGridView1.Rows(i).Cells("chk").Value) Then
-                Container = DataGridView1.Rows(i).Cells("location_name").Value
-                Pedimento = DataGridView1.Rows(i).Cells("pedimento").Value
-                Reference = DataGridView1.Rows(i).Cells("reference").Value
+                Container = Convert.ToString(DataGridView1.Rows(i).Cells("location_name").Value)
+                Pedimento = Convert.ToString(DataGridView1.Rows(i).Cells("pedimento").Value)
+                Reference = Convert.ToString(DataGridView1.Rows(i).Cells("reference").Value)
                 Product_id = DataGridView1.Rows(i).Cells("product_id").Value
                 CantExt = DataGridView1.Rows(i).Cells("CantExt").Value
                 UserID = My.Forms.MDIParent1.UserID_lbl.Text
