@@ -83,6 +83,7 @@ Partial Public Class WarehouseDeliveryOrderList
                             ' _printLabel_Laser call.
                             _downloadB64_WMLabel_BETA(so_id, reference_order_number, product_id, seller_sku, quantity)
                         Case 80, 103
+                            carrier_name = row.Cells("carrier_name").Value & ""
                             If _download_CSLabel(so_id, reference_order_number, row.Cells("product_id").Value, row.Cells("seller_sku").Value, row.Cells("quantity").Value, "---", row.Cells("customer_id").Value, carrier_name) Then
                                 _printLabel_Laser(so_id, 2, "1-1", False)
                             End If
@@ -131,6 +132,9 @@ Partial Public Class WarehouseDeliveryOrderList
     ''' come from CurrentRow, not from e.RowIndex.
     ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then
+            Return
+        End If
         If e.ColumnIndex = 2 Then
             Dim id_order As Integer = DataGridView1.CurrentRow.Cells("sale_order_id").Value
             SaleOrderDetailForm.SaleOrderDetailIdLBL.Text = DataGridView1.CurrentRow.Cells("sale_order_detail_id").Value
