@@ -307,7 +307,7 @@ Public Class WarehouseOldOrders
 		                                    sale_order_header AS soh
                                        INNER JOIN picking_list as pk on pk.sale_order_id = soh.sale_order_id
                                     WHERE
-	                                    soh.tracking_number = @tracking_number or soh.shipping_id_number = @tracking_number 
+	                                    (soh.tracking_number = @tracking_number or soh.shipping_id_number = @tracking_number) 
 											and soh.date_add >=(DATE_SUB(CURDATE(), INTERVAL 10 day));"
                         cmd_soh.Parameters.AddWithValue("@tracking_number", TrackingNumber)
 
