@@ -456,9 +456,9 @@ Public Class WarehouseValidaEmpacado
                                     Exit Sub
                                 End If
 
-                                ' The match is exact, so only these four spellings stop the scan
-                                ' on this path. The main path below also stops on "REFUNDED".
-                                If shipping_status = "CANCELED" Or shipping_status = "canceled" Or shipping_status = "cancelled" Or shipping_status = "CLOSED" Then
+                                ' The match is exact, so only these five spellings stop the scan
+                                ' on this path, the same ones as the main path below.
+                                If shipping_status = "CANCELED" Or shipping_status = "canceled" Or shipping_status = "cancelled" Or shipping_status = "CLOSED" Or shipping_status = "REFUNDED" Then
                                     Throw New Exception("Pedido Cancelado MKP")
                                 End If
 
@@ -1118,8 +1118,8 @@ Public Class WarehouseValidaEmpacado
                 sqlCmd.CommandText &= " AND (i.date_created like CONCAT('%', @fecha_ini, '%'))"
                 searchParams.Add(New MySqlParameter("@fecha_ini", vFechaIni))
             Else
-                ' The end day is excluded: Desde D and Hasta D+2 cover D and D+1 only.
-                sqlCmd.CommandText &= " AND (i.date_created >= @fecha_ini AND i.date_created < @fecha_fin)"
+                ' The end day is included: Desde D and Hasta D+2 cover D through D+2.
+                sqlCmd.CommandText &= " AND (i.date_created >= @fecha_ini AND i.date_created < DATE_ADD(@fecha_fin, INTERVAL 1 DAY))"
                 searchParams.Add(New MySqlParameter("@fecha_ini", vFechaIni))
                 searchParams.Add(New MySqlParameter("@fecha_fin", vFechaFin))
             End If
