@@ -591,7 +591,7 @@ Public Class WarehouseStockTake
                                                 p.quantity_label
                                             FROM
 	                                            product AS p
-                                            WHERE (p.codebar = @code_bar) OR (p.product_id = @code_bar) OR (p.seller_sku = @code_bar)"
+                                            WHERE (p.codebar = @code_bar) OR (CAST(p.product_id AS CHAR) = @code_bar) OR (p.seller_sku = @code_bar)"
                         cmd.Parameters.AddWithValue("@code_bar", code_bar)
 
                         Dim ds1 As DataSet = _GetDataSet(cmd, "ds1")
@@ -742,7 +742,7 @@ Public Class WarehouseStockTake
                                                 p.quantity_label
                                             FROM
 	                                            product AS p
-                                            WHERE (p.codebar = @code_bar) OR (p.product_id = @code_bar) OR (p.seller_sku = @code_bar)"
+                                            WHERE (p.codebar = @code_bar) OR (CAST(p.product_id AS CHAR) = @code_bar) OR (p.seller_sku = @code_bar)"
                     cmd.Parameters.AddWithValue("@code_bar", code_bar)
 
                     Dim ds1 As DataSet = _GetDataSet(cmd, "ds1")
