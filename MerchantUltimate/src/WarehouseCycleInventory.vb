@@ -183,7 +183,7 @@ Public Class WarehouseCycleInventory
 	                                            FROM product_location AS pl 
 	                                            WHERE pl.location_id = " & location_id & " 
 	                                            GROUP BY pl.product_id ) AS c ON (c.product_id = p.product_id)
-                                            WHERE (p.codebar = @input_sku) OR (p.product_id = @input_sku) OR (p.seller_sku = @input_sku)"
+                                            WHERE (p.codebar = @input_sku) OR (CAST(p.product_id AS CHAR) = @input_sku) OR (p.seller_sku = @input_sku)"
                             SQLCommand2.Parameters.AddWithValue("@input_sku", input_sku)
                             ' When several products match the code, the first returned row is
                             ' used. No match plays the error sound and adds no row.
