@@ -23,7 +23,7 @@ Public Class WarehouseKardex
 
         ' The product is typed as its id, seller sku or codebar.
         Dim cmdProduct As New MySqlConnector.MySqlCommand
-        cmdProduct.CommandText = "SELECT product_id, seller_sku, product_name FROM product WHERE product_id = @search OR seller_sku = @search OR codebar = @search LIMIT 1"
+        cmdProduct.CommandText = "SELECT product_id, seller_sku, product_name FROM product WHERE CAST(product_id AS CHAR) = @search OR seller_sku = @search OR codebar = @search LIMIT 1"
         cmdProduct.Parameters.AddWithValue("@search", SearchTxt.Text.Trim)
         Dim dtProduct As DataTable = _GetDataTable(cmdProduct)
         If dtProduct Is Nothing Then
