@@ -184,6 +184,23 @@ Public Class WarehouseTests
         f.Close()
     End Sub
 
+    ' "Guia" on a ticked Claro Shop (80) line: the label is asked for with the line's carrier
+    ' and kept in guias.
+    <Fact>
+    Public Sub GuiaAsksClaroShopForTheLabelWithTheRowsCarrier()
+        NewOrder(80, "")
+        Dim f As New WarehouseDeliveryOrderList
+        f.Show()
+        f.SearchTxt.Text = CStr(so)
+        Answering(Sub() f.Button3.PerformClick())
+        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
+
+        Answering(Sub() f.BtnPrintLabel.PerformClick())
+
+        Assert.Contains("FEDEX", PdfText(IO.File.ReadAllBytes("C:\MerchantExport\guias\" & so & ".pdf"), 1))
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub AplicarWritesTheResultOfTheTickedRowToTheLog()
         NewOrder(23, "")
