@@ -158,6 +158,22 @@ Public Class InventoryFormsTests
         Assert.Equal("2", Sql("SELECT quantity FROM product_location WHERE product_id = @p0 AND location_id = 430", id))
     End Sub
 
+    ' Nuevo Conteo left on the "---" of Almacen, or of No.Conteo, creates no count.
+    <Fact>
+    Public Sub NewCountIsNotCreatedOnThePlaceholderWarehouseOrCount()
+        Using New Dialogs
+            Dim f = Open(Forms.WarehouseStockTakeNew)
+            f.NoCountCB.SelectedItem = 1
+            f.StockTakeTypeCB.SelectedValue = 3
+            f.StockTakeNameTxt.Text = sku
+            Raise(f, "Button1_Click", f, EventArgs.Empty)
+            f.WarehouseIdCB.SelectedValue = 51
+            f.NoCountCB.SelectedItem = "---"
+            Raise(f, "Button1_Click", f, EventArgs.Empty)
+        End Using
+        Assert.Equal("0", Sql("SELECT COUNT(*) FROM stocktake_header WHERE name = @p0", sku))
+    End Sub
+
     ' What InventoryList reads back for the folio.
     <Fact>
     Public Sub NewCaptureIsSavedUnderItsFolio()
