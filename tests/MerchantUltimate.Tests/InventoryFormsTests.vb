@@ -174,6 +174,28 @@ Public Class InventoryFormsTests
         Assert.Equal("0", Sql("SELECT COUNT(*) FROM stocktake_header WHERE name = @p0", sku))
     End Sub
 
+    ' Ubicacion capturada in CTI: a location saved with 2 pieces, entered again and saved with one
+    ' more scan, keeps the 2.
+    <Fact>
+    Public Sub CapturedLocationSavedAgainKeepsItsEarlierCount()
+        Dim stocktake As String = Sql("INSERT INTO stocktake_header (name, warehouse_id, count, stocktake_type_id) VALUES (@p0, 34, 1, 3); SELECT LAST_INSERT_ID()", sku)
+        Sql("INSERT INTO stocktake_detail (stocktake_id, location_name, product_id, quantity) VALUES (@p0, 'C-1-1-1', @p1, 2)", stocktake, id)
+        ' A window of its own, left open: Mono still paints an MDI child after it is disposed.
+        Dim f = New Global.MerchantUltimate.WarehouseStockTake
+        f.WarehouseIDLbl.Text = "34"
+        f.StockTakeIdLbl.Text = stocktake
+        f.NoCountTxt.Text = "1"
+        f.StockTakeTypeIDLbl.Text = "3"
+        f.Show()
+        f.LocationTXT.Text = "C-1-1-1"
+        Raise(f, "LocationTXT_KeyPress", f, New KeyPressEventArgs(ChrW(Keys.Return)))
+        For Each code In {sku, "000"}
+            f.SearchCodeBarTxt.Text = code
+            Raise(f, "SearchCodeBarTxt_KeyPress", f, New KeyPressEventArgs(ChrW(Keys.Return)))
+        Next
+        Assert.Equal("2|3", Sql("SELECT CONCAT(COUNT(*), '|', SUM(quantity)) FROM stocktake_detail WHERE stocktake_id = @p0 AND location_name = 'C-1-1-1'", stocktake))
+    End Sub
+
     ' What InventoryList reads back for the folio.
     <Fact>
     Public Sub NewCaptureIsSavedUnderItsFolio()
