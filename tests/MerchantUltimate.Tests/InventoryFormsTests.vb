@@ -196,6 +196,28 @@ Public Class InventoryFormsTests
         Assert.Equal("2|3", Sql("SELECT CONCAT(COUNT(*), '|', SUM(quantity)) FROM stocktake_detail WHERE stocktake_id = @p0 AND location_name = 'C-1-1-1'", stocktake))
     End Sub
 
+    ' OffLine ticked where its exported files are missing is unticked again, and a scan then finds
+    ' the product in the database.
+    <Fact>
+    Public Sub OfflineWithoutItsFilesIsUntickedAndTheScanStillAddsTheProduct()
+        ' A window of its own, left open: Mono still paints an MDI child after it is disposed.
+        Dim f = New Global.MerchantUltimate.WarehouseStockTake
+        f.WarehouseIDLbl.Text = "34"
+        f.StockTakeIdLbl.Text = "1"
+        f.NoCountTxt.Text = "1"
+        f.StockTakeTypeIDLbl.Text = "3"
+        f.Show()
+        Using New Dialogs
+            f.ChkOffline.Checked = True
+        End Using
+        Assert.False(f.ChkOffline.Checked)
+        f.LocationTXT.Text = "C-" & id
+        Raise(f, "LocationTXT_KeyPress", f, New KeyPressEventArgs(ChrW(Keys.Return)))
+        f.SearchCodeBarTxt.Text = sku
+        Raise(f, "SearchCodeBarTxt_KeyPress", f, New KeyPressEventArgs(ChrW(Keys.Return)))
+        Assert.Equal(CStr(id), Cell(f.DataGridView1, 0, "product_id"))
+    End Sub
+
     ' What InventoryList reads back for the folio.
     <Fact>
     Public Sub NewCaptureIsSavedUnderItsFolio()
