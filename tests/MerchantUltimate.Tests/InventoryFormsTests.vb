@@ -218,6 +218,25 @@ Public Class InventoryFormsTests
         Assert.Equal(CStr(id), Cell(f.DataGridView1, 0, "product_id"))
     End Sub
 
+    ' A closed count of Sydarex 2 with two products, 2 and 7 counted against 12 and 5 frozen. Aplicar
+    ' with the grid searched down to the first still books both and marks the count adjusted (4).
+    <Fact>
+    Public Sub ConciliationApplyBooksTheWholeCountWhenTheGridIsSearched()
+        Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, codebar) VALUES (@p0 + 1, 1, 'Producto prueba', @p1, @p1)", id, "T15-" & id)
+        Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 430, 12), (@p0 + 1, 430, 5)", id)
+        Dim stocktake As String = Sql("INSERT INTO stocktake_header (name, warehouse_id, stocktake_status_id, count, stocktake_type_id, comments, rel_id, user_id, date_created) VALUES (@p0, 51, 2, 1, 3, '', 0, 1, NOW()); SELECT LAST_INSERT_ID()", sku)
+        Sql("INSERT INTO stocktake_freeze (stocktake_id, product_id, quantity) VALUES (@p0, @p1, 12), (@p0, @p1 + 1, 5)", stocktake, id)
+        Sql("INSERT INTO stocktake_detail (stocktake_id, location_name, product_id, quantity) VALUES (@p0, 'C-1-1-1', @p1, 2), (@p0, 'C-1-1-1', @p1 + 1, 7)", stocktake, id)
+        Dim c = Open(Forms.WarehouseStockTakeConciliation)
+        c.StockTakeIDCB.SelectedValue = stocktake
+        c.SearchTxt.Text = sku
+        Using New Dialogs("Yes", "OK")
+            Raise(c, "Button1_Click", c, EventArgs.Empty)
+            Raise(c, "Button2_Click", c, EventArgs.Empty)
+        End Using
+        Assert.Equal("2|7|4", Sql("SELECT CONCAT(SUM(IF(product_id = @p0, quantity, 0)), '|', SUM(IF(product_id = @p0 + 1, quantity, 0)), '|', (SELECT stocktake_status_id FROM stocktake_header WHERE stocktake_id = @p1)) FROM product_location WHERE location_id = 430", id, stocktake))
+    End Sub
+
     ' What InventoryList reads back for the folio.
     <Fact>
     Public Sub NewCaptureIsSavedUnderItsFolio()
