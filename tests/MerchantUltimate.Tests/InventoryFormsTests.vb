@@ -237,6 +237,22 @@ Public Class InventoryFormsTests
         Assert.Equal("2|7|4", Sql("SELECT CONCAT(SUM(IF(product_id = @p0, quantity, 0)), '|', SUM(IF(product_id = @p0 + 1, quantity, 0)), '|', (SELECT stocktake_status_id FROM stocktake_header WHERE stocktake_id = @p1)) FROM product_location WHERE location_id = 430", id, stocktake))
     End Sub
 
+    ' Ubicaciones Contadas of a count of Sydarex 2 with nothing counted lists its one location
+    ' (C-1-1-1) as missing; double-clicking it says so instead of opening the detail.
+    <Fact>
+    Public Sub CountedLocationListSaysAnUncountedLocationHasNoCount()
+        Dim stocktake As String = Sql("INSERT INTO stocktake_header (name, warehouse_id, stocktake_status_id, count, stocktake_type_id, comments, rel_id, user_id, date_created) VALUES (@p0, 51, 2, 1, 1, '', 0, 1, NOW()); SELECT LAST_INSERT_ID()", sku)
+        Dim f = Open(Forms.WarehouseStockTakeCountedLocationList)
+        f.StockTakeIDCB.SelectedValue = stocktake
+        Raise(f, "Button1_Click", f, EventArgs.Empty)
+        Assert.Equal("C-1-1-1|0", Cell(f.DataGridView1, 0, "location_name") & "|" & Cell(f.DataGridView1, 0, "stocktake_id"))
+        f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells("location_name")
+        Using boxes As New Dialogs
+            Raise(f, "DataGridView1_CellDoubleClick", f.DataGridView1, New DataGridViewCellEventArgs(4, 0))
+            Assert.Equal({"Mijo, esta ubicacion no tiene conteo, no hay nada que mostrar"}, boxes.Shown)
+        End Using
+    End Sub
+
     ' What InventoryList reads back for the folio.
     <Fact>
     Public Sub NewCaptureIsSavedUnderItsFolio()
