@@ -386,4 +386,25 @@ Public Class InventoryFormsTests
         Assert.Equal("2030-01-12 09:30:00|EXT-1|-2", Sql("SELECT CONCAT(DATE_FORMAT(date_appointment_change, '%Y-%m-%d %H:%i:%s'), '|', external_reference, '|', DATEDIFF(date_appointment, date_appointment_change)) FROM shipping_plan_header WHERE shipping_plan_id = @p0", plan))
     End Sub
 
+    ' Cambio de Sku: Validar shows the code's 3 at CTI/GENERAL; Guardar takes the stock as it is on
+    ' saving (5, after another move) and adds the 2 moved to the new code's own 4 there.
+    <Fact>
+    Public Sub ProductChangeMovesTheQuantityOntoTheStockOfTheNewCode()
+        Stock()
+        Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku) VALUES (@p0 + 1, 1, 'Producto prueba', CONCAT(@p1, '-2'))", id, sku)
+        Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0 + 1, 398, 4)", id)
+        Dim f = Open(Forms.WarehouseProductChange)
+        f.ProductIDORGTxt.Text = CStr(id)
+        f.QuantityORGTxt.Text = "2"
+        f.LocationNameCB.SelectedValue = 398
+        f.Button2.PerformClick()
+        Assert.Equal("3", f.CurrentStockTxt.Text)
+        Sql("UPDATE product_location SET quantity = 5 WHERE product_id = @p0 AND location_id = 398", id)
+        f.ProductIDNewTxt.Text = CStr(id + 1)
+        Using New Dialogs
+            f.Button1.PerformClick()
+        End Using
+        Assert.Equal("3|6", Sql("SELECT CONCAT(SUM(IF(product_id = @p0, quantity, 0)), '|', SUM(IF(product_id = @p0 + 1, quantity, 0))) FROM product_location WHERE product_id IN (@p0, @p0 + 1) AND location_id = 398", id))
+    End Sub
+
 End Class
