@@ -407,4 +407,23 @@ Public Class InventoryFormsTests
         Assert.Equal("3|6", Sql("SELECT CONCAT(SUM(IF(product_id = @p0, quantity, 0)), '|', SUM(IF(product_id = @p0 + 1, quantity, 0))) FROM product_location WHERE product_id IN (@p0, @p0 + 1) AND location_id = 398", id))
     End Sub
 
+    ' Transferencias, Guardar: two lines of the code from SYDAREX/GENERAL, each within its 5 there
+    ' but 6 together, are refused before any stock moves; the transfer stays open.
+    <Fact>
+    Public Sub TransferWhoseLinesTogetherExceedTheStockMovesNothing()
+        Stock()
+        Dim t As Integer = ModelWarehouse._addTransferHeader("TR-" & id, "rack 1", 4, 398)
+        ModelWarehouse._addTransferDetailRow(t, id, 3, 4, 398)
+        ModelWarehouse._addTransferDetailRow(t, id, 3, 4, 398)
+        Dim f = Forms.WarehouseTransferForm
+        f.SourceLBL.Text = "0"
+        f.TransferIDTxt.Text = CStr(t)
+        Open(f)
+        Using boxes As New Dialogs("Yes", "OK")
+            f.Button1.PerformClick()
+            Assert.Contains("No se puede realizar esta transferencia porque no hay suficiente inventario en el origen: " & sku, boxes.Shown)
+        End Using
+        Assert.Equal("5|3|1", Sql("SELECT CONCAT(SUM(IF(location_id = 4, quantity, 0)), '|', SUM(IF(location_id = 398, quantity, 0)), '|', (SELECT current_status FROM transfer_header WHERE transfer_id = @p1)) FROM product_location WHERE product_id = @p0", id, t))
+    End Sub
+
 End Class
