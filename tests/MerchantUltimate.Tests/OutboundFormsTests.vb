@@ -261,4 +261,18 @@ Public Class OutboundFormsTests
         End Using
         list.Close()
     End Sub
+
+    ' Destrucción Fiscal, Buscar with no status chosen lists every status, as --Todos-- does; the
+    ' modification date shown is date_adjusted, which the detail's save sets.
+    <Fact>
+    Public Sub FiscalDestructionListWithNoStatusChosenShowsTheModificationDate()
+        Sql("INSERT INTO destruccion_fiscal_header (status_id, referencia_interna, user_id, date_adjusted) VALUES (3, @p0, 1, '2030-01-02 10:30:00')", tag)
+        Dim list = Forms.WarehouseFiscalDestructionList
+        list.Show()
+        list.DFStatusLB.ClearSelected()
+        list.SearchTxt.Text = tag
+        list.Button1.PerformClick()
+        Assert.Equal(tag & "|2030-01-02 10:30", list.DataGridView1.Rows(0).Cells("referencia_interna").Value & "|" & CDate(list.DataGridView1.Rows(0).Cells("fecha_modificacion").Value).ToString("yyyy-MM-dd HH:mm"))
+        list.Close()
+    End Sub
 End Class
