@@ -142,11 +142,11 @@ Public Class BitacoraCTI
         If Len(campo) > 3 Then
             Dim inParams As New List(Of String)
             Dim idx As Integer = 0
-            ' Each comma-separated piece becomes its own parameter and keeps any spaces around it.
+            ' Each comma-separated piece becomes its own parameter, without the spaces around it.
             ' "101,202" gives IN (@campo0,@campo1) on the three id columns.
             For Each valor As String In campo.Split(","c)
                 inParams.Add("@campo" & idx)
-                MyCmd.Parameters.AddWithValue("@campo" & idx, valor)
+                MyCmd.Parameters.AddWithValue("@campo" & idx, valor.Trim())
                 idx += 1
             Next
             Dim wlCount As String = String.Join(",", inParams)
