@@ -213,7 +213,7 @@ concat(`LR`.`serie`, '-', `LR`.`folio`) as `SERIE_FOLIO`,
 			Dim SearchParams As New List(Of String)
 			For i As Integer = 0 To SearchValues.Length - 1
 				SearchParams.Add("@search" & i)
-				Cmd.Parameters.AddWithValue("@search" & i, SearchValues(i))
+				Cmd.Parameters.AddWithValue("@search" & i, SearchValues(i).Trim())
 			Next
 			Dim SearchList As String = String.Join(",", SearchParams)
 			' The LIKE pattern uses the whole raw text, commas included. For example, abc,def
