@@ -218,7 +218,7 @@ Partial Public Class BitacoraVentas
             Dim searchParams As New List(Of String)
             For i As Integer = 0 To searchValues.Length - 1
                 searchParams.Add("@search" & i)
-                command.Parameters.AddWithValue("@search" & i, searchValues(i))
+                command.Parameters.AddWithValue("@search" & i, searchValues(i).Trim())
             Next
             s = String.Join(",", searchParams)
             command.Parameters.AddWithValue("@searchText", tb)
