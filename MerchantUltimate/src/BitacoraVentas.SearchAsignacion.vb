@@ -180,7 +180,7 @@ Partial Public Class BitacoraVentas
                 SearchParams.Add("@search" & i)
                 ' Parameters are named @search0, @search1 and so on, in the order the pieces
                 ' appear in the text.
-                loccmd.Parameters.AddWithValue("@search" & i, SearchValues(i))
+                loccmd.Parameters.AddWithValue("@search" & i, SearchValues(i).Trim())
             Next
             loccmd.Parameters.AddWithValue("@searchLike", "%" & SearchString & "%")
             Dim SearchStringComma As String = String.Join(",", SearchParams)
