@@ -181,7 +181,7 @@ Partial Public Class BitacoraVentas
             Dim keywordParts As String() = keywords.Split(","c)
             For i As Integer = 0 To keywordParts.Length - 1
                 keywordParams.Add("@kw" & i)
-                cmd.Parameters.AddWithValue("@kw" & i, keywordParts(i))
+                cmd.Parameters.AddWithValue("@kw" & i, keywordParts(i).Trim())
             Next
             Dim keywordList As String = String.Join(",", keywordParams)
             ' The LIKE pattern wraps the whole input, commas included, in %. With more than one
