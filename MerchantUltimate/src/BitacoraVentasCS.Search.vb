@@ -206,7 +206,7 @@ GROUP BY PP.sale_order_id),0))                                                AS
             Dim searchParts As String() = oldstr.Split(","c)
             Dim searchList As String = ""
             For i As Integer = 0 To searchParts.Length - 1
-                cmd.Parameters.AddWithValue("@searchItem" & i, searchParts(i))
+                cmd.Parameters.AddWithValue("@searchItem" & i, searchParts(i).Trim())
                 ' The separator is added only after the first item, so the list never starts with
                 ' a comma.
                 searchList &= If(i > 0, ",", "") & "@searchItem" & i
