@@ -138,7 +138,7 @@ Public Class CatPublicacionesML
             For p As Integer = 0 To search_ids.Length - 1
                 If p > 0 Then itemid_list &= ","
                 itemid_list &= "@search_id" & p
-                sc1_.Parameters.AddWithValue("@search_id" & p, search_ids(p))
+                sc1_.Parameters.AddWithValue("@search_id" & p, search_ids(p).Trim())
             Next
             sc1_.Parameters.AddWithValue("@search_str", searchStr)
             sc1_.CommandText += " AND (b.product_id in (" & itemid_list & ") OR `a`.`IDMLM` in (" & itemid_list & ") OR `a`.`NombreMLM` LIKE CONCAT('%', @search_str, '%') OR b.product_name LIKE CONCAT('%', @search_str, '%') OR b.seller_sku LIKE CONCAT('%', @search_str, '%') OR `a`.`IDMLM` LIKE CONCAT('%', @search_str, '%'))"
