@@ -239,7 +239,7 @@ Public Class WarehouseBitacora
         ' "123,456" gives IN (@search0,@search1) with '123' and '456', and LIKE '%123,456%'.
         If Len(search) > 3 Then
             For searchIndex As Integer = 0 To searchValues.Length - 1
-                SearchCmd.Parameters.AddWithValue("@search" & searchIndex, searchValues(searchIndex))
+                SearchCmd.Parameters.AddWithValue("@search" & searchIndex, searchValues(searchIndex).Trim())
             Next
             SearchCmd.Parameters.AddWithValue("@search_like", "%" & search & "%")
             SearchCmd.CommandText &= " AND (c.sale_order_id in (" & lista_busqueda_search & ") OR c.purchase_order_id in (" & lista_busqueda_search & ") OR c.reference_order_number in (" & lista_busqueda_search & ") OR c.seller_sku like @search_like OR c.product_name like @search_like OR c.tracking_number like @search_like)"
