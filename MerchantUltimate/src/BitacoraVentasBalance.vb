@@ -514,7 +514,7 @@ Public Class BitacoraVentasBalance
         Dim names As New List(Of String)
         For i As Integer = 0 To values.Length - 1
             names.Add("@" & prefix & i)
-            cmd.Parameters.AddWithValue("@" & prefix & i, values(i))
+            cmd.Parameters.AddWithValue("@" & prefix & i, values(i).Trim())
         Next
         Return String.Join(",", names)
     End Function
