@@ -114,7 +114,7 @@ Public Class WarehouseCycleInventoryList
         Dim names As New List(Of String)
         For i = 0 To values.Length - 1
             Dim name As String = "@" & prefix & i
-            cmd.Parameters.AddWithValue(name, values(i))
+            cmd.Parameters.AddWithValue(name, values(i).Trim())
             names.Add(name)
         Next
         Return String.Join(",", names)
