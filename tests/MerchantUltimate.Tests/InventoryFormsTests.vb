@@ -371,6 +371,22 @@ Public Class InventoryFormsTests
         Assert.Contains("L3-" & id, first)
     End Sub
 
+    ' Nuevo Plan de Envio saved before its line and final site are picked, then before a CSV is
+    ' imported: each stops with its message and no plan is written.
+    <Fact>
+    Public Sub ShippingPlanFormStopsASaveMissingTheLineOrTheCsv()
+        Dim f = Open(New Global.MerchantUltimate.WarehouseShippingPlanForm)
+        f.ShipmentIDTxt.Text = "FBA" & id
+        Using d As New Dialogs
+            f.Button1.PerformClick()
+            f.TransportNameCB.SelectedIndex = 0
+            f.DestinationFListCB.SelectedIndex = 0
+            f.Button1.PerformClick()
+            Assert.Equal({"Seleccione la linea de transporte y el destino final", "Importe el archivo CSV antes de guardar"}, d.Shown)
+        End Using
+        Assert.Equal("0", Sql("SELECT COUNT(*) FROM shipping_plan_header WHERE shipment_id = @p0", "FBA" & id))
+    End Sub
+
     ' WarehouseShippingPlanList opens the plan; the new date is what it flags as 'Changed'.
     <Fact>
     Public Sub ShippingPlanDetailSavesTheNewAppointmentDate()
