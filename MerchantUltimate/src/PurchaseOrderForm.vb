@@ -81,7 +81,7 @@ Public Class PurchaseOrderForm
             Exit Sub
         End If
         Dim cmd As New MySqlCommand
-        cmd.CommandText = "SELECT product_id, seller_sku, product_name, cost_tax_inc FROM v_getProductListFull_2 WHERE active = 1 AND supplier_id = @supplier_id AND (seller_sku = @search OR product_id = @search) LIMIT 1"
+        cmd.CommandText = "SELECT product_id, seller_sku, product_name, cost_tax_inc FROM v_getProductListFull_2 WHERE active = 1 AND supplier_id = @supplier_id AND (seller_sku = @search OR CAST(product_id AS CHAR) = @search) LIMIT 1"
         cmd.Parameters.AddWithValue("@supplier_id", SupplierIdCB.SelectedValue)
         cmd.Parameters.AddWithValue("@search", TxtSearchSellerSku.Text)
         Dim dt As DataTable = _GetDataTable(cmd)
