@@ -80,7 +80,7 @@ Public Class SaleOrderFormfrm
     Private Sub TxtSearchSellerSku_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtSearchSellerSku.KeyDown
         If e.KeyCode <> Keys.Enter Then Exit Sub
         Dim cmd As New MySqlCommand
-        cmd.CommandText = "SELECT product_id, seller_sku, product_name, default_price FROM product WHERE active = 1 AND (seller_sku = @search OR product_id = @search) LIMIT 1"
+        cmd.CommandText = "SELECT product_id, seller_sku, product_name, default_price FROM product WHERE active = 1 AND (seller_sku = @search OR CAST(product_id AS CHAR) = @search) LIMIT 1"
         cmd.Parameters.AddWithValue("@search", TxtSearchSellerSku.Text)
         Dim dt As DataTable = _GetDataTable(cmd)
         If dt Is Nothing Then
