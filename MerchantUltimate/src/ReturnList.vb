@@ -140,7 +140,7 @@ Public Class ReturnList
         ' The text filter applies only from four characters up. The same @search value is matched
         ' exactly against every id and number column, and only product_name uses a partial match.
         If Len(search_chain) > 3 Then
-            cmd.CommandText = cmd.CommandText & " AND (id_return = @search OR product_id = @search OR seller_sku = @search OR reference_order_number = @search OR tracking_number = @search OR product_name like @search_like )"
+            cmd.CommandText = cmd.CommandText & " AND (id_return = @search OR CAST(product_id AS CHAR) = @search OR seller_sku = @search OR reference_order_number = @search OR tracking_number = @search OR product_name like @search_like )"
             cmd.Parameters.AddWithValue("@search", search_chain)
             cmd.Parameters.AddWithValue("@search_like", "%" & search_chain & "%")
         End If
