@@ -31,7 +31,7 @@ Public Class WarehouseStockMoves
                            LEFT JOIN `user` AS u ON u.user_id = m.user_id
                            WHERE 1=1"
         If Len(searchTerm) > 0 Then
-            cmd.CommandText &= " AND (m.product_id = @search OR p.seller_sku = @search OR m.source = @search)"
+            cmd.CommandText &= " AND (CAST(m.product_id AS CHAR) = @search OR p.seller_sku = @search OR m.source = @search)"
             cmd.Parameters.AddWithValue("@search", searchTerm)
         End If
         If chb_FilterByDate.Checked Then
