@@ -32,7 +32,7 @@ Public Class WarehouseInventoryList
         cmd.CommandText = "SELECT product_id, seller_sku, product_name, supplier_name, qty_onhand FROM mu_v_productinfo WHERE 1=1"
         ' Text of 3 characters or fewer does not filter, as in the other lists.
         If Len(searchTerm) > 3 Then
-            cmd.CommandText &= " AND (product_id = @search OR seller_sku LIKE @searchLike OR product_name LIKE @searchLike OR codebar = @search)"
+            cmd.CommandText &= " AND (CAST(product_id AS CHAR) = @search OR seller_sku LIKE @searchLike OR product_name LIKE @searchLike OR codebar = @search)"
             cmd.Parameters.AddWithValue("@search", searchTerm)
             cmd.Parameters.AddWithValue("@searchLike", "%" & searchTerm & "%")
         End If
