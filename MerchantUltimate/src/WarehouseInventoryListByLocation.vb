@@ -34,7 +34,7 @@ Public Class WarehouseInventoryListByLocation
             cmd.Parameters.AddWithValue("@location_id", CInt(LocationCB.SelectedValue))
         End If
         If Len(searchTerm) > 3 Then
-            cmd.CommandText &= " AND (a.product_id = @search OR p.seller_sku LIKE @searchLike OR p.product_name LIKE @searchLike)"
+            cmd.CommandText &= " AND (CAST(a.product_id AS CHAR) = @search OR p.seller_sku LIKE @searchLike OR p.product_name LIKE @searchLike)"
             cmd.Parameters.AddWithValue("@search", searchTerm)
             cmd.Parameters.AddWithValue("@searchLike", "%" & searchTerm & "%")
         End If
