@@ -36,7 +36,7 @@ Public Class CatPendingOrders
                            LEFT JOIN supplier AS s ON s.supplier_id = p.supplier_id
                            WHERE sod.sale_order_status_id = 1 AND sod.product_id <> 30100 "
         If Len(SearchTxt.Text) > 0 Then
-            cmd.CommandText += " AND (p.product_id = @search OR p.seller_sku LIKE CONCAT('%', @search, '%') OR p.product_name LIKE CONCAT('%', @search, '%'))"
+            cmd.CommandText += " AND (CAST(p.product_id AS CHAR) = @search OR p.seller_sku LIKE CONCAT('%', @search, '%') OR p.product_name LIKE CONCAT('%', @search, '%'))"
             cmd.Parameters.AddWithValue("@search", SearchTxt.Text)
         End If
         If CInt(SupplierIdCB.SelectedValue) <> 0 Then
