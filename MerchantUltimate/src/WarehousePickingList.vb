@@ -28,8 +28,8 @@ Public Class WarehousePickingList
             ' warehouse.
             .SelectedIndex = 0 ' Seleccionamos valor por defecto
         End With
-        ' The end date defaults to tomorrow because the range filter excludes its end day. Today
-        ' to tomorrow therefore returns only today's batches.
+        ' The end date defaults to tomorrow, so a range starting today also covers today's
+        ' batches.
         DateTimePicker1.Value = Date.Now.AddDays(+0)
         DateTimePicker2.Value = Date.Now.AddDays(+1)
 
@@ -121,12 +121,12 @@ Public Class WarehousePickingList
 
         If inicio <> "0" And final <> "0" Then
             ' A single day is matched with LIKE against the text of date_created. Otherwise the
-            ' range is half-open: the start day is included and the end day is not.
+            ' range ends before the day after the end date, so both end days are included.
             If inicio = final Then 'si es el mismo dia
 
                 MyCmd.CommandText = MyCmd.CommandText + " AND (pl.date_created like '%" & inicio & "%')"
             Else
-                MyCmd.CommandText = MyCmd.CommandText + " AND (pl.date_created>= '" & inicio & "' AND pl.date_created<'" & final & "')"
+                MyCmd.CommandText = MyCmd.CommandText + " AND (pl.date_created>= '" & inicio & "' AND pl.date_created < DATE_ADD('" & final & "', INTERVAL 1 DAY))"
             End If
         Else
             ' With no date filter, only batches from the last two months are listed.
