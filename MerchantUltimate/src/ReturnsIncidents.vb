@@ -1,8 +1,7 @@
 Imports MySqlConnector
 Public Class ReturnsIncidents
     Private Sub ReturnsIncidents_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' The range defaults to today through tomorrow, so with the half-open range only today's
-        ' returns match.
+        ' The range defaults to today through tomorrow, so it covers today's returns.
         Me.DateTimePicker1.Value = Date.Now.AddDays(0)
         Me.DateTimePicker2.Value = Date.Now.AddDays(1)
 
@@ -230,12 +229,11 @@ Public Class ReturnsIncidents
 
         If (InDate <> "0" And InDateTo <> "0") Then
             ' On a single day, LIKE on the date text matches every time within that day. Otherwise
-            ' the range is half open: from day A to day B covers A up to the end of the day before
-            ' B.
+            ' the range ends before the day after B, so from day A to day B covers both days.
             If InDate = InDateTo Then
                 cmd.CommandText &= " AND (H.date_created like '%" + InDate + "%')"
             Else
-                cmd.CommandText &= " AND (H.date_created >= '" + InDate + "' AND H.date_created < '" + InDateTo + "')"
+                cmd.CommandText &= " AND (H.date_created >= '" + InDate + "' AND H.date_created < DATE_ADD('" + InDateTo + "', INTERVAL 1 DAY))"
             End If
             'por default llama un query del ultimo mes
         Else
