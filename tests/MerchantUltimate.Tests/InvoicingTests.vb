@@ -170,4 +170,24 @@ Public Class InvoicingTests
         Assert.Contains("manifiesto_" & batch & ".csv", eml)
     End Sub
 
+    ' WarehouseEmbarque: a CASTORES scan shorter than 17 characters is refused with "Guia Invalida";
+    ' nothing goes to the grid or to the manifest.
+    <Fact>
+    Public Sub ShortCastoresScanIsRefused()
+        Dim batch As String = "S" & n
+        Dim form As New Global.MerchantUltimate.WarehouseEmbarque
+        Using d As New Dialogs("OK")
+            form.Show()
+            form.CarrierListCB.SelectedValue = 55
+            form.WarehouseIdCB.SelectedValue = 34
+            form.BatchTxt.Text = batch
+            form.TrackingNumberTXT.Text = "CA" & n
+            Raise(form, "TrackingNumberTXT_KeyPress", form, New KeyPressEventArgs(ChrW(Keys.Return)))
+        End Using
+        Assert.Equal("Guia Invalida", form.ErrorLbl.Text)
+        Assert.Equal(0, form.DataGridView1.Rows.Count)
+        form.Close()
+        Assert.Equal("0", Sql("SELECT COUNT(*) FROM shipment_manifest WHERE batch = @p0", batch))
+    End Sub
+
 End Class
