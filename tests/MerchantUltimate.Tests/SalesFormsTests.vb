@@ -382,6 +382,25 @@ Public Class SalesFormsTests
         Assert.Equal("AMPM|2", Sql("SELECT CONCAT(carrier_name, '|', shipment_type) FROM shipping_label_info WHERE sale_order_id = @p0", n))
     End Sub
 
+    ' SaleOrderDetailForm (Guia Retorno) with the 99Minutos rate: the carta porte goes from the
+    ' customer's address to the warehouse's (34), its package sized by the 2 kg weight.
+    <Fact>
+    Public Sub ReturnLabelWith99MinutosFilesItsCartaPorte()
+        NewOrderToShip()
+        LogIn()
+        Forms.SaleOrderDetailForm.SaleOrderIdTxt.Text = n
+        Forms.SaleOrderDetailForm.ProductIdTXT.Text = n
+
+        Using boxes As New Dialogs
+            Forms.ShippmentReturnList.SaleOrderIdLbl.Text = n
+            Dim form = Forms.ShippmentReturnList
+            Cotiza(form, form.Button1)
+            form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_rate").Value) = "19").Cells("chk").Value = True
+            form.btnCreateLabel.PerformClick()
+        End Using
+        Assert.Equal("Calle 1 100 Centro, CP.80000|Poniente 140 No. 600, CP.02300|xs", Sql("SELECT CONCAT_WS('|', JSON_VALUE(request_str, '$.origin.address'), JSON_VALUE(request_str, '$.destination.address'), JSON_VALUE(request_str, '$.items[0].size')) FROM pcg_carta_porte WHERE sale_order_id = @p0", n))
+    End Sub
+
     ' Cotizar marks the cheapest quote of the warranty and the return label dialogs
     ' (_getCheaper): a quote that costs nothing, listed first, is the cheapest.
     <Fact>
