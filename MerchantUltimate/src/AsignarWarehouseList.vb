@@ -12,16 +12,16 @@ Public Class AsignarWarehouseList
             .DataSource = ds.Tables(0)
             .DisplayMember = "reference"
             .ValueMember = "warehouse_id"
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
 
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
+        If WarehouseIdCB.SelectedValue Is Nothing Then Exit Sub
         Dim warehouseId As String = WarehouseIdCB.SelectedValue.ToString()
-        ' Both screens receive the same warehouse id. A selection must exist, because
-        ' SelectedValue is read without a check.
+        ' Both screens receive the same warehouse id.
         WarehouseDeliveryOrderList.asignar_warehouse_id = CInt(warehouseId)
         SaleOrderDetailForm.asignar_warehouse_id = CInt(warehouseId)
         Me.Dispose()
