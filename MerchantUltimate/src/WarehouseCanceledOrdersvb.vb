@@ -14,7 +14,6 @@ Public Class WarehouseCanceledOrdersvb
             If e.KeyChar = Convert.ToChar(Keys.Enter) Then
                 Dim mysqlCmd As New MySqlCommand
                 Dim SearchAlert As Boolean = True
-                Dim counter As Integer = 0
                 Dim tn_trck As String
                 Dim tn_carrier As String
                 Dim sq_clearance As String
@@ -143,9 +142,7 @@ Public Class WarehouseCanceledOrdersvb
                         Dim ds As DataTable
 
                         Dim SOID As String
-                        Dim row As String()
                         Dim sale_refererence_number As String
-                        Dim is_kit As Integer
                         Dim sq_sale_order_status_id As Integer
                         Dim sq_shipping_status As String
                         Dim sq_carrier_shipping_status As String
@@ -187,7 +184,6 @@ Public Class WarehouseCanceledOrdersvb
 
                             SOID = ds.Rows(0)("sale_order_id")
                             sale_refererence_number = ds.Rows(0)("reference_order_number")
-                            is_kit = ds.Rows(0)("is_kit")
                             sq_sale_order_status_id = ds.Rows(0)("sale_order_status_id")
                             If IsDBNull(ds.Rows(0)("shipping_status")) Then
                                 sq_shipping_status = ""
@@ -214,20 +210,7 @@ Public Class WarehouseCanceledOrdersvb
                                 End If
                             End If
                             If is_alert = True Then
-                                For Each SO_Items As DataRow In ds.Rows
-                                    If SO_Items("is_kit") = 1 Then
-                                        Dim Items As DataSet = _getKitItems(SO_Items("product_id"))
-                                        For Each kit_Items As DataRow In Items.Tables.Item(0).Rows
-                                            row = {kit_Items("P_kit_product_id"), kit_Items("seller_sku"), kit_Items("product_name"), kit_Items("P_quantity") * SO_Items("quantity"), SOID, tn_trck}
-                                            Me.DataGridView1.Rows.Add(row)
-                                            counter = counter + 1
-                                        Next
-                                    Else
-                                        row = {SO_Items("product_id"), SO_Items("seller_sku"), SO_Items("product_name"), SO_Items("quantity"), SOID, tn_trck}
-                                        Me.DataGridView1.Rows.Add(row)
-                                        counter = counter + 1
-                                    End If
-                                Next
+                                _addOrderLines(ds, SOID, tn_trck)
                                 Me.ErrorLbl.Text = ""
                                 Me.TrackingNumberTXT.Text = ""
                                 Me.TrackingNumberTXT.Focus()
@@ -238,7 +221,6 @@ Public Class WarehouseCanceledOrdersvb
                         Else
                             SOID = dt.Rows(0)("sale_order_id")
                             sale_refererence_number = dt.Rows(0)("reference_order_number")
-                            is_kit = dt.Rows(0)("is_kit")
                             sq_sale_order_status_id = dt.Rows(0)("sale_order_status_id")
                             If IsDBNull(dt.Rows(0)("shipping_status")) Then
                                 sq_shipping_status = ""
@@ -265,20 +247,7 @@ Public Class WarehouseCanceledOrdersvb
                                 End If
                             End If
                             If is_alert = True Then
-                                For Each SO_Items As DataRow In dt.Rows
-                                    If SO_Items("is_kit") = 1 Then
-                                        Dim Items As DataSet = _getKitItems(SO_Items("product_id"))
-                                        For Each kit_Items As DataRow In Items.Tables.Item(0).Rows
-                                            row = {kit_Items("P_kit_product_id"), kit_Items("seller_sku"), kit_Items("product_name"), kit_Items("P_quantity") * SO_Items("quantity"), SOID, tn_trck}
-                                            Me.DataGridView1.Rows.Add(row)
-                                            counter = counter + 1
-                                        Next
-                                    Else
-                                        row = {SO_Items("product_id"), SO_Items("seller_sku"), SO_Items("product_name"), SO_Items("quantity"), SOID, tn_trck}
-                                        Me.DataGridView1.Rows.Add(row)
-                                        counter = counter + 1
-                                    End If
-                                Next
+                                _addOrderLines(dt, SOID, tn_trck)
 
                                 Me.ErrorLbl.Text = ""
                                 Me.TrackingNumberTXT.Text = ""
@@ -352,6 +321,25 @@ Public Class WarehouseCanceledOrdersvb
             Return False
         End If
     End Function
+
+    ''' <summary>
+    ''' Adds an order's lines to the grid; a kit line adds its products, each times the line quantity.
+    ''' </summary>
+    Private Sub _addOrderLines(lines As DataTable, SOID As String, tn_trck As String)
+        Dim row As String()
+        For Each SO_Items As DataRow In lines.Rows
+            If SO_Items("is_kit") = 1 Then
+                Dim Items As DataSet = _getKitItems(SO_Items("product_id"))
+                For Each kit_Items As DataRow In Items.Tables.Item(0).Rows
+                    row = {kit_Items("P_kit_product_id"), kit_Items("seller_sku"), kit_Items("product_name"), kit_Items("P_quantity") * SO_Items("quantity"), SOID, tn_trck}
+                    Me.DataGridView1.Rows.Add(row)
+                Next
+            Else
+                row = {SO_Items("product_id"), SO_Items("seller_sku"), SO_Items("product_name"), SO_Items("quantity"), SOID, tn_trck}
+                Me.DataGridView1.Rows.Add(row)
+            End If
+        Next
+    End Sub
 
     Private Sub _getTotalGridPallet()
         Dim QuantityPieces As Integer = 0
