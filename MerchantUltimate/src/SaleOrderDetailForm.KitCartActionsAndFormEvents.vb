@@ -322,17 +322,14 @@ Partial Public Class SaleOrderDetailForm
             Dim QuantityInt As Integer
             Dim stockmvttype As Integer = 1
             Dim employeIdInt As Integer = 31
-            Dim IsKitInt As Integer
 
 
             ' Rows are handled in grid order. Any checked kit row ends the whole handler before
             ' any row is put on hold, and no success message is shown.
-            For Row As Integer = 0 To DataGridViewCart.Rows.Count - 1
-                If CBool(DataGridViewCart.Rows(Row).Cells.Item("chk").Value) AndAlso CInt(DataGridViewCart.Rows(Row).Cells.Item("is_kit").Value) = 1 Then
-                    MsgBox("Este carrito no se puede poner en HOLD, use la pestaña de Kit")
-                    Exit Sub
-                End If
-            Next
+            If _checkedCartHasKit() Then
+                MsgBox("Este carrito no se puede poner en HOLD, use la pestaña de Kit")
+                Exit Sub
+            End If
             For Row As Integer = 0 To DataGridViewCart.Rows.Count - 1
                 If CBool(DataGridViewCart.Rows(Row).Cells.Item("chk").Value) Then
 
@@ -351,11 +348,6 @@ Partial Public Class SaleOrderDetailForm
                     SellerSkuStr = DataGridViewCart.Rows(Row).Cells.Item("seller_sku").Value
                     ProductNameStr = DataGridViewCart.Rows(Row).Cells.Item("product_name").Value
                     QuantityInt = DataGridViewCart.Rows(Row).Cells.Item("quantity").Value
-                    IsKitInt = DataGridViewCart.Rows(Row).Cells.Item("is_kit").Value
-                    If IsKitInt = 1 Then
-                        MsgBox("Este carrito no se puede poner en HOLD, use la pestaña de Kit")
-                        Exit Sub
-                    End If
                     ' Stock and status are both updated per row here, whereas the kit tab updates
                     ' status once after its loop.
                     ModelStock._ProductStockUpdate(ProductIdStr, QuantityInt, 6, SaleOrderId, "Kit OnHold:" & SaleOrderId, stockmvttype, employeIdInt)
@@ -387,17 +379,14 @@ Partial Public Class SaleOrderDetailForm
             Dim ProductNameStr As String
             Dim QuantityInt As Integer
 
-            Dim IsKitInt As Integer
             Dim stockmvttype As Integer = 31 ' Esta es la stock_mvt_reason_id para producto de regreso de HOLD a STOCK
             Dim employeIdInt As Integer = 1
 
             ' As with OnHold, a checked kit row stops the handler before any row is released.
-            For Row As Integer = 0 To DataGridViewCart.Rows.Count - 1
-                If CBool(DataGridViewCart.Rows(Row).Cells.Item("chk").Value) AndAlso CInt(DataGridViewCart.Rows(Row).Cells.Item("is_kit").Value) = 1 Then
-                    MsgBox("Este carrito no se puede poner en UNHOLD, use la pestaña de Kit")
-                    Exit Sub
-                End If
-            Next
+            If _checkedCartHasKit() Then
+                MsgBox("Este carrito no se puede poner en UNHOLD, use la pestaña de Kit")
+                Exit Sub
+            End If
             For Row As Integer = 0 To DataGridViewCart.Rows.Count - 1
                 If CBool(DataGridViewCart.Rows(Row).Cells.Item("chk").Value) Then
                     SaleOrderId = DataGridViewCart.Rows(Row).Cells.Item("sale_order_id").Value
@@ -415,11 +404,6 @@ Partial Public Class SaleOrderDetailForm
                     SellerSkuStr = DataGridViewCart.Rows(Row).Cells.Item("seller_sku").Value
                     ProductNameStr = DataGridViewCart.Rows(Row).Cells.Item("product_name").Value
                     QuantityInt = DataGridViewCart.Rows(Row).Cells.Item("quantity").Value
-                    IsKitInt = DataGridViewCart.Rows(Row).Cells.Item("is_kit").Value
-                    If IsKitInt = 1 Then
-                        MsgBox("Este carrito no se puede poner en UNHOLD, use la pestaña de Kit")
-                        Exit Sub
-                    End If
                     ' This passes 7 as the third argument, where both OnHold branches pass 6. The
                     ' kit tab's UnHold branch also passes 6.
                     ModelStock._ProductStockUpdate(ProductIdStr, QuantityInt, 7, SaleOrderId, "Kit OnHold:" & SaleOrderId, stockmvttype, employeIdInt)
@@ -488,6 +472,18 @@ Partial Public Class SaleOrderDetailForm
 
         End If
     End Sub
+
+    ''' <summary>
+    ''' True when a checked row of the cart grid is a kit, which the cart's Hold and UnHold refuse.
+    ''' </summary>
+    Private Function _checkedCartHasKit() As Boolean
+        For Row As Integer = 0 To DataGridViewCart.Rows.Count - 1
+            If CBool(DataGridViewCart.Rows(Row).Cells.Item("chk").Value) AndAlso CInt(DataGridViewCart.Rows(Row).Cells.Item("is_kit").Value) = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
     ''' <summary>
     ''' The caller fills the order's fields (SaleOrderIdTxt, ProductIdTXT, ReferenceOrderTxt,
