@@ -325,6 +325,13 @@ Public Class PalletsAndReturnsTests
         order.ReferenceOrderTxt.Text = "G-" & n
         Dim pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "GT" & n & ".pdf")
         IO.File.WriteAllText(pdf, "%PDF-1.4 guia de garantia")
+        UploadLabel(order, order.TabPage4, order.BtnGuiasGarantia, pdf, "GT" & n)
+        Assert.Equal(Convert.ToBase64String(IO.File.ReadAllBytes(pdf)), Sql("SELECT tracking_base64 FROM sale_order_tracking_number WHERE sale_order_id = @p0 AND label_type = 3", n))
+    End Sub
+
+    ' The order's tab uploads the PDF with the tracking number answered, the carrier list
+    ' (WarehouseCancelationList) picking carrier 1, and says the document was loaded.
+    Private Shared Sub UploadLabel(order As Global.MerchantUltimate.SaleOrderDetailForm, tab As TabPage, button As Telerik.WinControls.UI.RadButton, pdf As String, tracking As String)
         Dim carrier As New Timer With {.Interval = 100, .Enabled = True}
         AddHandler carrier.Tick, Sub()
                                      For Each f In Application.OpenForms.OfType(Of Global.MerchantUltimate.WarehouseCancelationList)().ToList()
@@ -332,15 +339,14 @@ Public Class PalletsAndReturnsTests
                                          f.Button1.PerformClick()
                                      Next
                                  End Sub
-        Using boxes As New Dialogs With {.FileName = pdf, .Answer = "GT" & n}
+        Using boxes As New Dialogs With {.FileName = pdf, .Answer = tracking}
             order.Show()
-            order.MainTab.SelectedTab = order.TabPage4
-            order.BtnGuiasGarantia.PerformClick()
+            order.MainTab.SelectedTab = tab
+            button.PerformClick()
             Assert.Contains("Se cargo correctamente documento.", boxes.Shown)
         End Using
         carrier.Dispose()
         order.Close()
-        Assert.Equal(Convert.ToBase64String(IO.File.ReadAllBytes(pdf)), Sql("SELECT tracking_base64 FROM sale_order_tracking_number WHERE sale_order_id = @p0 AND label_type = 3", n))
     End Sub
 
     ' A return label uploaded on the order's Guia Retorno tab (btnGuiasRetorno: the PDF, its tracking
@@ -356,22 +362,7 @@ Public Class PalletsAndReturnsTests
         order.ReferenceOrderTxt.Text = "R-" & n
         Dim pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "RT" & n & ".pdf")
         IO.File.WriteAllText(pdf, "%PDF-1.4 guia de retorno")
-        ' The carrier list (WarehouseCancelationList): carrier 1.
-        Dim carrier As New Timer With {.Interval = 100, .Enabled = True}
-        AddHandler carrier.Tick, Sub()
-                                     For Each f In Application.OpenForms.OfType(Of Global.MerchantUltimate.WarehouseCancelationList)().ToList()
-                                         f.ListBox1.SelectedValue = 1
-                                         f.Button1.PerformClick()
-                                     Next
-                                 End Sub
-        Using boxes As New Dialogs With {.FileName = pdf, .Answer = "RT" & n}
-            order.Show()
-            order.MainTab.SelectedTab = order.TabPage5
-            order.btnGuiasRetorno.PerformClick()
-            Assert.Contains("Se cargo correctamente documento.", boxes.Shown)
-        End Using
-        carrier.Dispose()
-        order.Close()
+        UploadLabel(order, order.TabPage5, order.btnGuiasRetorno, pdf, "RT" & n)
 
         Dim sync As New Global.MerchantBLLWinForm.ReturnsSync
         sync.User_ID = "1"
