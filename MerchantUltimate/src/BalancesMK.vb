@@ -216,10 +216,8 @@ Public Class BalancesMK
             End If
             Img05.Visible = True
 
-            If Not cargasOk Then
-                MessageBox.Show("Error en el proceso de Carga/Limpiar; Contacte al administrador", "Error proceso 1", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Sub
-            End If
+            ' A failed upload, clean or process goes to the Catch below, whose message says so.
+            If Not cargasOk Then Throw New Exception("Carga de archivos")
 
             Dim cmd As New MySqlCommand
             ' fecha_ini and fecha_fin are set only in BtnFile5_Click, before TexBill can be
@@ -231,17 +229,11 @@ Public Class BalancesMK
             ' The steps run in this order: upload, clear the period's billing rows, clean,
             ' process, then recalculate balances. Each step works on what the previous one left.
             status = conexionSSH.EjecutarLimpiar()
-            If Not status Then
-                MessageBox.Show("Error en el proceso de Carga/Limpiar; Contacte al administrador", "Error proceso 1", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Sub
-            End If
+            If Not status Then Throw New Exception("Limpiar")
             MessageBox.Show("Limpieza Terminada Correctamente", "Archivos", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             status = conexionSSH.EjecutarProcesamineto()
-            If Not status Then
-                MessageBox.Show("Error en el proceso de Carga/Limpiar; Contacte al administrador", "Error proceso 1", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Sub
-            End If
+            If Not status Then Throw New Exception("Procesamiento")
             MessageBox.Show("Procesamiento Terminado Correctamente", "Archivos", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             Dim cmdComision As New MySqlCommand
