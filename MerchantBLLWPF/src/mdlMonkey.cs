@@ -23,11 +23,11 @@ namespace MerchantBLLWPF.Modelos
             clsConexion con = new clsConexion();
             try
             {
-                DataTable dtMonedaBase = con.TraeDataTable("SELECT `value` FROM m_configuration WHERE `name`='ACCESS_TOKEN_SHOPIFY_LM'", new MySqlParameter[0], CommandType.Text);
-                DataRow drMonedaRow = dtMonedaBase.Rows[0];
+                DataTable dtConfig = con.TraeDataTable("SELECT `value` FROM m_configuration WHERE `name`='ACCESS_TOKEN_SHOPIFY_LM'", new MySqlParameter[0], CommandType.Text);
+                DataRow drConfigRow = dtConfig.Rows[0];
                 // PostFull reads Token without loading it, so this must run first (GetOrdersFul
                 // calls it).
-                this.Token = drMonedaRow["value"].ToString();
+                this.Token = drConfigRow["value"].ToString();
 
                 return this.Token;
 
@@ -53,9 +53,9 @@ namespace MerchantBLLWPF.Modelos
             try
             {
 
-                DataTable dtMonedaBase = con.TraeDataTable("SELECT `value` FROM m_configuration WHERE `name`= 'ENDPOINT_SHOPIFY_LM';", new MySqlParameter[0], CommandType.Text);
-                DataRow drMonedaRow = dtMonedaBase.Rows[0];
-                string url = drMonedaRow["value"].ToString();
+                DataTable dtConfig = con.TraeDataTable("SELECT `value` FROM m_configuration WHERE `name`= 'ENDPOINT_SHOPIFY_LM';", new MySqlParameter[0], CommandType.Text);
+                DataRow drConfigRow = dtConfig.Rows[0];
+                string url = drConfigRow["value"].ToString();
 
 
                 // The endpoint value must end with a slash, because paths are appended directly,
