@@ -159,7 +159,7 @@ namespace MerchantBLLWPF.Modelos
                         // JSON built by concatenation. tracking and url are inserted inside quotes
                         // and qty is inserted as a raw number, so qty must be numeric text, e.g.
                         // "2".
-                        string ToG = "{\n\"fulfillment\":{\n \"line_items_by_fulfillment_order\":[\n{\n\"fulfillment_order_id\":" + fulfillment_order_id + ",\n\"fulfillment_order_line_items\":[\n{\n\"id\":" + line_items_id + ",\n\"quantity\":" + qty + "\n}\n]\n}\n],\"tracking_info\":{\n\"company\":\"Other\",\n\"number\":\"" + tracking + "\",\n\"url\":\"" + url + "\"\n},\n\"notify_customer\":\"true\"\n}\n}";
+                        string json = "{\n\"fulfillment\":{\n \"line_items_by_fulfillment_order\":[\n{\n\"fulfillment_order_id\":" + fulfillment_order_id + ",\n\"fulfillment_order_line_items\":[\n{\n\"id\":" + line_items_id + ",\n\"quantity\":" + qty + "\n}\n]\n}\n],\"tracking_info\":{\n\"company\":\"Other\",\n\"number\":\"" + tracking + "\",\n\"url\":\"" + url + "\"\n},\n\"notify_customer\":\"true\"\n}\n}";
 
 
                         //Variable SHopify
@@ -174,7 +174,7 @@ namespace MerchantBLLWPF.Modelos
                         var client = new RestClient(url2);
                         var request = new RestRequest("", Method.POST, DataFormat.Json);
                         request.AddHeader("X-Shopify-Access-Token", Token);
-                        request.AddJsonBody(ToG);
+                        request.AddJsonBody(json);
 
                         IRestResponse response = client.Execute(request);
                         // Compares the enum name, so only HTTP 201 counts as success.
