@@ -51,10 +51,10 @@ namespace MerchantBLLWPF.Modelos
                 System.Data.DataRow dr = dtResultados.Rows[0];
                 string url = dr["value"].ToString();
 
-                var options = new RestClient(url + "orders/" + id + "/fulfillment_orders.json");
+                var client = new RestClient(url + "orders/" + id + "/fulfillment_orders.json");
                 var request = new RestRequest("", Method.GET, DataFormat.Json);
                 request.AddHeader("X-Shopify-Access-Token", Token);
-                IRestResponse response = options.Execute(request);
+                IRestResponse response = client.Execute(request);
 
                 // An error or non-JSON body can give an object with null lists. Any exception in
                 // this method returns null.
@@ -150,12 +150,12 @@ namespace MerchantBLLWPF.Modelos
 
                         string api = host + "fulfillments.json";
 
-                        var options = new RestClient(api);
+                        var client = new RestClient(api);
                         var request = new RestRequest("", Method.POST, DataFormat.Json);
                         request.AddHeader("X-Shopify-Access-Token", Token);
                         // The body passed here is an already serialized string.
                         request.AddJsonBody(json);
-                        IRestResponse response = options.Execute(request);
+                        IRestResponse response = client.Execute(request);
 
                         // Only HTTP 201 counts as success. The check compares the enum name
                         // "Created".
