@@ -117,11 +117,11 @@ namespace MerchantBLLWPF.Modelos
             // Expects the result of GetOrdersFul from this instance. A null get or
             // fulfillment_orders throws here, before the try.
             clsConexion instancia = new clsConexion();
-            int TotalLineItems = get.fulfillment_orders.Count;
+            int TotalFulfillmentOrders = get.fulfillment_orders.Count;
             try
             {
                 bool enviado = false;
-                for (int i = 0; i < TotalLineItems; i++)
+                for (int i = 0; i < TotalFulfillmentOrders; i++)
                 {
                     int Total = get.fulfillment_orders[i].line_items.Count;
                     for (int j = 0; Total > j; j++)
