@@ -70,10 +70,7 @@ namespace MerchantBLLWPF.Modelos
 
 
                 IRestResponse response = client.Execute(request);
-                GetOrdersFul get = JsonConvert.DeserializeObject<GetOrdersFul>(response.Content);
-
-
-                return get;
+                return JsonConvert.DeserializeObject<GetOrdersFul>(response.Content);
             }
             catch (Exception ex)
             {

@@ -55,8 +55,7 @@ namespace MerchantBLLWPF.Modelos
 
                 IRestResponse response = client.Execute(request);
 
-                GetOrdersFul byData = JsonConvert.DeserializeObject<GetOrdersFul>(response.Content);
-                return byData;
+                return JsonConvert.DeserializeObject<GetOrdersFul>(response.Content);
             }
             catch (Exception)
             {

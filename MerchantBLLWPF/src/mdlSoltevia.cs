@@ -58,8 +58,7 @@ namespace MerchantBLLWPF.Modelos
 
                 // An error or non-JSON body can give an object with null lists. Any exception in
                 // this method returns null.
-                Modelos.GetOrdersFul micuenta = JsonConvert.DeserializeObject<Modelos.GetOrdersFul>(response.Content);
-                return micuenta;
+                return JsonConvert.DeserializeObject<Modelos.GetOrdersFul>(response.Content);
             }
             catch (Exception)
             {
