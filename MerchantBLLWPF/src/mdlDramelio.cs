@@ -21,21 +21,17 @@ namespace MerchantBLLWPF.Modelos
             try
             {
                 DataTable dtUser = conc.TraeDataTable("SELECT value FROM m_configuration WHERE name = 'USERNAME_DRAMELIO';", new MySqlParameter[0], CommandType.Text);
-                var result_user = dtUser.Rows[0]["value"];
-                string user = result_user.ToString();
+                string user = dtUser.Rows[0]["value"].ToString();
 
                 DataTable dtPassword = conc.TraeDataTable("SELECT value FROM m_configuration WHERE name = 'PASSWORD_DRAMELIO';", new MySqlParameter[0], CommandType.Text);
-                var result_password = dtPassword.Rows[0]["value"];
-                string password = result_password.ToString();
+                string password = dtPassword.Rows[0]["value"].ToString();
 
                 DataTable dtAuth = conc.TraeDataTable("SELECT value FROM m_configuration WHERE name = 'AUTHORIZATION_DRAMELIO';", new MySqlParameter[0], CommandType.Text);
-                var result_auth = dtAuth.Rows[0]["value"];
-                string auth = result_auth.ToString();
+                string auth = dtAuth.Rows[0]["value"].ToString();
 
 
                 DataTable dtURL = conc.TraeDataTable("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_DRAMELIO_URL';", new MySqlParameter[0], CommandType.Text);
-                var result_url = dtURL.Rows[0]["value"];
-                string urlBase = result_url.ToString();
+                string urlBase = dtURL.Rows[0]["value"].ToString();
 
                 //remplazamos el endpoint con sus claves
                 string url = urlBase.Replace("@user", user).Replace("@password", password);
@@ -76,8 +72,7 @@ namespace MerchantBLLWPF.Modelos
             try
             {
                 DataTable dtURL = conc.TraeDataTable("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_DRAMELIO_CONFIRM';", new MySqlParameter[0], CommandType.Text);
-                var result_url = dtURL.Rows[0]["value"];
-                string urlBase = result_url.ToString();
+                string urlBase = dtURL.Rows[0]["value"].ToString();
                 // The configured endpoint must contain @order_id; it is replaced with reference.
                 string url = urlBase.Replace("@order_id", reference);
 
@@ -138,12 +133,9 @@ namespace MerchantBLLWPF.Modelos
             clsConexion conc = new clsConexion();
 
             DataTable dtURLTracking = conc.TraeDataTable("SELECT tracking_url FROM carrier WHERE carrier_name = @carrier", new MySqlParameter[] { new MySqlParameter("@carrier", carrier ?? string.Empty) }, CommandType.Text);
-            var result_urlT = dtURLTracking.Rows[0]["tracking_url"];
-            string url = result_urlT.ToString();
+            string url = dtURLTracking.Rows[0]["tracking_url"].ToString();
 
-            String newUrl = url.Replace("#tracking", tracking_number);
-
-            return newUrl;
+            return url.Replace("#tracking", tracking_number);
         }
 
 
