@@ -74,7 +74,7 @@ namespace MerchantBLLWPF.Modelos
                     { "Authorization", Token },
                 };
 
-                var option = new RequestConfirm_HD
+                var body = new RequestConfirm_HD
                 {
                     poNumber = reference,
                     shipments = new List<Shipment>
@@ -99,7 +99,7 @@ namespace MerchantBLLWPF.Modelos
                     }
                 };
 
-                IRestResponse response = UtilsHelper.ApiManager(url, Method.POST, headers, null, JsonConvert.SerializeObject(option));
+                IRestResponse response = UtilsHelper.ApiManager(url, Method.POST, headers, null, JsonConvert.SerializeObject(body));
 
                 // This compares the status description text, not the numeric code.
                 if (response.StatusDescription == "Created")
