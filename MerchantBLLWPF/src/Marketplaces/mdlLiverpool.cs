@@ -45,7 +45,7 @@ namespace MerchantBLLWPF.Modelos
         {
             try
             {
-                return Guia(reference_order_number, sale_order_id, carrier_name, "PDF", out bool IsPDF);
+                return Guia(reference_order_number, sale_order_id, carrier_name, "PDF", out _);
             }
             catch (Exception)
             {
