@@ -394,7 +394,7 @@ namespace MerchantBLLWinForm
             {
                 #region variables
                 DataTable data = null;
-                DataTable dtWarehouse = new DataTable();            
+                DataTable dtProduct = new DataTable();            
                 int warehouse_id_destination = 0;
                 int warehouse_id_origen       = 0;
                 int quantity = 0;
@@ -456,14 +456,14 @@ namespace MerchantBLLWinForm
                             barCode = dr.Cells["Codogo de Barras"].Value.ToString();                            
                             quantity = Convert.ToInt32(dr.Cells["Cantidad"].Value.ToString());
                             pallet_id = Convert.ToInt32(dr.Cells["Id Pallet"].Value.ToString());                           
-                            dtWarehouse = cn.GetSupplierId(barCode);
-                            product_id = dtWarehouse.Rows[0]["product_id"].ToString();
+                            dtProduct = cn.GetSupplierId(barCode);
+                            product_id = dtProduct.Rows[0]["product_id"].ToString();
 
                             // Supplier "86" decides which pair of locations is searched for stock.
                             // Any other supplier is checked at 413 and then 436; supplier 86 is
                             // checked at 412 and then 416. Each lookup needs a single location
                             // holding at least the full row quantity.
-                            if (dtWarehouse.Rows[0]["supplier_id"].ToString() != "86")
+                            if (dtProduct.Rows[0]["supplier_id"].ToString() != "86")
                             {
 
                                 data = _getLocation(413, product_id, quantity);                               
@@ -569,7 +569,7 @@ namespace MerchantBLLWinForm
                             barCode = dr.Cells["Codogo de Barras"].Value.ToString();
                             quantity = Convert.ToInt32(dr.Cells["Cantidad"].Value.ToString());
                             pallet_id = Convert.ToInt32(dr.Cells["Id Pallet"].Value.ToString());
-                            dtWarehouse = cn.GetSupplierId(barCode);
+                            dtProduct = cn.GetSupplierId(barCode);
                         }
                     }
                 }
