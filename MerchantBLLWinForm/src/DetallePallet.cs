@@ -115,15 +115,6 @@ namespace MerchantBLLWinForm
                 #endregion
                 #region checkboxs
 
-                System.Windows.Forms.CheckBox checkboxColumn = new System.Windows.Forms.CheckBox();
-                checkboxColumn.Size = new System.Drawing.Size(15, 15);
-                checkboxColumn.BackColor = System.Drawing.Color.Transparent;
-                checkboxColumn.Padding = new System.Windows.Forms.Padding(0);
-                checkboxColumn.Margin = new System.Windows.Forms.Padding(0);
-                checkboxColumn.Text = "";
-
-
-
                 DataGridViewCheckBoxColumn dataGridViewCheckBoxColumn = new DataGridViewCheckBoxColumn();
                 dataGridViewCheckBoxColumn.HeaderText = "Seleccionar";
                 dataGridViewCheckBoxColumn.Width = 30;
@@ -133,8 +124,7 @@ namespace MerchantBLLWinForm
                 // depend on this layout.
                 dgvPalletDetail.Columns.Insert(0, dataGridViewCheckBoxColumn);
 
-                int count = this.dgvPalletDetail.RowCount;
-                groupBox2.Text = count.ToString() +" Registros";
+                groupBox2.Text = this.dgvPalletDetail.RowCount.ToString() +" Registros";
                 ValidarTransferidos();
                 #endregion
             }
@@ -590,14 +580,10 @@ namespace MerchantBLLWinForm
         public DataTable _getLocation(object warehouse_id, object product_id, object quantity_requested)
         {
             clsConexion cn = new clsConexion();
-            MySqlConnector.MySqlCommand lcmdc = new MySqlConnector.MySqlCommand();
-            DataTable data = new System.Data.DataTable();
 
             // Values are bound as parameters, not concatenated, so a bar code or id string cannot
             // change the query text.
-            data = cn.TraeDataTable("SELECT a.location_id, a.product_id, a.quantity, a.warehouse_name, a.reference, a.location_name, a.barcode FROM mu_v_product_to_location AS a WHERE a.location_id = @warehouse_id AND a.quantity >= @quantity_requested AND a.product_id = @product_id ORDER BY a.y, a.pasillo,a.x ASC LIMIT 1", new MySqlConnector.MySqlParameter[] { new MySqlConnector.MySqlParameter("@warehouse_id",  warehouse_id), new MySqlConnector.MySqlParameter("@quantity_requested", quantity_requested), new MySqlConnector.MySqlParameter("@product_id", product_id) }, CommandType.Text);
-
-            return data;
+            return cn.TraeDataTable("SELECT a.location_id, a.product_id, a.quantity, a.warehouse_name, a.reference, a.location_name, a.barcode FROM mu_v_product_to_location AS a WHERE a.location_id = @warehouse_id AND a.quantity >= @quantity_requested AND a.product_id = @product_id ORDER BY a.y, a.pasillo,a.x ASC LIMIT 1", new MySqlConnector.MySqlParameter[] { new MySqlConnector.MySqlParameter("@warehouse_id",  warehouse_id), new MySqlConnector.MySqlParameter("@quantity_requested", quantity_requested), new MySqlConnector.MySqlParameter("@product_id", product_id) }, CommandType.Text);
 
         }
 
