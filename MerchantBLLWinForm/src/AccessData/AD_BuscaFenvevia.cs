@@ -28,7 +28,6 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public DataTable BuscarInfo(string fenvevia)
         {
-            MySqlDataReader MyReader;
             DataTable dt = new DataTable();
             using (MySqlConnection MyCon = new MySqlConnection(cn.conexion))
             {
@@ -43,9 +42,8 @@ namespace MerchantBLLWinForm.AccessData
                     cmd.Parameters.Add("@var_fenvevia", MySqlDbType.VarChar, 50).Value = fenvevia;
 
                     MyCon.Open();
-                    MyReader = cmd.ExecuteReader();
                     // Load reads every row from the reader before the connection is closed.
-                    dt.Load(MyReader);
+                    dt.Load(cmd.ExecuteReader());
                     MyCon.Close();
                 }
                 catch (Exception)

@@ -35,16 +35,14 @@ namespace MerchantBLLWinForm.AccessData
             {
                 try
                 {
-                    MySqlDataReader dataReader;
                     MySqlCommand cmd = new MySqlCommand("SP_SelectUsersReceptionReturns", cn);
 
                     cmd.CommandType = CommandType.StoredProcedure;
                     cmd.Parameters.Clear();
                     cn.Open();
-                    dataReader = cmd.ExecuteReader();
                     // Load consumes the whole reader before the connection closes, so the table
                     // stays usable after the using block ends.
-                    tabla.Load(dataReader);
+                    tabla.Load(cmd.ExecuteReader());
                     cn.Close();
 
                     return tabla;
@@ -68,15 +66,13 @@ namespace MerchantBLLWinForm.AccessData
             {
                 try
                 {
-                    MySqlDataReader dataReader;
                     MySqlCommand cmd = new MySqlCommand("SP_GetInfoProduct", cn);
 
                     cmd.CommandType = CommandType.StoredProcedure;
                     cmd.Parameters.Clear();
                     cmd.Parameters.Add("@var_codebar", MySqlDbType.VarChar, 20).Value = codebar;
                     cn.Open();
-                    dataReader = cmd.ExecuteReader();
-                    tabla.Load(dataReader);
+                    tabla.Load(cmd.ExecuteReader());
                     cn.Close();
 
                     return tabla;
@@ -102,7 +98,6 @@ namespace MerchantBLLWinForm.AccessData
             {
                 try
                 {
-                    MySqlDataReader dataReader;
                     DataTable tabla = new DataTable();
 
                     // The procedure name is matched exactly by the server, including the accented
@@ -125,8 +120,7 @@ namespace MerchantBLLWinForm.AccessData
 
 
                     cn.Open();
-                    dataReader = cmd.ExecuteReader();
-                    tabla.Load(dataReader);
+                    tabla.Load(cmd.ExecuteReader());
                     cn.Close();
 
                     if (tabla.Rows.Count > 0)
@@ -156,7 +150,6 @@ namespace MerchantBLLWinForm.AccessData
         /// </summary>
         public string SaveDetail(Pallet_Detail _Detail)
         {
-            string message = "";
             using (MySqlConnection cn = new MySqlConnection(this.cn.conexion))
             {
                 try
@@ -199,7 +192,7 @@ namespace MerchantBLLWinForm.AccessData
                     return ex.Message;
                 }
             }
-            return message;
+            return "";
         }
 
         /// <summary>
@@ -213,15 +206,13 @@ namespace MerchantBLLWinForm.AccessData
             {
                 try
                 {
-                    MySqlDataReader dataReader;
                     MySqlCommand cmd = new MySqlCommand("SP_GetBatch", cn);
 
                     cmd.CommandType = CommandType.StoredProcedure;
                     cmd.Parameters.Clear();
                     cmd.Parameters.Add("@var_batch", MySqlDbType.VarChar, 20).Value = batch;
                     cn.Open();
-                    dataReader = cmd.ExecuteReader();
-                    tabla.Load(dataReader);
+                    tabla.Load(cmd.ExecuteReader());
                     cn.Close();
 
                     return tabla;
