@@ -22,10 +22,10 @@ namespace ApiServer.Services
 
         public void Register(Router r)
         {
-            r.Get("/mercadolibre/shipment_labels", Labels_);
+            r.Get("/mercadolibre/shipment_labels", ShipmentLabels);
         }
 
-        Reply Labels_(Req q)
+        Reply ShipmentLabels(Req q)
         {
             var token = q.Query["access_token"] ?? q.Bearer();
             if (string.IsNullOrWhiteSpace(token)) return Error(401, "unauthorized", "invalid access token");
