@@ -1,4 +1,4 @@
--- Sales forms: what the new forms read that no table held yet.
+-- Sales forms: rows they read that the other db/ files do not hold.
 
 -- PurchaseOrderCancelList: the reasons a purchase order is cancelled; action_order is the
 -- cancel type kept in purchase_order_header.cancel_type.

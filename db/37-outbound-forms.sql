@@ -1,4 +1,4 @@
--- Outbound forms: the rows and the one table the missing outbound forms need.
+-- Outbound forms: the rows and the one table that WarehouseCancelationList and WarehouseEmbarqueRetail need.
 SET NAMES utf8mb4;
 
 -- WarehouseCancelationList (EsCancelacion = True): the cancellation reasons it lists, kept like

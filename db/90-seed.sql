@@ -590,7 +590,8 @@ INSERT INTO m_configuration (name, value, date_upd) VALUES
  ('LABEL_PRINT_CS_HANDU', 'LASER', NOW()), ('LABEL_PRINT_CS_PAQUETEXPRESS', 'LASER', NOW()),
  ('LABEL_PRINT_LP_FEDEX', 'LASER', NOW()), ('LABEL_PRINT_LP_DHL', 'LASER', NOW()), ('LABEL_PRINT_CP_DHL', 'LASER', NOW()),
  ('LABEL_PRINT_OT_FEDEX', 'LASER', NOW()), ('LABEL_PRINT_OT_ESTAFETA', 'LASER', NOW()), ('LABEL_PRINT_OT_HANDU', 'LASER', NOW()),
- -- rows for fixed URLs the stand-in server's mends read (stubs/ApiServer headers)
+ -- the Mercado Libre label, FedEx rate, CTI CargoWise and Labelary URLs, which the program reads from these rows
+ -- (the header of each stand-in in stubs/ApiServer/Services names its row)
  ('ENDPOINT_ML_GETLABEL', 'http://127.0.0.1:8089/mercadolibre/shipment_labels', NOW()),
  ('ENDPOINT_FEDEX_RATES', 'http://127.0.0.1:8089/fedex/rate/v1/rates/quotes', NOW()),
  ('ENDPOINT_CTIGROUP_CARGOWISE', 'http://127.0.0.1:8089/cti/CTIService.svc/', NOW()),
