@@ -8,7 +8,7 @@ Public Class InventoryFormsTests
     Private shown As Form
 
     Public Sub New()
-        sku = "T14-" & id
+        sku = "INV-" & id
         LogIn()
         Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, codebar) VALUES (@p0, 1, 'Producto prueba', @p1, @p1)", id, sku)
     End Sub
@@ -222,7 +222,7 @@ Public Class InventoryFormsTests
     ' with the grid searched down to the first still books both and marks the count adjusted (4).
     <Fact>
     Public Sub ConciliationApplyBooksTheWholeCountWhenTheGridIsSearched()
-        Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, codebar) VALUES (@p0 + 1, 1, 'Producto prueba', @p1, @p1)", id, "T15-" & id)
+        Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, codebar) VALUES (@p0 + 1, 1, 'Producto prueba', @p1, @p1)", id, "INV2-" & id)
         Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 430, 12), (@p0 + 1, 430, 5)", id)
         Dim stocktake As String = Sql("INSERT INTO stocktake_header (name, warehouse_id, stocktake_status_id, count, stocktake_type_id, comments, rel_id, user_id, date_created) VALUES (@p0, 51, 2, 1, 3, '', 0, 1, NOW()); SELECT LAST_INSERT_ID()", sku)
         Sql("INSERT INTO stocktake_freeze (stocktake_id, product_id, quantity) VALUES (@p0, @p1, 12), (@p0, @p1 + 1, 5)", stocktake, id)
