@@ -15,9 +15,9 @@ Module ModelDropshippingNaviplastic
         Dim decodedDoc As String
         Dim myCmd As New MySqlCommand
         myCmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_NAVIPLASTIC';"
-        Dim ENDPOINT_TINY As String = _execScalar(myCmd)
+        Dim endpoint As String = _execScalar(myCmd)
 
-        Dim myReq As HttpWebRequest = WebRequest.Create(ENDPOINT_TINY)
+        Dim myReq As HttpWebRequest = WebRequest.Create(endpoint)
         myReq.Headers("cache-control") = "no-cache"
         myReq.Headers("customnpl") = "<NAVIPLASTIC_API_KEY>"
 

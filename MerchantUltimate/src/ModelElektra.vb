@@ -15,11 +15,11 @@ Module ModelElektra
         Dim decodedDoc As String
         Dim myCmd As New MySqlCommand
         myCmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_EK_ORDERS';"
-        Dim ENDPOINT_TINY As String = _execScalar(myCmd)
+        Dim endpoint As String = _execScalar(myCmd)
 
         ' The order number is appended unescaped to the configured endpoint, so the stored value
         ' must end where the order segment begins.
-        Dim myReq As HttpWebRequest = WebRequest.Create(ENDPOINT_TINY & reference_order_number & "/start-handling")
+        Dim myReq As HttpWebRequest = WebRequest.Create(endpoint & reference_order_number & "/start-handling")
         Try
             myReq.Headers("Authorization") = "Bearer " & token
             myReq.Headers("cache-control") = "no-cache"
