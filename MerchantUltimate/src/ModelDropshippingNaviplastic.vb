@@ -12,7 +12,6 @@ Module ModelDropshippingNaviplastic
     ''' failed request gives False.
     ''' </summary>
     Function _sendNaviplastic(strParams, sale_order_id) As Boolean
-        Dim decodedDoc As String
         Dim myCmd As New MySqlCommand
         myCmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_NAVIPLASTIC';"
         Dim endpoint As String = _execScalar(myCmd)
@@ -39,8 +38,7 @@ Module ModelDropshippingNaviplastic
             ' Logged before parsing, so the raw reply is kept even if it is not valid JSON.
             _addRequestTrack(strParams, data, "0", sale_order_id, "Naviplastic")
 
-            decodedDoc = data
-            Dim jsonObj = JObject.Parse(decodedDoc)
+            Dim jsonObj = JObject.Parse(data)
             Dim estatus = jsonObj.SelectToken("estatus")
             If estatus = "Pendiente" Then
                 Return True
