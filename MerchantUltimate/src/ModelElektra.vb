@@ -12,7 +12,6 @@ Module ModelElektra
     ''' </summary>
     Sub _EK_starthandling(ByVal reference_order_number As String, ByVal token As String)
 
-        Dim decodedDoc As String
         Dim myCmd As New MySqlCommand
         myCmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_EK_ORDERS';"
         Dim endpoint As String = _execScalar(myCmd)
@@ -35,14 +34,11 @@ Module ModelElektra
             Using myRes As HttpWebResponse = myReq.GetResponse()
                 Using stReader As IO.StreamReader = New StreamReader(myRes.GetResponseStream)
                     Dim data As String = stReader.ReadToEnd
-
-                    decodedDoc = data
                 End Using
             End Using
 
 
         Catch ex As Exception
-            decodedDoc = ex.Message
 
         End Try
 
