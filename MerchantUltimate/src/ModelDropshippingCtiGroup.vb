@@ -12,7 +12,7 @@ Module ModelDropshippingCtiGroup
     ''' </summary>
     Public Function _sendCti(sale_order_id, seller_sku, quantity, tracking_number, base64_tracking_number, carrier_name, is_kit, KitItems, zpl_code, product_id) As Boolean
         Dim oXmlResponse As New Xml.XmlDocument
-        Dim ctis As String
+        Dim url_endPoint As String
         Dim resultado_1, resultado_0, result_0 As String
         Dim response As System.Net.WebResponse = Nothing
         Dim estadoWbGuardado As Boolean = True
@@ -21,7 +21,7 @@ Module ModelDropshippingCtiGroup
         command.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_CTIGROUP';"
         ' The SOAP endpoint is read from the ENDPOINT_CTIGROUP configuration row. The CargoWise
         ' URLs below are fixed in code.
-        ctis = _execScalar(command)
+        url_endPoint = _execScalar(command)
 
         resultado_0 = "<soapenv:Envelope xmlns:soapenv=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:tem=""http://tempuri.org/"">
                    <soapenv:Header/>
@@ -67,7 +67,7 @@ Module ModelDropshippingCtiGroup
             ' HTTPS request in the application, including the CargoWise calls below. It accepts a
             ' certificate only when there are no policy errors.
             System.Net.ServicePointManager.ServerCertificateValidationCallback = AddressOf ValidateServerCertificate
-            Dim oPostRequest As System.Net.WebRequest = System.Net.WebRequest.Create(ctis)
+            Dim oPostRequest As System.Net.WebRequest = System.Net.WebRequest.Create(url_endPoint)
 
             oPostRequest.Headers.Add("SOAPAction", "http://tempuri.org/InsertarPedidos")
 
