@@ -222,10 +222,10 @@ Module ModelDropshippingCtiGroup
             Dim thestreem = New System.IO.MemoryStream()
 
             jsonSerializer.WriteObject(thestreem, oReq)
-            Dim tempc As Byte() = thestreem.ToArray()
+            Dim jsonBytes As Byte() = thestreem.ToArray()
             ' The serializer writes UTF-8, so the bytes are decoded back into text for logging and
             ' then re-encoded for the request body.
-            st_json = System.Text.Encoding.UTF8.GetString(tempc, 0, thestreem.Length)
+            st_json = System.Text.Encoding.UTF8.GetString(jsonBytes, 0, thestreem.Length)
 
             Dim bytes() As Byte
             url_endPoint = _execScalar(New MySqlConnector.MySqlCommand("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_CTIGROUP_CARGOWISE';")) & "Order"
@@ -394,8 +394,8 @@ Module ModelDropshippingCtiGroup
             Dim thestreem = New System.IO.MemoryStream()
 
             jsonSerializer.WriteObject(thestreem, oReq)
-            Dim tempc As Byte() = thestreem.ToArray()
-            st_json = System.Text.Encoding.UTF8.GetString(tempc, 0, thestreem.Length)
+            Dim jsonBytes As Byte() = thestreem.ToArray()
+            st_json = System.Text.Encoding.UTF8.GetString(jsonBytes, 0, thestreem.Length)
 
             Dim bytes() As Byte
             url_endPoint = _execScalar(New MySqlConnector.MySqlCommand("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_CTIGROUP_CARGOWISE';")) & "Receipt"
