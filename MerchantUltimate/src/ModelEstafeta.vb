@@ -173,12 +173,12 @@ Module ModelEstafeta
             ' The scalar result is used directly as the request URI. An unset key makes
             ' WebRequest.Create fail, and only WebException is caught below.
             cmd_c.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_ESTAFETACREATELABEL';"
-            Dim response_m As String = _execScalar(cmd_c)
+            Dim endpoint As String = _execScalar(cmd_c)
             bytes = System.Text.Encoding.UTF8.GetBytes(xml)
             ' This sets a process-wide callback that affects every later HTTPS request in the
             ' application, not just this one. It accepts only certificates with no policy errors.
             System.Net.ServicePointManager.ServerCertificateValidationCallback = New System.Net.Security.RemoteCertificateValidationCallback(AddressOf ValidateServerCertificate)
-            myHttpWebRequest = WebRequest.Create(response_m)
+            myHttpWebRequest = WebRequest.Create(endpoint)
             ' createLabel is posted with an empty SOAPAction, while the rate and tracking calls
             ' send their operation URIs.
             myHttpWebRequest.Headers.Add("SOAPAction", "")
@@ -286,11 +286,11 @@ Module ModelEstafeta
             Dim cmd_c As New MySqlConnector.MySqlCommand
             cmd_c.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_ESTAFETARATESERVICE';"
 
-            Dim response_m As String = _execScalar(cmd_c)
+            Dim endpoint As String = _execScalar(cmd_c)
 
             bytes = System.Text.Encoding.UTF8.GetBytes(xml)
             System.Net.ServicePointManager.ServerCertificateValidationCallback = New System.Net.Security.RemoteCertificateValidationCallback(AddressOf ValidateServerCertificate)
-            myHttpWebRequest = WebRequest.Create(response_m)
+            myHttpWebRequest = WebRequest.Create(endpoint)
             ' Unlike label creation, this service is called with its operation URI in the
             ' SOAPAction header.
             myHttpWebRequest.Headers.Add("SOAPAction", "http://www.estafeta.com/FrecuenciaCotizador")
@@ -409,10 +409,10 @@ Module ModelEstafeta
 
             Dim cmd_c As New MySqlConnector.MySqlCommand
             cmd_c.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_ESTAFETACONSULTAENVIOS';"
-            Dim response_m As String = _execScalar(cmd_c)
+            Dim endpoint As String = _execScalar(cmd_c)
             bytes = System.Text.Encoding.UTF8.GetBytes(xml)
             System.Net.ServicePointManager.ServerCertificateValidationCallback = New System.Net.Security.RemoteCertificateValidationCallback(AddressOf ValidateServerCertificate)
-            myHttpWebRequest = WebRequest.Create(response_m)
+            myHttpWebRequest = WebRequest.Create(endpoint)
             myHttpWebRequest.Headers.Add("SOAPAction", "http://www.estafeta.com/ExecuteQuery")
             myHttpWebRequest.ContentType = "text/xml; charset=utf-8"
             myHttpWebRequest.ContentLength = bytes.Length
