@@ -314,8 +314,7 @@ Module ModelEstafeta
             ' TipoServicio elements are collected from anywhere in the response document, not just
             ' under one parent.
             If errorCode = "000" Then
-                Dim result As Xml.XmlNodeList = myXmlDoc.GetElementsByTagName("TipoServicio")
-                Return result
+                Return myXmlDoc.GetElementsByTagName("TipoServicio")
             Else
                 MsgBox("No se pudo consultar informacion de tarifas Estafeta", 64, "Aviso")
                 Return Nothing
