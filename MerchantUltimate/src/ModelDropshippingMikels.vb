@@ -132,13 +132,12 @@ Module ModelDropshippingMikels
             End Using
 
             ' A non-success HTTP status throws WebException here, which the general Catch logs.
-            Dim xmldata As String
+            Dim jsondata As String
             Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
                 Using sr As New IO.StreamReader(response.GetResponseStream())
-                    xmldata = sr.ReadToEnd()
+                    jsondata = sr.ReadToEnd()
                 End Using
             End Using
-            Dim jsondata As String = xmldata
             ' Invalid JSON throws here. An empty reply gives Nothing, so reading TransactionCode
             ' throws instead. Both cases end in the Catch below.
             Dim json As MerchantBLLWPF.Modelos.clsRespuestaMikels = JsonConvert.DeserializeObject(Of MerchantBLLWPF.Modelos.clsRespuestaMikels)(jsondata)
