@@ -236,17 +236,17 @@ Module ModelDropshippingMikels
             requestStream.Close()
             Dim response As WebResponse
             response = Request.GetResponse
-            Dim a As String
+            Dim responseXml As String
             Using response
                 requestStream = response.GetResponseStream()
                 Using sr As StreamReader = New StreamReader(requestStream)
-                    a = sr.ReadToEnd()
+                    responseXml = sr.ReadToEnd()
                 End Using
             End Using
             ' The raw reply is stored before parsing, so even replies that cannot be parsed are
             ' recorded.
-            _addRequestTrack(log_request_str, a, doctoReferencia, sale_order_id, "Mikels")
-            xmlDoc.LoadXml(a)
+            _addRequestTrack(log_request_str, responseXml, doctoReferencia, sale_order_id, "Mikels")
+            xmlDoc.LoadXml(responseXml)
             ' If the reply is not XML, LoadXml throws XmlException. If codigoDeError is absent,
             ' Item(0) is Nothing and this throws NullReferenceException. Neither is a
             ' WebException, so both reach the caller without a grid row.
