@@ -250,11 +250,11 @@ Module ModelDropshippingMikels
             ' If the reply is not XML, LoadXml throws XmlException. If codigoDeError is absent,
             ' Item(0) is Nothing and this throws NullReferenceException. Neither is a
             ' WebException, so both reach the caller without a grid row.
-            Dim dd As String = xmlDoc.GetElementsByTagName("codigoDeError").Item(0).InnerXml
+            Dim errorCode As String = xmlDoc.GetElementsByTagName("codigoDeError").Item(0).InnerXml
 
             ' Only "E-0" counts as success. Any other code is shown in the grid and returns False.
-            If dd <> "E-0" Then
-                Dim row As String() = New String() {sale_order_id, "ERROR", dd}
+            If errorCode <> "E-0" Then
+                Dim row As String() = New String() {sale_order_id, "ERROR", errorCode}
                 WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(row)
                 Return False
             End If
