@@ -149,11 +149,11 @@ Public Class BitacoraCTI
                 MyCmd.Parameters.AddWithValue("@campo" & idx, valor.Trim())
                 idx += 1
             Next
-            Dim wlCount As String = String.Join(",", inParams)
+            Dim inList As String = String.Join(",", inParams)
             ' The LIKE pattern uses the whole text, commas included, so "101,202" searches for
             ' '%101,202%'.
             MyCmd.Parameters.AddWithValue("@campoLike", "%" + campo + "%")
-            MyCmd.CommandText = MyCmd.CommandText + " AND (c.sale_order_id in (" + wlCount + ") OR c.purchase_order_id in (" + wlCount + ") OR c.reference_order_number in (" + wlCount + ") OR c.seller_sku like @campoLike OR c.product_name like @campoLike OR c.tracking_number like @campoLike)"
+            MyCmd.CommandText = MyCmd.CommandText + " AND (c.sale_order_id in (" + inList + ") OR c.purchase_order_id in (" + inList + ") OR c.reference_order_number in (" + inList + ") OR c.seller_sku like @campoLike OR c.product_name like @campoLike OR c.tracking_number like @campoLike)"
         End If
 
         If chb_FilterByDate.Checked = True Then
