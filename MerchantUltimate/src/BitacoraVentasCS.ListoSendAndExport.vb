@@ -328,21 +328,21 @@ Partial Public Class BitacoraVentasCS
                 archivotxt.Rows(0)("Forma de pago N") = "PUE"
                 archivotxt.Rows(0)("CP expedición") = "04010"
                 archivotxt.Rows(0)("Serie") = serie
-                Dim varke2 As Integer = 0
+                Dim numLinea As Integer = 0
                 For calcu = 0 To nlineas - 1
-                    varke2 = calcu + 1
-                    archivotxt.Rows(0)("Clave " & varke2) = "01010101"
-                    archivotxt.Rows(0)("Clave unidades " & varke2) = "ACT"
-                    archivotxt.Rows(0)("Cantidad " & varke2) = "1"
-                    archivotxt.Rows(0)("Unidades " & varke2) = "0"
-                    archivotxt.Rows(0)("Descripción " & varke2) = "Venta(" & filasMarcadas(calcu).Cells("reference_order_number").Value.ToString & "_" & filasMarcadas(calcu).Cells("sale_order_id").Value.ToString & ")"
+                    numLinea = calcu + 1
+                    archivotxt.Rows(0)("Clave " & numLinea) = "01010101"
+                    archivotxt.Rows(0)("Clave unidades " & numLinea) = "ACT"
+                    archivotxt.Rows(0)("Cantidad " & numLinea) = "1"
+                    archivotxt.Rows(0)("Unidades " & numLinea) = "0"
+                    archivotxt.Rows(0)("Descripción " & numLinea) = "Venta(" & filasMarcadas(calcu).Cells("reference_order_number").Value.ToString & "_" & filasMarcadas(calcu).Cells("sale_order_id").Value.ToString & ")"
                     ' Total with IVA divided by 1.16 and formatted to two decimals, e.g. 580
                     ' becomes "500.00". The decimal separator follows the current culture.
-                    archivotxt.Rows(0)("Importe unitario " & varke2) = (CDbl(filasMarcadas(calcu).Cells("total_price_tax_inc").Value.ToString) / 1.16).ToString("##0.00")
-                    archivotxt.Rows(0)("Descuento concepto " & varke2) = "0"
-                    archivotxt.Rows(0)("Tratamiento A concepto  " & varke2) = "Trasladado"
-                    archivotxt.Rows(0)("Tipo A concepto " & varke2) = "IVA"
-                    archivotxt.Rows(0)("Tasa A concepto " & varke2) = "0.16"
+                    archivotxt.Rows(0)("Importe unitario " & numLinea) = (CDbl(filasMarcadas(calcu).Cells("total_price_tax_inc").Value.ToString) / 1.16).ToString("##0.00")
+                    archivotxt.Rows(0)("Descuento concepto " & numLinea) = "0"
+                    archivotxt.Rows(0)("Tratamiento A concepto  " & numLinea) = "Trasladado"
+                    archivotxt.Rows(0)("Tipo A concepto " & numLinea) = "IVA"
+                    archivotxt.Rows(0)("Tasa A concepto " & numLinea) = "0.16"
                 Next
                 Dim exportaa As New Exporta_dt_to_excel
 
