@@ -81,9 +81,9 @@ Public Class InventoryReportConciliation_vb
             Dim MySqlCommand As New MySqlCommand With {
                         .CommandText = "select * from vw_Conciliacion_fenvevia_sydarex_new ORDER BY product_id"
                     }
-            Dim ds_resupcb_hu_insert_return As DataSet = _GetDataSet(MySqlCommand, "ds_conciliacion")
-            dgvConciliation.DataSource = ds_resupcb_hu_insert_return.Tables(0)
-            dt = ds_resupcb_hu_insert_return.Tables(0)
+            Dim ds_conciliacion As DataSet = _GetDataSet(MySqlCommand, "ds_conciliacion")
+            dgvConciliation.DataSource = ds_conciliacion.Tables(0)
+            dt = ds_conciliacion.Tables(0)
 
         ElseIf valor = "SKU UNICO" Then
             Dim MySqlCommand As New MySqlCommand
@@ -100,9 +100,9 @@ Public Class InventoryReportConciliation_vb
             ' existing product reaches this query.
             MySqlCommand.CommandText = "select * from vw_Conciliacion_fenvevia_sydarex_new where product_id = " & dswareh.Tables(0).Rows(0).Item("product_id")
 
-            Dim ds_resupcb_hu_insert_return As DataSet = _GetDataSet(MySqlCommand, "ds_conciliacion")
-            dgvConciliation.DataSource = ds_resupcb_hu_insert_return.Tables(0)
-            dt = ds_resupcb_hu_insert_return.Tables(0)
+            Dim ds_conciliacion As DataSet = _GetDataSet(MySqlCommand, "ds_conciliacion")
+            dgvConciliation.DataSource = ds_conciliacion.Tables(0)
+            dt = ds_conciliacion.Tables(0)
 
         End If
 
