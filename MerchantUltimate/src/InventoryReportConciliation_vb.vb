@@ -90,15 +90,15 @@ Public Class InventoryReportConciliation_vb
             ' Suggestions are built as "Producto *product_id -> Adicional", so the text between
             ' "*" and " -" is the product_id; freely typed text has no such part.
             Dim sku As String = _ScrapBetween(TexSku.Text, "*", " -")
-            Dim dswareh As DataSet = buscarProducto(sku)
-            If sku = "" OrElse dswareh.Tables(0).Rows.Count = 0 Then
+            Dim ds_product As DataSet = buscarProducto(sku)
+            If sku = "" OrElse ds_product.Tables(0).Rows.Count = 0 Then
                 MsgBox("Producto invalido", vbCritical, "Sin resultados")
                 TexSku.Focus()
                 Exit Sub
             End If
             ' The id comes from the row found in product, not from the typed text, so only an
             ' existing product reaches this query.
-            MySqlCommand.CommandText = "select * from vw_Conciliacion_fenvevia_sydarex_new where product_id = " & dswareh.Tables(0).Rows(0).Item("product_id")
+            MySqlCommand.CommandText = "select * from vw_Conciliacion_fenvevia_sydarex_new where product_id = " & ds_product.Tables(0).Rows(0).Item("product_id")
 
             Dim ds_conciliacion As DataSet = _GetDataSet(MySqlCommand, "ds_conciliacion")
             dgvConciliation.DataSource = ds_conciliacion.Tables(0)
