@@ -24,9 +24,7 @@ Public Class InventoryReportConciliation_vb
         ' Define la ruta del archivo
         Dim rutaArchivo As String = carpetaDestino & "\" & "Concilizacion_Inventario_" & fechaActual.ToString("yyyyMMddHHmmss") & ".xlsx"
         ' dt is the table from the last search and stays Nothing until one has run.
-        Dim resuTitulo As Boolean = expRepColec.GeneraExcel(dt, rutaArchivo)
-
-        If resuTitulo = False Then
+        If expRepColec.GeneraExcel(dt, rutaArchivo) = False Then
             MsgBox(" Error al generar el archivo, consulta a tu area de IT")
         Else
             ' Opens the file with the program registered for .xlsx.
@@ -117,8 +115,7 @@ Public Class InventoryReportConciliation_vb
                 }
         Selectproductos.Parameters.AddWithValue("@product_id", product_id)
 
-        Dim ds_product_list As DataSet = _GetDataSet(Selectproductos, "ds_product_list")
-        Return ds_product_list
+        Return _GetDataSet(Selectproductos, "ds_product_list")
 
     End Function
 
