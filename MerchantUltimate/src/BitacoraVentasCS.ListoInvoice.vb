@@ -559,7 +559,7 @@ Partial Public Class BitacoraVentasCS
     ''' always empty here; only the status or the error message is recorded.
     ''' </summary>
     Public Function GenerateCertify(ByVal xml, ByVal data, ByVal signature) As AtributosResponseCertify
-        Dim Test As New clsListo
+        Dim listo As New clsListo
         Dim responseXml As String
         Dim RequestXml As String
         Dim sqlGetListoCOnfig = New MySqlCommand
@@ -585,7 +585,7 @@ Partial Public Class BitacoraVentasCS
         Try
             ' Passes the configured certificate number and base64 certificate along with the
             ' caller's three values.
-            Certify = Test.Certify(apiUrl, token, xml, data, certificateNum, signature, certificado_b64)
+            Certify = listo.Certify(apiUrl, token, xml, data, certificateNum, signature, certificado_b64)
 
             '----------------------------------------------------------------------------------------------------------------------------------------------------------'
             responseXml = Certify.Status.ToString
