@@ -548,8 +548,7 @@ Partial Public Class BitacoraVentasCS
             responseXml = ex.Message
             MsgBox("Ocurrio un error al crear guia: " + Environment.NewLine + ex.Message, MsgBoxStyle.Critical, "Error")
             _addRequestTrack(RequestXml, responseXml, 0, SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Listo")
-            Firma = Nothing
-            Return Firma
+            Return Nothing
         End Try
     End Function
 
@@ -597,8 +596,7 @@ Partial Public Class BitacoraVentasCS
             responseXml = ex.Message
             MsgBox("Ocurrio un error al crear la factura: " + Environment.NewLine + ex.Message, MsgBoxStyle.Critical, "Error")
             _addRequestTrack(RequestXml, responseXml, 0, "", "Merch Listo")
-            Certify = Nothing
-            Return Certify
+            Return Nothing
         End Try
     End Function
 End Class
