@@ -90,10 +90,8 @@ Partial Public Class BitacoraVentasCS
                             RadMessageBox.Show("No existen folios para esta serie, es necesario dar de alta folios para continuar el proceso", "Incluir envio", MessageBoxButtons.OK, RadMessageIcon.Exclamation)
                             Return
                         End If
-                        Dim cuantosItems As Integer = 0
 
                         '----------------------------------------------------------------------------------------------------------------------------------------------------------------'
-                        Dim responseXml As String = ""
                         Dim AtributosXML As New AtributosRequestGenerateXml
 
                         Dim Serie_inv As String = serieAll
@@ -135,7 +133,6 @@ Partial Public Class BitacoraVentasCS
                         Dim tax_name_item As String
                         '-----------------------------------------------------------------------------------------------------------------------------------------------------------'
 
-                        cuantosItems = 0
                         For Each row As DataGridViewRow In DataGridView1.Rows
                             If row.Cells("chk").Value Then
                                 Dim taxes_itemFirst As New Taxes_1 '---------------------------------------------------------------------------------------------------------------------------
@@ -195,7 +192,6 @@ Partial Public Class BitacoraVentasCS
                                 }
 
                                 Items_list.Add(item)
-                                cuantosItems = cuantosItems + 1
                             End If
                         Next
 
@@ -304,7 +300,6 @@ Partial Public Class BitacoraVentasCS
                                     RadMessageBox.Show("No se pudo certificar la factura.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
                                     Return
                                 End If
-                                Dim statesUlt As String = AtributosRftcCertify.Status
                                 id_invUlt = AtributosRftcCertify.Invoice.Id
                                 client_nameUlt = AtributosRftcCertify.Invoice.ClientName
                                 currencyUlt = AtributosRftcCertify.Invoice.Currency
