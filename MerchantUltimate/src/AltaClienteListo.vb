@@ -147,7 +147,7 @@ Public Class AltaClienteListo
 
             Dim sqlComm As New MySqlCommand
             Dim dt As DataTable
-            Dim r As String
+            Dim regimen As String
 
             ' Clear the id first so a lookup that fails cannot leave an earlier customer's id for
             ' the update.
@@ -171,14 +171,14 @@ Public Class AltaClienteListo
                 TexMail.Text = dt.Rows(0).Item("mail").ToString
                 TexAddress.Text = dt.Rows(0).Item("address").ToString
                 TexCP.Text = dt.Rows(0).Item("cp_customer").ToString
-                r = dt.Rows(0).Item("reg_fis_customer").ToString
+                regimen = dt.Rows(0).Item("reg_fis_customer").ToString
                 TexId.Text = dt.Rows(0).Item("Id").ToString
 
                 ' The first item whose text contains the stored code is selected. For example,
                 ' "601" selects "601-General de Ley Personas Morales". An empty stored code
                 ' matches the first item.
                 For Each item As RadListDataItem In CmbRegimen.Items
-                    If item.Text.Contains(r) Then
+                    If item.Text.Contains(regimen) Then
                         CmbRegimen.SelectedIndex = item.Index
                         Exit For
                     End If
