@@ -144,11 +144,11 @@ Partial Public Class AMPM
                 Return Nothing
             End If
 
-            For Each dt As ResponseRates In responses
+            For Each rate As ResponseRates In responses
                 ' The third field is "id,name", which CreateLabel splits back into ServiceId and
                 ' ServiceType. The total is passed through Double.Parse so the price text is
                 ' normalised.
-                lstRates.Add(New String() {False, "AMPM", $"{dt.tipoServicioId},{dt.tipoServicio}", dt.diasCompromiso, CStr(Double.Parse(dt.total)), "47"})
+                lstRates.Add(New String() {False, "AMPM", $"{rate.tipoServicioId},{rate.tipoServicio}", rate.diasCompromiso, CStr(Double.Parse(rate.total)), "47"})
             Next
 
             Return lstRates
@@ -727,8 +727,8 @@ Partial Public Class AMPM
                 Return Nothing
             End If
 
-            For Each dt As ResponseRates In responses
-                lstRates.Add(New String() {False, "AMPM", $"{dt.tipoServicioId},{dt.tipoServicio}", dt.diasCompromiso, CStr(Double.Parse(dt.total)), "47", Order.multipack_current_item, If(Order.QuoteByZip, Order.shipping_zipcode, Nothing)})
+            For Each rate As ResponseRates In responses
+                lstRates.Add(New String() {False, "AMPM", $"{rate.tipoServicioId},{rate.tipoServicio}", rate.diasCompromiso, CStr(Double.Parse(rate.total)), "47", Order.multipack_current_item, If(Order.QuoteByZip, Order.shipping_zipcode, Nothing)})
             Next
 
             Return lstRates
