@@ -225,7 +225,6 @@ Partial Public Class AMPM
     Public Function SendRequestRates() As List(Of ResponseRates)
         Try
 
-            Dim _responseRates As List(Of ResponseRates) = Nothing
             Dim _headersRates As New Dictionary(Of String, String) From {
                 {"Authorization", $"Basic {ApiCredentials("ApiToken")}"},
                 {"Content-Type", "application/json"}
@@ -237,8 +236,7 @@ Partial Public Class AMPM
 
             ' The reply must be a JSON array. Any other payload, such as an error object, throws
             ' and yields Nothing.
-            _responseRates = Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of ResponseRates))(resp.Content)
-            Return _responseRates
+            Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of ResponseRates))(resp.Content)
 
         Catch ex As Exception
             Return Nothing
@@ -742,7 +740,6 @@ Partial Public Class AMPM
     Public Async Function SendRequestRatesAsync() As Task(Of List(Of ResponseRates))
         Try
 
-            Dim _responseRates As List(Of ResponseRates) = Nothing
             Dim _headersRates As New Dictionary(Of String, String) From {
                 {"Authorization", $"Basic {ApiCredentials("ApiToken")}"},
                 {"Content-Type", "application/json"}
@@ -753,8 +750,7 @@ Partial Public Class AMPM
             If Not String.IsNullOrEmpty(Order.sale_order_id) Then _addRequestTrack(Newtonsoft.Json.JsonConvert.SerializeObject(_requestRates), resp.Content, "0", Order.sale_order_id,
                          "Merch - Cotiza AMPM")
 
-            _responseRates = Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of ResponseRates))(resp.Content)
-            Return _responseRates
+            Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of ResponseRates))(resp.Content)
 
         Catch ex As Exception
             Return Nothing
