@@ -446,7 +446,6 @@ Partial Public Class AMPM
         End Try
     End Sub
     Public Function SendRequestShipment() As ResponseNewShipment
-        Dim ok As Object = Nothing
         Try
             Dim rNewShipment As RestSharp.IRestResponse = _ApiHandler(ApiCredentials("UrlShipments"), Method.POST, New Dictionary(Of String, String) From {
                 {"Authorization", $"Basic {ApiCredentials("ApiToken")}"},
@@ -468,7 +467,6 @@ Partial Public Class AMPM
 
     End Function
     Public Function SendRequestLabel(trackingNumber As String) As String
-        Dim ok As Object = Nothing
         Try
             _requestLabel = New Label.RequestDownloadLabel With {.Guia = trackingNumber, .TipoImpresion = "3"}
             Dim rLabel As RestSharp.IRestResponse = _ApiHandler(ApiCredentials("UrlLabels"), Method.POST, New Dictionary(Of String, String) From {
@@ -566,10 +564,6 @@ Partial Public Class AMPM
                                     ' stretched to fill the target size rather than keeping its
                                     ' aspect ratio. It is placed at the origin.
                                     Dim scaleFactorY As Single = (height * 2.833) / originalPageSize.Height
-
-                                    ' Calcular la posición de centrado
-                                    Dim centerX As Single = (width * 2.833 - originalPageSize.Width * scaleFactorX) / 2
-                                    Dim centerY As Single = (height * 2.833 - originalPageSize.Height * scaleFactorY) / 2
 
                                     ' Agregar la página al documento
                                     cb.AddTemplate(page, scaleFactorX, 0, 0, scaleFactorY, 0, 0)
