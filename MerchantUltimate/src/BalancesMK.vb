@@ -35,7 +35,6 @@ Public Class BalancesMK
     End Sub
 
     Private Sub BtnFile1_Click(sender As Object, e As EventArgs) Handles BtnFile1.Click
-        Dim Archivo As String = "" 'Obtiene la ruta del archivo
         With OpenFileDialog1
             .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             .DefaultExt = "txt"
@@ -57,7 +56,6 @@ Public Class BalancesMK
     End Sub
 
     Private Sub BtnFile2_Click(sender As Object, e As EventArgs) Handles BtnFile2.Click
-        Dim Archivo As String = "" 'Obtiene la ruta del archivo
         With OpenFileDialog1
             .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             .DefaultExt = "txt"
@@ -77,7 +75,6 @@ Public Class BalancesMK
     End Sub
 
     Private Sub BtnFile3_Click(sender As Object, e As EventArgs) Handles BtnFile3.Click
-        Dim Archivo As String = "" 'Obtiene la ruta del archivo
         With OpenFileDialog1
             .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             .DefaultExt = "txt"
@@ -97,7 +94,6 @@ Public Class BalancesMK
     End Sub
 
     Private Sub BtnFile4_Click(sender As Object, e As EventArgs) Handles BtnFile4.Click
-        Dim Archivo As String = "" 'Obtiene la ruta del archivo
         With OpenFileDialog1
             .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             .DefaultExt = "txt"
@@ -132,7 +128,6 @@ Public Class BalancesMK
             fecha_fin = fecha_fin.AddDays(-1)
             labelPeriodo.Text = "Del " & fecha_ini.ToString("yyyy-MM-dd") & " al " & fecha_fin.ToString("yyyy-MM-dd")
 
-            Dim Archivo As String = "" 'Obtiene la ruta del archivo
             With OpenFileDialog1
                 .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
                 .DefaultExt = "txt"
