@@ -55,14 +55,12 @@ Public Class InventoryPrintLocation
 
             Dim gif As Image = Image.GetInstance(Path.Combine(Application.StartupPath, "LOGO4.JPG"))
             Dim gifFooter As Image = Image.GetInstance(Path.Combine(Application.StartupPath, "PIE_HOJA.JPG"))
-            Dim lPageNo As Integer = 0
             ' CInt throws on empty or non-numeric text, and the Catch below reports it.
             Dim lFolio As Integer = CInt(Me.TexFolio.Text)
             contentByte = writer.DirectContent
             doc.NewPage()
             contentByte.BeginText()
             baseFontNormal = FontFactory.GetFont(FontFactory.HELVETICA_BOLD, 12, iTextSharp.text.Font.NORMAL).BaseFont
-            Dim sLinea As String = 0
             ' The 450x90 logo placed at (10, 735) covers y 735 to 825 of the 842 pt A4 page. Its
             ' absolute position does not depend on where it is added in the flow.
             gif.ScaleAbsolute(450.0F, 90.0F)
@@ -132,9 +130,6 @@ Public Class InventoryPrintLocation
 
             Dim contador As Integer
 
-            Dim contador2 As Integer
-
-            Dim contador3 As Integer
             Dim contador4 As Integer = 1
             Dim bFinEnSalto As Boolean = False
             ' The first row's level goes onto the page already opened above.
@@ -290,7 +285,6 @@ Public Class InventoryPrintLocation
             pdfTabl.Rows.Clear()
             pdfTabl2.Rows.Clear()
             contador = 0
-            contador2 = 0
             contador4 = 0
             contentByte.EndText()
             ' The document is closed before Process.Start, so the viewer gets a finished file.
@@ -343,13 +337,11 @@ Public Class InventoryPrintLocation
 
             Dim gif As Image = Image.GetInstance(Path.Combine(Application.StartupPath, "LOGO4.JPG"))
             Dim gifFooter As Image = Image.GetInstance(Path.Combine(Application.StartupPath, "PIE_HOJA.JPG"))
-            Dim lPageNo As Integer = 0
             Dim lFolio As Integer = CInt(Me.TexFolio.Text)
             contentByte = writer.DirectContent
             doc.NewPage()
             contentByte.BeginText()
             baseFontNormal = FontFactory.GetFont(FontFactory.HELVETICA_BOLD, 12, iTextSharp.text.Font.NORMAL).BaseFont
-            Dim sLinea As String = 0
             gif.ScaleAbsolute(450.0F, 90.0F)
             gif.SetAbsolutePosition(10, 735)
             doc.Add(New Paragraph(" ", FontFactory.GetFont("Arial", 8, True, 10, 1, BaseColor.BLACK)))
@@ -401,12 +393,7 @@ Public Class InventoryPrintLocation
 
             Dim contador As Integer
 
-            Dim contador2 As Integer
-
-            Dim contador3 As Integer
-
             Dim contador4 As Integer = 1
-            Dim yanterior As String = "2"
             ' 12250 rows at 35 per page give breaks at 35, 70, … up to 12250, which is 350 full
             ' pages.
             For ii = 1 To 12250
@@ -496,7 +483,6 @@ Public Class InventoryPrintLocation
             pdfTabl.Rows.Clear()
             pdfTabl2.Rows.Clear()
             contador = 0
-            contador2 = 0
             contador4 = 0
             contentByte.EndText()
             writer.Flush()
