@@ -454,8 +454,6 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub BusquedaMasivaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BusquedaMasivaToolStripMenuItem.Click
-        Dim dt As New DataTable
-
         ' FormBusquedaMasiva also receives ModelUser.ds_userinfo in its constructor and again
         ' through the property. Any change to how profile data is passed must keep both in step.
         Dim NewForm As New FormBusquedaMasiva(ModelUser.ds_userinfo)
