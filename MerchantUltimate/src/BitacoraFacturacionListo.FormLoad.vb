@@ -126,8 +126,6 @@ Partial Public Class BitacoraFacturacionListo
         DateTimePicker1.Value = Date.Now.AddDays(0)
         DateTimePicker2.Value = Date.Now.AddDays(1)
 
-        Dim dt = New DataTable
-
         ' CARGA LAS OPCIONES DE LA LISTA DE LAS ACCIONES DISPONIBLES PARA EL FORM ACTUAL
         Dim dt_action_list As DataTable
 
