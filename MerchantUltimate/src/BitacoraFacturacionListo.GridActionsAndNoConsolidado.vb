@@ -281,7 +281,6 @@ Partial Public Class BitacoraFacturacionListo
     ''' It is also written to autofactura_request only when sales_reinvoicing is 1.
     ''' </summary>
     Private Sub NoConsolidado(af_url As String, query As MySqlCommand)
-        Dim wc As New WebClient
         Dim ref As String
         Dim indice As String = "0"
         Dim ord As DataGridViewRow
