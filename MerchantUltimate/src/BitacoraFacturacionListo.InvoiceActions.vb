@@ -40,9 +40,7 @@ Partial Public Class BitacoraFacturacionListo
 
                 'INICIO CICLO 
 
-                Dim uid As String = "0"
-                Dim doc As Boolean = False
-                Dim fol, folio, xml, balance, sblt, np As String
+                Dim fol, folio, xml As String
                 'EMPEZAMOS EL PROCESO PARA GENERAR LA AUTOFACTURA
                 Dim xconsultfactlis As New MySqlConnector.MySqlCommand
                 'Verificamos si cuenta con una serie y folio disponible
@@ -72,9 +70,6 @@ Partial Public Class BitacoraFacturacionListo
                     xconsultfactlis.Parameters.AddWithValue("@serie", If(fol, ""))
                     folio = ModelMain._execScalar(xconsultfactlis)
                 End If
-                'Variables auxiliares
-                Dim it, ite, i As Integer
-                ite = 0
 
                 Dim RequestGenerateXml As New MerchantBLLWPF.Modelos.AtributosRequestGenerateXml
                 Dim request_xml As String = ""
@@ -109,7 +104,6 @@ Partial Public Class BitacoraFacturacionListo
                 Dim xml_receiver_PostalCode = "04010"
 
                 Dim ListItems As New List(Of MerchantBLLWPF.Modelos.Items_1)
-                ite = 0
                 For Each Row As DataGridViewRow In Me.DataGridView1.Rows
                     '******************************* Inicio Validacion tabla listo********************************
                     If Row.Cells("chk").Value Then
@@ -164,7 +158,6 @@ Partial Public Class BitacoraFacturacionListo
                                 .Items_taxation_type = xml_Item_taxation_type
                             }
                         ListItems.Add(ItemJson)
-                        ite += 1
                         'Finaliza tabla listo
                     End If
                 Next
