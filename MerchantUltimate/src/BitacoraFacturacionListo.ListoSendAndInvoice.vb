@@ -17,19 +17,18 @@ Partial Public Class BitacoraFacturacionListo
     ''' autofactura_request and in the WarehouseDeliveryOrderListLog grid.
     ''' </summary>
     Private Sub NoConsolidado_LISTO(af_url As String, query As MySqlCommand)
-        Dim reference_order_number As String, AF_response_id As Integer, AF_response_str As String, AF_request_str As String
+        Dim reference_order_number As String
         Dim message_to_log() As String
-        Dim sale_order_id As String, product_name As String, ctidmain As String, alerta_str As String
+        Dim sale_order_id As String, product_name As String
         Dim customer_id As Integer
         Dim price As Single
         Dim quantity As String, category_id As String
 
-        Dim wb As New WebClient()
         Dim data As String
         Dim url_str As String, response_str As String
 
         Dim items_part_1 As String, items_part_2 As String, items_part_3 As String, items_part_4 As String, items_part_5 As String, items_part_6 As String
-        Dim ref_number As String, other_ref_number As String
+        Dim other_ref_number As String
         Dim indice As String = "0"
 
         Dim data_user As DataRow = ds_userinfo.Tables(0).Rows(0)
@@ -233,19 +232,18 @@ Partial Public Class BitacoraFacturacionListo
         If resul = vbNo Then
             Exit Sub
         End If
-        Dim reference_order_number As String, num_fact As String, AF_response_id As Integer, AF_response_str As String, AF_request_str As String
+        Dim reference_order_number As String
         Dim message_to_log() As String
-        Dim sale_order_id As String, product_name As String, ctidmain As String, alerta_str As String
+        Dim sale_order_id As String, product_name As String
         Dim customer_id As Integer
         Dim price As String
         Dim quantity As String, category_id As String
 
-        Dim wb As New WebClient()
-        Dim data As String, response_Listo As String, url_toPost As String
+        Dim data As String
         Dim url_str As String, response_str As String
 
         Dim items_part_1 As String, items_part_2 As String, items_part_3 As String, items_part_4 As String, items_part_5 As String, items_part_6 As String
-        Dim ref_number As String, other_ref_number As String
+        Dim other_ref_number As String
         Dim comand As New MySqlCommand()
         'Parámetro que almacena url del APi de Listo
         comand.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_IXVARIOAUTOFACTURA';"
@@ -262,16 +260,8 @@ Partial Public Class BitacoraFacturacionListo
 
             Select Case RadMessageBox.Show("¿Crear una factura consolidada con estas lineas?", "Atención", MessageBoxButtons.YesNoCancel, RadMessageIcon.Question)
                 Case Windows.Forms.DialogResult.Yes
-                    Dim productos_str As String = ""
                     Dim reference_list As String = ""
                     Dim items_str As String = ""
-                    Dim items_part_1_str As String = ""
-                    Dim items_part_2_str As String = ""
-                    Dim items_part_3_str As String = ""
-                    Dim items_part_4_str As String = ""
-                    Dim items_part_5_str As String = ""
-
-                    Dim urlencoded_str As String = ""
                     Dim ref_number_str As String
                     Dim indice As String = "0"
                     Dim flag_del_ship As Boolean = False
