@@ -25,7 +25,6 @@ Partial Public Class BitacoraVentasCS
             Exit Sub
         End If
 
-        Dim order_id As String
         Dim reference_order_number As String
         Dim sale_order_id As String
         Dim customer_id As Integer
@@ -37,10 +36,7 @@ Partial Public Class BitacoraVentasCS
 
         Dim entorno As String
         Dim af_url As String
-        Dim af_url_consolidado As String
-        Dim Response As String
 
-        Dim wc_autofactura As New System.Net.WebClient
         Dim respuesta As String()
 
 
@@ -67,7 +63,6 @@ Partial Public Class BitacoraVentasCS
                 Case DialogResult.Yes
 
                     Dim reference_order_number_consolidada As String = ""
-                    Dim reference_order_number_ As String = ""
                     Dim reference_ As String = ""
                     Dim sales_account_product_ As String = ""
                     Dim qty_ As String = ""
@@ -77,7 +72,6 @@ Partial Public Class BitacoraVentasCS
                     Dim Lista_entidades As String = ""
                     Dim Indice2 = "0"
                     Dim Incluir_envio = False
-                    Dim Response2 As String = ""
 
 
                     If dr_user("sales_reinvoicing") = 1 Then
@@ -299,7 +293,6 @@ Partial Public Class BitacoraVentasCS
         Dim stock_id As String
         Dim category_id As String
 
-        Dim wc_autofactura As New System.Net.WebClient
         Dim respuesta As String()
 
         Dim entidades As String
@@ -307,14 +300,12 @@ Partial Public Class BitacoraVentasCS
         Dim Indice As String
         Dim Indice2 = "0"
 
-        Dim reference_order_number_ As String
         Dim reference_ As String
         Dim sales_account_product_ As String
         Dim qty_ As String
         Dim account_price_ As String
         Dim discount As String
 
-        Dim Response2 As String
         Dim Incluir_envio = False
 
         Dim dr_user As DataRow = ModelUser.ds_userinfo.Tables(0).Rows(0)
@@ -477,7 +468,6 @@ Partial Public Class BitacoraVentasCS
         Dim stock_id As String
         Dim category_id As String
 
-        Dim wc_autofactura As New System.Net.WebClient
         Dim respuesta As String()
 
         Dim entidades As String
@@ -485,14 +475,12 @@ Partial Public Class BitacoraVentasCS
         Dim Indice As String
         Dim Indice2 = "0"
 
-        Dim reference_order_number_ As String
         Dim reference_ As String
         Dim sales_account_product_ As String
         Dim qty_ As String
         Dim account_price_ As String
         Dim discount As String
 
-        Dim Response2 As String
         Dim Incluir_envio = False
 
         Dim dr_user As DataRow = ModelUser.ds_userinfo.Tables(0).Rows(0)
