@@ -32,10 +32,8 @@ Partial Public Class BitacoraVentasCS
     End Sub
     Private Sub BtnEnviarListo_Click(sender As Object, e As EventArgs) Handles BtnEnviarListo.Click
         Dim lineas As String
-        Dim iserviceResponse As String
-        Dim wb As New System.Net.WebClient
         Dim dr As System.Data.DataRow
-        Dim strReference, strOrderID, strCustomerName, strCategory, strPre, pre, cant, strCustomerID, strItemName As String
+        Dim strOrderID, strCategory, strItemName As String
         Dim intcustomerID As Integer
         Dim mensaje As Integer = RadMessageBox.Show("¿Esta a punto de hacer un cambio masivo en MERCHANT, desea continuar?", "Aviso", MessageBoxButtons.YesNo, RadMessageIcon.Question)
         If mensaje = DialogResult.No Then
@@ -247,7 +245,6 @@ Partial Public Class BitacoraVentasCS
             Exit Sub
         End If
 
-        Dim separador As String = ","
         Dim calcu As Integer = 0
         Try
             Dim nlineas As Integer = 0
@@ -268,16 +265,8 @@ Partial Public Class BitacoraVentasCS
             End If
 
             'ahora el ciclo correcto
-            Dim columnas As Integer
-            ' Not used by the sheet built below.
-            columnas = DataGridView1.Columns.Count - 1
-
-            Dim todounitxt As String = ""
-
-
             Dim IF_COIN As Boolean = True
             Dim archivotxt As New System.Data.DataTable
-            todounitxt = ""
             calcu = 0
             If IF_COIN = True Then
                 archivotxt.Columns.Add("Nota de crédito")
