@@ -78,23 +78,23 @@ Public Class CatPendingOrders
         Dim objwriter As System.IO.StreamWriter = System.IO.File.CreateText(fname)
         Dim separador = ";"
         Dim ultimaColumna As Integer = (DataGridView1.Columns.Count - 1)
-        Dim rowIndex As String = ""
+        Dim linea As String = ""
 
         For cell As Integer = 0 To ultimaColumna
-            rowIndex = rowIndex & Replace(DataGridView1.Columns(cell).Name, separador, "") & IIf(cell < ultimaColumna, separador, "")
+            linea = linea & Replace(DataGridView1.Columns(cell).Name, separador, "") & IIf(cell < ultimaColumna, separador, "")
         Next
-        objwriter.WriteLine(rowIndex)
+        objwriter.WriteLine(linea)
 
         For row As Integer = 0 To DataGridView1.Rows.Count - 1
-            rowIndex = ""
+            linea = ""
             For cell As Integer = 0 To ultimaColumna
                 If IsDBNull(DataGridView1.Rows(row).Cells(cell).Value) Or IsNothing(DataGridView1.Rows(row).Cells(cell).Value) Then
-                    rowIndex = rowIndex & "NA" & IIf(cell < ultimaColumna, separador, "")
+                    linea = linea & "NA" & IIf(cell < ultimaColumna, separador, "")
                 Else
-                    rowIndex = rowIndex & Replace(DataGridView1.Rows(row).Cells(cell).Value.ToString, separador, "") & IIf(cell < ultimaColumna, separador, "")
+                    linea = linea & Replace(DataGridView1.Rows(row).Cells(cell).Value.ToString, separador, "") & IIf(cell < ultimaColumna, separador, "")
                 End If
             Next
-            objwriter.WriteLine(rowIndex)
+            objwriter.WriteLine(linea)
         Next
 
         objwriter.Close()

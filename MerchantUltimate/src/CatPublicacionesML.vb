@@ -399,32 +399,32 @@ Public Class CatPublicacionesML
         Dim separador = ";"
         Dim ultimaColumna As Integer = (DataGridView1.Columns.Count - 1)
 
-        Dim rowIndex As String = ""
+        Dim linea As String = ""
         Dim incluirNombres = True
 
         If incluirNombres Then
             For cell As Integer = 0 To ultimaColumna
                 ' Separators are removed from headers and values so every line keeps the same
                 ' number of fields.
-                rowIndex = rowIndex & Replace(DataGridView1.Columns(cell).Name, separador, "") & IIf(cell < ultimaColumna, separador, "")
+                linea = linea & Replace(DataGridView1.Columns(cell).Name, separador, "") & IIf(cell < ultimaColumna, separador, "")
             Next
-            objwriter.WriteLine(rowIndex)
+            objwriter.WriteLine(linea)
         End If
 
         For row As Integer = 0 To DataGridView1.Rows.Count - 1
             ' Only checked rows are exported. Column 0 is the checkbox column, so it is written as
             ' the first field.
             If DataGridView1.Rows(row).Cells(0).Value Then
-                rowIndex = ""
+                linea = ""
                 For cell As Integer = 0 To ultimaColumna
                     ' Empty cells are written as "NA" so the field count stays fixed.
                     If IsDBNull(DataGridView1.Rows(row).Cells(cell).Value) Or IsNothing(DataGridView1.Rows(row).Cells(cell).Value) Then
-                        rowIndex = rowIndex & Replace("NA", separador, "") & IIf(cell < ultimaColumna, separador, "")
+                        linea = linea & Replace("NA", separador, "") & IIf(cell < ultimaColumna, separador, "")
                     Else
-                        rowIndex = rowIndex & Replace(DataGridView1.Rows(row).Cells(cell).Value.ToString, separador, "") & IIf(cell < ultimaColumna, separador, "")
+                        linea = linea & Replace(DataGridView1.Rows(row).Cells(cell).Value.ToString, separador, "") & IIf(cell < ultimaColumna, separador, "")
                     End If
                 Next
-                objwriter.WriteLine(rowIndex)
+                objwriter.WriteLine(linea)
             End If
         Next
 
