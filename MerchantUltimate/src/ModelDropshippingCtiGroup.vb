@@ -13,7 +13,7 @@ Module ModelDropshippingCtiGroup
     Public Function _sendCti(sale_order_id, seller_sku, quantity, tracking_number, base64_tracking_number, carrier_name, is_kit, KitItems, zpl_code, product_id) As Boolean
         Dim oXmlResponse As New Xml.XmlDocument
         Dim url_endPoint As String
-        Dim resultado_1, resultado_0, result_0 As String
+        Dim resultado_1, soapRequest, result_0 As String
         Dim response As System.Net.WebResponse = Nothing
         Dim estadoWbGuardado As Boolean = True
         Dim activeField() As String
@@ -23,7 +23,7 @@ Module ModelDropshippingCtiGroup
         ' URLs below are fixed in code.
         url_endPoint = _execScalar(command)
 
-        resultado_0 = "<soapenv:Envelope xmlns:soapenv=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:tem=""http://tempuri.org/"">
+        soapRequest = "<soapenv:Envelope xmlns:soapenv=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:tem=""http://tempuri.org/"">
                    <soapenv:Header/>
                    <soapenv:Body>
                       <tem:InsertarPedidos>
@@ -36,21 +36,21 @@ Module ModelDropshippingCtiGroup
             ' Each kit component is sent as its own item, and its quantity is multiplied by the
             ' units ordered. For example, P_quantity 2 with quantity 3 sends 6.
             For v_i As Integer = 0 To KitItems.Tables(0).Rows.Count - 1
-                resultado_0 += "<tem:Items>
+                soapRequest += "<tem:Items>
                                     <tem:sku>" & _xmlText(LCase(KitItems.Tables(0).Rows(v_i)("P_kit_product_id"))) & "</tem:sku>
                                     <tem:quantity>" & KitItems.Tables(0).Rows(v_i)("P_quantity") * quantity & "</tem:quantity>
                                 </tem:Items>"
             Next
         Else
 
-            resultado_0 += "<tem:Items>
+            soapRequest += "<tem:Items>
                                     <tem:sku>" & _xmlText(product_id) & "</tem:sku>
                                     <tem:quantity>" & quantity & "</tem:quantity>
                                 </tem:Items>"
 
         End If
 
-        resultado_0 += "</tem:items>
+        soapRequest += "</tem:items>
                         <tem:tracking_number>" & _xmlText(tracking_number) & "</tem:tracking_number>
                         <tem:tracking>" & base64_tracking_number & "</tem:tracking>
                         <tem:carrier>" & _xmlText(carrier_name) & "</tem:carrier>
@@ -61,7 +61,7 @@ Module ModelDropshippingCtiGroup
 
         Try
             Dim bytes() As Byte
-            bytes = System.Text.Encoding.UTF8.GetBytes(resultado_0)
+            bytes = System.Text.Encoding.UTF8.GetBytes(soapRequest)
 
             ' ServicePointManager is process-wide, so this callback also applies to every later
             ' HTTPS request in the application, including the CargoWise calls below. It accepts a
@@ -96,7 +96,7 @@ Module ModelDropshippingCtiGroup
 
             ' The raw response is logged before parsing. When LoadXml or the lookups below throw,
             ' the Catch logs the same request a second time with the exception text.
-            _addRequestTrack(resultado_0, result_0, "0", sale_order_id, "CTI")
+            _addRequestTrack(soapRequest, result_0, "0", sale_order_id, "CTI")
             oXmlResponse.LoadXml(result_0)
             ' If the response has no "id" element, Item(0) is Nothing and InnerXml throws. The
             ' general Catch then treats the order as failed.
@@ -134,7 +134,7 @@ Module ModelDropshippingCtiGroup
 
         Catch webEx As System.Net.WebException
             'Gestionar error de conexión o de Web Service
-            _addRequestTrack(resultado_0, webEx.ToString, "0", sale_order_id, "CTI")
+            _addRequestTrack(soapRequest, webEx.ToString, "0", sale_order_id, "CTI")
             ' ToString includes the stack trace, so the grid and the request track get the full
             ' exception text.
             activeField = {sale_order_id, "ERROR", webEx.ToString}
@@ -143,7 +143,7 @@ Module ModelDropshippingCtiGroup
             Return estadoWbGuardado
         Catch ex As Exception
             If response IsNot Nothing Then response.Close()
-            _addRequestTrack(resultado_0, ex.ToString, "0", sale_order_id, "CTI")
+            _addRequestTrack(soapRequest, ex.ToString, "0", sale_order_id, "CTI")
             activeField = {sale_order_id, "ERROR", ex.ToString}
             My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
             estadoWbGuardado = False
