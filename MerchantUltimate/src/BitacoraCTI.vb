@@ -588,7 +588,7 @@ Public Class BitacoraCTI
 
                 is_kit = CInt(DataGridView1.Rows(selected_row_id).Cells("is_kit").Value)
 
-                Dim id_base64, zpl_return, size_order, file_name As String
+                Dim id_base64, zpl_return, size_order As String
                 Dim ds_kititems As DataSet
                 Dim label_rotation As String
                 Dim labels_per_page As Integer
@@ -621,18 +621,6 @@ Public Class BitacoraCTI
                         Else
                             zpl_return = "0"
 
-                        End If
-
-                        If InStr(1, carrier_name, "Fedex") > 0 Or InStr(1, carrier_name, "FedEx") > 0 Then
-                            file_name = "Fedex"
-                        ElseIf InStr(1, carrier_name, "DHL") > 0 Or InStr(1, carrier_name, "Express") > 0 Then
-                            file_name = "DHL"
-                        ElseIf InStr(1, carrier_name, "UPS") > 0 Or InStr(1, carrier_name, "UPS") > 0 Then
-                            file_name = "UPS"
-                        ElseIf InStr(1, carrier_name, "Paquetexpress") > 0 Then
-                            file_name = "Paquetexpress"
-                        Else
-                            file_name = "Fedex"
                         End If
 
                         If zpl_return <> "0" And Len(zpl_return) > 10 Then
