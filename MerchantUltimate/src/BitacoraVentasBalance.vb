@@ -806,8 +806,6 @@ Public Class BitacoraVentasBalance
                 Dim saleOdrId As Integer
                 Dim customerId As Integer
                 Dim referenceOrderNumber As String
-                Dim trackingNo As String
-                Dim shippingCarrierName As String
 
                 ' Obtenemos las filas que fueron seleccionadas en el datagrid
                 For Each r As DataGridViewRow In DataGridView1.Rows
@@ -818,15 +816,6 @@ Public Class BitacoraVentasBalance
                         saleOdrId = r.Cells("sale_order_id").Value
                         referenceOrderNumber = Convert.ToString(r.Cells("reference_order_number").Value)
                         customerId = r.Cells("customer_id").Value
-
-                        ' A null tracking number becomes "0".
-                        If (IsDBNull(r.Cells("tracking_number").Value)) Then
-                            trackingNo = "0"
-                        Else
-                            trackingNo = r.Cells("tracking_number").Value
-                        End If
-
-                        shippingCarrierName = Convert.ToString(r.Cells("carrier_name").Value)
 
                         ' Each customer_id picks its own marketplace model. Rows whose customer_id
                         ' is not listed are skipped. A new model instance, and a Login call where
