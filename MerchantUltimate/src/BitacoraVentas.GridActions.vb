@@ -43,7 +43,7 @@ Partial Public Class BitacoraVentas
         '--------------- Grid Column Names ---------------------
 
         Dim colTotal As Integer = DataGridView1.Columns.Count - 1
-        Dim x As String = ""
+        Dim linea As String = ""
         Dim exportColumnHeader As Boolean = True
         Dim i As Integer
         Dim r As Integer
@@ -54,10 +54,10 @@ Partial Public Class BitacoraVentas
                     ' A separator follows each visible column except the one at the last index,
                     ' whether that column is visible or not. Delimiters inside names are dropped
                     ' so the header keeps one field per column.
-                    x = x & Replace(DataGridView1.Columns(i).Name, COL_DELIMITER, "") & IIf(i < colTotal, COL_DELIMITER, "")
+                    linea = linea & Replace(DataGridView1.Columns(i).Name, COL_DELIMITER, "") & IIf(i < colTotal, COL_DELIMITER, "")
                 End If
             Next
-            file1.WriteLine(x)
+            file1.WriteLine(linea)
         End If
 
         '--------------------------------------------------------
@@ -65,13 +65,13 @@ Partial Public Class BitacoraVentas
         For r = 0 To DataGridView1.Rows.Count - 1 Step +1
             ' Export selection is read from the first cell of each row, not by the "chk" name.
             If DataGridView1.Rows(r).Cells(0).Value Then
-                x = ""
+                linea = ""
                 For i = 0 To colTotal Step +1
                     If DataGridView1.Columns(i).Visible = True Then
                         ' Both DBNull and Nothing are written as NA so every selected row keeps
                         ' the same field count.
                         If IsDBNull(DataGridView1.Rows(r).Cells(i).Value) Or IsNothing(DataGridView1.Rows(r).Cells(i).Value) = True Then
-                            x = x & Replace("NA", COL_DELIMITER, "") & IIf(i < colTotal, COL_DELIMITER, "")
+                            linea = linea & Replace("NA", COL_DELIMITER, "") & IIf(i < colTotal, COL_DELIMITER, "")
                         Else
                             outputStr = DataGridView1.Rows(r).Cells(i).Value.ToString()
                             ' CR and LF are removed so each grid row stays on a single output
@@ -80,11 +80,11 @@ Partial Public Class BitacoraVentas
                             outputStr = outputStr.Replace(vbLf, "")
                             ' The delimiter is stripped from values so embedded ";" cannot shift
                             ' the columns.
-                            x = x & Replace(outputStr, COL_DELIMITER, "") & IIf(i < colTotal, COL_DELIMITER, "")
+                            linea = linea & Replace(outputStr, COL_DELIMITER, "") & IIf(i < colTotal, COL_DELIMITER, "")
                         End If
                     End If
                 Next
-                file1.WriteLine(x)
+                file1.WriteLine(linea)
             End If
         Next
 
