@@ -47,7 +47,7 @@ Partial Public Class BitacoraFacturacionListo
         Dim t As String
 
         Dim nCols As Integer = Me.DataGridView1.Columns.Count - 1
-        Dim s As String = ""
+        Dim linea As String = ""
 
         ' Export column headers.
 
@@ -61,10 +61,10 @@ Partial Public Class BitacoraFacturacionListo
                     ' Headers use the column Name, not HeaderText. Semicolons are removed so a
                     ' name cannot split into two fields. The separator depends on the column
                     ' index, not on visibility, so a hidden last column leaves a trailing ";".
-                    s = s + (Replace(Me.DataGridView1.Columns(colNumber).Name, sPipe, "") & IIf(colNumber < nCols, sPipe, ""))
+                    linea = linea + (Replace(Me.DataGridView1.Columns(colNumber).Name, sPipe, "") & IIf(colNumber < nCols, sPipe, ""))
                 End If
             Next
-            sw.WriteLine(s)
+            sw.WriteLine(linea)
         End If
 
 
@@ -75,27 +75,27 @@ Partial Public Class BitacoraFacturacionListo
             ' Column 0 must be the checkbox column, because only ticked rows are exported.
             If CBool(Me.DataGridView1.Rows(rowNumber).Cells(0).Value) Then
 
-                s = ""
+                linea = ""
                 For colNumber = 0 To nCols
                     If Me.DataGridView1.Columns(colNumber).Visible Then
 
 
                         ' Null cells are written as "NA", so the row keeps its field count.
                         If IsDBNull(Me.DataGridView1.Rows(rowNumber).Cells(colNumber).Value) Or IsNothing(Me.DataGridView1.Rows(rowNumber).Cells(colNumber).Value) Then
-                            s = s + (Replace("NA", sPipe, "") & IIf(colNumber < nCols, sPipe, ""))
+                            linea = linea + (Replace("NA", sPipe, "") & IIf(colNumber < nCols, sPipe, ""))
                         Else
                             t = Me.DataGridView1.Rows(rowNumber).Cells(colNumber).Value.ToString
                             ' Line breaks are removed so each exported row stays on one line.
                             t = t.Replace(vbCr, "")
                             t = t.Replace(vbLf, "")
 
-                            s = s + (Replace(t, sPipe, "") & IIf(colNumber < nCols, sPipe, ""))
+                            linea = linea + (Replace(t, sPipe, "") & IIf(colNumber < nCols, sPipe, ""))
                         End If
 
 
                     End If
                 Next
-                sw.WriteLine(s)
+                sw.WriteLine(linea)
 
             End If
 
