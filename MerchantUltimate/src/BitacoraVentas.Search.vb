@@ -80,10 +80,10 @@ Partial Public Class BitacoraVentas
         ' no order type filter.
         Dim _sale_order_type_id As Integer = CInt(OrderTypeCB.SelectedValue.ToString)
 
-        Dim s As String, tb As String
+        Dim searchList As String, searchText As String
         Dim row_cnt As Integer
 
-        tb = SearchTxt.Text
+        searchText = SearchTxt.Text
 
         Dim ds_orderlist As DataSet
         Dim command As New MySqlCommand
@@ -213,17 +213,17 @@ Partial Public Class BitacoraVentas
         ' text, commas included, goes to the LIKE tests on seller SKU, product name and tracking
         ' number. For 1001,1002 the IN lists get two values, while the LIKE tests look for the
         ' literal text 1001,1002.
-        If Len(tb) > 3 Then
-            Dim searchValues() As String = tb.Split(","c)
+        If Len(searchText) > 3 Then
+            Dim searchValues() As String = searchText.Split(","c)
             Dim searchParams As New List(Of String)
             For i As Integer = 0 To searchValues.Length - 1
                 searchParams.Add("@search" & i)
                 command.Parameters.AddWithValue("@search" & i, searchValues(i).Trim())
             Next
-            s = String.Join(",", searchParams)
-            command.Parameters.AddWithValue("@searchText", tb)
-            command.CommandText = command.CommandText & " AND (sod.sale_order_id in (" & s & ") OR sod.flag in (" & s &
-                                  ") OR soh.reference_order_number in (" & s & ") OR p.seller_sku like CONCAT('%', @searchText, " &
+            searchList = String.Join(",", searchParams)
+            command.Parameters.AddWithValue("@searchText", searchText)
+            command.CommandText = command.CommandText & " AND (sod.sale_order_id in (" & searchList & ") OR sod.flag in (" & searchList &
+                                  ") OR soh.reference_order_number in (" & searchList & ") OR p.seller_sku like CONCAT('%', @searchText, " &
                                   "'%') OR p.product_name like CONCAT('%', @searchText, '%') OR soh.tracking_number like CONCAT('%', @searchText, '%'))"
         End If
 
