@@ -44,7 +44,7 @@ Partial Class BitacoraVentasCS
         ' reputation filter off.
         Dim ReputationValue As String = ReputationCB.SelectedItem.Text
 
-        Dim oldstr As String = SearchTxt.Text
+        Dim searchText As String = SearchTxt.Text
 
 
         Dim cmd = New MySqlConnector.MySqlCommand
@@ -199,11 +199,11 @@ GROUP BY PP.sale_order_id),0))                                                AS
       left join listo_request LR on `sod`.sale_order_id=LR.sale_order_id
     where 1=1 "
         ' Search text of three characters or fewer is ignored completely.
-        If (Len(oldstr) > 3) Then
+        If (Len(searchText) > 3) Then
             ' Each comma-separated part becomes its own parameter for the exact-match IN lists on
             ' order id, flag and channel reference. The LIKE tests use the whole text. For
             ' example, "1001,1002" gives IN (@searchItem0,@searchItem1) and LIKE '%1001,1002%'.
-            Dim searchParts As String() = oldstr.Split(","c)
+            Dim searchParts As String() = searchText.Split(","c)
             Dim searchList As String = ""
             For i As Integer = 0 To searchParts.Length - 1
                 cmd.Parameters.AddWithValue("@searchItem" & i, searchParts(i).Trim())
@@ -211,7 +211,7 @@ GROUP BY PP.sale_order_id),0))                                                AS
                 ' a comma.
                 searchList &= If(i > 0, ",", "") & "@searchItem" & i
             Next
-            cmd.Parameters.AddWithValue("@searchText", oldstr)
+            cmd.Parameters.AddWithValue("@searchText", searchText)
             cmd.CommandText += " AND (sod.sale_order_id in (" & searchList & ") OR sod.flag in (" & searchList & ") OR soh.reference_order_number in (" & searchList & ") OR p.seller_sku like CONCAT('%', @searchText, '%') OR p.product_name like CONCAT('%', @searchText, '%') OR soh.tracking_number like CONCAT('%', @searchText, '%') OR soh.shipping_recipient like CONCAT('%', @searchText, '%'))"
 
         End If
