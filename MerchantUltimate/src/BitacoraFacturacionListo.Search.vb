@@ -18,9 +18,9 @@ Partial Public Class BitacoraFacturacionListo
 	Public Sub _SearchWarehouseDeliveryOrderList()
 
 		Dim FechaIni As Date = DateTimePicker1.Value
-		Dim FechakIni As String = String.Format("{0:yyyy-MM-dd}", FechaIni) & ""
+		Dim FechakIni As String = String.Format("{0:yyyy-MM-dd}", FechaIni)
 		Dim FechaFin As Date = DateTimePicker2.Value
-		Dim FechakFin As String = String.Format("{0:yyyy-MM-dd}", FechaFin) & ""
+		Dim FechakFin As String = String.Format("{0:yyyy-MM-dd}", FechaFin)
 		' Builds a comma-separated id list from the selected rows. For example, ids 5 and 7 give
 		' "5,7," and the next line trims it to "5,7".
 		Dim txtCustomers As String = CustomerIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("customer_id") & ","))
