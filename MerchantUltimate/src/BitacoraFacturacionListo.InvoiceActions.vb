@@ -165,7 +165,7 @@ Partial Public Class BitacoraFacturacionListo
                 Dim TaxesTable2 As New MerchantBLLWPF.Modelos.Taxes_2
                 ListTaxes_2.Add(TaxesTable2)
                 Dim relatedCfdisType As String = ""
-                Dim IList As New List(Of MerchantBLLWPF.Modelos.RelatedCfdis)
+                Dim ListRelatedCfdis As New List(Of MerchantBLLWPF.Modelos.RelatedCfdis)
                 Dim ilist2 As New List(Of String)
                 ' RelatedCfdis always carries one entry with an empty type and a single empty
                 ' UUID.
@@ -175,7 +175,7 @@ Partial Public Class BitacoraFacturacionListo
                     .Uuids = ilist2
                 }
                 'RELLENAR LISTA PARA XML
-                IList.Add(relatedCfdisjson)
+                ListRelatedCfdis.Add(relatedCfdisjson)
                 Dim IssuerJson As New MerchantBLLWPF.Modelos.Issuer With {
                     .Id = listoissuerid,
                     .Rfc = xml_Issuer_Rfc,
@@ -212,7 +212,7 @@ Partial Public Class BitacoraFacturacionListo
                 RequestGenerateXml.Items_1 = ListItems
                 RequestGenerateXml.Taxes_2 = ListTaxes_2
                 RequestGenerateXml.RelatedCfdisType = relatedCfdisType
-                RequestGenerateXml.RelatedCfdis = IList
+                RequestGenerateXml.RelatedCfdis = ListRelatedCfdis
                 RequestGenerateXml.Addendas = AddendasJson
                 If Not IsNothing(cliente) Then ModelListoFac._setClienteFinal(RequestGenerateXml, cliente)
                 request_xml = Newtonsoft.Json.JsonConvert.SerializeObject(RequestGenerateXml)
