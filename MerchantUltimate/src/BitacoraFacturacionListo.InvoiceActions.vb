@@ -166,13 +166,13 @@ Partial Public Class BitacoraFacturacionListo
                 ListTaxes_2.Add(TaxesTable2)
                 Dim relatedCfdisType As String = ""
                 Dim ListRelatedCfdis As New List(Of MerchantBLLWPF.Modelos.RelatedCfdis)
-                Dim ilist2 As New List(Of String)
+                Dim ListUuids As New List(Of String)
                 ' RelatedCfdis always carries one entry with an empty type and a single empty
                 ' UUID.
-                ilist2.Add("")
+                ListUuids.Add("")
                 Dim relatedCfdisjson As New MerchantBLLWPF.Modelos.RelatedCfdis With {
                     .Relationship_type = relatedCfdisType,
-                    .Uuids = ilist2
+                    .Uuids = ListUuids
                 }
                 'RELLENAR LISTA PARA XML
                 ListRelatedCfdis.Add(relatedCfdisjson)
