@@ -81,17 +81,6 @@ Module ModelEstafeta
         End If
 
 
-        Dim service As New wsEstafeta.EstafetaLabelService
-        Dim request As wsEstafeta.EstafetaLabelRequest = New wsEstafeta.EstafetaLabelRequest()
-
-        request.customerNumber = "YOUR_CUSTOMER_NUMBER"
-        request.login = "YOUR_CUSTOMER_NUMBER"
-        request.paperType = 1
-
-        request.password = "YOUR_PASSWORD"
-        request.quadrant = 0
-        request.suscriberId = "YOUR_SUBSCRIBER_ID"
-
         Dim contactname As String = info_to.Tables(0).Rows(0)("shipping_recipient").ToString()
 
         ' contactName is limited to 30 characters. corporateName below still receives the full
