@@ -76,15 +76,15 @@ Public Class InventoryReportConciliation_vb
 
         '---------------------------------------------------------------
         If valor = "TODOS" Then
-            Dim MySqlCommand As New MySqlCommand With {
+            Dim cmd As New MySqlCommand With {
                         .CommandText = "select * from vw_Conciliacion_fenvevia_sydarex_new ORDER BY product_id"
                     }
-            Dim ds_conciliacion As DataSet = _GetDataSet(MySqlCommand, "ds_conciliacion")
+            Dim ds_conciliacion As DataSet = _GetDataSet(cmd, "ds_conciliacion")
             dgvConciliation.DataSource = ds_conciliacion.Tables(0)
             dt = ds_conciliacion.Tables(0)
 
         ElseIf valor = "SKU UNICO" Then
-            Dim MySqlCommand As New MySqlCommand
+            Dim cmd As New MySqlCommand
             ' Suggestions are built as "Producto *product_id -> Adicional", so the text between
             ' "*" and " -" is the product_id; freely typed text has no such part.
             Dim sku As String = _ScrapBetween(TexSku.Text, "*", " -")
@@ -96,9 +96,9 @@ Public Class InventoryReportConciliation_vb
             End If
             ' The id comes from the row found in product, not from the typed text, so only an
             ' existing product reaches this query.
-            MySqlCommand.CommandText = "select * from vw_Conciliacion_fenvevia_sydarex_new where product_id = " & ds_product.Tables(0).Rows(0).Item("product_id")
+            cmd.CommandText = "select * from vw_Conciliacion_fenvevia_sydarex_new where product_id = " & ds_product.Tables(0).Rows(0).Item("product_id")
 
-            Dim ds_conciliacion As DataSet = _GetDataSet(MySqlCommand, "ds_conciliacion")
+            Dim ds_conciliacion As DataSet = _GetDataSet(cmd, "ds_conciliacion")
             dgvConciliation.DataSource = ds_conciliacion.Tables(0)
             dt = ds_conciliacion.Tables(0)
 
