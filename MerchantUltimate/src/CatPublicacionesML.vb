@@ -358,9 +358,7 @@ Public Class CatPublicacionesML
     Private Sub DataGridView1_CellDoubleClick_1(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If e.ColumnIndex = 1 Then
             ' Do the processing
-            Dim sku_SelectStr As String
-            sku_SelectStr = DataGridView1.CurrentRow.Cells("product_id").Value
-            ProductFormfrm.TXTProductID.Text = sku_SelectStr
+            ProductFormfrm.TXTProductID.Text = DataGridView1.CurrentRow.Cells("product_id").Value
             ProductFormfrm.ShowDialog()
         ElseIf e.ColumnIndex = 7 Then
             Dim ItemURL As String
