@@ -112,15 +112,15 @@ Public Class AD_WarehouseControlCancelados
         pdfTable.DefaultCell.BorderWidth = 1
 
         ' Header cells use 10 pt and data cells use 8 pt.
-        Dim _times As Font = FontFactory.GetFont("Arial", 10)
-        Dim _totales As Font = FontFactory.GetFont("Arial", 8)
+        Dim headerFont As Font = FontFactory.GetFont("Arial", 10)
+        Dim cellFont As Font = FontFactory.GetFont("Arial", 8)
 
         ' Needs the user info to be loaded already: it reads the first row of the first table and
         ' throws if either is missing.
         Dim email = ModelUser.ds_userinfo.Tables(0).Rows(0).Item("email")
 
         For Each column As DataGridViewColumn In dgw.Columns
-            Dim pdfCell As PdfPCell = New PdfPCell(New Phrase(column.HeaderText, _times))
+            Dim pdfCell As PdfPCell = New PdfPCell(New Phrase(column.HeaderText, headerFont))
             pdfCell.BackgroundColor = New BaseColor(240, 240, 240)
             pdfTable.AddCell(pdfCell)
         Next
@@ -128,7 +128,7 @@ Public Class AD_WarehouseControlCancelados
         For Each row As DataGridViewRow In dgw.Rows
             For Each cell As DataGridViewCell In row.Cells
                 Try
-                    pdfTable.AddCell(New Phrase(Convert.ToString(cell.Value), _totales))
+                    pdfTable.AddCell(New Phrase(Convert.ToString(cell.Value), cellFont))
                 Catch
                 End Try
             Next
