@@ -16,7 +16,7 @@ Module ModelDropshippingCtiGroup
         Dim resultado_1, soapRequest, result_0 As String
         Dim response As System.Net.WebResponse = Nothing
         Dim estadoWbGuardado As Boolean = True
-        Dim activeField() As String
+        Dim logRow() As String
         Dim command As New MySqlConnector.MySqlCommand
         command.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_CTIGROUP';"
         ' The SOAP endpoint is read from the ENDPOINT_CTIGROUP configuration row. The CargoWise
@@ -116,10 +116,10 @@ Module ModelDropshippingCtiGroup
                 If InStr(1, resultado_1, "ERROR AL ENVIAR MAIL") > 0 Or InStr(1, resultado_1, "ERROR AL ENVIAR MAIL") Then
                     estadoWbGuardado = True
                 Else
-                    activeField = {sale_order_id, "ERROR", oXmlResponse.GetElementsByTagName("description").Item(0).InnerXml}
+                    logRow = {sale_order_id, "ERROR", oXmlResponse.GetElementsByTagName("description").Item(0).InnerXml}
                     ' The grid row is id, "ERROR", message. This is a WinForms control, so it must
                     ' be reached from the UI thread.
-                    My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
+                    My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(logRow)
                     estadoWbGuardado = False
                 End If
 
@@ -137,15 +137,15 @@ Module ModelDropshippingCtiGroup
             _addRequestTrack(soapRequest, webEx.ToString, "0", sale_order_id, "CTI")
             ' ToString includes the stack trace, so the grid and the request track get the full
             ' exception text.
-            activeField = {sale_order_id, "ERROR", webEx.ToString}
-            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
+            logRow = {sale_order_id, "ERROR", webEx.ToString}
+            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(logRow)
             estadoWbGuardado = False
             Return estadoWbGuardado
         Catch ex As Exception
             If response IsNot Nothing Then response.Close()
             _addRequestTrack(soapRequest, ex.ToString, "0", sale_order_id, "CTI")
-            activeField = {sale_order_id, "ERROR", ex.ToString}
-            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
+            logRow = {sale_order_id, "ERROR", ex.ToString}
+            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(logRow)
             estadoWbGuardado = False
             Return estadoWbGuardado
         End Try
@@ -161,7 +161,7 @@ Module ModelDropshippingCtiGroup
         Dim estadoWbGuardado As Boolean = True
         Dim st_json As String = ""
         Dim url_endPoint As String
-        Dim activeField() As String
+        Dim logRow() As String
         ' Any carrier name containing "99" becomes "99 MINUTOS". Contains is case-sensitive, so
         ' "FEDEX" or "fedex" are left as they are below.
         If carrier_name.ToString.Contains("99") Then
@@ -269,8 +269,8 @@ Module ModelDropshippingCtiGroup
             ' accepted.
             If result_0.Contains("Error") Then                  'Si el pedido no se actualizo
 
-                activeField = {sale_order_id, "ERROR", result_0}
-                My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
+                logRow = {sale_order_id, "ERROR", result_0}
+                My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(logRow)
                 estadoWbGuardado = False
 
             Else                                                                        'Si el pedido actualizo ok
@@ -289,8 +289,8 @@ Module ModelDropshippingCtiGroup
 
             _addRequestTrackwscticw(st_json, webEx.ToString, "0", sale_order_id, "CTI-CargoWise", date_send, date_recive)
             _addRequestTrack(st_json, webEx.ToString, "0", sale_order_id, "CTI-CargoWise")
-            activeField = {sale_order_id, "ERROR", webEx.ToString}
-            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
+            logRow = {sale_order_id, "ERROR", webEx.ToString}
+            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(logRow)
             estadoWbGuardado = False
             Return estadoWbGuardado
         Catch ex As Exception
@@ -298,8 +298,8 @@ Module ModelDropshippingCtiGroup
             date_recive = Now
             _addRequestTrackwscticw(st_json, ex.ToString, "0", sale_order_id, "CTI-CargoWise", date_send, date_recive)
             _addRequestTrack(st_json, ex.ToString, "0", sale_order_id, "CTI-CargoWise")
-            activeField = {sale_order_id, "ERROR", ex.ToString}
-            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
+            logRow = {sale_order_id, "ERROR", ex.ToString}
+            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(logRow)
             estadoWbGuardado = False
             Return estadoWbGuardado
 
@@ -325,7 +325,7 @@ Module ModelDropshippingCtiGroup
         Dim estadoWbGuardado As Boolean = True
         Dim st_json As String = ""
         Dim url_endPoint As String
-        Dim activeField() As String
+        Dim logRow() As String
 
         st_json = ""
         Try
@@ -432,8 +432,8 @@ Module ModelDropshippingCtiGroup
             _addRequestTrack(st_json, result_0, "0", purcharse_order_id, "CTI-CargoWiseOC")
             If result_0.Contains("Error") Then                  'Si el pedido no se actualizo
 
-                activeField = {purcharse_order_id, "ERROR", result_0}
-                My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
+                logRow = {purcharse_order_id, "ERROR", result_0}
+                My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(logRow)
                 estadoWbGuardado = False
 
             Else                                                                        'Si el pedido actualizo ok
@@ -449,15 +449,15 @@ Module ModelDropshippingCtiGroup
         Catch webEx As System.Net.WebException
             'Gestionar error de conexión o de Web Service
             _addRequestTrack(st_json, webEx.ToString, "0", purcharse_order_id, "CTI-CargoWiseOC")
-            activeField = {purcharse_order_id, "ERROR", webEx.ToString}
-            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
+            logRow = {purcharse_order_id, "ERROR", webEx.ToString}
+            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(logRow)
             estadoWbGuardado = False
             Return estadoWbGuardado
         Catch ex As Exception
 
             _addRequestTrack(st_json, ex.ToString, "0", purcharse_order_id, "CTI-CargoWiseOC")
-            activeField = {purcharse_order_id, "ERROR", ex.ToString}
-            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(activeField)
+            logRow = {purcharse_order_id, "ERROR", ex.ToString}
+            My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(logRow)
             estadoWbGuardado = False
             Return estadoWbGuardado
 
