@@ -14,7 +14,7 @@ Module ModelDropshippingSydarex
 
         ' A row for the log grid, in column order: sale order id, status, message.
         Dim msg(0 To 2) As String
-        Dim response As Boolean = True
+        Dim accepted As Boolean = True
 
         'XML WITHOUT PDF
         base64_tracking_number = ""
@@ -26,8 +26,8 @@ Module ModelDropshippingSydarex
             msg(1) = "ERROR"
             msg(2) = "No se puede enviar, falta numero de guia"
             Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-            response = False
-            Return response
+            accepted = False
+            Return accepted
         End If
 
         ' Values are joined into the XML as raw text. A bare "&" in the ZPL would make the
@@ -167,16 +167,16 @@ Module ModelDropshippingSydarex
                     msg(1) = "ERROR"
                     msg(2) = responseString
                     Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-                    response = False
+                    accepted = False
                 Else
-                    response = True
+                    accepted = True
                 End If
 
                 stream.Close()
                 sr.Close()
                 webResponse.Close()
 
-                Return response
+                Return accepted
             End Using
 
         Catch ex As System.Net.WebException
@@ -188,8 +188,8 @@ Module ModelDropshippingSydarex
             msg(1) = "ERROR"
             msg(2) = ex.ToString()
             Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-            response = False
-            Return response
+            accepted = False
+            Return accepted
 
         Catch ex As Exception
 
@@ -200,8 +200,8 @@ Module ModelDropshippingSydarex
             msg(1) = "ERROR"
             msg(2) = ex.ToString()
             Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-            response = False
-            Return response
+            accepted = False
+            Return accepted
 
         End Try
 
@@ -218,7 +218,7 @@ Module ModelDropshippingSydarex
         Dim mySqlCommand As MySqlConnector.MySqlCommand
 
         Dim msg(0 To 2) As String
-        Dim response As Boolean = True
+        Dim accepted As Boolean = True
 
         'XML WITHOUT PDF
         base64_tracking_number = ""
@@ -228,8 +228,8 @@ Module ModelDropshippingSydarex
             msg(1) = "ERROR"
             msg(2) = "No se puede enviar, falta numero de guia"
             Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-            response = False
-            Return response
+            accepted = False
+            Return accepted
         End If
 
         zpl_code = Replace(zpl_code, "&", "-")
@@ -346,16 +346,16 @@ Module ModelDropshippingSydarex
                     msg(1) = "ERROR"
                     msg(2) = responseString
                     Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-                    response = False
+                    accepted = False
                 Else
-                    response = True
+                    accepted = True
                 End If
 
                 stream.Close()
                 sr.Close()
                 webResponse.Close()
 
-                Return response
+                Return accepted
             End Using
 
         Catch ex As System.Net.WebException
@@ -365,8 +365,8 @@ Module ModelDropshippingSydarex
             msg(1) = "ERROR"
             msg(2) = ex.ToString()
             Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-            response = False
-            Return response
+            accepted = False
+            Return accepted
 
         Catch ex As Exception
 
@@ -375,8 +375,8 @@ Module ModelDropshippingSydarex
             msg(1) = "ERROR"
             msg(2) = ex.ToString()
             Call WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(msg)
-            response = False
-            Return response
+            accepted = False
+            Return accepted
 
         End Try
 
