@@ -16,7 +16,7 @@ Module ModelStock
         Dim queryDataset3 As New MySqlConnector.MySqlCommand
         Dim queryDataset4 As New MySqlConnector.MySqlCommand
 
-        Dim aftedCount As Integer
+        Dim previousQuantity As Integer
 
         ' GET LAST BALANCE on location
         queryDataset1.CommandText = "SELECT * FROM product_location WHERE product_id = @product_id AND location_id = @location_id"
@@ -30,7 +30,7 @@ Module ModelStock
         ' INSERT OR UPDATE PRODUCT LOCATION
         Try
             If dsrecCountds3 <= 0 Then
-                aftedCount = 0
+                previousQuantity = 0
 
                 ' if is a new existence
                 queryDataset2.CommandText = "INSERT INTO `product_location` (`location_id`, `product_id`, `quantity`, `date_creation`) VALUES (@location_id, @product_id, @quantity, NOW());"
@@ -68,7 +68,7 @@ Module ModelStock
                 End Select
             Else
                 'data was returned
-                aftedCount = CInt(ds1.Tables(0).Rows(0).Item("quantity"))
+                previousQuantity = CInt(ds1.Tables(0).Rows(0).Item("quantity"))
 
                 Select Case move_type_id
                     Case 1 ' Aumento Stock
@@ -102,14 +102,14 @@ Module ModelStock
         ' Actualizamos existencias totales del producto en su ficha
         Try
             ' OBTENEMOS CANTIDAD DE INCREMENTO O DECREMENTO DE STOCK A MOSTRAR EN TRAZABILIDAD
-            Dim promertyQuantity As Integer
-            promertyQuantity = CInt(qty_onhand - aftedCount)
+            Dim movedQuantity As Integer
+            movedQuantity = CInt(qty_onhand - previousQuantity)
 
             queryDataset3.CommandText = "UPDATE `product` SET `qty_onhand` = (SELECT SUM(`quantity`) as quantity FROM `mu_v_product_to_location` WHERE `product_id` = @product_id AND location_type_id = 1) WHERE `product_id` = @product_id;"
             queryDataset3.Parameters.AddWithValue("@product_id", product_id)
             _InsertUpdateData(queryDataset3)
 
-            _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, 2, move_type_id, source, promertyQuantity, comments)
+            _AddStockMove(MDIParent1.UserID_lbl.Text, product_id, source_location_id, destination_location_id, 2, move_type_id, source, movedQuantity, comments)
 
             Return True
         Catch ex As Exception
