@@ -593,11 +593,11 @@ Partial Public Class ShipmentWarranty
             ' The path is appended directly to the configured value, so the configured endpoint
             ' must end with the path separator.
             Endpoint = Endpoint & "autorization/order"
-            Dim ShipmentRequestLotte As HttpWebRequest = WebRequest.Create(Endpoint)
+            Dim labelRequest As HttpWebRequest = WebRequest.Create(Endpoint)
 
-            ShipmentRequestLotte.Headers("cache-control") = "no-cache"
-            ShipmentRequestLotte.Method = "POST"
-            ShipmentRequestLotte.ContentType = "application/json"
+            labelRequest.Headers("cache-control") = "no-cache"
+            labelRequest.Method = "POST"
+            labelRequest.ContentType = "application/json"
 
             ' Cash on delivery and insurance are always sent as off, and both countries are fixed
             ' to MEX. packageSize takes the volumetric band.
@@ -634,12 +634,12 @@ Partial Public Class ShipmentWarranty
 
             ' The byte count of the UTF-8 encoding is used, not the string length, because
             ' accented characters take more than one byte.
-            Using request_stream As IO.Stream = ShipmentRequestLotte.GetRequestStream()
+            Using request_stream As IO.Stream = labelRequest.GetRequestStream()
                 request_stream.Write(Encoding.UTF8.GetBytes(data), 0, Encoding.UTF8.GetBytes(data).Count)
             End Using
             ' GetResponse throws WebException for error status codes, so a rejected request
             ' reaches the Catch with only the exception message, not the courier's response body.
-            response = CType(ShipmentRequestLotte.GetResponse(), HttpWebResponse)
+            response = CType(labelRequest.GetResponse(), HttpWebResponse)
             Using sr As New IO.StreamReader(response.GetResponseStream)
                 responseText = sr.ReadToEnd()
             End Using
