@@ -49,8 +49,7 @@ Module ModelFedex
 
             Using httpResponse As HttpWebResponse = httpWebRequest.GetResponse()
                 Using streamReader As New StreamReader(httpResponse.GetResponseStream())
-                    Dim result As String = streamReader.ReadToEnd()
-                    Return result
+                    Return streamReader.ReadToEnd()
                 End Using
             End Using
 
@@ -80,8 +79,7 @@ Module ModelFedex
 
             Using httpResponse As HttpWebResponse = httpWebRequest.GetResponse()
                 Using streamReader As New StreamReader(httpResponse.GetResponseStream())
-                    Dim result As String = streamReader.ReadToEnd()
-                    Return result
+                    Return streamReader.ReadToEnd()
                 End Using
             End Using
 
@@ -113,8 +111,7 @@ Module ModelFedex
 
             Using httpResponse As HttpWebResponse = httpWebRequest.GetResponse()
                 Using streamReader As New StreamReader(httpResponse.GetResponseStream())
-                    Dim result As String = streamReader.ReadToEnd()
-                    Return result
+                    Return streamReader.ReadToEnd()
                 End Using
             End Using
 
@@ -202,9 +199,7 @@ Module ModelFedex
                         Dim result = JsonConvert.DeserializeObject(Of Global.MerchantUltimate.MerchantUltimate.Models.Fedex.Quotes.ResponseRates)(response.Content)
                         ' Only the first rate reply and its first rated shipment are read. The
                         ' array is carrier name, service type, "5", then total net charge as text.
-                        Dim allDataFedex As String() = {"Fedex", result.output.rateReplyDetails(0).serviceType, "5", result.output.rateReplyDetails(0).ratedShipmentDetails(0).totalNetCharge.ToString()}
-
-                        Return allDataFedex
+                        Return {"Fedex", result.output.rateReplyDetails(0).serviceType, "5", result.output.rateReplyDetails(0).ratedShipmentDetails(0).totalNetCharge.ToString()}
                     Case HttpStatusCode.Unauthorized
                         ' Any failure inside RefreshToken is swallowed, so the next attempt may
                         ' reuse the old token.

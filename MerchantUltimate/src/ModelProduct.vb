@@ -207,8 +207,7 @@ Module ModelProduct
 
         ' The INSERT and SELECT LAST_INSERT_ID() run as one command on one connection, so the
         ' scalar is the product_id just created by this insert.
-        Dim pID As Integer = _execScalar(myCommand)
-        Return pID
+        Return _execScalar(myCommand)
 
     End Function
 

@@ -625,8 +625,7 @@ Public Class Sendex
 
 
             'Procesa la informacion de la respuesta para el tracking
-            Dim objectResponse As Newtonsoft.Json.Linq.JObject = Newtonsoft.Json.Linq.JObject.Parse(responseApi.Content)
-            Return objectResponse
+            Return Newtonsoft.Json.Linq.JObject.Parse(responseApi.Content)
 
         Catch ex As Exception
             Return Nothing
