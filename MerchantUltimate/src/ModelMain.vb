@@ -317,12 +317,7 @@ Module ModelMain
 
             ' If no bytes came back, converting RawBytes throws and this function returns
             ' Nothing.
-            Dim response As IRestResponse = responseApi
-
-            Dim responseBytes As Byte() = response.RawBytes
-            Dim base64String As String = Convert.ToBase64String(responseBytes)
-
-            Return base64String
+            Return Convert.ToBase64String(responseApi.RawBytes)
         Catch ex As Exception
             Return Nothing
         End Try

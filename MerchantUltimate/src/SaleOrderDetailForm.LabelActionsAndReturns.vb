@@ -157,8 +157,7 @@ Partial Public Class SaleOrderDetailForm
             reader = New StreamReader(response.GetResponseStream())
             Dim html As String = reader.ReadToEnd()
 
-            Dim resultset As String = html
-            Dim jo As JObject = JObject.Parse(resultset)
+            Dim jo As JObject = JObject.Parse(html)
             If CStr(jo.SelectToken("error")) = "1" Then
                 MsgBox("Ocurrio un problema: " + jo.SelectToken("msg").ToString(), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
                 Exit Sub

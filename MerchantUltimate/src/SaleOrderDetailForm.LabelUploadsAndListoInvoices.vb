@@ -327,8 +327,7 @@ Partial Public Class SaleOrderDetailForm
 				End Using
 			End Using
 
-			Dim postsJSON As String = data
-			Dim Atributos As AtributosResponseGetFilesIds = JsonConvert.DeserializeObject(Of AtributosResponseGetFilesIds)(postsJSON)
+			Dim Atributos As AtributosResponseGetFilesIds = JsonConvert.DeserializeObject(Of AtributosResponseGetFilesIds)(data)
 
 			' An empty result is turned into Nothing, which ObtieneDocumentos treats the same as a
 			' failed request.

@@ -645,9 +645,7 @@ Partial Public Class ShipmentWarranty
             End Using
             response.Close()
 
-            Dim oItem As String = responseText
-
-            Dim oClasss As MerchantBLLWPF.Modelos.AttributesRespuestaEtiqueta99Minutos = JsonConvert.DeserializeObject(Of AttributesRespuestaEtiqueta99Minutos)(oItem)
+            Dim oClasss As MerchantBLLWPF.Modelos.AttributesRespuestaEtiqueta99Minutos = JsonConvert.DeserializeObject(Of AttributesRespuestaEtiqueta99Minutos)(responseText)
 
 
             Dim response_label_code99Minutos As String

@@ -154,9 +154,7 @@ Partial Public Class ShipmentWarranty
                 End Using
             End Using
 
-            Dim myResponse As String = responseString
-
-            Dim jsonResponse As JObject = JObject.Parse(myResponse)
+            Dim jsonResponse As JObject = JObject.Parse(responseString)
 
             ' Only elements of the message array that have a title become rate options. Any others
             ' are ignored.
