@@ -264,7 +264,6 @@ Module ModelFedex
     ''' </summary>
     Public Function REST_FEDEX(tracking, sale_order_id)
         Try
-            Dim conexion As New MerchantBLLWPF.Modelos.clsConexion
             Dim cmdParamsFEDEX As New MySqlConnector.MySqlCommand
             cmdParamsFEDEX.CommandText = "SELECT value FROM m_configuration WHERE name = 'TOKEN-REFRESH-FEDEX';"
             Dim tokenS As String = ModelMain._execScalar(cmdParamsFEDEX)
@@ -294,7 +293,6 @@ Module ModelFedex
 
             If response.StatusCode = HttpStatusCode.OK Then
                 Dim result_token = JsonConvert.DeserializeObject(Of Actualizador_Fedex.Services.responseFDX)(response.Content)
-                Dim count As Integer = result_token.output.completeTrackResults(0).trackResults(0).scanEvents.Count
                 ' First throws on an empty scanEvents list, and the Catch then returns Nothing.
                 ' The first event in the list is taken as the current status.
                 Dim actualEvent As Actualizador_Fedex.Services.ScanEvent = result_token.output.completeTrackResults(0).trackResults(0).scanEvents.First

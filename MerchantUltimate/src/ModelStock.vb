@@ -126,7 +126,6 @@ Module ModelStock
     ''' <remarks></remarks>
     Public Sub _ProductStockRecalcByID(product_id)
         Dim queryDataset1 As New MySqlConnector.MySqlCommand
-        Dim queryDataset2 As New MySqlConnector.MySqlCommand
 
         queryDataset1.CommandText = "UPDATE `product` SET `qty_onhand` = (SELECT SUM(`quantity`) as quantity FROM `mu_v_product_to_location` WHERE `product_id` = @product_id AND location_type_id = 1) WHERE `product_id` = @product_id;"
         queryDataset1.Parameters.AddWithValue("@product_id", product_id)
@@ -135,9 +134,7 @@ Module ModelStock
     End Sub
     Public Function _ProductStockUpdate(product_id, quantity, move_type, source_id, comments, source_location_id, destination_location_id) As Boolean
         Dim queryDataset1 As New MySqlConnector.MySqlCommand
-        Dim queryDataset2 As New MySqlConnector.MySqlCommand
         Dim queryDataset4 As New MySqlConnector.MySqlCommand
-        Dim queryDataset5 As New MySqlConnector.MySqlCommand
 
         Dim user_id As Integer = 2
 

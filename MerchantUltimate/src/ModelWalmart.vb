@@ -229,9 +229,6 @@ Module ModelWalmart
                 httpWebRequest.Headers("WM_QOS.CORRELATION_ID") = "1234hfvgtr"
                 httpWebRequest.Method = "POST"
 
-                'Creamos el timestamp de ahora
-                Dim timestamp As Integer = (DateTime.UtcNow - New DateTime(1970, 1, 1, 0, 0, 0)).TotalSeconds
-
                 Dim urlCarrier = ""
 
                 If UCase(carrier) = "FEDEX" Or UCase(carrier) = "DHL" Or UCase(carrier) = "ESTAFETA" Then

@@ -10,7 +10,6 @@ Partial Module ModelWarehouse
     ''' </summary>
     Public Function _downloadB64_CSLabel(sale_order_id As String, reference_order_number As String, product_id As Integer, seller_sku As String, quantity As Integer, carrier_name As String, customer_id As Integer)
         Dim myCmd As New MySqlCommand
-        Dim Conn As New clsConexion
 
         Try
             Dim _Folder As String = "C:\MerchantExport\guias"
@@ -139,8 +138,6 @@ Partial Module ModelWarehouse
     ''' and records no order comment. Failures go only to the on-screen log.
     ''' </summary>
     Public Function _downloadB64_LPLabel_BETA(sale_order_id, reference_order_number, product_id, seller_sku, quantity, carrier_name) As String
-        Dim myCmd As New MySqlCommand
-
         Dim _Folder As String = "C:\MerchantExport\guias"
         Dim fileName As String = sale_order_id & ".pdf"
         Dim Base64String As String
@@ -186,8 +183,6 @@ Partial Module ModelWarehouse
     ''' holds on return is also visible to the caller.
     ''' </summary>
     Public Function _downloadB64_LPLabel_BETAZPL(sale_order_id, reference_order_number, product_id, seller_sku, quantity, carrier_name, ByRef IsPDF) As String
-        Dim myCmd As New MySqlCommand
-
         Dim _Folder As String = "C:\MerchantExport\guias"
         Dim fileName As String = sale_order_id & ".pdf"
         Dim Base64String As String
@@ -235,17 +230,13 @@ Partial Module ModelWarehouse
     ''' passed ByRef through that call, so any change it makes reaches the caller.
     ''' </summary>
     Public Function _CreaGuiaBigticket(sale_order_id, reference_order_number, product_id, seller_sku, quantity, carrier_name, ByRef IsPDF, ByRef warehouse_id, ByRef tracking_number, fecha_reception) As String
-        Dim myCmd As New MySqlCommand
-
         Dim _Folder As String = "C:\MerchantExport\guias"
-        Dim fileName As String = sale_order_id & ".zpl"
         Dim Base64String As String
 
         If Not Directory.Exists(_Folder) Then
             Directory.CreateDirectory(_Folder)
         End If
         Try
-            Dim myObj_LP_next_mile As New mdlLiverpool
             Base64String = _CreateLabelBigTicket(sale_order_id, "", carrier_name, "Bigticket_Lormelix", 0, warehouse_id, reference_order_number, tracking_number, product_id, fecha_reception)
 
             ' The same 200-character rule is applied to the returned ZPL text. Failures are logged

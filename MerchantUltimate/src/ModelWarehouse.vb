@@ -44,7 +44,6 @@ Partial Module ModelWarehouse
         Dim fontBig As New PdfEdit.Drawing.XFont("Arial", 12)
         Dim fontBigBig As New PdfEdit.Drawing.XFont("Arial", 15)
         ' creamos los objetos XPen para dibujar las lineas
-        Dim penThick As New PdfEdit.Drawing.XPen(System.Drawing.Color.Black, 3)
         Dim pen As New PdfEdit.Drawing.XPen(System.Drawing.Color.Black, 1)
 
         ' creamos una nueva pagina en el documento PDF
@@ -247,7 +246,6 @@ Partial Module ModelWarehouse
         Dim fontBigBig As New PdfEdit.Drawing.XFont("Arial", 15)
 
         ' creamos los objetos XPen para dibujar las lineas
-        Dim penThick As New PdfEdit.Drawing.XPen(System.Drawing.Color.Black, 3)
         Dim pen As New PdfEdit.Drawing.XPen(System.Drawing.Color.Black, 1)
         Dim penThin As New PdfEdit.Drawing.XPen(System.Drawing.Color.Black, 0.5)
 
