@@ -13,7 +13,6 @@ Partial Public Class SaleOrderDetailForm
         Dim xsql As String
         Dim xcmdb As New MySqlCommand()
         Dim xcountRows As Integer
-        Dim reference_order = ReferenceOrderTxt.Text
         Dim xsale_order_id = SaleOrderIdTxt.Text
         'invoice
         'CLEANING

@@ -30,18 +30,8 @@ Partial Public Class SaleOrderDetailForm
             Dim SaleDetailId As Integer = SaleOrderDetailIdLBL.Text
             Dim Customer_id As Integer = CustomerIdLBL.Text
 
-            Dim CarrierStr As String = CarrierTxt.Text
-            Dim ReferenceOrderStr As String = ReferenceOrderTxt.Text
-            Dim TrackingNumberStr As String = TrackingNumberTxt.Text
-
-            Dim ShippingIdNumberStr As String = ShippingIdNumberTxt.Text
-            Dim PaymentNameStr As String = PaymentNameTxt.Text
-            Dim SupplierNameStr As String = SupplierNameTxt.Text
-            Dim SODateAddStr As String = SODateAddTxt.Text
             Dim ProductIdStr As Integer = ProductIdTXT.Text
-            Dim SellerSkuStr As String = SellerSkuTxt.Text
 
-            Dim ProductNameStr As String = ProductNameTxt.Text
             Dim QuantityInt As Integer = QuantityTxt.Text
             Dim kit_total_cnt As Integer
             kit_total_cnt = DataGridViewKit.Rows.Count
@@ -73,20 +63,8 @@ Partial Public Class SaleOrderDetailForm
             Dim SaleDetailId As Integer = SaleOrderDetailIdLBL.Text
             Dim Customer_id As Integer = CustomerIdLBL.Text
 
-            Dim CarrierStr As String = CarrierTxt.Text
-            Dim ReferenceOrderStr As String = ReferenceOrderTxt.Text
-            Dim TrackingNumberStr As String = TrackingNumberTxt.Text
-
-            ' String, as in the AsignarOBSOLETE branch: the shipping id may be empty, text or
-            ' too large for an Integer.
-            Dim ShippingIdNumberStr As String = ShippingIdNumberTxt.Text
-            Dim PaymentNameStr As String = PaymentNameTxt.Text
-            Dim SupplierNameStr As String = SupplierNameTxt.Text
-            Dim SODateAddStr As String = SODateAddTxt.Text
             Dim ProductIdStr As Integer = ProductIdTXT.Text
-            Dim SellerSkuStr As String = SellerSkuTxt.Text
 
-            Dim ProductNameStr As String = ProductNameTxt.Text
             Dim QuantityInt As Integer = QuantityTxt.Text
             ' Keep these values in step with the cart OnHold branch, which passes the same 6,
             ' reason 1 and employee 31.
@@ -114,18 +92,8 @@ Partial Public Class SaleOrderDetailForm
             Dim SaleDetailId As Integer = SaleOrderDetailIdLBL.Text
             Dim Customer_id As Integer = CustomerIdLBL.Text
 
-            Dim CarrierStr As String = CarrierTxt.Text
-            Dim ReferenceOrderStr As String = ReferenceOrderTxt.Text
-            Dim TrackingNumberStr As String = TrackingNumberTxt.Text
-
-            Dim ShippingIdNumberStr As String = ShippingIdNumberTxt.Text
-            Dim PaymentNameStr As String = PaymentNameTxt.Text
-            Dim SupplierNameStr As String = SupplierNameTxt.Text
-            Dim SODateAddStr As String = SODateAddTxt.Text
             Dim ProductIdStr As Integer = ProductIdTXT.Text
-            Dim SellerSkuStr As String = SellerSkuTxt.Text
 
-            Dim ProductNameStr As String = ProductNameTxt.Text
             Dim QuantityInt As Integer = QuantityTxt.Text
             Dim stockmvttype As Integer = 31 'Esta es la stock_mvt_reason_id para producto de regreso de HOLD a STOCK
             Dim employeIdInt As Integer = 1
@@ -146,18 +114,10 @@ Partial Public Class SaleOrderDetailForm
             Dim SaleDetailId As Integer = SaleOrderDetailIdLBL.Text
             Dim Customer_id As Integer = CustomerIdLBL.Text
 
-            Dim CarrierStr As String = CarrierTxt.Text
             Dim ReferenceOrderStr As String = ReferenceOrderTxt.Text
-            Dim TrackingNumberStr As String = TrackingNumberTxt.Text
 
-            Dim ShippingIdNumberStr As String = ShippingIdNumberTxt.Text
-            Dim PaymentNameStr As String = PaymentNameTxt.Text
-            Dim SupplierNameStr As String = SupplierNameTxt.Text
-            Dim SODateAddStr As String = SODateAddTxt.Text
             Dim ProductIdStr As Integer = ProductIdTXT.Text
-            Dim SellerSkuStr As String = SellerSkuTxt.Text
 
-            Dim ProductNameStr As String = ProductNameTxt.Text
             Dim QuantityInt As Integer = QuantityTxt.Text
 
             Dim supplierIdInt As Integer = SupplierIdTxt.Text
@@ -231,8 +191,6 @@ Partial Public Class SaleOrderDetailForm
                 Exit Sub
             End If
 
-            Dim verAsignarWarehouse = 0
-
 
             Dim SaleOrderId As Integer
             Dim SaleOrderDetailID As Integer
@@ -292,8 +250,6 @@ Partial Public Class SaleOrderDetailForm
                     Else
                         mysqlDataSetKiItems = Nothing
                     End If
-
-                    verAsignarWarehouse = 1
                 End If
             Next
 

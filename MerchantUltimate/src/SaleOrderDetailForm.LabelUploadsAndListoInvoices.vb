@@ -293,7 +293,6 @@ Partial Public Class SaleOrderDetailForm
 	Public Function Listo_Get_files_Ids(invoice_id) As AtributosResponseGetFilesIds
 		Dim data As String
 
-		Dim clsLi As New clsListo
 		Dim url As String
 		Dim request As HttpWebRequest
 		Dim response As HttpWebResponse

@@ -8,7 +8,6 @@ Partial Public Class SaleOrderDetailForm
     Private Sub BtnAsignarGarantia_Click(sender As Object, e As EventArgs) Handles BtnAsignarGarantia.Click
 
         Dim respuestaDialogo As Integer
-        Dim respuestaImpresion As Integer = 0
 
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
