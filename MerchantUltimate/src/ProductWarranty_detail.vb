@@ -33,7 +33,6 @@ Public Class ProductWarranty_detail
                                       ByVal warranty_type_id As Integer)
         Dim dt_details As DataTable
         Dim cmd_detail As New MySqlCommand
-        Dim cmd_sdetail As New MySqlCommand
 
         ' Clearing first means a repeated load rebuilds the columns instead of appending a second
         ' set.

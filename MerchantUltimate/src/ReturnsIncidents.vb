@@ -7,7 +7,6 @@ Public Class ReturnsIncidents
 
         'source
         Dim cmd2 As New MySqlCommand
-        Dim cmd3 As New MySqlCommand
 
         cmd2.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' 
                                 UNION SELECT

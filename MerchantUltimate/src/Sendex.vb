@@ -465,7 +465,6 @@ Public Class Sendex
     End Function
 
     Public Function SendRequestLabel(trackingNumber As String) As String
-        Dim objPrintREF = Nothing
         Try
             Dim responseApi As RestSharp.IRestResponse
             Dim _headerParams = New Dictionary(Of String, String)()

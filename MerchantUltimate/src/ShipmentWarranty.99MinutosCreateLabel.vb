@@ -32,8 +32,6 @@ Partial Public Class ShipmentWarranty
 
         Dim shippingTo_cmd As New MySqlCommand
 
-        Dim response_label_success As Boolean = False
-
         ' This line is outside the Try, so an empty selection throws to the caller instead of
         ' being reported here.
         Dim warehouse_id As String = ShipmentFormCB.SelectedValue.ToString

@@ -30,17 +30,14 @@ Partial Public Class ShipmentWarranty
                 MsgBox("Complete campo Destinatario")
                 Exit Sub
             End If
-            Dim nombre As Object = info_to.Rows(0).Item("shipping_recipient")
             If IsDBNull(info_to.Rows(0).Item("shipping_address1")) = True Then
                 MsgBox("Complete campo Calle")
                 Exit Sub
             End If
-            Dim calle As Object = info_to.Rows(0).Item("shipping_address1")
             If IsDBNull(info_to.Rows(0).Item("shipping_address2")) = True Then
                 MsgBox("Complete campo Numero Exterior")
                 Exit Sub
             End If
-            Dim numext As Object = info_to.Rows(0).Item("shipping_address2")
             If IsDBNull(info_to.Rows(0).Item("shipping_zipcode")) = True Then
                 MsgBox("Complete campo Codigo Postal")
                 Exit Sub
@@ -51,29 +48,18 @@ Partial Public Class ShipmentWarranty
                 MsgBox("Complete campo Estado")
                 Exit Sub
             End If
-            Dim entidad As Object = info_to.Rows(0).Item("shipping_state")
             If IsDBNull(info_to.Rows(0).Item("shipping_city")) = True Then
                 MsgBox("Complete campo Ciudad")
                 Exit Sub
             End If
-            Dim ciudad As Object = info_to.Rows(0).Item("shipping_city")
             If IsDBNull(info_to.Rows(0).Item("shipping_neighborhood")) = True Then
                 MsgBox("Complete campo Colonia")
                 Exit Sub
-            End If
-            Dim colonia As Object = info_to.Rows(0).Item("shipping_neighborhood")
-            Dim tel As Object
-            ' A missing phone does not stop the quote; it becomes "-".
-            If IsDBNull(info_to.Rows(0).Item("shipping_phone")) = True Then
-                tel = "-"
-            Else
-                tel = info_to.Rows(0).Item("shipping_phone")
             End If
             If Len(info_to.Rows(0).Item("comments")) > 2000 Then
                 MsgBox("La referencia debe ser menor a 2000 caracteres")
                 Exit Sub
             End If
-            Dim ref As Object = info_to.Rows(0).Item("comments")
 
             If IsDBNull(info_product.Rows(0).Item("weight")) = True Then
                 MsgBox("Complete campo Peso para el producto")
