@@ -517,8 +517,7 @@ Public Class PurchaseSaleOrderList
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim DialogResult As Integer = Telerik.WinControls.RadMessageBox.Show("¿Esta a punto de hacer un cambio masivo en MERCHANT, desea continuar?", "Aviso", Windows.Forms.MessageBoxButtons.YesNo, Telerik.WinControls.RadMessageIcon.Question)
-        ' 7 is DialogResult.No.
-        If DialogResult = 7 Then Exit Sub
+        If DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
 
         Dim _sale_order_id As Integer
         Dim _sale_order_detail As Integer
