@@ -232,8 +232,8 @@ Module ModelMain
 
                 ' Patterns are tried in list order and the first one with any match wins. Group 1
                 ' of its first match becomes the dictionary key for this label.
-                For Each action As String In zplRegexs
-                    namefile = Regex.Matches(ZPL_fix, action)
+                For Each pattern As String In zplRegexs
+                    namefile = Regex.Matches(ZPL_fix, pattern)
 
                     If namefile.Count > 0 Then
                         Exit For
