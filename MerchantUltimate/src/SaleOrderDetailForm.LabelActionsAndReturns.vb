@@ -242,27 +242,27 @@ Partial Public Class SaleOrderDetailForm
             Dim sKU As String
             Dim RefOrder As String
             Dim TrackNum As String
-            Dim MyConditionId As Integer
-            Dim MyWarehouseDestId As Integer
-            Dim MyReturnReason As Integer
+            Dim MyCurrentStatus As Integer
+            Dim MyReasonId As Integer
+            Dim MyCarrierId As Integer
             Dim MyCtdCreada As Integer
-            Dim MyReturnCarrier As String
-            Dim MyStatus As Integer
+            Dim MyComments As String
+            Dim MyMerchandiseStateId As Integer
             Product_id = ProductIdTXT.Text
             sKU = SellerSkuTxt.Text
             RefOrder = ReferenceOrderTxt.Text
             TrackNum = TrackingNumberTxt.Text
-            Dim MyReturnType As Integer = 1
+            Dim MyChannelId As Integer = 1
             MyCtdCreada = CInt(QuantityTxt.Text)
-            MyReturnReason = 1
-            MyConditionId = 1
-            MyWarehouseDestId = 1
-            MyReturnCarrier = ""
-            MyStatus = 7
+            MyCarrierId = 1
+            MyCurrentStatus = 1
+            MyReasonId = 1
+            MyComments = ""
+            MyMerchandiseStateId = 7
 
-            Dim MyReturnID = ModelReturns._addReturn(Product_id, sKU, RefOrder, MyReturnType, TrackNum,
-                                                     MyReturnReason, MyConditionId, MyWarehouseDestId, MyStatus,
-                                                     MyCtdCreada, MyReturnCarrier, SaleOrderIdTxt.Text)
+            Dim MyReturnID = ModelReturns._addReturn(Product_id, sKU, RefOrder, MyChannelId, TrackNum,
+                                                     MyCarrierId, MyCurrentStatus, MyReasonId, MyMerchandiseStateId,
+                                                     MyCtdCreada, MyComments, SaleOrderIdTxt.Text)
             Dim response As Integer
             response = MyReturnID
             MsgBox("Se creo correctamente la devolucion: " & response, MsgBoxStyle.Information, "Aviso")
