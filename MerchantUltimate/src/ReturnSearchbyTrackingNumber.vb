@@ -300,18 +300,18 @@ Public Class ReturnSearchbyTrackingNumber
                 If createnew = DialogResult.No Then
                     Return
                 End If
-                Dim row_id As Integer = DataGridView1.CurrentRow.Cells("product_id").Value
+                Dim product_id As Integer = DataGridView1.CurrentRow.Cells("product_id").Value
                 Dim seller_sku As String = DataGridView1.CurrentRow.Cells("seller_sku").Value
                 Dim reference_order_number As String = DataGridView1.CurrentRow.Cells("reference_order_number").Value
                 Dim _tracking_number As String = DataGridView1.CurrentRow.Cells("tracking_number").Value
                 Dim _carrier_name As String = DataGridView1.CurrentRow.Cells("return_shipment_provider").Value
                 Dim _quantity As Integer = DataGridView1.CurrentRow.Cells("quantity").Value
                 Dim _observation As String
-                Dim _action As Integer = 1
+                Dim _channel_id As Integer = 1
                 Dim _carrier_id As Integer
-                Dim _return_reason_id As Integer
-                Dim _warehouse_return_id As Integer
-                Dim _warehouse_package_id As Integer
+                Dim _status_id As Integer
+                Dim _reason_id As Integer
+                Dim _merchandise_state_id As Integer
 
                 ' The match is case-sensitive (Binary). "FedEx Ground" gives 1, "DHL Express"
                 ' gives 5, "UPS" gives 8, and anything else, including an empty name, gives 4.
@@ -325,11 +325,11 @@ Public Class ReturnSearchbyTrackingNumber
                     _carrier_id = 4
                 End If
 
-                ' Every return created from this screen gets these same fixed reason, warehouse
-                ' and package ids, and _action = 1.
-                _return_reason_id = 1
-                _warehouse_return_id = 5
-                _warehouse_package_id = 7
+                ' Every return created from this screen gets these same fixed status, reason and
+                ' merchandise state ids, and _channel_id = 1.
+                _status_id = 1
+                _reason_id = 5
+                _merchandise_state_id = 7
                 _observation = "Creada automaticamente"
 
                 Dim custom_bll As New MerchantBLLWPF.Modelos.clsConexion
@@ -340,7 +340,7 @@ Public Class ReturnSearchbyTrackingNumber
                 ' several, the first row's sale_order_id is used.
                 dt_sale_order = custom_bll.TraeDataTable("SELECT * FROM sale_order_header WHERE reference_order_number=@reference_order_number", New MySqlParameter() {New MySqlParameter("@reference_order_number", reference_order_number)}, CommandType.Text)
 
-                id_return = ModelReturns._addReturn(row_id, seller_sku, reference_order_number, _action, _tracking_number, _carrier_id, _return_reason_id, _warehouse_return_id, _warehouse_package_id, _quantity, _observation, dt_sale_order.Rows(0)("sale_order_id"))
+                id_return = ModelReturns._addReturn(product_id, seller_sku, reference_order_number, _channel_id, _tracking_number, _carrier_id, _status_id, _reason_id, _merchandise_state_id, _quantity, _observation, dt_sale_order.Rows(0)("sale_order_id"))
 
                 ReturnsForm.Dispose()
                 ReturnsForm.SourceLBL.Text = 0
