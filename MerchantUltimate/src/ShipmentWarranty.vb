@@ -44,14 +44,6 @@ Partial Public Class ShipmentWarranty
     Friend WithEvents id_rate As DataGridViewTextBoxColumn
     Friend WithEvents currentBox As DataGridViewTextBoxColumn
 
-    Dim Folio As Integer
-    Dim folioredpack As Integer
-    Dim Folio2 As Integer
-    Dim folioredpack2 As Integer
-
-    Private _serviceTypeFedex As String
-    Private guia As MerchantBLLWPF.wsRedPack.Guia
-    Private guia2 As MerchantBLLWPF.wsRedPack.Guia
     Private _quote As String()
 
     'Propiedad para exponer la cotizacion de los carriers
