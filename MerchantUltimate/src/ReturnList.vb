@@ -542,7 +542,6 @@ Public Class ReturnList
                         Continue For
                     End If
 
-                    Dim cmd As New MySqlCommand
                     Dim cmd_1 As New MySqlCommand
                     ' The location is written first, then stock, then status. The stock movement
                     ' and the status both use the same selected_location_id and return_id.
