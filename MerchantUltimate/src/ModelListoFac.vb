@@ -215,7 +215,6 @@ Module ModelListoFac
                         coment = _CertifyAtributos.ErrorDescription
                         Return False
                     Else
-                        Dim invoice_status = _CertifyAtributos.Status
                         Dim invoice_id As String = _CertifyAtributos.Invoice.Id
                         Dim invoice_client_name = _CertifyAtributos.Invoice.ClientName
                         Dim invoice_currency = _CertifyAtributos.Invoice.Currency

@@ -406,9 +406,7 @@ from `merchantu`.`sale_order_detail` `a` left join `merchantu`.`sale_order_statu
         DataGridView3.Columns.Clear()
         DataGridView3.DataSource = Nothing
         Dim sale_order_id As String
-        Dim reference_order_number As String
-        reference_order_number = ReferenceOrderTxt.Text
-        ' Both values come from the form, so SaleOrderIdTxt must be filled before this is called.
+        ' The value comes from the form, so SaleOrderIdTxt must be filled before this is called.
         sale_order_id = SaleOrderIdTxt.Text
 
         Dim ds_invoice As DataTable

@@ -657,9 +657,6 @@ Partial Public Class ShipmentWarranty
                 ' Counter, not Trackingid, is stored as the tracking number and is used to fetch
                 ' the label.
                 Dim response_guia_99min As Long = oClasss.Message.First().Reason.Counter
-                Dim response_guia_99min_tracking As String = oClasss.Message.First().Reason.Trackingid
-                Dim response_guia_99min_clien As String = oClasss.Message.First().Reason.Clienid
-                Dim response_guia_99min_created As DateTimeOffset = oClasss.Message.First().Reason.Created
                 Dim response_rs_label As String
 
                 response_rs_label = _99Minutos_getLabel_Base64(response_guia_99min)
