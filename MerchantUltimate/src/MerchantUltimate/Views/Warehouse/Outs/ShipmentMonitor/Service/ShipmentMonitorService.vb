@@ -17,7 +17,6 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
   Public Class ShipmentMonitorService
     Public CurrentUserId As String
     Public CurrentUserName As String
-    Private _transientDT As DataTable = New DataTable()
 
     ''' <summary>
     ''' Each control gets its own query result, and SelectedIndex = 0 preselects the first row
@@ -128,9 +127,6 @@ Namespace MerchantUltimate.Views.Warehouse.Outs.ShipmentMonitor.Service
         dt.Columns.Remove("labels_created")
         dt.Columns.Remove("labels_needed")
 
-        ' This keeps the full table. The grid column removals below only affect the grid, not this
-        ' DataTable.
-        _transientDT = dt
         With Warehouse_Outs_ShipmentMonitor.DGV_results
           .DataSource = Nothing
           .Columns.Clear()
