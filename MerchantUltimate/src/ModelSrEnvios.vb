@@ -16,7 +16,6 @@ Module ModelSrEnvios
         Dim cmd As New MySqlConnector.MySqlCommand
         cmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_SKYDROPQUOTATION';"
         Dim url As String = _execScalar(cmd)
-        Dim json As String = Nothing
         Dim httpWebRequest As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
         httpWebRequest.Headers("Authorization") = "Bearer " & "YOUR_API_TOKEN"
         httpWebRequest.Headers("cache-control") = "no-cache"
@@ -31,8 +30,7 @@ Module ModelSrEnvios
             streamWriter.Write(Encoding.UTF8.GetBytes(strParams), 0, Encoding.UTF8.GetByteCount(strParams))
             httpResponse = DirectCast(httpWebRequest.GetResponse(), HttpWebResponse)
             Dim _streamReader As New StreamReader(httpResponse.GetResponseStream())
-            json = _streamReader.ReadToEnd()
-            Return json
+            Return _streamReader.ReadToEnd()
         Catch ex As Exception
             ' Failures come back as plain exception text through the same string result, so
             ' callers cannot tell an error from a reply by type alone.
@@ -57,8 +55,7 @@ Module ModelSrEnvios
             myRestRequest.AddJsonBody(JsonConvert.SerializeObject(request))
             Dim myResponse As IRestResponse = myRequest.Execute(myRestRequest)
             If myResponse.StatusCode = HttpStatusCode.OK Then
-                Dim str As String = myResponse.Content
-                Dim responseD As List(Of ResponseQuoteByZip) = JsonConvert.DeserializeObject(Of List(Of ResponseQuoteByZip))(str)
+                Dim responseD As List(Of ResponseQuoteByZip) = JsonConvert.DeserializeObject(Of List(Of ResponseQuoteByZip))(myResponse.Content)
                 For Each provider As ResponseQuoteByZip In responseD
                     cmd.CommandText = "SELECT * FROM sr_envios_providers WHERE provider=@provider"
                     ' The same command is reused for each provider, so old parameters must go
@@ -94,7 +91,6 @@ Module ModelSrEnvios
                             }
                         ]
                     }"
-        Dim json As String = Nothing
         Dim httpWebRequest As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
         httpWebRequest.Headers("Authorization") = "Bearer " & "YOUR_TRACKING_API_TOKEN"
         httpWebRequest.Headers("cache-control") = "no-cache"
@@ -105,8 +101,7 @@ Module ModelSrEnvios
             httpWebRequest.GetRequestStream.Write(Encoding.UTF8.GetBytes(strParams), 0, Encoding.UTF8.GetByteCount(strParams))
             httpResponse = DirectCast(httpWebRequest.GetResponse(), HttpWebResponse)
             Dim _streamReader As New StreamReader(httpResponse.GetResponseStream())
-            json = _streamReader.ReadToEnd()
-            Return json
+            Return _streamReader.ReadToEnd()
         Catch ex As Exception
             ' Failures are wrapped with "error" set to "1" and the exception text in "msg", so
             ' callers get an object instead of an exception.
