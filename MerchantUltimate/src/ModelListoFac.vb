@@ -413,8 +413,7 @@ Module ModelListoFac
         Catch ex As Exception
             _signature = ex.Message
             _addRequestTrack(_request, _signature, "0", SaleOrderId, "Merch Listo")
-            _AtributosResponseGenerateSignUsingPrivateKey = Nothing
-            Return _AtributosResponseGenerateSignUsingPrivateKey
+            Return Nothing
         End Try
     End Function
     ''' <summary>
@@ -450,8 +449,7 @@ Module ModelListoFac
         Catch ex As Exception
             _response = ex.Message
             _addRequestTrack(_request, _response, "0", "", "Merch Listo")
-            _AtributosCertify = Nothing
-            Return _AtributosCertify
+            Return Nothing
         End Try
     End Function
     Public Function Valida_Fac_Anterior(sale_order_id) As Boolean
@@ -503,8 +501,7 @@ Module ModelListoFac
         Catch ex As Exception
             _err = ex.Message
             _addRequestTrack(_response, _err, "0", "", "Merch Listo")
-            _Cancellation = Nothing
-            Return _Cancellation
+            Return Nothing
         End Try
     End Function
     ''' <summary>
@@ -529,8 +526,7 @@ Module ModelListoFac
         Catch ex As Exception
             _err = ex.Message
             _addRequestTrack(_response, _err, "0", "", "Merch Listo_Mail")
-            _Cancellation = Nothing
-            Return _Cancellation
+            Return Nothing
         End Try
     End Function
 End Module

@@ -333,8 +333,7 @@ Partial Public Class SaleOrderDetailForm
 			If Atributos.Count > 0 Then
 				Return Atributos
 			Else
-				Atributos = Nothing
-				Return Atributos
+				Return Nothing
 			End If
 
 		Catch ex As Exception
@@ -342,9 +341,7 @@ Partial Public Class SaleOrderDetailForm
 			' Request failures are logged against the current order with status "0" and returned
 			' as Nothing instead of being rethrown.
 			_addRequestTrack(url, data, "0", SaleOrderIdTxt.Text, "Merch Listo")
-			Dim Atributos As AtributosResponseGetFilesIds
-			Atributos = Nothing
-			Return Atributos
+			Return Nothing
 		End Try
 	End Function
 

@@ -237,8 +237,6 @@ Public Class Sendex
 
     Public Function SendRequestRates() As MerchantUltimate.Models.Sendex.Quotes.ResponseRates
         Try
-            Dim requestResult As MerchantUltimate.Models.Sendex.Quotes.ResponseRates = Nothing
-
             ' Makes at most two attempts. A 401 refreshes the token before the second one. Any
             ' other non-200 status simply repeats the same request once more.
             For transactionTry As Integer = 1 To 2
@@ -261,8 +259,7 @@ Public Class Sendex
                         If responseApi.Content.Contains("Sendex sin servicio") Then
                             Return Nothing
                         End If
-                        requestResult = JsonConvert.DeserializeObject(Of MerchantUltimate.Models.Sendex.Quotes.ResponseRates)(responseApi.Content)
-                        Return requestResult
+                        Return JsonConvert.DeserializeObject(Of MerchantUltimate.Models.Sendex.Quotes.ResponseRates)(responseApi.Content)
                     Case Net.HttpStatusCode.Unauthorized
                         RefreshToken()
                 End Select
@@ -425,7 +422,6 @@ Public Class Sendex
     End Sub
 
     Public Function SendRequestShipment() As MerchantUltimate.Models.Sendex.Shipment.Response.ResponseShipment
-        Dim requestResult As MerchantUltimate.Models.Sendex.Shipment.Response.ResponseShipment = Nothing
         Try
             ' Headers are rebuilt inside the loop so the second attempt carries the token stored
             ' by RefreshToken.
@@ -448,8 +444,7 @@ Public Class Sendex
                         If responseApi.Content.Contains("Access token expired") Then
                             Me.RefreshToken()
                         Else
-                            requestResult = JsonConvert.DeserializeObject(Of MerchantUltimate.Models.Sendex.Shipment.Response.ResponseShipment)(responseApi.Content)
-                            Return requestResult
+                            Return JsonConvert.DeserializeObject(Of MerchantUltimate.Models.Sendex.Shipment.Response.ResponseShipment)(responseApi.Content)
                         End If
 
                     Case Net.HttpStatusCode.Unauthorized
@@ -567,8 +562,6 @@ Public Class Sendex
 
     Public Async Function SendRequestRatesAsync() As Task(Of MerchantUltimate.Models.Sendex.Quotes.ResponseRates)
         Try
-            Dim requestResult As MerchantUltimate.Models.Sendex.Quotes.ResponseRates = Nothing
-
             For transactionTry As Integer = 1 To 2
                 Dim _headerParams = New Dictionary(Of String, String)()
                 _headerParams.Add("Authorization", String.Format("Bearer {0}", ApiCredentials("ApiToken")))
@@ -585,8 +578,7 @@ Public Class Sendex
                         If responseApi.Content.Contains("Sendex sin servicio") Then
                             Return Nothing
                         End If
-                        requestResult = JsonConvert.DeserializeObject(Of MerchantUltimate.Models.Sendex.Quotes.ResponseRates)(responseApi.Content)
-                        Return requestResult
+                        Return JsonConvert.DeserializeObject(Of MerchantUltimate.Models.Sendex.Quotes.ResponseRates)(responseApi.Content)
                     Case Net.HttpStatusCode.Unauthorized
                         ' Calls the synchronous RefreshToken, so the new token is stored before
                         ' the second attempt starts.
