@@ -457,11 +457,11 @@ Module ModelStock
             queryDataset.Parameters.AddWithValue("@quantity", quantity)
             queryDataset.Parameters.AddWithValue("@balance", balance) ' balance
             queryDataset.Parameters.AddWithValue("@comments", comments)
-            Dim newFeesID As Integer
-            newFeesID = CInt(_execScalar(queryDataset))
+            Dim stockMoveId As Integer
+            stockMoveId = CInt(_execScalar(queryDataset))
 
             ' EXECUTE STORED PROCEDURE `ver4_0_SP_TrazabilidadExtendida_Live`;
-            queryDataset.CommandText = "CALL ver4_0_SP_TrazabilidadExtendida_Live(" & newFeesID & ")"
+            queryDataset.CommandText = "CALL ver4_0_SP_TrazabilidadExtendida_Live(" & stockMoveId & ")"
 
             _InsertUpdateData(queryDataset)
 
