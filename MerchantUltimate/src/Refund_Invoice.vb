@@ -21,15 +21,12 @@ Public Class Refund_Invoice
             Consulta.CommandText = "SELECT H.date_add, (SELECT customer_name FROM customer WHERE customer_id=H.customer_id) AS Plataforma, H.shipping_recipient, P.product_name, D.quantity, D.unit_price_tax_inc FROM sale_order_header H JOIN sale_order_detail D on H.sale_order_id = D.sale_order_id JOIN product P ON D.product_id = P.product_id WHERE H.sale_order_id = @sale_order_id"
             Consulta.Parameters.AddWithValue("@sale_order_id", SearchTxt.Text)
             Dim DT As DataTable = _GetDataTable(Consulta)
-            Dim CantItems As Int32 = 0
             ' A Nothing table is treated as no match for the order number.
             If IsNothing(DT) = True Then
-                CantItems = 0
                 MsgBox("Sin resultados en la busqueda", vbOKOnly + vbCritical, "Sin resultados")
                 Exit Sub
             Else
-                CantItems = DT.Rows.Count
-                ' Only the first row fills the fields; CantItems holds the row count.
+                ' Only the first row fills the fields.
                 TxtPedido.Text = SearchTxt.Text
                 TxtFechaVta.Text = DT.Rows(0)("date_add").ToString
                 TxtPlataforma.Text = DT.Rows(0)("Plataforma").ToString

@@ -33,7 +33,6 @@ Partial Public Class SaleOrderDetailForm
             Dim product_name As String
             Dim product_qty As Integer
             Dim is_kit As Integer
-            Dim ponumber As String
 
             '''''' Defining Main Parameters
             sale_order_id = SaleOrderIdTxt.Text
@@ -77,12 +76,6 @@ Partial Public Class SaleOrderDetailForm
                 ModelWarehouse._getPTK_Laser(sale_order_id, sale_order_detail_id, customer_id, reference_order, seller_sku, product_name, vendor, sale_date, product_qty, carrier, "-----", payment_method, "---")
 
             ElseIf warranty_type_id = 4 Then ' Es una garantia/cambio/devolucion, automaticamente genera la guia de Fedex/DHL y asigna inventario
-
-                If IsDBNull(ShippingStatus.Text) Then
-                    ponumber = ""
-                Else
-                    ponumber = ShippingStatus.Text
-                End If
 
 
                 ' Kits cannot be assigned as a whole product; they must go through type 5, one
@@ -302,12 +295,6 @@ Partial Public Class SaleOrderDetailForm
                 End If
 
                 tracking_number = WarrantyDataGridView.Rows(0).Cells("tracking_number").Value
-
-                If IsDBNull(ShippingStatus.Text) Then
-                    ponumber = ""
-                Else
-                    ponumber = ShippingStatus.Text
-                End If
 
                 ' Crear una lista vacía
                 Dim LugaresKL As ArrayList = New ArrayList()
