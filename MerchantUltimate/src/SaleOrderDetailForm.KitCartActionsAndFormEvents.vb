@@ -196,7 +196,6 @@ Partial Public Class SaleOrderDetailForm
             Dim SaleOrderDetailID As Integer
             Dim Customer_id As Integer
 
-            Dim CarrierStr As String
             Dim ReferenceOrderStr As String
             Dim TrackingNumberStr As String
             Dim ShippingIdNumberStr As String
@@ -228,7 +227,6 @@ Partial Public Class SaleOrderDetailForm
                     SaleOrderDetailID = DataGridViewCart.Rows(Row).Cells.Item("sale_order_detail_id").Value
                     Customer_id = CustomerIdLBL.Text
 
-                    CarrierStr = CarrierTxt.Text
                     ReferenceOrderStr = DataGridViewCart.Rows(Row).Cells.Item("reference_order_number").Value
                     TrackingNumberStr = DataGridViewCart.Rows(Row).Cells.Item("tracking_number").Value
                     ShippingIdNumberStr = DataGridViewCart.Rows(Row).Cells.Item("shipping_id_number").Value
@@ -265,7 +263,6 @@ Partial Public Class SaleOrderDetailForm
             Dim SaleOrderDetailID As Integer
             Dim Customer_id As Integer
 
-            Dim CarrierStr As String
             Dim ReferenceOrderStr As String
             Dim TrackingNumberStr As String
             Dim ShippingIdNumberStr As String
@@ -293,7 +290,6 @@ Partial Public Class SaleOrderDetailForm
                     SaleOrderDetailID = DataGridViewCart.Rows(Row).Cells.Item("sale_order_detail_id").Value
                     Customer_id = CustomerIdLBL.Text
 
-                    CarrierStr = CarrierTxt.Text
                     ReferenceOrderStr = DataGridViewCart.Rows(Row).Cells.Item("reference_order_number").Value
                     TrackingNumberStr = DataGridViewCart.Rows(Row).Cells.Item("tracking_number").Value
                     ShippingIdNumberStr = DataGridViewCart.Rows(Row).Cells.Item("shipping_id_number").Value
@@ -323,7 +319,6 @@ Partial Public Class SaleOrderDetailForm
             Dim SaleOrderDetailID As Integer
             Dim Customer_id As Integer
 
-            Dim CarrierStr As String
             Dim ReferenceOrderStr As String
             Dim TrackingNumberStr As String
             Dim ShippingIdNumberStr As String
@@ -349,7 +344,6 @@ Partial Public Class SaleOrderDetailForm
                     SaleOrderDetailID = DataGridViewCart.Rows(Row).Cells.Item("sale_order_detail_id").Value
                     Customer_id = CustomerIdLBL.Text
 
-                    CarrierStr = CarrierTxt.Text
                     ReferenceOrderStr = DataGridViewCart.Rows(Row).Cells.Item("reference_order_number").Value
                     TrackingNumberStr = DataGridViewCart.Rows(Row).Cells.Item("tracking_number").Value
                     ShippingIdNumberStr = DataGridViewCart.Rows(Row).Cells.Item("shipping_id_number").Value
