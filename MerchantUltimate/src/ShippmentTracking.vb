@@ -21,9 +21,9 @@ Public Class ShippmentTracking
         newCommand.Parameters.AddWithValue("@tracking_number", tracking_number)
 
         Dim dsTracking = _GetDataSet(newCommand, "ds_tracking")
-        Dim dtRowsImageProduct As Integer = dsTracking.Tables(0).Rows.Count
+        Dim trackingRowCount As Integer = dsTracking.Tables(0).Rows.Count
         ' With no rows the grid stays empty from the clearing above, and only the message shows.
-        If dtRowsImageProduct <= 0 Then
+        If trackingRowCount <= 0 Then
 
             MsgBox("Sin resultados en la Búsqueda")
         Else
