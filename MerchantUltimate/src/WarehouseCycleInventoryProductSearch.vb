@@ -160,10 +160,10 @@ Public Class WarehouseCycleInventoryProductSearch
         If e.RowIndex < 0 Then Exit Sub
         ' Both search paths must name their columns "product_id" and "quantity_label", because the
         ' cells are looked up here by those names. The value sent to the barcode box is the
-        ' product_id cell, even though it is stored in seller_sku.
-        Dim seller_sku As String = DataGridView1.CurrentRow.Cells("product_id").Value
+        ' product_id cell.
+        Dim product_id As String = DataGridView1.CurrentRow.Cells("product_id").Value
         Dim boxesnum As String = DataGridView1.CurrentRow.Cells("quantity_label").Value
-        WarehouseStockTake.SearchCodeBarTxt.Text = seller_sku
+        WarehouseStockTake.SearchCodeBarTxt.Text = product_id
         WarehouseStockTake.BoxQuantitySelectedLbl.Text = boxesnum
         WarehouseStockTake.SearchCodeBarTxt.Select()
         ' The barcode text and box quantity are set before this call so the counting screen
