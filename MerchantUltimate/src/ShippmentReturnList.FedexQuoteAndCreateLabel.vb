@@ -67,11 +67,11 @@ Partial Public Class ShippmentReturnList
         Dim to_phoneNumber As String = SaleOrderDetailForm.ShipperPhoneTxt.Text
 
         'here validate customer dimensions
-        Dim customerIndex As Integer
+        Dim customerWeight As Integer
         ' The text is converted to Integer with rounding to even, e.g. "2.5" becomes 2 and "3.5"
         ' becomes 4, so the quote gets whole numbers only.
         If IsNumeric(SaleOrderDetailForm.ShipperWeightTxt.Text) Then
-            customerIndex = SaleOrderDetailForm.ShipperWeightTxt.Text
+            customerWeight = SaleOrderDetailForm.ShipperWeightTxt.Text
         Else
             MsgBox("Escriba las dimensiones del producto")
             Exit Sub
@@ -105,7 +105,7 @@ Partial Public Class ShippmentReturnList
         ' as to_postalcode. The other address fields are sent blank and the sender state is fixed
         ' to "DF".
         Dim infoFedex As String
-        infoFedex = "{""weight"":""" & customerIndex & """, 
+        infoFedex = "{""weight"":""" & customerWeight & """, 
                     ""length"":""" & customerLength & """, 
                     ""width"":""" & customerWidth & """, 
                     ""height"":""" & customerHeigth & """, 
@@ -137,7 +137,7 @@ Partial Public Class ShippmentReturnList
                 'record for requests traking
                 ModelMain._addRequestTrack(infoFedex, resp_fedex_request, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Fedex")
                 'here add fedex FEDEX_2_DAY_FREIGHT to get the price
-                infoFedex = "{""weight"":""" & customerIndex & """, 
+                infoFedex = "{""weight"":""" & customerWeight & """, 
                     ""length"":""" & customerLength & """, 
                     ""width"":""" & customerWidth & """, 
                     ""height"":""" & customerHeigth & """, 
