@@ -19,17 +19,14 @@ Partial Public Class ShippmentReturnList
             MsgBox("Complete campo Destinatario")
             Exit Sub
         End If
-        Dim to_personname As String = SaleOrderDetailForm.ShipperNameTxt.Text
         If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperAddressLine1Txt.Text) Then
             MsgBox("Complete campo Calle")
             Exit Sub
         End If
-        Dim to_streetlines As String = SaleOrderDetailForm.ShipperAddressLine1Txt.Text
         If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperAddressLine2Txt.Text) Then
             MsgBox("Complete campo Numero Exterior")
             Exit Sub
         End If
-        Dim to_streetlines2 As String = SaleOrderDetailForm.ShipperAddressLine2Txt.Text
         If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperZipCodeTxt.Text) Then
             MsgBox("Complete campo Codigo Postal")
             Exit Sub
@@ -39,7 +36,6 @@ Partial Public Class ShippmentReturnList
             MsgBox("Complete campo Estado")
             Exit Sub
         End If
-        Dim to_stateorprovincecode As String = SaleOrderDetailForm.ShipperStateTxt.Text
 
 
         If IsDBNull(SaleOrderDetailForm.ShipperStateCodeLBL.Text) Or IsNothing(SaleOrderDetailForm.ShipperStateCodeLBL.Text) Then
@@ -47,24 +43,19 @@ Partial Public Class ShippmentReturnList
             Exit Sub
         End If
 
-        Dim to_city As String
         If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperCityTxt.Text) Then
             MsgBox("Complete campo Ciudad")
             Exit Sub
-        Else
-            to_city = SaleOrderDetailForm.ShipperCityTxt.Text
         End If
 
         If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperNeighborhoodTxt.Text) Then
             MsgBox("Complete campo Colonia")
             Exit Sub
         End If
-        Dim to_stateorprovincecode1 As String = SaleOrderDetailForm.ShipperNeighborhoodTxt.Text
         If String.IsNullOrEmpty(SaleOrderDetailForm.ShipperPhoneTxt.Text) Then
             MsgBox("Complete campo Telefono")
             Exit Sub
         End If
-        Dim to_phoneNumber As String = SaleOrderDetailForm.ShipperPhoneTxt.Text
 
         'here validate customer dimensions
         Dim customerWeight As Integer
@@ -190,10 +181,6 @@ Partial Public Class ShippmentReturnList
     End Sub
 
     Private Sub btnCreateLabel_Click(sender As Object, e As EventArgs) Handles btnCreateLabel.Click
-        Dim cmd As New MySqlCommand
-
-        Dim dt As New DataTable
-
         Dim orderId As Integer
         Dim idRate = "0"
         Dim carrier = "NA"
