@@ -52,7 +52,7 @@ Public Class ShippmentQuoteSKU
         ShippmentQuoteDataGridView.Rows.Clear()
         Dim oMySqlCommand As New MySqlCommand()
 
-        Dim heigth, width, lenght, weight, price, state As String
+        Dim heigth, width, lenght, weight As String
         Dim ToPostalcode As String
         ' The length must be greater than 3, so "1234" passes and "123" is rejected.
         If Not ValidateAndAssignStringInput(TxtShippingPostalcode.Text, ToPostalcode, 3, "Escriba el codigo postal de destino") Then Exit Sub
@@ -85,8 +85,6 @@ Public Class ShippmentQuoteSKU
         oMySqlCommand.Parameters.AddWithValue("@warehouse_id", WarehouseID)
         Dim oDataSetwarehouse As DataSet = _GetDataSet(oMySqlCommand, "info_from")
         Dim WarehouseName As String = ShipmentFormCB.Text
-
-        Dim ServiceType As String = "DF"
 
         For Each oDataRow As DataRow In oDataSet.Tables(0).Rows
             'Para cada uno de estos SKUS se tiene que cotizar los precios 
