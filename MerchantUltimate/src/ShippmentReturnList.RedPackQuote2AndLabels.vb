@@ -46,15 +46,15 @@ Partial Public Class ShippmentReturnList
             Dim altoCaja, anchoCaja, largoCaja As Single
             Dim medida As Single
             Dim vol_peso As Single
-            Dim weight_String As Single
-            Dim dt As Single
+            Dim volumetrico As Single
+            Dim kilos As Single
 
             altoCaja = CType(SaleOrderDetailForm.ShipperHeightTxt.Text, Single)
             anchoCaja = CType(SaleOrderDetailForm.ShipperWidthTxt.Text, Single)
             largoCaja = CType(SaleOrderDetailForm.ShipperLengthTxt.Text, Single)
             Peso = CType(Math.Ceiling(CType(SaleOrderDetailForm.ShipperWeightTxt.Text, Single)), Integer)
             vol_peso = (altoCaja * anchoCaja * largoCaja / 5000)
-            weight_String = vol_peso.ToString("0.00")
+            volumetrico = vol_peso.ToString("0.00")
 
             If Single.TryParse(SaleOrderDetailForm.ShipperHeightTxt.Text, medida) Then
                 If medida <= 200 Then
@@ -86,14 +86,14 @@ Partial Public Class ShippmentReturnList
                 Me.Largo = "0"
             End If
 
-            If weight_String >= Peso Then
-                dt = weight_String
+            If volumetrico >= Peso Then
+                kilos = volumetrico
             End If
-            If Peso > weight_String Then
-                dt = CType(Peso, Single)
+            If Peso > volumetrico Then
+                kilos = CType(Peso, Single)
             End If
 
-            Peso = CType(dt, Integer)
+            Peso = CType(kilos, Integer)
 
             Dim RedPack_ As New wsRedPack.RedpackWS
             guia2 = New wsRedPack.Guia
