@@ -21,7 +21,7 @@ Partial Public Class ShippmentReturnList
         Dim RedPack_PIN As String
         Dim RedPack_Cliente As String
         Dim text_exec As String
-        Dim responseJson, requestJson As String
+        Dim quoteRequestJson, requestJson As String
 
         cmd.CommandText = "SELECT value FROM m_configuration WHERE name='RedPack_ID_2'"
         RedPack_ID = _execScalar(cmd)
@@ -40,7 +40,7 @@ Partial Public Class ShippmentReturnList
         cmd.Parameters.AddWithValue("@user_id_assigned", user_id_assigned)
         cmd.CommandText = "SELECT folio FROM sale_order_folio_2 WHERE estatus=1 AND carrier_id=6 and (user_id_assigned=@user_id_assigned or user_id_assigned=0) order by user_id_assigned desc limit 1 ;"
         folioredpack2 = _execScalar(cmd)
-        responseJson = ""
+        quoteRequestJson = ""
 
         Try
             Dim altoCaja, anchoCaja, largoCaja As Single
@@ -210,7 +210,7 @@ Partial Public Class ShippmentReturnList
             Next
 
             If hayDom Then
-                responseJson = Newtonsoft.Json.JsonConvert.SerializeObject(guia_list)
+                quoteRequestJson = Newtonsoft.Json.JsonConvert.SerializeObject(guia_list)
                 guia_list = RedPack_.cotizacionNacional(RedPack_PIN, RedPack_ID, True, guia_list.ToArray).ToList
                 guia2 = guia_list.Item(0)
                 requestJson = Newtonsoft.Json.JsonConvert.SerializeObject(guia2)
@@ -224,12 +224,12 @@ Partial Public Class ShippmentReturnList
                 Else
                     RadMessageBox.Show("Error en RedPack 2: " & guia2.resultadoConsumoWS.Item(0).descripcion, "Error RedPack 2", MessageBoxButtons.OK, RadMessageIcon.Error)
                 End If
-                _addRequestTrack(responseJson, Newtonsoft.Json.JsonConvert.SerializeObject(guia_list), "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Cotizacion RedPack 2")
+                _addRequestTrack(quoteRequestJson, Newtonsoft.Json.JsonConvert.SerializeObject(guia_list), "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Cotizacion RedPack 2")
             End If
 
         Catch ex As Exception
             text_exec = ex.Message
-            _addRequestTrack(responseJson, text_exec, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Error RedPack 2")
+            _addRequestTrack(quoteRequestJson, text_exec, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch Error RedPack 2")
         End Try
     End Sub
 
