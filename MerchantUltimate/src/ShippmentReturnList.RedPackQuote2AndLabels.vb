@@ -237,11 +237,9 @@ Partial Public Class ShippmentReturnList
         Dim cmd As New MySqlCommand
         Dim RedPack_ID As Integer
         Dim RedPack_PIN As String
-        Dim RedPack_string As String
         Dim text_exec As String
         Dim requestJson As String
 
-        RedPack_string = "11"
         cmd.CommandText = "SELECT value FROM m_configuration WHERE name='RedPack_ID'"
         RedPack_ID = _execScalar(cmd)
         cmd.CommandText = "SELECT value FROM m_configuration WHERE name='RedPack_PIN'"
@@ -320,20 +318,11 @@ Partial Public Class ShippmentReturnList
     End Function
 
     Public Function RedPack_label_2(sale_order_id As String, id_rate As String, amount As String, tipoServicio As String, user_id_assigned As String)
-        Dim cmd As New MySqlCommand
-        Dim RedPack_string As String
-        RedPack_string = "11"
-        Dim lineaRed As String
-        lineaRed = ProductIdLbl.Text
-
-        Dim datarules As DataSet
-
         Dim text_exec As String
         Dim RedPack_ID As Integer
         Dim RedPack_PIN As String
 
         Dim requestJson As String
-        Dim responseJson As String
 
         Dim cmdGetConfig As New MySqlCommand
         cmdGetConfig.CommandText = "SELECT value FROM m_configuration WHERE name='RedPack_ID_2'"
