@@ -210,7 +210,7 @@ Public Class T1Envios
     Public Sub GenerateRequestRates()
         Try
             '----Producción-----
-            Dim data As New RequestRates With {
+            _requestRates = New RequestRates With {
             .codigo_postal_origen = If(Order.LabelType = 1 Or Order.LabelType = 3, Sender.zipcode, Order.shipping_zipcode),
             .codigo_postal_destino = If(Order.LabelType = 1 Or Order.LabelType = 3, Order.shipping_zipcode, Sender.zipcode),
             .peso = CInt(Double.Parse(_Order.weight)),
@@ -223,7 +223,6 @@ Public Class T1Envios
             .valor_paquete = 0,
             .comercio_id = ApiCredentials("ApiComercioId")
         }
-            _requestRates = data
         Catch ex As Exception
             _requestRates = Nothing
         End Try
@@ -438,7 +437,7 @@ Public Class T1Envios
             Order.product_name = If(Order.product_name.Length > 50, Order.product_name.Substring(0, 50), Order.product_name)
 
             '----Producción-----
-            Dim data As New RequestShipment With {
+            _requestShipment = New RequestShipment With {
                 .codificacion = "base64",
                 .tipo_documento = "pdf",
                 .contenido = _Order.product_name, '--Origen
@@ -469,8 +468,6 @@ Public Class T1Envios
                 .nombre_comercio_origen = If(Order.LabelType = 1 Or Order.LabelType = 3, _Sender.company, "N/A"),
                 .nombre_comercio_destino = If(Order.LabelType = 1 Or Order.LabelType = 3, "N/A", _Sender.company)
         }
-
-            _requestShipment = data
         Catch ex As Exception
             MsgBox("Error al generar la petición del pedido: " & ex.Message, MsgBoxStyle.Exclamation, "Aviso")
             _requestShipment = Nothing
@@ -504,8 +501,7 @@ Public Class T1Envios
             End If
 
             If response.StatusCode = HttpStatusCode.Created Or response.StatusCode = HttpStatusCode.OK Then
-                Dim r = JsonConvert.DeserializeObject(Of ResponseShipment)(response.Content)
-                Return r
+                Return JsonConvert.DeserializeObject(Of ResponseShipment)(response.Content)
             Else
                 MsgBox("Error al mandar la petición del pedido: " & response.Content, MsgBoxStyle.Exclamation, "Aviso")
                 Return Nothing
@@ -543,9 +539,7 @@ Public Class T1Envios
                     Dim matches As MatchCollection = regex.Matches(text)
                     If matches.Count > 0 Then
                         ' Retorna el primer match encontrado
-                        Dim guideNum = matches(0).Value
-
-                        Return guideNum
+                        Return matches(0).Value
                     End If
                 End Using
             End Using
@@ -714,8 +708,7 @@ Public Class T1Envios
 
                 Select Case response.StatusCode
                     Case HttpStatusCode.OK
-                        Dim responseQuote = JsonConvert.DeserializeObject(Of ResponseRates)(response.Content)
-                        Return responseQuote
+                        Return JsonConvert.DeserializeObject(Of ResponseRates)(response.Content)
                     Case HttpStatusCode.Unauthorized
                         RefreshToken()
                     Case HttpStatusCode.InternalServerError
