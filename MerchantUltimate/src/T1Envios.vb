@@ -192,7 +192,7 @@ Public Class T1Envios
                     totalCost = CType((cost * Order.Guides), Integer)
 
                     'Create quote data
-                    data.Add(New String() {CStr(False), detail.Key & " T1", String.Format("{0}", it.Key),
+                    data.Add(New String() {CStr(False), detail.Key & " T1", it.Key,
                                     CStr(it.Value.dias_entrega), CStr(Double.Parse(totalCost)), String.Format("T1-{0}", it.Value.token), Order.multipack_current_item})
 
                 Next
@@ -683,7 +683,7 @@ Public Class T1Envios
                     End If
 
                     'Create quote data
-                    data.Add(New String() {CStr(False), detail.Key & " T1", String.Format("{0}", it.Key),
+                    data.Add(New String() {CStr(False), detail.Key & " T1", it.Key,
                                     CStr(it.Value.dias_entrega), CStr(Double.Parse(totalCost)), String.Format("T1-{0}", it.Value.token), Order.multipack_current_item, If(Order.QuoteByZip, Order.shipping_zipcode, Nothing)})
 
                 Next
