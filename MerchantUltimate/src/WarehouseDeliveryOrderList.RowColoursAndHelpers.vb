@@ -166,8 +166,7 @@ Partial Public Class WarehouseDeliveryOrderList
         Return imagen_64
     End Function
     Private Function AgregaLog(sale_order_id As String, tipo As String, mensaje As String) As String()
-        Dim muestraError1 As String() = New String() {sale_order_id, "ERROR", "No se puede enviar a Sydarex. Error de WS."}
-        Return muestraError1
+        Return New String() {sale_order_id, "ERROR", "No se puede enviar a Sydarex. Error de WS."}
     End Function
 
 
