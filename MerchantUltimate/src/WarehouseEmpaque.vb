@@ -70,7 +70,7 @@ Public Class WarehouseEmpaque
                         Throw New Exception("Pedido previamente Empacado")
                     Case 11
                         Throw New Exception("Pedido previamente Embarcado")
-                    Case 7
+                    Case SaleOrderDetailStatus.Printed
                         _orderLines.Add(CInt(row.Item("sale_order_detail_id")))
                         If CInt(row.Item("is_kit")) = 1 Then
                             Dim dsKit As DataSet = ModelWarehouse._getKitItemsWoStock(row.Item("product_id"))
