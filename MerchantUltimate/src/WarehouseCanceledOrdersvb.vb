@@ -29,9 +29,9 @@ Public Class WarehouseCanceledOrdersvb
                     Case Is = 0
                         Throw New Exception("Guia invalida")
                     Case Else
-                        If TrackingNumberTXT.Text.ToString.Contains("BTMKZ") Then
+                        If TrackingNumberTXT.Text.Contains("BTMKZ") Then
                             tn_carrier = "BigTicket"
-                            tn_trck = TrackingNumberTXT.Text.ToString
+                            tn_trck = TrackingNumberTXT.Text
                         Else
                             Select Case TrackingNumberTXT.Text.Length
                                 Case Is >= 34
@@ -87,7 +87,7 @@ Public Class WarehouseCanceledOrdersvb
                                     tn_carrier = "PAQUETEXPRESS"
                                 Case Is = 32
                                     tn_trck = TrackingNumberTXT.Text
-                                    tn_trck = tn_trck.ToString.Substring(0, 8) & "-" & tn_trck.ToString.Substring(8, 4) & "-" & tn_trck.ToString.Substring(12, 4) & "-" & tn_trck.ToString.Substring(16, 4) & "-" & tn_trck.ToString.Substring(20, 12)
+                                    tn_trck = tn_trck.Substring(0, 8) & "-" & tn_trck.Substring(8, 4) & "-" & tn_trck.Substring(12, 4) & "-" & tn_trck.Substring(16, 4) & "-" & tn_trck.Substring(20, 12)
                                     tn_carrier = "moova"
                                 Case Else
                                     If TrackingNumberTXT.Text.IndexOf("orden", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
