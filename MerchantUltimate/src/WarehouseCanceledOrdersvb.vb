@@ -13,11 +13,8 @@ Public Class WarehouseCanceledOrdersvb
 
             If e.KeyChar = Convert.ToChar(Keys.Enter) Then
                 Dim mysqlCmd As New MySqlCommand
-                Dim SearchAlert As Boolean = True
                 Dim tn_trck As String
                 Dim tn_carrier As String
-                Dim sq_clearance As String
-                Dim warehouse_id As String
 
                 TrackingNumberTXT.Text = TrackingNumberTXT.Text.Replace(" ", String.Empty)
                 If TrackingNumberTXT.Text.IndexOf("Peso", StringComparison.CurrentCultureIgnoreCase) >= 0 Or TrackingNumberTXT.Text.IndexOf("Zona", StringComparison.CurrentCultureIgnoreCase) >= 0 Or TrackingNumberTXT.Text.IndexOf("Servicio", StringComparison.CurrentCultureIgnoreCase) >= 0 Or TrackingNumberTXT.Text.IndexOf("Municipio", StringComparison.CurrentCultureIgnoreCase) >= 0 Or TrackingNumberTXT.Text.IndexOf("Estado", StringComparison.CurrentCultureIgnoreCase) >= 0 Or TrackingNumberTXT.Text.IndexOf("Entrega", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
@@ -147,7 +144,6 @@ Public Class WarehouseCanceledOrdersvb
                         Dim sq_shipping_status As String
                         Dim sq_carrier_shipping_status As String
                         Dim is_alert As Boolean
-                        Dim is_block As String
                         If Not (itemscounter > 0) Then
                             mysqlCmd.CommandText = "SELECT
 	                                            sod.sale_order_id,
@@ -366,7 +362,6 @@ Public Class WarehouseCanceledOrdersvb
         End If
         Dim batch As String = ""
         Dim warehouse_id As String
-        Dim QuantityPieces As Integer = 0
 
         If ds_userinfo.Tables(0).Rows(0)("warehouse_id").ToString = 0 Then
             warehouse_id = 34
