@@ -270,12 +270,12 @@ Public Class WareHouseControlCancelados
 
                 ' Column 3 is converted to Integer here; a non-numeric value throws and is
                 ' reported like any other error.
-                Dim pedido_cantidad As Integer = DSSalesCancelado.Rows(0)(3).ToString
+                Dim sale_order_status_id As Integer = DSSalesCancelado.Rows(0)(3).ToString
                 Dim estado_guia As String = DSSalesCancelado.Rows(0)(4).ToString
                 ' Accepted when column 3 equals 5 or column 4 holds one of the listed statuses.
                 ' The status match is exact, so any other spelling or casing ends in "La guia no
                 ' está cancelada".
-                If pedido_cantidad = "5" Or estado_guia = "CANCELED" Or estado_guia = "canceled" Or estado_guia = "cancelled" Or estado_guia = "CLOSED" Or estado_guia = "REFUNDED" Then
+                If sale_order_status_id = "5" Or estado_guia = "CANCELED" Or estado_guia = "canceled" Or estado_guia = "cancelled" Or estado_guia = "CLOSED" Or estado_guia = "REFUNDED" Then
 
                     ' The first query is limited to the configured day window. Only when it
                     ' returns no rows is the second query used, and its columns differ ("#SO" and
@@ -343,7 +343,7 @@ Public Class WareHouseControlCancelados
                         Dim customer_name As String = dt2.Rows(0)("customer_name")
                         Dim customer_id As Integer = dt2.Rows(0)("customer_id")
                         idx = dt2.Rows(0)("is_kit")
-                        pedido_cantidad = dt2.Rows(0)("sale_order_detail_status_id")
+                        sale_order_status_id = dt2.Rows(0)("sale_order_detail_status_id")
                         estado_guia = If(IsDBNull(dt2.Rows(0)("shipping_status")), "", dt2.Rows(0)("shipping_status"))
                         If idx = 1 Then
 
