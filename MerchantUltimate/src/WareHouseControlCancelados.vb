@@ -153,7 +153,7 @@ Public Class WareHouseControlCancelados
                 Dim cmd As New MySqlCommand
                 Dim sn_Carrier As String
                 Dim dt As Integer
-                Dim idx As Integer
+                Dim is_kit As Integer
                 Dim act_piezas As Integer = 0
                 Dim count_item As Integer = 0
                 Dim dt2 As DataTable
@@ -290,8 +290,8 @@ Public Class WareHouseControlCancelados
                         dt = dt2.Rows.Count
                         ' If the second query is empty as well, reading Rows(0) throws, and the
                         ' catch reports it with the alarm.
-                        idx = dt2.Rows(0)("is_kit")
-                        If idx = 1 Then
+                        is_kit = dt2.Rows(0)("is_kit")
+                        If is_kit = 1 Then
                             chkKit.Checked = True
                             Dim kit_items As DataSet
                             kit_items = ModelWarehouse._getKitItems(dt2.Rows(0)("product_id"))
@@ -342,10 +342,10 @@ Public Class WareHouseControlCancelados
                         Dim avoid_packing_count As Integer = dt2.Rows(0)("avoid_packing_count")
                         Dim customer_name As String = dt2.Rows(0)("customer_name")
                         Dim customer_id As Integer = dt2.Rows(0)("customer_id")
-                        idx = dt2.Rows(0)("is_kit")
+                        is_kit = dt2.Rows(0)("is_kit")
                         sale_order_status_id = dt2.Rows(0)("sale_order_detail_status_id")
                         estado_guia = If(IsDBNull(dt2.Rows(0)("shipping_status")), "", dt2.Rows(0)("shipping_status"))
-                        If idx = 1 Then
+                        If is_kit = 1 Then
 
                             Dim kit_items As DataSet
                             kit_items = ModelWarehouse._getKitItems(dt2.Rows(0)("product_id"))
