@@ -152,7 +152,7 @@ Public Class WareHouseControlCancelados
                 dgvControlcancelados.Rows.Clear()
                 Dim cmd As New MySqlCommand
                 Dim sn_Carrier As String
-                Dim dt As Integer
+                Dim cartItemCount As Integer
                 Dim is_kit As Integer
                 Dim act_piezas As Integer = 0
                 Dim count_item As Integer = 0
@@ -282,12 +282,12 @@ Public Class WareHouseControlCancelados
                     ' "Cantidad" instead of "sale_order_detail_id").
                     dt2 = cn._loadCartItems(var_tracking_number, dias_validaciones_empaque)
 
-                    dt = dt2.Rows.Count
+                    cartItemCount = dt2.Rows.Count
                     lblGuiatext.Text = var_tracking_number
 
-                    If dt = 0 Then
+                    If cartItemCount = 0 Then
                         dt2 = cn._loadCartItemsII(var_tracking_number)
-                        dt = dt2.Rows.Count
+                        cartItemCount = dt2.Rows.Count
                         ' If the second query is empty as well, reading Rows(0) throws, and the
                         ' catch reports it with the alarm.
                         is_kit = dt2.Rows(0)("is_kit")
