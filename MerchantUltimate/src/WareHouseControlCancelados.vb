@@ -177,9 +177,9 @@ Public Class WareHouseControlCancelados
                 ' 8-character REDPACK code.
                 If length = 0 Or length < 8 Then Throw New Exception("Guia invalida")
                 ' A code containing BTMKZ is taken whole, whatever its length.
-                If TrackingNumberTXT.Text.ToString().Contains("BTMKZ") Then
+                If TrackingNumberTXT.Text.Contains("BTMKZ") Then
                     sn_Carrier = "BigTicket"
-                    var_tracking_number = TrackingNumberTXT.Text.ToString()
+                    var_tracking_number = TrackingNumberTXT.Text
                 Else
                     ' Select Case takes the first matching case, so any code of 34 or more
                     ' characters goes to the first branch, whatever else it contains.
@@ -247,7 +247,7 @@ Public Class WareHouseControlCancelados
                         Case 32 'Moova
 
                             var_tracking_number = TrackingNumberTXT.Text
-                            var_tracking_number = var_tracking_number.ToString.Substring(0, 8) & "-" & var_tracking_number.ToString.Substring(8, 4) & "-" & var_tracking_number.ToString.Substring(12, 4) & "-" & var_tracking_number.ToString.Substring(16, 4) & "-" & var_tracking_number.ToString.Substring(20, 12)
+                            var_tracking_number = var_tracking_number.Substring(0, 8) & "-" & var_tracking_number.Substring(8, 4) & "-" & var_tracking_number.Substring(12, 4) & "-" & var_tracking_number.Substring(16, 4) & "-" & var_tracking_number.Substring(20, 12)
                             sn_Carrier = "moova"
                         Case Else
                             If TrackingNumberTXT.Text.IndexOf("orden", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
@@ -496,7 +496,6 @@ Public Class WareHouseControlCancelados
 
                 If pallet_Detail.IdPalletHeader > 0 Then
                     For Each row As DataGridViewRow In dgvControlcancelados.Rows
-                        pallet_Detail.IdPalletHeader.ToString
                         pallet_Detail.Codebar = Convert.ToString(row.Cells("CodeBar").Value)
                         pallet_Detail.Sku = row.Cells("product_id").Value.ToString()
                         pallet_Detail.Seller_sku = row.Cells("seller_sku").Value.ToString()
@@ -699,7 +698,7 @@ Public Class WareHouseControlCancelados
                 fecha = Convert.ToString(DateTime.Now)
                 ContRows = dgvControlcancelados.RowCount
                 For Each row As DataGridViewRow In dgvControlcancelados.Rows
-                    Dim codebar As String = Convert.ToString(row.Cells("codeBar").Value.ToString())
+                    Dim codebar As String = row.Cells("codeBar").Value.ToString()
 
                     ' A matched row stays matchable, so scanning the same barcode again adds
                     ' another batch row.
