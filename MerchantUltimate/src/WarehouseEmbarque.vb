@@ -677,7 +677,7 @@ Public Class WarehouseEmbarque
             Dim User_ID As Integer = Integer.Parse(MDIParent1.UserID_lbl.Text)
             Dim motivo As String
             Dim tracking_number As String
-            Dim TextboxEscanerCADE As String
+            Dim batch As String
 
             motivo = InputBox("Escriba motivo para eliminar", "Motivo")
 
@@ -686,7 +686,7 @@ Public Class WarehouseEmbarque
             If motivo.Length > 0 Then
                 motivo = motivo.Replace("'", "")
                 tracking_number = e.Row.Cells("tracking_number").Value
-                TextboxEscanerCADE = BatchTxt.Text
+                batch = BatchTxt.Text
                 ' The row is copied into shipment_manifest_bitacora before the DELETE, because
                 ' afterwards there is nothing left to copy. The copy appends the user, the time
                 ' and the reason after all manifest columns.
@@ -694,13 +694,13 @@ Public Class WarehouseEmbarque
                     " FROM shipment_manifest WHERE tracking_number = @tracking_number AND batch = @batch;"
                 sqlCmd2.Parameters.AddWithValue("@motivo", motivo)
                 sqlCmd2.Parameters.AddWithValue("@tracking_number", tracking_number)
-                sqlCmd2.Parameters.AddWithValue("@batch", TextboxEscanerCADE)
+                sqlCmd2.Parameters.AddWithValue("@batch", batch)
                 ModelMain._InsertUpdateData(sqlCmd2)
 
                 sqlCmd.CommandText = "DELETE FROM shipment_manifest WHERE tracking_number = @tracking_number" &
                         " AND batch = @batch;"
                 sqlCmd.Parameters.AddWithValue("@tracking_number", tracking_number)
-                sqlCmd.Parameters.AddWithValue("@batch", TextboxEscanerCADE)
+                sqlCmd.Parameters.AddWithValue("@batch", batch)
                 ModelMain._InsertUpdateData(sqlCmd)
 
                 _getTotalShipmentManifest()
