@@ -215,8 +215,8 @@ Public Class WarehouseEmbarque
                             ' The five slices cover characters 1-8, 9-12, 13-16, 17-20 and 21-36
                             ' in order, so the result equals the 36-character scan with
                             ' apostrophes turned into hyphens.
-                            tracking_number = tracking_number.ToString.Substring(0, 8) & tracking_number.ToString.Substring(8, 4) &
-                                              tracking_number.ToString.Substring(12, 4) & tracking_number.ToString.Substring(16, 4) & tracking_number.ToString.Substring(20, 16)
+                            tracking_number = tracking_number.Substring(0, 8) & tracking_number.Substring(8, 4) &
+                                              tracking_number.Substring(12, 4) & tracking_number.Substring(16, 4) & tracking_number.Substring(20, 16)
                         Else
                             If TrackingNumberTXT.Text.Length = 36 Then
                                 tracking_number = TrackingNumberTXT.Text.Replace("'", "-")
@@ -231,8 +231,8 @@ Public Class WarehouseEmbarque
                             tracking_number = TrackingNumberTXT.Text.Replace("'", "-")
                             ' Same slicing as the WEBI case: the result equals the scan with
                             ' apostrophes turned into hyphens.
-                            tracking_number = tracking_number.ToString.Substring(0, 8) & tracking_number.ToString.Substring(8, 4) &
-                                              tracking_number.ToString.Substring(12, 4) & tracking_number.ToString.Substring(16, 4) & tracking_number.ToString.Substring(20, 16)
+                            tracking_number = tracking_number.Substring(0, 8) & tracking_number.Substring(8, 4) &
+                                              tracking_number.Substring(12, 4) & tracking_number.Substring(16, 4) & tracking_number.Substring(20, 16)
                         Else
                             If TrackingNumberTXT.Text.Length = 36 Then
                                 tracking_number = TrackingNumberTXT.Text.Replace("'", "-")
