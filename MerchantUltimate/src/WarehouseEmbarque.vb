@@ -90,12 +90,10 @@ Public Class WarehouseEmbarque
         Try
             Dim sqlCmd As New MySqlCommand
             Dim tracking_number As String
-            Dim tracking_number_full As String
             Dim record_i As Integer = 0
             Dim batch As String = BatchTxt.Text
             ' With no carrier selected the value becomes 0, which the check below rejects.
             Dim carrier_id As Integer = If(CarrierListCB.SelectedValue = Nothing, 0, CarrierListCB.SelectedValue.ToString)
-            Dim error_text As String
             Dim warehouse_id As Integer = WarehouseIdCB.SelectedValue.ToString
 
 
@@ -483,8 +481,6 @@ Public Class WarehouseEmbarque
     Private Function _esta_cancelado_multiguia(tracking_number, carrier_id) As Boolean
         Dim result As Boolean
         Dim sqlSelectCmd As New MySqlCommand
-        Dim sqlSelectCmd_2 As New MySqlCommand
-        Dim DS As DataSet
         result = False
 
         Try
