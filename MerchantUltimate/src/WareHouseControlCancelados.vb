@@ -606,7 +606,6 @@ Public Class WareHouseControlCancelados
     Private Function _validTrackingNumber(tracking_number As String, carrier As String)
 
         Dim cmd As New MySqlCommand
-        Dim cmd2 As New MySqlCommand
         cmd.CommandText = "SELECT COUNT(id) FROM m_order_shipping WHERE tracking_number = @tracking_number and date_created>=DATE_SUB(CURDATE(), INTERVAL " & dias_validaciones_empaque & " DAY) "
         cmd.Parameters.AddWithValue("@tracking_number", tracking_number)
         Dim result As Integer
