@@ -315,14 +315,14 @@ Public Class WarehouseBitacora
         SearchCmd.CommandText &= " ORDER BY a.date_created"
         ds_orderlist = ModelMain._GetDataSet(SearchCmd, "ds_orderlist")
 
-        Dim userCount As Integer = ds_orderlist.Tables(0).Rows.Count
+        Dim rowCount As Integer = ds_orderlist.Tables(0).Rows.Count
 
-        If userCount <= 0 Then
+        If rowCount <= 0 Then
             GroupBox2.Text = "Resultado: 0"
             ' On no results the grid stays cleared from the start of the search.
             MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
         Else
-            GroupBox2.Text = "Resultado: " & userCount & " registros"
+            GroupBox2.Text = "Resultado: " & rowCount & " registros"
             ' This must be set before DataSource is assigned. Otherwise the grid would add a
             ' column for every field in the result, including those that are selected but not
             ' mapped below.
