@@ -747,11 +747,11 @@ Public Class WarehouseBitacora
             ' A null purchase order id does nothing on double-click.
             If IsDBNull(DataGridView1.CurrentRow.Cells("purchase_order_id").Value) Then
             Else
-                Dim IdCarrier As Integer
-                IdCarrier = DataGridView1.CurrentRow.Cells("purchase_order_id").Value
+                Dim purchaseOrderId As Integer
+                purchaseOrderId = DataGridView1.CurrentRow.Cells("purchase_order_id").Value
                 ' This opens the purchase-order print page in the default browser for the clicked
                 ' row's purchase_order_id.
-                Process.Start("https://www.shop-portal.example/_dashboard/go/print_purchase_order.html?poid=" & IdCarrier)
+                Process.Start("https://www.shop-portal.example/_dashboard/go/print_purchase_order.html?poid=" & purchaseOrderId)
             End If
         End If
 
