@@ -109,12 +109,12 @@ Public Class WarehouseCycleInventoryDetail
                 total_change = dr1("in_stock")
                 pending_so_list = dr1("pending_so_list")
                 pending_quantity = dr1("pending_quantity")
-                Dim filter_stock As Integer
+                Dim pallet_number As Integer
                 ' A NULL pallet number is shown as 0.
                 If IsDBNull(dr1("pallet_number")) Then
-                    filter_stock = 0
+                    pallet_number = 0
                 Else
-                    filter_stock = dr1("pallet_number")
+                    pallet_number = dr1("pallet_number")
                 End If
 
                 ' These header fields are rewritten for every row, so after the loop they hold the
@@ -128,7 +128,7 @@ Public Class WarehouseCycleInventoryDetail
                 ' The order must match the DataGridView1 columns exactly (location_code,
                 ' product_id, seller_sku, ...). Numbers become text here, so later code reads
                 ' every cell as a string.
-                Dim row() As String = {location_name, product_id, seller_sku, product_name, total_qty, codebar, filter_stock, total_change, user_id, warehouse_id, warehouse_name, supplier_name, pending_so_list, pending_quantity}
+                Dim row() As String = {location_name, product_id, seller_sku, product_name, total_qty, codebar, pallet_number, total_change, user_id, warehouse_id, warehouse_name, supplier_name, pending_so_list, pending_quantity}
                 Me.DataGridView1.Rows.Add(row)
             Next
             Call _GetCounter()
