@@ -30,7 +30,7 @@ Public Class WarehouseCycleInventoryDetail
         Dim supplier_id As Integer
 
         Dim total_qty As Integer
-        Dim total_change As Integer
+        Dim in_stock As Integer
         Dim pending_so_list As String
         Dim pending_quantity As Integer
         'Evaluar warehouse para condicionar stock
@@ -106,7 +106,7 @@ Public Class WarehouseCycleInventoryDetail
                 supplier_name = dr1("supplier_name")
                 supplier_id = dr1("supplier_id")
                 warehouse_id = dr1("warehouse_id")
-                total_change = dr1("in_stock")
+                in_stock = dr1("in_stock")
                 pending_so_list = dr1("pending_so_list")
                 pending_quantity = dr1("pending_quantity")
                 Dim pallet_number As Integer
@@ -128,7 +128,7 @@ Public Class WarehouseCycleInventoryDetail
                 ' The order must match the DataGridView1 columns exactly (location_code,
                 ' product_id, seller_sku, ...). Numbers become text here, so later code reads
                 ' every cell as a string.
-                Dim row() As String = {location_name, product_id, seller_sku, product_name, total_qty, codebar, pallet_number, total_change, user_id, warehouse_id, warehouse_name, supplier_name, pending_so_list, pending_quantity}
+                Dim row() As String = {location_name, product_id, seller_sku, product_name, total_qty, codebar, pallet_number, in_stock, user_id, warehouse_id, warehouse_name, supplier_name, pending_so_list, pending_quantity}
                 Me.DataGridView1.Rows.Add(row)
             Next
             Call _GetCounter()
