@@ -200,7 +200,6 @@ Public Class WarehouseCycleInventoryDetail
         Dim reference_order_number As String
         Dim shipping_status As String
         Dim carrier_shipping_status As String
-        Dim sale_order_status_id As Integer
         Dim product_id As Integer
         Dim seller_sku As String
         Dim quantity As Integer
