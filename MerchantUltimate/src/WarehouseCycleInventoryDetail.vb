@@ -9,8 +9,7 @@ Public Class WarehouseCycleInventoryDetail
     ''' </summary>
     Private Sub WarehouseCycleInventoryDetail_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'AQUI TIENE QUE CARGAR LA INFO DEL LISTADO
-        Dim ci_batch As String = Me.BatchCycleInventoryTxt.Text
-        _LoadCicleInventoryDetail(ci_batch)
+        _LoadCicleInventoryDetail(Me.BatchCycleInventoryTxt.Text)
     End Sub
 
     Private Sub _LoadCicleInventoryDetail(ci_batch As Object)
@@ -145,8 +144,7 @@ Public Class WarehouseCycleInventoryDetail
             ' Character 13 is Enter. Clearing the box afterwards lets the next scan start from an
             ' empty field.
             If (e.KeyChar = Convert.ToChar(13)) Then
-                Dim search As String = Me.SearchCodeBarTxt.Text
-                Call _SearchInGrid(search)
+                Call _SearchInGrid(Me.SearchCodeBarTxt.Text)
 
                 Me.SearchCodeBarTxt.Text = ""
                 Me.SearchCodeBarTxt.Select()
