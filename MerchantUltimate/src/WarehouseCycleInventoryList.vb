@@ -124,12 +124,8 @@ Public Class WarehouseCycleInventoryList
     Private Sub _SearchByProduct()
         Dim CIBatchTxt_b As String
         Dim warehouse_id_b As String
-        Dim location_id_b As String
         Dim supplier_id_b As String
         Dim searchbyproducttxt_b As String
-
-        Dim date_created_b As String
-        Dim date_created_t As String
 
         'FILTROS DE FECHA
         Dim date1_converted As Date
@@ -377,8 +373,6 @@ Public Class WarehouseCycleInventoryList
         Dim CIBatchTxt_b As String
         Dim warehouse_id_b As String
         Dim location_id_b As String
-        Dim date_created_b As String
-        Dim date_created_t As String
 
         'FILTROS DE FECHA
         Dim date1_converted As Date
@@ -428,7 +422,6 @@ Public Class WarehouseCycleInventoryList
             cmd_ci.CommandText += " AND (ci.batch IN (" & string_batch_find & "))"
         End If
 
-        Dim x As String = ""
         If Len(location_id_b) > 0 And location_id_b <> "0" Then
             If location_id_b <> "--Todos--'" And location_id_b <> "--Todos--" Then
                 Dim string_location_find = _AddInParameters(cmd_ci, "location", location_names.ToArray())
