@@ -372,7 +372,7 @@ Public Class WarehouseCycleInventoryList
     Private Sub _SearchByBatch()
         Dim CIBatchTxt_b As String
         Dim warehouse_id_b As String
-        Dim location_id_b As String
+        Dim location_name As String
 
         'FILTROS DE FECHA
         Dim date1_converted As Date
@@ -385,14 +385,14 @@ Public Class WarehouseCycleInventoryList
         date2_t_p = String.Format("{0:yyyy-MM-dd}", date2_converted)
 
         warehouse_id_b = WarehouseIDCB.SelectedValue.ToString
-        location_id_b = ""
+        location_name = ""
         Dim location_names As New List(Of String)
         For Each row In LocationNameLB.SelectedItems
-            location_id_b += row.Row.ItemArray(0) & "','"
+            location_name += row.Row.ItemArray(0) & "','"
             location_names.Add(CStr(row.Row.ItemArray(0)))
         Next
-        If location_id_b.Length >= 2 Then
-            location_id_b = location_id_b.Substring(0, location_id_b.Length - 2)
+        If location_name.Length >= 2 Then
+            location_name = location_name.Substring(0, location_name.Length - 2)
         End If
         CIBatchTxt_b = CIBatchTxt.Text
         Dim cmd_ci As New MySqlCommand
@@ -422,8 +422,8 @@ Public Class WarehouseCycleInventoryList
             cmd_ci.CommandText += " AND (ci.batch IN (" & string_batch_find & "))"
         End If
 
-        If Len(location_id_b) > 0 And location_id_b <> "0" Then
-            If location_id_b <> "--Todos--'" And location_id_b <> "--Todos--" Then
+        If Len(location_name) > 0 And location_name <> "0" Then
+            If location_name <> "--Todos--'" And location_name <> "--Todos--" Then
                 Dim string_location_find = _AddInParameters(cmd_ci, "location", location_names.ToArray())
                 cmd_ci.CommandText += " AND (ci.location_name in (" & string_location_find & "))"
             End If
