@@ -110,12 +110,12 @@ Public Class WarehouseCycleInventory
                             Dim pn As String = "vacio"
                             Dim c As String = "x"
                             Dim pallet_number As Integer = PalletNumberTxt.Text
-                            Dim qty As Integer
+                            Dim in_stock As Integer
 
                             ' The array follows the column order of DataGridView1: location, sku,
                             ' seller sku, name, quantity, UPC, pallet, in stock, user, warehouse.
                             ' The pending order columns stay empty until orders are linked.
-                            Dim Myfile() As String = {location_name, p_id, sd, pn, "0", c, pallet_number, qty, Int32.Parse(MDIParent1.UserID_lbl.Text).ToString, warehouse_id}
+                            Dim Myfile() As String = {location_name, p_id, sd, pn, "0", c, pallet_number, in_stock, Int32.Parse(MDIParent1.UserID_lbl.Text).ToString, warehouse_id}
                             DataGridView1.Rows.Add(Myfile)
                             DataGridView1.ClearSelection()
                             DataGridView1.FirstDisplayedScrollingRowIndex = DataGridView1.RowCount() - 1
@@ -132,14 +132,14 @@ Public Class WarehouseCycleInventory
                                     Dim sd As String = row(1).ToString
                                     Dim pn As String = row(2).ToString
                                     Dim c As String = row(3).ToString
-                                    Dim qty As Integer = 0
+                                    Dim in_stock As Integer = 0
                                     Dim pallet_number As Integer = PalletNumberTxt.Text
 
                                     ' Each scan adds its own row with quantity 1. Repeat scans of
                                     ' the same item are not merged, and the totals come from
                                     ' _GetCounter. In offline mode the in-stock column is always
                                     ' 0.
-                                    Dim Myfile() As String = {location_name, p_id, sd, pn, "1", c, pallet_number, qty, Int32.Parse(MDIParent1.UserID_lbl.Text).ToString, warehouse_id}
+                                    Dim Myfile() As String = {location_name, p_id, sd, pn, "1", c, pallet_number, in_stock, Int32.Parse(MDIParent1.UserID_lbl.Text).ToString, warehouse_id}
                                     DataGridView1.Rows.Add(Myfile)
                                     DataGridView1.ClearSelection()
                                     DataGridView1.FirstDisplayedScrollingRowIndex = DataGridView1.RowCount() - 1
@@ -158,9 +158,9 @@ Public Class WarehouseCycleInventory
                             Dim pn As String = "vacio"
                             Dim c As String = "x"
                             Dim pallet_number As Integer = PalletNumberTxt.Text
-                            Dim qty As Integer
+                            Dim in_stock As Integer
 
-                            Dim Myfile() As String = {location_name, p_id, sd, pn, "0", c, pallet_number, qty, Int32.Parse(MDIParent1.UserID_lbl.Text).ToString, warehouse_id}
+                            Dim Myfile() As String = {location_name, p_id, sd, pn, "0", c, pallet_number, in_stock, Int32.Parse(MDIParent1.UserID_lbl.Text).ToString, warehouse_id}
                             DataGridView1.Rows.Add(Myfile)
                             DataGridView1.ClearSelection()
                             DataGridView1.FirstDisplayedScrollingRowIndex = DataGridView1.RowCount() - 1
@@ -197,18 +197,18 @@ Public Class WarehouseCycleInventory
                                 Dim sd As String = dt.Tables(0).Rows(0)("seller_sku")
                                 Dim pn As String = dt.Tables(0).Rows(0)("product_name")
                                 Dim c As String = dt.Tables(0).Rows(0)("codebar")
-                                Dim qty As Integer
+                                Dim in_stock As Integer
                                 ' The LEFT JOIN gives NULL when the product has no quantity at the
                                 ' mapped location; that case is counted as 0.
                                 If IsDBNull(dt.Tables(0).Rows(0)("in_stock")) Then
-                                    qty = 0
+                                    in_stock = 0
                                 Else
-                                    qty = dt.Tables(0).Rows(0)("in_stock")
+                                    in_stock = dt.Tables(0).Rows(0)("in_stock")
                                 End If
 
                                 Dim pallet_number As Integer = PalletNumberTxt.Text
 
-                                Dim Myfile() As String = {location_name, p_id, sd, pn, "1", c, pallet_number, qty, Int32.Parse(MDIParent1.UserID_lbl.Text).ToString, warehouse_id}
+                                Dim Myfile() As String = {location_name, p_id, sd, pn, "1", c, pallet_number, in_stock, Int32.Parse(MDIParent1.UserID_lbl.Text).ToString, warehouse_id}
                                 DataGridView1.Rows.Add(Myfile)
 
                                 dt.Tables.Clear()
