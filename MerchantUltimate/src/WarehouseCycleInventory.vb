@@ -600,9 +600,9 @@ Public Class WarehouseCycleInventory
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         ' Column 1 is the Sku column. This lookup uses the selected warehouse.
         If e.ColumnIndex = 1 Then
-            Dim SearchCodeBarTxt As String = DataGridView1.CurrentRow.Cells("codebar").Value
+            Dim codebar As String = DataGridView1.CurrentRow.Cells("codebar").Value
             Dim warehouse_id As String = LocationIdCB.SelectedValue.ToString
-            _searchDelayedOrders(SearchCodeBarTxt, warehouse_id)
+            _searchDelayedOrders(codebar, warehouse_id)
         End If
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
