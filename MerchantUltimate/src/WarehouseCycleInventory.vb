@@ -258,7 +258,7 @@ Public Class WarehouseCycleInventory
             Dim location_name_t As String = row.Cells("location_code").Value.ToString
             Dim product_id As String = row.Cells("product_id").Value.ToString
             Dim quantity As String = row.Cells("quantity").Value.ToString
-            Dim user_id As String = MDIParent1.UserID_lbl.Text.ToString
+            Dim user_id As String = MDIParent1.UserID_lbl.Text
             Dim location_id As String = warehouse_id
             Dim batch_i As String = batch
             Dim pending_so_list As String
@@ -634,7 +634,7 @@ Public Class WarehouseCycleInventory
 
             If DataGridView1.Rows.Count = 0 Then Exit Sub
             ' Replaces any list already on the row rather than adding to it.
-            DataGridView1.Rows(index).Cells("pending_so_list").Value = SOString.ToString
+            DataGridView1.Rows(index).Cells("pending_so_list").Value = SOString
             DataGridView1.Rows(index).Cells("pending_quantity_list").Value = qty.ToString
         End If
     End Sub
@@ -862,8 +862,8 @@ Public Class WarehouseCycleInventory
                 End Using
                 For Each row As DataRow In ds.Tables(0).Rows
                     If row(0).ToString = warehouse_id.ToString And
-                        row(1).ToString = pasillo.ToString And
-                        row(3).ToString = nivel.ToString Then
+                        row(1).ToString = pasillo And
+                        row(3).ToString = nivel Then
                         ' Warehouse 34 names locations aisle-x-level-z; other warehouses use
                         ' zone-aisle-x-z-level. CSV columns are 0 warehouse, 1 aisle, 2 x, 3
                         ' level, 4 z and 5 zone.
