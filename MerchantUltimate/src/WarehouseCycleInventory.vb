@@ -244,10 +244,6 @@ Public Class WarehouseCycleInventory
         SearchCodeBarTxt.Select()
     End Sub
     Private Sub _CloseSaveLocation(ByVal batch)
-        Dim MySqlComm As New MySqlCommand
-
-        Dim location_name As String = LocationTXT.Text
-        Dim input_sku As String = SearchCodeBarTxt.Text
         Dim warehouse_id As String = LocationIdCB.SelectedValue.ToString
 
         _exportGrid(batch)
