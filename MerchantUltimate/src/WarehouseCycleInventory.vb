@@ -255,7 +255,6 @@ Public Class WarehouseCycleInventory
             Dim product_id As String = row.Cells("product_id").Value.ToString
             Dim quantity As String = row.Cells("quantity").Value.ToString
             Dim user_id As String = MDIParent1.UserID_lbl.Text
-            Dim location_id As String = warehouse_id
             Dim batch_i As String = batch
             Dim pending_so_list As String
             Dim pending_quantity_list As String
@@ -284,8 +283,8 @@ Public Class WarehouseCycleInventory
             ' cycle_inventory, the same order the parameterised insert in _addRowCiclyeInventory
             ' uses.
             ciQuery +=
-            "INSERT INTO cycle_inventory VALUES(NULL,'" & _sqlLiteral(location_name_t) & "','" & _sqlLiteral(product_id) & "','" & _sqlLiteral(quantity) & "','" & _sqlLiteral(user_id) & "','" & _sqlLiteral(location_id) & "','" & _sqlLiteral(batch_i) & "',NOW(),'" & _sqlLiteral(pending_so_list) & "','" & _sqlLiteral(pending_quantity_list) & "','" & _sqlLiteral(pallet_number) & "');"
-            ciRows.Add(New String() {location_name_t, product_id, quantity, location_id, batch_i, pending_so_list, pending_quantity_list, pallet_number})
+            "INSERT INTO cycle_inventory VALUES(NULL,'" & _sqlLiteral(location_name_t) & "','" & _sqlLiteral(product_id) & "','" & _sqlLiteral(quantity) & "','" & _sqlLiteral(user_id) & "','" & _sqlLiteral(warehouse_id) & "','" & _sqlLiteral(batch_i) & "',NOW(),'" & _sqlLiteral(pending_so_list) & "','" & _sqlLiteral(pending_quantity_list) & "','" & _sqlLiteral(pallet_number) & "');"
+            ciRows.Add(New String() {location_name_t, product_id, quantity, warehouse_id, batch_i, pending_so_list, pending_quantity_list, pallet_number})
         Next
 
         ' The .sql file is written before any database insert and in both modes, so in offline
