@@ -125,10 +125,6 @@ Partial Public Class ShippmentReturnList
                 End If
                 lc_length = info_product.Rows(0)("length")
             End If
-            ' Length times width times height over 5000, rounded up. For example, 30 x 20 x 10 /
-            ' 5000 = 1.2, which becomes 2.
-            Dim lc_volume As Double = ((info_product.Rows(0)("length") * info_product.Rows(0)("width") * info_product.Rows(0)("height")) / 5000)
-            lc_volume = Math.Ceiling(lc_volume)
             ' The path is appended directly, so the configured endpoint must end with a slash.
             lc_url = lc_url & "shipping/rates"
             lc_request = WebRequest.Create(lc_url)
