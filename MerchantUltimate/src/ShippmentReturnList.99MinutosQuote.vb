@@ -159,8 +159,7 @@ Partial Public Class ShippmentReturnList
             lc_result = lc_reader.ReadToEnd()
             lc_reader.Close()
 
-            Dim json As String = lc_result
-            Dim lc_jobject As JObject = JObject.Parse(json)
+            Dim lc_jobject As JObject = JObject.Parse(lc_result)
             ' Only entries under "message" that have a "title" are kept. If there are none, the
             ' loop adds no rows but the exchange is still logged.
             Dim token = lc_jobject.SelectTokens("$.message[?(@.title)]").ToList()
