@@ -20,8 +20,7 @@ Public Class WarehouseDeliveryOrderListDropshippingWarehouseList
         ' Dispose closes the dialog, so the choice reaches the caller only through
         ' WarehouseDeliveryOrderList.dropshipping_warehouse_id.
         If WarehouseIdCB.SelectedValue Is Nothing Then Exit Sub
-        Dim val As String = WarehouseIdCB.SelectedValue.ToString()
-        WarehouseDeliveryOrderList.dropshipping_warehouse_id = CInt(val)
+        WarehouseDeliveryOrderList.dropshipping_warehouse_id = CInt(WarehouseIdCB.SelectedValue.ToString())
         Me.Dispose()
     End Sub
 

@@ -81,8 +81,7 @@ Public Class WarehouseFiscalDestrucionAddPallet
 
                     ' Checks every destruction, not just this one, so a pallet never gets a second
                     ' detail row.
-                    Dim Inc = _ItsIncluded(id_pallet)
-                    If Inc = True Then
+                    If _ItsIncluded(id_pallet) = True Then
                     Else
                         ' The insert and the update reuse these two parameters but run as separate
                         ' calls.
