@@ -468,8 +468,7 @@ Partial Public Class ShippmentReturnList
                 reader2.Close()
             End Using
 
-            Dim requestText = respstring2
-            Dim oPackageResponse2 As AttributesRespuestaEtiqueta99Minutos = JsonConvert.DeserializeObject(Of AttributesRespuestaEtiqueta99Minutos)(requestText)
+            Dim oPackageResponse2 As AttributesRespuestaEtiqueta99Minutos = JsonConvert.DeserializeObject(Of AttributesRespuestaEtiqueta99Minutos)(respstring2)
 
             Dim msg = oPackageResponse2.Message.First().MessageMessage.ToString()
 
@@ -533,7 +532,7 @@ Partial Public Class ShippmentReturnList
                 _addRequestTrack(content2, respstring2, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch 99Min")
                 _99Minutos_CreateLabel = True
             Else
-                Throw New Exception(requestText)
+                Throw New Exception(respstring2)
             End If
 
         Catch ex As Exception
