@@ -479,9 +479,6 @@ Partial Public Class ShippmentReturnList
                 ' Counter, not Trackingid, is the value used to fetch the label, to store the
                 ' tracking number and to record the return.
                 Dim trackingNumber = oPackageResponse2.Message.First().Reason.Counter
-                Dim FoundTrackingNumber = oPackageResponse2.Message.First().Reason.Trackingid
-                Dim idreference = oPackageResponse2.Message.First().Reason.Clienid
-                Dim FoundDateCreate = oPackageResponse2.Message.First().Reason.Created
 
 
                 Dim label_Base64 = _99Minutos_getLabel_Base64(trackingNumber)
