@@ -500,7 +500,7 @@ Partial Public Class ShippmentReturnList
                 ' before each new set.
                 mysqlcomm4.Parameters.Clear()
                 mysqlcomm4.Parameters.AddWithValue("@sale_order_id", sale_order_id)
-                mysqlcomm4.Parameters.AddWithValue("@tracking_number", CStr(trackingNumber))
+                mysqlcomm4.Parameters.AddWithValue("@tracking_number", trackingNumber)
                 mysqlcomm4.Parameters.AddWithValue("@tracking_base64", label_Base64)
                 _InsertUpdateData(mysqlcomm4)
 
@@ -508,7 +508,7 @@ Partial Public Class ShippmentReturnList
                     VALUES(@sale_order_id,@tracking_number,@carrier_name,@service_type,@shipment_cost,2,@user_id, NOW());"
                 mysqlcomm4.Parameters.Clear()
                 mysqlcomm4.Parameters.AddWithValue("@sale_order_id", sale_order_id)
-                mysqlcomm4.Parameters.AddWithValue("@tracking_number", CStr(trackingNumber))
+                mysqlcomm4.Parameters.AddWithValue("@tracking_number", trackingNumber)
                 mysqlcomm4.Parameters.AddWithValue("@carrier_name", CStr(carrier_name))
                 mysqlcomm4.Parameters.AddWithValue("@service_type", CStr(service_type))
                 mysqlcomm4.Parameters.AddWithValue("@shipment_cost", CStr(amount))
