@@ -306,7 +306,7 @@ Partial Public Class WarehouseDeliveryOrderList
         ' that name.
         pathString = folderPath + "\" + "picking" & "_" & d.ToString("yyyyMMddHHmmss") & ".txt"
 
-        Dim filePath As StreamWriter = File.CreateText(pathString)
+        Dim writer As StreamWriter = File.CreateText(pathString)
 
         '*****Data Divider
         divider = ";"        'can be anything, but using a semi-colon is best practice in csv format.
@@ -322,7 +322,7 @@ Partial Public Class WarehouseDeliveryOrderList
                 ColumnHeaderText = Replace(DataGridView1.Columns(j).Name, divider, "")
                 Linetext = Linetext + ColumnHeaderText + IIf(j < ColHeadersCount, divider, "")
             Next
-            filePath.WriteLine(Linetext)
+            writer.WriteLine(Linetext)
         End If
 
         '*****Rows and Columns
@@ -349,12 +349,12 @@ Partial Public Class WarehouseDeliveryOrderList
                         Linetext = Linetext + s + IIf(j < ColHeadersCount, divider, "")
                     End If
                 Next
-                filePath.WriteLine(Linetext)
+                writer.WriteLine(Linetext)
             End If
         Next
 
         '*****Clean up
-        filePath.Close()
+        writer.Close()
 
         ' Shown only after the writer is closed, so the file is complete when the folder opens.
         MsgBox("Se exporto correctamente")
