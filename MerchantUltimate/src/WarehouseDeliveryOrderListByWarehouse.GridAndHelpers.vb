@@ -101,7 +101,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         End If
     End Sub
     Function RegistrarAlerta(saleOrderId, tracking_number) As Integer
-        Dim sale_order_id As Integer
         Dim n_sale_order_id As Object = saleOrderId
         Dim strsql As MySqlCommand = New MySqlConnector.MySqlCommand
         Dim alert As String
@@ -152,8 +151,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         Dim RefNumeroOrden As String
         Dim o As Integer
         Dim de As String
-        Dim en As String
-        Dim Descripcion As String
 
         Try
             codigoCanal = ZPL.ToString.Trim
