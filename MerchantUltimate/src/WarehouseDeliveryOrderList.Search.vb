@@ -508,11 +508,11 @@ soh.shipping_type,
 
         ' This check column is unbound, so its state is not stored in the DataTable. It is lost on
         ' every new search, because all columns are cleared before the rebuild.
-        Dim buttonColumn As New DataGridViewCheckBoxColumn()
-        buttonColumn.HeaderText = ""
-        buttonColumn.Width = 25
-        buttonColumn.Name = "chk"
-        DataGridView1.Columns.Insert(0, buttonColumn)
+        Dim chkColumn As New DataGridViewCheckBoxColumn()
+        chkColumn.HeaderText = ""
+        chkColumn.Width = 25
+        chkColumn.Name = "chk"
+        DataGridView1.Columns.Insert(0, chkColumn)
         ' The column is named count_items but shows count_items_2. Code that reads the cell by
         ' this name gets the per-customer count computed in the query, not the header's
         ' count_items.
