@@ -322,9 +322,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
 
 
         If warehouse_id <> 0 Then
-            Dim c_warehouse = warehouse_id
             ' Concatenated directly; the CInt conversion above keeps this numeric.
-            sConsultagrid.CommandText &= " AND w.warehouse_id = " & c_warehouse
+            sConsultagrid.CommandText &= " AND w.warehouse_id = " & warehouse_id
         End If
 
         If isKitCHK.IsChecked Then
