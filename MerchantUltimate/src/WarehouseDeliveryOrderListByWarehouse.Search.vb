@@ -16,7 +16,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
     ''' </summary>
     Sub _SearchWarehouseDeliveryOrderList()
         Dim warehouse_id As Integer
-        Dim str_searchtxt, customerSelect, supplierSelect, statusselect, status_name, carrierSelect, shipping_type, purchaseOrderType As String
+        Dim str_searchtxt, customerSelect, supplierSelect, statusselect, status_name, carrierSelect, shipping_type, saleOrderType As String
         Dim ds_warehousedeliveryorder As DataSet
 
         'fechas
@@ -58,8 +58,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         shipping_type = cbshippingtype.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("shipping_type") & ","))
         If shipping_type.Length > 0 Then shipping_type = shipping_type.Substring(0, shipping_type.Length - 1)
 
-        purchaseOrderType = DLTypeOrder.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("order_sale_name") & ","))
-        If purchaseOrderType.Length > 0 Then purchaseOrderType = purchaseOrderType.Substring(0, purchaseOrderType.Length - 1)
+        saleOrderType = DLTypeOrder.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("order_sale_name") & ","))
+        If saleOrderType.Length > 0 Then saleOrderType = saleOrderType.Substring(0, saleOrderType.Length - 1)
 
 
         str_searchtxt = SearchTxt.Text
@@ -385,10 +385,10 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
 
         ' Matched against the joined text of the selection. Any text other than "Retail" or
         ' "Ventas Segundamano" maps to types 1 and 6.
-        If Len(purchaseOrderType) > 0 And purchaseOrderType <> "0" Then
-            If purchaseOrderType = "Retail" Then
+        If Len(saleOrderType) > 0 And saleOrderType <> "0" Then
+            If saleOrderType = "Retail" Then
                 sConsultagrid.CommandText &= " AND soh.sale_order_type_id in(5)"
-            ElseIf purchaseOrderType = "Ventas Segundamano" Then
+            ElseIf saleOrderType = "Ventas Segundamano" Then
                 sConsultagrid.CommandText &= " AND soh.sale_order_type_id in(7)"
             Else
                 sConsultagrid.CommandText &= " AND soh.sale_order_type_id in(1,6)"
