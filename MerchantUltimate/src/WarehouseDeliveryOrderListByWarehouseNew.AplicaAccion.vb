@@ -1913,8 +1913,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 End If
                                             End If
                                             If is_kit = 1 Then
-                                                Dim pdfEy As New MerchantBLLWPF.Modelos.clsPDF
-                                                StrLinkShipping = pdfEy.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
+                                                Dim pdfE As New MerchantBLLWPF.Modelos.clsPDF
+                                                StrLinkShipping = pdfE.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
                                             End If
 
                                         End If
@@ -1944,8 +1944,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 End If
                                             End If
                                             If is_kit = 1 Then
-                                                Dim pdfEx As New MerchantBLLWPF.Modelos.clsPDF
-                                                StrLinkShipping = pdfEx.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
+                                                Dim pdfE As New MerchantBLLWPF.Modelos.clsPDF
+                                                StrLinkShipping = pdfE.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
                                             End If
 
                                         End If
@@ -1975,8 +1975,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 End If
                                             End If
                                             If is_kit = 1 Then
-                                                Dim pdfEz11 As New MerchantBLLWPF.Modelos.clsPDF
-                                                StrLinkShipping = pdfEz11.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
+                                                Dim pdfE As New MerchantBLLWPF.Modelos.clsPDF
+                                                StrLinkShipping = pdfE.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
                                             End If
 
                                         End If
@@ -2005,8 +2005,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 End If
                                             End If
                                             If is_kit = 1 Then
-                                                Dim pdfEz As New MerchantBLLWPF.Modelos.clsPDF
-                                                StrLinkShipping = pdfEz.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
+                                                Dim pdfE As New MerchantBLLWPF.Modelos.clsPDF
+                                                StrLinkShipping = pdfE.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
                                             End If
 
                                         End If
@@ -2035,8 +2035,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 End If
                                             End If
                                             If is_kit = 1 Then
-                                                Dim pdfEzz As New MerchantBLLWPF.Modelos.clsPDF
-                                                StrLinkShipping = pdfEzz.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
+                                                Dim pdfE As New MerchantBLLWPF.Modelos.clsPDF
+                                                StrLinkShipping = pdfE.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
                                             End If
 
                                         End If
@@ -2066,8 +2066,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 End If
                                             End If
                                             If is_kit = 1 Then
-                                                Dim pdfEzza As New MerchantBLLWPF.Modelos.clsPDF
-                                                StrLinkShipping = pdfEzza.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
+                                                Dim pdfE As New MerchantBLLWPF.Modelos.clsPDF
+                                                StrLinkShipping = pdfE.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
                                             End If
 
                                         End If
@@ -2099,8 +2099,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             End If
 
                                             If is_kit = 1 Then
-                                                Dim pdfEzzan As New MerchantBLLWPF.Modelos.clsPDF
-                                                StrLinkShipping = pdfEzzan.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
+                                                Dim pdfE As New MerchantBLLWPF.Modelos.clsPDF
+                                                StrLinkShipping = pdfE.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
                                             End If
                                         End If
 
