@@ -2792,7 +2792,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                             If carrier_name = "PAQUETEXPRESS" Then
                                 cmd.CommandText = "select tracking_number from shipping_label_info WHERE sale_order_id=" & sale_order_id & ";"
                                 Dim ds As DataSet = ModelMain._GetDataSet(cmd, "ds_guias")
-                                Dim counteral As Integer = ds.Tables(0).Rows.Count
                                 For x As Integer = 0 To ds.Tables(0).Rows.Count - 1
                                     trackingNumber = ds.Tables(0).Rows(x)("tracking_number")
                                     If trackingNumber.Contains("MEX") Then
@@ -2802,7 +2801,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                             Else
                                 cmd.CommandText = "SELECT tracking_number FROM sale_order_tracking_number WHERE sale_order_id = " & sale_order_id & " AND tracking_number is not null AND label_type = 1 ORDER BY date_created desc;"
                                 Dim ds As DataSet = ModelMain._GetDataSet(cmd, "ds_multis")
-                                Dim counteral As Integer = ds.Tables(0).Rows.Count
                                 For x As Integer = 0 To ds.Tables(0).Rows.Count - 1
                                     trackingNumber = ds.Tables(0).Rows(x)("tracking_number")
                                     RegistrarAlerta(sale_order_id, trackingNumber)
@@ -2815,7 +2813,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                         If (carrier_name = "PAQUETEXPRESS") Then
                             cmd.CommandText = "select tracking_number from shipping_label_info WHERE sale_order_id=" & sale_order_id & ";"
                             Dim ds As DataSet = ModelMain._GetDataSet(cmd, "ds_guias")
-                            Dim counteral As Integer = ds.Tables(0).Rows.Count
                             For x As Integer = 0 To ds.Tables(0).Rows.Count - 1
                                 trackingNumber = ds.Tables(0).Rows(x)("tracking_number")
                                 If trackingNumber.Contains("MEX") Then
