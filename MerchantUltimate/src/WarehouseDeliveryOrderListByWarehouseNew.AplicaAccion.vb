@@ -2655,9 +2655,9 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             Dim neqq As Integer = quantity * (-1)
 
                                             If i = 1 Then
-                                                Dim ds63 As DataSet = ModelWarehouse._getKitItems(product_id)
-                                                For item = 0 To ds63.Tables(0).Rows.Count - 1
-                                                    ModelStock._ProductStockUpdate(ds63.Tables(0).Rows(item)("P_kit_product_id"), ds63.Tables(0).Rows(item)("P_quantity") * neqq, 3, sale_order_id, "Pedido Cancelado", l, 18)
+                                                Dim dsKit As DataSet = ModelWarehouse._getKitItems(product_id)
+                                                For item = 0 To dsKit.Tables(0).Rows.Count - 1
+                                                    ModelStock._ProductStockUpdate(dsKit.Tables(0).Rows(item)("P_kit_product_id"), dsKit.Tables(0).Rows(item)("P_quantity") * neqq, 3, sale_order_id, "Pedido Cancelado", l, 18)
                                                 Next
                                             Else
                                                 ModelStock._ProductStockUpdate(product_id, neqq, 3, sale_order_id, "Pedido Cancelado", l, 18)
