@@ -2591,7 +2591,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                 cancel_reason = My.Forms.WarehouseCancelationList.Cancel_Reason
                 cmd.Parameters.AddWithValue("@canceled_comments", cancel_reason)
 
-                Dim l As Integer
+                Dim location_id As Integer
                 Dim type As Integer
                 Dim customer As String
                 Dim i As Integer
@@ -2616,17 +2616,17 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                         If i = 1 Then
 
                             If (IsDBNull(DataGridView1.Rows(x).Cells("location_id_kit").Value)) Then
-                                l = 0
+                                location_id = 0
                             Else
-                                l = CInt(DataGridView1.Rows(x).Cells("location_id_kit").Value)
+                                location_id = CInt(DataGridView1.Rows(x).Cells("location_id_kit").Value)
                             End If
 
                         Else
 
                             If (IsDBNull(DataGridView1.Rows(x).Cells("location_id").Value)) Then
-                                l = 0
+                                location_id = 0
                             Else
-                                l = CInt(DataGridView1.Rows(x).Cells("location_id").Value)
+                                location_id = CInt(DataGridView1.Rows(x).Cells("location_id").Value)
                             End If
 
                         End If
@@ -2649,7 +2649,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                     ModelMain._InsertUpdateData(cmd)
                                 Else
 
-                                    If l <> 0 Then
+                                    If location_id <> 0 Then
                                         If RadMessageBox.Show("Al cancelar este pedido: " & sale_order_id & ", el stock regresara a la ubcacion seleccionada y se afectara el inventario. ¿Desea continuar?", "Atención", MessageBoxButtons.YesNo, RadMessageIcon.Question) = DialogResult.Yes Then
 
                                             Dim neqq As Integer = quantity * (-1)
@@ -2657,10 +2657,10 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             If i = 1 Then
                                                 Dim dsKit As DataSet = ModelWarehouse._getKitItems(product_id)
                                                 For item = 0 To dsKit.Tables(0).Rows.Count - 1
-                                                    ModelStock._ProductStockUpdate(dsKit.Tables(0).Rows(item)("P_kit_product_id"), dsKit.Tables(0).Rows(item)("P_quantity") * neqq, 3, sale_order_id, "Pedido Cancelado", l, 18)
+                                                    ModelStock._ProductStockUpdate(dsKit.Tables(0).Rows(item)("P_kit_product_id"), dsKit.Tables(0).Rows(item)("P_quantity") * neqq, 3, sale_order_id, "Pedido Cancelado", location_id, 18)
                                                 Next
                                             Else
-                                                ModelStock._ProductStockUpdate(product_id, neqq, 3, sale_order_id, "Pedido Cancelado", l, 18)
+                                                ModelStock._ProductStockUpdate(product_id, neqq, 3, sale_order_id, "Pedido Cancelado", location_id, 18)
                                             End If
 
                                             ModelSales._updSaleOrderStatus(sale_order_id, so_detail_id, 5)
