@@ -2594,7 +2594,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                 Dim location_id As Integer
                 Dim type As Integer
                 Dim customer As String
-                Dim i As Integer
+                Dim isKit As Integer
                 Dim reference As String
 
                 For x As Integer = 0 To DataGridView1.Rows.Count - 1 Step 1
@@ -2606,14 +2606,14 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                         so_detail_id = CInt(DataGridView1.Rows(x).Cells("sale_order_detail_id").Value)
                         customer = CStr(DataGridView1.Rows(x).Cells("customer_id").Value)
                         reference = CStr(DataGridView1.Rows(x).Cells("reference_order_number").Value)
-                        i = CInt(DataGridView1.Rows(x).Cells("is_kit").Value)
+                        isKit = CInt(DataGridView1.Rows(x).Cells("is_kit").Value)
                         If (IsDBNull(DataGridView1.Rows(x).Cells("warehouse_type_id").Value)) Then
                             type = 0
                         Else
                             type = CInt(DataGridView1.Rows(x).Cells("warehouse_type_id").Value)
                         End If
 
-                        If i = 1 Then
+                        If isKit = 1 Then
 
                             If (IsDBNull(DataGridView1.Rows(x).Cells("location_id_kit").Value)) Then
                                 location_id = 0
@@ -2654,7 +2654,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
 
                                             Dim neqq As Integer = quantity * (-1)
 
-                                            If i = 1 Then
+                                            If isKit = 1 Then
                                                 Dim dsKit As DataSet = ModelWarehouse._getKitItems(product_id)
                                                 For item = 0 To dsKit.Tables(0).Rows.Count - 1
                                                     ModelStock._ProductStockUpdate(dsKit.Tables(0).Rows(item)("P_kit_product_id"), dsKit.Tables(0).Rows(item)("P_quantity") * neqq, 3, sale_order_id, "Pedido Cancelado", location_id, 18)
