@@ -2531,12 +2531,9 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
 
                 Dim NOSale As String
                 Dim guia As String
-                Dim code As String
                 Dim TrlinkShip As String
                 Dim cliente As Integer
-                Dim cmd As New MySqlCommand
                 Dim DHLextract As New TemplatePaqueteras
-                code = "NA"
 
                 For x As Integer = 0 To DataGridView1.Rows.Count - 1 Step 1
 
