@@ -2533,7 +2533,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                 Dim guia As String
                 Dim TrlinkShip As String
                 Dim cliente As Integer
-                Dim DHLextract As New TemplatePaqueteras
+                Dim paqueteras As New TemplatePaqueteras
 
                 For x As Integer = 0 To DataGridView1.Rows.Count - 1 Step 1
 
@@ -2553,7 +2553,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                             carrier_name = (DataGridView1.Rows(x).Cells("carrier_name").Value)
                         End If
 
-                        TrlinkShip = CStr(DHLextract._Paqueteras(carrier_name, guia, sale_order_id))
+                        TrlinkShip = CStr(paqueteras._Paqueteras(carrier_name, guia, sale_order_id))
 
                         If TrlinkShip <> Nothing Then
 
