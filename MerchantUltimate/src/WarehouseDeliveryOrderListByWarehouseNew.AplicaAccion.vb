@@ -2553,7 +2553,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                             carrier_name = (DataGridView1.Rows(x).Cells("carrier_name").Value)
                         End If
 
-                        TrlinkShip = CStr(paqueteras._Paqueteras(carrier_name, guia, sale_order_id))
+                        TrlinkShip = paqueteras._Paqueteras(carrier_name, guia, sale_order_id)
 
                         If TrlinkShip <> Nothing Then
 
