@@ -139,7 +139,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
 
                 End If
 
-                Dim clean As Integer = 0
+                Dim printedCount As Integer = 0
 
                 If (ModelUser.ds_userinfo.Tables(0).Rows(0)("warehouse_id") = 34 And habilita_impresion_picking_list_cti <> "0") Or
                     (ModelUser.ds_userinfo.Tables(0).Rows(0)("warehouse_id") = 11 And habilita_impresion_picking_list_sydarex <> "0") Or
@@ -165,15 +165,15 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
 
                         If CBool(row.Cells("chk").Value) Then
                             pgbImpresionGuias.Visible = True
-                            clean += 1
+                            printedCount += 1
                             pgbImpresionGuias.ShowProgressIndicators = True
                             pgbImpresionGuias.SeparatorColor1 = Color.FromArgb(239, 239, 239)
                             pgbImpresionGuias.SeparatorWidth = 0
                             pgbImpresionGuias.StepWidth = 1
                             pgbImpresionGuias.Step = 1
-                            pgbImpresionGuias.Value1 = clean
+                            pgbImpresionGuias.Value1 = printedCount
                             pgbImpresionGuias.TextAlignment = System.Drawing.ContentAlignment.BottomCenter
-                            pgbImpresionGuias.Text = "Imprimiendo guia : " & clean.ToString & " de " & counterOK.ToString
+                            pgbImpresionGuias.Text = "Imprimiendo guia : " & printedCount.ToString & " de " & counterOK.ToString
                             pgbImpresionGuias.Refresh()
                             pgbImpresionGuias.Show()
                             sale_order_id = CInt(row.Cells("sale_order_id").Value)
