@@ -51,8 +51,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                             (ModelUser.ds_userinfo.Tables(0).Rows(0)("warehouse_id") = 51 And habilita_impresion_picking_list_sydarex2 <> "0") Or
                             (ModelUser.ds_userinfo.Tables(0).Rows(0)("warehouse_id") = 0 And habilita_impresion_picking_list_sydarex2 <> "0") Then
 
-                            Dim arrErrorresults(-1) As String
-                            Dim iErrsize As Integer = 0
+                            Dim arrPickingOrders(-1) As String
+                            Dim iPickingSize As Integer = 0
                             Dim Errds As DataSet
                             For Each row As DataGridViewRow In DataGridView1.Rows
 
@@ -62,14 +62,14 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                 supplier_name = row.Cells("supplier_name").Value
                                 If CBool(row.Cells("chk").Value) Then
                                     counterOK += 1
-                                    ReDim Preserve arrErrorresults(iErrsize)
-                                    arrErrorresults(iErrsize) = CStr(row.Cells("sale_order_id").Value)
-                                    iErrsize += 1
+                                    ReDim Preserve arrPickingOrders(iPickingSize)
+                                    arrPickingOrders(iPickingSize) = CStr(row.Cells("sale_order_id").Value)
+                                    iPickingSize += 1
                                 End If
                             Next
-                            Errds = ModelWarehouse._CanAddPickingListNew(arrErrorresults)
+                            Errds = ModelWarehouse._CanAddPickingListNew(arrPickingOrders)
                             If (IsNothing(Errds)) Then
-                                ModelWarehouse._addPickingListNew(arrErrorresults, sub_id, warehouse_id)
+                                ModelWarehouse._addPickingListNew(arrPickingOrders, sub_id, warehouse_id)
                             Else
                                 Dim arr1Errresults(-1) As String
                                 Dim iErr1size As Integer = 0
@@ -81,16 +81,16 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                     iErr1size += 1
                                 Next
                                 For Each x In arr1Errresults
-                                    For index As Integer = arrErrorresults.Length - 1 To 0 Step -1
-                                        If CStr(arrErrorresults(index)) = CStr(x) Then
-                                            arrErrorresults = arrErrorresults.Where(Function(item) item <> x).ToArray()
+                                    For index As Integer = arrPickingOrders.Length - 1 To 0 Step -1
+                                        If CStr(arrPickingOrders(index)) = CStr(x) Then
+                                            arrPickingOrders = arrPickingOrders.Where(Function(item) item <> x).ToArray()
                                             Exit For
                                         End If
 
                                     Next
                                 Next
 
-                                ModelWarehouse._addPickingListNew(arrErrorresults, sub_id, warehouse_id)
+                                ModelWarehouse._addPickingListNew(arrPickingOrders, sub_id, warehouse_id)
                             End If
                         End If
                     Else
