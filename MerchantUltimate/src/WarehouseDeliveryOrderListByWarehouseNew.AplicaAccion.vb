@@ -82,7 +82,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                 Next
                                 For Each x In arr1Errresults
                                     For index As Integer = arrPickingOrders.Length - 1 To 0 Step -1
-                                        If CStr(arrPickingOrders(index)) = CStr(x) Then
+                                        If arrPickingOrders(index) = x Then
                                             arrPickingOrders = arrPickingOrders.Where(Function(item) item <> x).ToArray()
                                             Exit For
                                         End If
