@@ -243,9 +243,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                             End If
 
                             Dim StrLinkShipping As String = "0"
-                            Dim StrContainsString As String = "0"
                             Dim objMstrLink As String = "0"
-                            Dim strCustomerName As String = "NA"
                             Select Case c
                                 Case 27, 86, 87
                                     If carrier_name = "to_be_agreed" Or carrier_name = "Entrega Personal" Then
@@ -595,7 +593,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                         End If
                                     End If
 
-                                    strCustomerName = "Fedex"
                                     If (StrLinkShipping <> "0") And Not IsNothing(StrLinkShipping) Then
                                         If tracking_number = "0" Then
                                             Dim cmd1 As New MySqlCommand
@@ -1155,7 +1152,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             Return
                                         End If
                                     End If
-                                    strCustomerName = "Fedex"
 
                                     If StrLinkShipping = "0" Or IsNothing(StrLinkShipping) Then
                                         StrLinkShipping = ModelWarehouse._getTrackingNumberBase64(sale_order_id, 1, False)
@@ -1496,8 +1492,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                     End If
                                                 Next
                                             Else
-                                                Dim intTotalLabels As Integer = 0
-                                                intTotalLabels = arrZplLabels.Count() - 1
                                                 For Each zplLabel As String In arrZplLabels
                                                     If suffix_item < 1 Then
                                                         Dim pdfLv As New MerchantBLLWPF.Modelos.clsPDF
@@ -2164,7 +2158,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             StrLinkShipping = ModelWarehouse._base64converter(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number)
                                         End If
 
-                                        Dim cmd2 As New MySqlCommand
                                         Dim StrPrinterType As String = "LASER"
                                         Dim strPrinteRange As String
                                         Dim bPrinterType As Boolean
