@@ -1730,7 +1730,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             StrLinkShipping = ModelWarehouse._base64converter(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number)
                                         End If
 
-                                        Dim cmd As New MySqlCommand
                                         Dim StrPrinterType As String = "LASER"
                                         Dim strPrinteRange As String = "x-x"
                                         Dim bPrinterType As Boolean = False
@@ -1778,7 +1777,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             StrLinkShipping = ModelWarehouse._base64converter(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number)
                                         End If
 
-                                        Dim cmd As New MySqlCommand
                                         Dim StrPrinterType As String = "LASER"
                                         Dim strPrinteRange As String = "x-x"
 
@@ -1840,7 +1838,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 StrLinkShipping = clsLy.ManipulatePdfShopeeExpress(StrLinkShipping, sale_order_id)
                                             End If
                                         End If
-                                        Dim cmd As New MySqlCommand
                                         Dim StrPrinterType As String = "ZEBRA"
                                         Dim strPrinteRange As String = "x-x"
 
@@ -2098,7 +2095,6 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             End If
                                         End If
 
-                                        Dim cmd1 As New MySqlCommand
                                         Dim StrPrinterType As String = "ZEBRA"
                                         Dim strPrinteRange As String = "x-x"
 
