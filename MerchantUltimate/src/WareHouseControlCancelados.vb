@@ -150,7 +150,6 @@ Public Class WareHouseControlCancelados
         Try
             If e.KeyChar = Convert.ToChar(Keys.Return) Then
                 dgvControlcancelados.Rows.Clear()
-                Dim cmd As New MySqlCommand
                 Dim sn_Carrier As String
                 Dim cartItemCount As Integer
                 Dim is_kit As Integer

@@ -71,7 +71,6 @@ Public Class WarehouseCycleInventory
     Private Sub SearchCodeBarTxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SearchCodeBarTxt.KeyPress
         Try
             If e.KeyChar = Convert.ToChar(13) Then
-                Dim SQLCommand As New MySqlCommand
                 Dim SQLCommand2 As New MySqlCommand
                 Dim location_name As String = LocationTXT.Text
                 Dim input_sku As String = SearchCodeBarTxt.Text

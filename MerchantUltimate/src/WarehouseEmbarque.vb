@@ -88,7 +88,6 @@ Public Class WarehouseEmbarque
 
     Private Sub TrackingNumberTXT_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TrackingNumberTXT.KeyPress
         Try
-            Dim sqlCmd As New MySqlCommand
             Dim tracking_number As String
             Dim record_i As Integer = 0
             Dim batch As String = BatchTxt.Text
