@@ -669,7 +669,6 @@ Public Class WareHouseControlCancelados
     ''' </summary>
     Private Sub ItemTxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ItemTxt.KeyPress
         RadMessageBox.ShowInTaskbar = True
-        Dim _AudioPlayer = New Devices.Audio()
         Dim val_kit As Integer = 0
         Dim val_cart As Integer = 0
         Dim val_multi As Integer = 0

@@ -89,7 +89,6 @@ Public Class WarehouseEmbarque
     Private Sub TrackingNumberTXT_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TrackingNumberTXT.KeyPress
         Try
             Dim tracking_number As String
-            Dim record_i As Integer = 0
             Dim batch As String = BatchTxt.Text
             ' With no carrier selected the value becomes 0, which the check below rejects.
             Dim carrier_id As Integer = If(CarrierListCB.SelectedValue = Nothing, 0, CarrierListCB.SelectedValue.ToString)
