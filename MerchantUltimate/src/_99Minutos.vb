@@ -699,12 +699,12 @@ Public Class _99Minutos
 
             ' The same command object is reused for both lookups and the update; parameters are
             ' added only before the UPDATE.
-            Dim credencial As String = _execScalar(conector)
+            Dim endpoint As String = _execScalar(conector)
 
             conector.CommandText = "SELECT value FROM m_configuration where name = 'ENDPOINT_99MINUTOS_APIKEY';"
-            Dim credencial1 As String = _execScalar(conector)
-            url = credencial + "tracking/full/order?tracking=" + tracking
-            Dim Token As String = "Bearer " & credencial1
+            Dim apiKey As String = _execScalar(conector)
+            url = endpoint + "tracking/full/order?tracking=" + tracking
+            Dim Token As String = "Bearer " & apiKey
             Dim client As New RestClient(url)
             Dim request As New RestRequest(Method.GET)
             request.AddHeader("Authorization", Token)
