@@ -506,14 +506,14 @@ Public Class _99Minutos
         Try
             ' The weight is scaled by 1000, e.g. 2.5 becomes 2500, and matched against the same
             ' ranges used for volumetric weight.
-            Dim _weightKg As Double = (Double.Parse(Order.weight) * 1000)
+            Dim _weightGrams As Double = (Double.Parse(Order.weight) * 1000)
             _packageClass = "xl"
 
             _addressFrom = $"{Order.shipping_address1} {Order.shipping_address2}, CP.{Order.shipping_zipcode}"
             _addressTo = If(Order.LabelType = 1 OrElse Order.LabelType = 3, _addressFrom, $"{Sender.address_1}, CP.{Sender.zipcode}")
 
             For Each range In _sizeRanges
-                If _weightKg >= range.Item1 AndAlso _weightKg <= range.Item2 Then
+                If _weightGrams >= range.Item1 AndAlso _weightGrams <= range.Item2 Then
                     _packageClass = range.Item3
                     Exit For
                 End If
