@@ -182,7 +182,6 @@ Public Class _99Minutos
         Dim jsonRsp = New JObject()
 
         Try
-            Dim rspDes As ResponseRates = Nothing
             ' Si las dimensiones o apikey son inválidos, se regresa un mensaje de error
 
             Dim headers As New Dictionary(Of String, String) From {
@@ -213,9 +212,7 @@ Public Class _99Minutos
             ElseIf message.Contains("Sin cobertura") Then
                 Return Nothing
             End If
-            rspDes = JsonConvert.DeserializeObject(Of ResponseRates)(response.Content)
-
-            Return rspDes
+            Return JsonConvert.DeserializeObject(Of ResponseRates)(response.Content)
 
         Catch ex As Exception
             Return Nothing
@@ -447,8 +444,7 @@ Public Class _99Minutos
                 Return Nothing
             End If
 
-            Dim rspDes As ResponseShipment = JsonConvert.DeserializeObject(Of ResponseShipment)(response.Content)
-            Return rspDes
+            Return JsonConvert.DeserializeObject(Of ResponseShipment)(response.Content)
 
 
         Catch ex As Exception
@@ -487,8 +483,7 @@ Public Class _99Minutos
             ' CreateLabel then stops.
             If response.StatusCode = Net.HttpStatusCode.OK Then
 
-                Dim rspDes As ResponseDownloadLabel = JsonConvert.DeserializeObject(Of ResponseDownloadLabel)(response.Content)
-                Return rspDes
+                Return JsonConvert.DeserializeObject(Of ResponseDownloadLabel)(response.Content)
 
             Else
                 'Algo salio mal
@@ -618,7 +613,7 @@ Public Class _99Minutos
             ' quoteData must contain Weight, Width, Length, Height, FromPostalcode and
             ' ToPostalcode; a missing key throws and the method returns Nothing. Length is sent as
             ' depth.
-            Dim request As New Quote99MinByZipRequest With {
+            Return New Quote99MinByZipRequest With {
             .weight = (Double.Parse(quoteData("Weight")) * 1000).ToString(),
             .width = quoteData("Width"),
             .depth = quoteData("Length"),
@@ -633,8 +628,6 @@ Public Class _99Minutos
             },
             .withTaxes = True
         }
-
-            Return request
 
         Catch ex As Exception
             Return Nothing
@@ -881,7 +874,6 @@ Public Class _99Minutos
         Dim jsonRsp = New JObject()
 
         Try
-            Dim rspDes As ResponseRates = Nothing
             ' Si las dimensiones o apikey son inválidos, se regresa un mensaje de error
 
             Dim headers As New Dictionary(Of String, String) From {
@@ -909,9 +901,7 @@ Public Class _99Minutos
             ElseIf message.Contains("Sin cobertura") Then
                 Return Nothing
             End If
-            rspDes = JsonConvert.DeserializeObject(Of ResponseRates)(response.Content)
-
-            Return rspDes
+            Return JsonConvert.DeserializeObject(Of ResponseRates)(response.Content)
 
         Catch ex As Exception
             Return Nothing
