@@ -374,7 +374,7 @@ Public Class _99Minutos
                 ' Truncation runs before line breaks are removed, so the final text can be shorter
                 ' than 2000. A null comments value throws here, and _requestShipment ends up
                 ' Nothing.
-                Order.comments = Order.comments.ToString.Substring(0, 2000)
+                Order.comments = Order.comments.Substring(0, 2000)
             End If
 
             ' Eliminar saltos de linea
