@@ -685,7 +685,6 @@ Public Class _99Minutos
     Function Rest_99Min(tracking, sale_order_id)
 
         Try
-            Dim obj As New clsConexion
             Dim conector As New MySqlConnector.MySqlCommand
             Dim url As String
             conector.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_99MINUTOS';"
