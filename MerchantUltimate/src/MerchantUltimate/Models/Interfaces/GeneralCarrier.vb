@@ -241,7 +241,6 @@ Public Class GeneralCarrier
                     ' Each page gets its own Document and PdfCopy. Closing them finishes the PDF
                     ' before ToArray, which still works on a closed MemoryStream.
                     Using stream As New MemoryStream()
-                        Dim singlePageBase64 As String
                         Using document As New Document()
                             Using copy As New PdfCopy(document, stream)
                                 document.Open()
@@ -250,8 +249,7 @@ Public Class GeneralCarrier
                             End Using
                         End Using
 
-                        singlePageBase64 = Convert.ToBase64String(stream.ToArray())
-                        pages.Add(singlePageBase64)
+                        pages.Add(Convert.ToBase64String(stream.ToArray()))
                     End Using
                 Next
             End Using
