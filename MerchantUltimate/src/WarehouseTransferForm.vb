@@ -623,8 +623,7 @@ Public Class WarehouseTransferForm
         '4-MARK TRANSFER AS "DONE" with current_status -> 2
 
         Dim iResponse As Integer = RadMessageBox.Show("¿Esta a punto de hacer un cambio masivo en MERCHANT, desea continuar?", "Aviso", MessageBoxButtons.YesNo, Telerik.WinControls.RadMessageIcon.Question)
-        ' 7 is DialogResult.No.
-        If iResponse = 7 Then Exit Sub
+        If iResponse = DialogResult.No Then Exit Sub
         Dim transfer_id As Integer = TransferIDTxt.Text
         Dim comments As String = CommentsTXT.Text
         ' The stock movement note is built as "Ref:<reference> - <comments>". Reference "T100" and
