@@ -990,13 +990,13 @@ Public Class WarehouseStockTake
             ' Only ProductDB and LocationDB are checked, not AisleDB. On a missing file the method
             ' unticks the box and returns without loading dssample.
             If ProductsDBFileExists = False Then
-                MsgBox("No se puede habilitar modo Offline, ProductDB no encontrado", 48)
+                MsgBox("No se puede habilitar modo Offline, ProductDB no encontrado", MsgBoxStyle.Exclamation)
                 ChkOffline.Checked = False
                 Exit Sub
             End If
 
             If LocationDBFileExists = False Then
-                MsgBox("No se puede habilitar modo Offline, LocationsDB no encontrado", 48)
+                MsgBox("No se puede habilitar modo Offline, LocationsDB no encontrado", MsgBoxStyle.Exclamation)
                 ChkOffline.Checked = False
                 Exit Sub
             End If
