@@ -13,7 +13,7 @@ Public Class WarehouseOldOrders
             Dim Carrier As String = ""
 
 
-            If e.KeyChar = Convert.ToChar(13) Then
+            If e.KeyChar = Convert.ToChar(Keys.Enter) Then
                 ErrorLbl.Text = ""
 
                 ' Spaces are removed first because the carrier is chosen mainly by the length of

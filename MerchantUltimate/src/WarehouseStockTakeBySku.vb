@@ -12,7 +12,7 @@ Public Class WarehouseStockTakeBySku
     End Sub
 
     Private Sub TextBox4_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SearchItemTxt.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             Dim _searchItemTxt, _productName, _sellerSku, _codebar As String
             Dim _productId As Integer
             Dim Sql As New MySqlCommand
@@ -456,7 +456,7 @@ Public Class WarehouseStockTakeBySku
         Dim current_stockake_id, current_stocktake_count As Integer
         Dim exist As Boolean
 
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             current_stocktake_count = NoCountTxt.Text
             location_name = LocationTXT.Text
 
