@@ -18,13 +18,12 @@ Public Class WarehouseStockTake
     Public dssample As New DataSet
     Private Sub WarehouseStockTake_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.MdiParent = MDIParent1
-        ' This value comes from the warehouse label and is passed on as the warehouse id. Its
-        ' hidden labels are expected to hold integers before Load runs.
-        Dim _stocktakeID As Integer = WarehouseIDLbl.Text
+        ' The hidden labels are expected to hold integers before Load runs.
+        Dim _warehouseID As Integer = WarehouseIDLbl.Text
         Dim _countType As Integer = NoCountTxt.Text
         Dim stocktake_type_id As Integer = StockTakeTypeIDLbl.Text
         If stocktake_type_id = 1 Then
-            _LoadAisleLevel(_stocktakeID)
+            _LoadAisleLevel(_warehouseID)
         ElseIf stocktake_type_id = 2 Then
         ElseIf stocktake_type_id = 3 Then
             Button3.Visible = True
