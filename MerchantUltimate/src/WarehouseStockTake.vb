@@ -903,16 +903,16 @@ Public Class WarehouseStockTake
     End Sub
     Private Sub _exportGrid(location_name, stocktake_id)
 
-        Dim headerText As String = String.Empty
+        Dim csvText As String = String.Empty
         Dim cellText As String
         'take the header text for grid1
         For Each col As DataGridViewColumn In DataGridView1.Columns
-            headerText += (col.HeaderText & ",")
+            csvText += (col.HeaderText & ",")
         Next
         ' An extra column holds the export time, and every line, the header included, ends with a
         ' trailing comma.
-        headerText += "date_created,"
-        headerText += (Constants.vbCr & Constants.vbLf)
+        csvText += "date_created,"
+        csvText += (Constants.vbCr & Constants.vbLf)
         For Each row As DataGridViewRow In DataGridView1.Rows
             ' add cell text for each cell in the row
             For Each cell As DataGridViewCell In row.Cells
@@ -924,10 +924,10 @@ Public Class WarehouseStockTake
 
                 ' Commas inside values are replaced by semicolons because the file is
                 ' comma-delimited without quoting. A cell with no value is written as "0".
-                headerText += (cellText.Replace(",", ";") & ",")
+                csvText += (cellText.Replace(",", ";") & ",")
             Next
-            headerText += DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & ","
-            headerText += (Constants.vbCr & Constants.vbLf)
+            csvText += DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & ","
+            csvText += (Constants.vbCr & Constants.vbLf)
         Next
         Dim destinationPath As String = "C:\MerchantExport\inventarios\"
         If Not Directory.Exists(destinationPath) Then
@@ -936,7 +936,7 @@ Public Class WarehouseStockTake
 
         ' WriteAllText overwrites, so each location and stocktake pair keeps only its latest
         ' export.
-        File.WriteAllText(destinationPath & "st_" & location_name & "_" & stocktake_id & ".csv", headerText)
+        File.WriteAllText(destinationPath & "st_" & location_name & "_" & stocktake_id & ".csv", csvText)
     End Sub
 
     Private Sub _exportSQLTxt(location_name, nlines)
