@@ -942,12 +942,11 @@ Public Class WarehouseStockTake
     Private Sub _exportSQLTxt(location_name, nlines)
         Dim stocktake_id As Integer = Me.StockTakeIdLbl.Text
         Dim defaultDir As String = "C:\MerchantExport\inventarios"
-        Dim destinationPath2 As String = defaultDir
-        If Not Directory.Exists(destinationPath2) Then
-            Directory.CreateDirectory(destinationPath2)
+        If Not Directory.Exists(defaultDir) Then
+            Directory.CreateDirectory(defaultDir)
         End If
         ' The .sql file uses the same base name as the CSV and is overwritten the same way.
-        Dim writer As StreamWriter = File.CreateText(destinationPath2 & "\st_" & location_name & "_" & stocktake_id & ".sql")
+        Dim writer As StreamWriter = File.CreateText(defaultDir & "\st_" & location_name & "_" & stocktake_id & ".sql")
         writer.WriteLine(nlines)
         writer.Close()
 
