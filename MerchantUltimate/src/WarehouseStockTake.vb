@@ -143,7 +143,7 @@ Public Class WarehouseStockTake
                     ' LocationDB.csv columns: 0 warehouse, 1 aisle, 2 x, 3 y (level), 4 z. The
                     ' names built below follow the same part order as the online query for each
                     ' warehouse.
-                    If row(0).ToString = warehouse_id.ToString And row(1).ToString = pasillo.ToString And row(3).ToString = y_location.ToString Then
+                    If row(0).ToString = warehouse_id.ToString And row(1).ToString = pasillo And row(3).ToString = y_location Then
 
                         ' For warehouse 34, offline names always have four parts. The zone-based
                         ' shorter names of the online query are not produced here.
@@ -832,7 +832,7 @@ Public Class WarehouseStockTake
             Dim location_name As String = row.Cells("location_name").Value.ToString
             Dim product_id As String = row.Cells("product_id").Value.ToString
             Dim quantity As String = row.Cells("quantity").Value.ToString
-            Dim user_id As String = MDIParent1.UserID_lbl.Text.ToString
+            Dim user_id As String = MDIParent1.UserID_lbl.Text
             Dim comments As String = row.Cells("comments").Value.ToString
 
             ' Values are escaped and quoted into one string of INSERT statements joined by
