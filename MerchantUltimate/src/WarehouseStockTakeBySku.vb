@@ -89,7 +89,7 @@ Public Class WarehouseStockTakeBySku
         SqlProduct.CommandText = ""
 
         Dim _str As String
-        _str = _getAllLocation(current_reli_id)
+        _str = _getRelatedStocktakeIds(current_reli_id)
 
         Sql.CommandText = "SELECT
 									
@@ -294,7 +294,7 @@ Public Class WarehouseStockTakeBySku
         current_stockake_id = StockTakeIdLbl.Text
 
         Dim _str As String
-        _str = _getAllLocation(current_reli_id)
+        _str = _getRelatedStocktakeIds(current_reli_id)
 
         SqlProduct.CommandText = "SELECT
                                     sd.location_name,
@@ -429,7 +429,7 @@ Public Class WarehouseStockTakeBySku
         End If
     End Sub
 
-    Private Function _getAllLocation(current_stocktake_id)
+    Private Function _getRelatedStocktakeIds(current_stocktake_id)
         Dim Sql As New MySqlCommand
         Dim ds As DataSet
 
