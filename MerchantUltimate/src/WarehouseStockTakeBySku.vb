@@ -88,8 +88,8 @@ Public Class WarehouseStockTakeBySku
 
         SqlProduct.CommandText = ""
 
-        Dim _str As String
-        _str = _getRelatedStocktakeIds(current_reli_id)
+        Dim stocktakeIds As String
+        stocktakeIds = _getRelatedStocktakeIds(current_reli_id)
 
         Sql.CommandText = "SELECT
 									
@@ -123,7 +123,7 @@ Public Class WarehouseStockTakeBySku
 							INNER JOIN stocktake_header AS sh ON sd.stocktake_id = sh.stocktake_id
 							LEFT JOIN product as p on p.product_id = sd.product_id
 							LEFT JOIN supplier as s on s.supplier_id = p.supplier_id	
-							WHERE sd.stocktake_id in (" & _str & ")
+							WHERE sd.stocktake_id in (" & stocktakeIds & ")
 							AND sd.product_id = " & current_product_id & "
 							GROUP BY sd.location_name,sd.product_id
                             HAVING (SELECT count(*) FROM stocktake_detail as sdx WHERE sdx.stocktake_id = " & current_stockake_id & " and sdx.location_name = sd.location_name)=0
@@ -157,7 +157,7 @@ Public Class WarehouseStockTakeBySku
 										INNER JOIN stocktake_header as y on y.stocktake_id = x.stocktake_id 
 										WHERE x.product_id	 = sd.product_id 
 										AND x.location_name = sd.location_name 
-										AND x.stocktake_id in (" & _str & ") and y.count = 1
+										AND x.stocktake_id in (" & stocktakeIds & ") and y.count = 1
 									) AS 'Conteo1',
 
 								    (
@@ -166,7 +166,7 @@ Public Class WarehouseStockTakeBySku
 										INNER JOIN stocktake_header as y on y.stocktake_id = x.stocktake_id 
 										WHERE x.product_id	 = sd.product_id 
 										AND x.location_name = sd.location_name 
-										AND x.stocktake_id in (" & _str & ") and y.count = 2
+										AND x.stocktake_id in (" & stocktakeIds & ") and y.count = 2
 									) AS 'Conteo2',
 
 
@@ -176,7 +176,7 @@ Public Class WarehouseStockTakeBySku
 										INNER JOIN stocktake_header as y on y.stocktake_id = x.stocktake_id 
 										WHERE x.product_id	 = sd.product_id 
 										AND x.location_name = sd.location_name 
-										AND x.stocktake_id in (" & _str & ") and y.count = 3
+										AND x.stocktake_id in (" & stocktakeIds & ") and y.count = 3
 									) AS 'Conteo3',
 
                   group_concat(concat(sh.count,':',sd.comments) separator ',') as 'concat_comments',
@@ -293,8 +293,8 @@ Public Class WarehouseStockTakeBySku
         current_reli_id = ReliDLbl.Text
         current_stockake_id = StockTakeIdLbl.Text
 
-        Dim _str As String
-        _str = _getRelatedStocktakeIds(current_reli_id)
+        Dim stocktakeIds As String
+        stocktakeIds = _getRelatedStocktakeIds(current_reli_id)
 
         SqlProduct.CommandText = "SELECT
                                     sd.location_name,
@@ -324,7 +324,7 @@ Public Class WarehouseStockTakeBySku
 	                                    INNER JOIN stocktake_header as y on y.stocktake_id = x.stocktake_id 
 	                                    WHERE x.product_id	 = sd.product_id 
 	                                    AND x.location_name = sd.location_name 
-	                                    AND x.stocktake_id in (" & _str & ") and y.count = 1
+	                                    AND x.stocktake_id in (" & stocktakeIds & ") and y.count = 1
                                     ) AS 'Conteo1',
 
                                     (
@@ -333,7 +333,7 @@ Public Class WarehouseStockTakeBySku
 	                                    INNER JOIN stocktake_header as y on y.stocktake_id = x.stocktake_id 
 	                                    WHERE x.product_id	 = sd.product_id 
 	                                    AND x.location_name = sd.location_name 
-	                                    AND x.stocktake_id in (" & _str & ") and y.count = 2
+	                                    AND x.stocktake_id in (" & stocktakeIds & ") and y.count = 2
                                     ) AS 'Conteo2',
 
                                     (
@@ -342,7 +342,7 @@ Public Class WarehouseStockTakeBySku
 	                                    INNER JOIN stocktake_header as y on y.stocktake_id = x.stocktake_id 
 	                                    WHERE x.product_id	 = sd.product_id 
 	                                    AND x.location_name = sd.location_name 
-	                                    AND x.stocktake_id in (" & _str & ") and y.count = 3
+	                                    AND x.stocktake_id in (" & stocktakeIds & ") and y.count = 3
                                     ) AS 'Conteo3',
                                 group_concat(concat(sh.count,':',sd.comments) separator ',') as 'concat_comments'
 
@@ -350,7 +350,7 @@ Public Class WarehouseStockTakeBySku
                                 INNER JOIN stocktake_header AS sh ON sd.stocktake_id = sh.stocktake_id
                                 LEFT JOIN product as p on p.product_id = sd.product_id
                                 LEFT JOIN supplier as s on s.supplier_id = p.supplier_id	
-                                WHERE sd.stocktake_id in (" & _str & ")
+                                WHERE sd.stocktake_id in (" & stocktakeIds & ")
                                 AND sd.product_id = " & current_product_id & "
                                 GROUP BY sd.location_name,sd.product_id
                                 ORDER BY LOCATE('-',sd.location_name,1);"
@@ -441,14 +441,14 @@ Public Class WarehouseStockTakeBySku
 								WHERE sh.stocktake_status_id IN ( 1,2 ) and  sh.rel_id = " & current_stocktake_id & ";"
 
         ds = _GetDataSet(Sql, "ds")
-        Dim _str As String = ""
+        Dim stocktakeIds As String = ""
 
         For Each row As DataRow In ds.Tables.Item(0).Rows
-            _str = _str & row.Item("stocktake_id").ToString & ","
+            stocktakeIds = stocktakeIds & row.Item("stocktake_id").ToString & ","
         Next
 
-        _str = _str & current_stocktake_id
-        Return _str
+        stocktakeIds = stocktakeIds & current_stocktake_id
+        Return stocktakeIds
     End Function
 
     Private Sub LocationTXT_KeyPress(sender As Object, e As KeyPressEventArgs) Handles LocationTXT.KeyPress
