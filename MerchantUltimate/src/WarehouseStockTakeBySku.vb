@@ -11,7 +11,7 @@ Public Class WarehouseStockTakeBySku
         SearchItemTxt.Select()
     End Sub
 
-    Private Sub TextBox4_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SearchItemTxt.KeyPress
+    Private Sub SearchItemTxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SearchItemTxt.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
             Dim _searchItemTxt, _productName, _sellerSku, _codebar As String
             Dim _productId As Integer
