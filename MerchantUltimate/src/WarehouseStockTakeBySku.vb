@@ -652,9 +652,7 @@ Public Class WarehouseStockTakeBySku
 
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If e.ColumnIndex = 1 Then
-            Dim a As Integer = e.RowIndex
-
-            WarehouseStockTakeProductSearch_2.GridRowIndexLbl.Text = a
+            WarehouseStockTakeProductSearch_2.GridRowIndexLbl.Text = e.RowIndex
             WarehouseStockTakeProductSearch_2.SourceFormLbl.Text = "WarehouseStockTakeBySku_Grid"
             WarehouseStockTakeProductSearch_2.Show()
 
