@@ -554,7 +554,7 @@ Public Class WarehouseStockTakeBySku
                 quantity = row.Cells("quantity_c3").Value.ToString()
             End If
 
-            current_user_id = MDIParent1.UserID_lbl.Text.ToString()
+            current_user_id = MDIParent1.UserID_lbl.Text
             current_comment = row.Cells("comments").Value.ToString()
 
             If current_product_id = "Vacio" Then current_product_id = "0"
