@@ -662,8 +662,6 @@ Public Class WarehouseStockTakeBySku
     End Sub
 
     Private Sub DataGridView1_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs) Handles DataGridView1.UserDeletingRow
-        Dim current_location_name, current_product_id As String
-        Dim current_sl_id, current_row_id As Integer
 
     End Sub
 
