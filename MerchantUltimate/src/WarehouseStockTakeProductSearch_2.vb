@@ -50,10 +50,10 @@ Public Class WarehouseStockTakeProductSearch_2
         x_sqlcmd.Parameters.AddWithValue("@search", var_search)
 
         Dim ds As DataSet = ModelMain._GetDataSet(x_sqlcmd, "ds_1")
-        Dim ALmacenar As Integer = ds.Tables(0).Rows.Count
+        Dim num_rows As Integer = ds.Tables(0).Rows.Count
 
-        If ALmacenar > 0 Then
-            Me.GroupBox2.Text = "Resultado: " & ALmacenar & " registros"
+        If num_rows > 0 Then
+            Me.GroupBox2.Text = "Resultado: " & num_rows & " registros"
 
             ' Only the four columns defined below are bound, through DataPropertyName. The "SKU"
             ' column shows product_id.
