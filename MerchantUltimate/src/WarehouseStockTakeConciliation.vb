@@ -1018,23 +1018,23 @@ Public Class WarehouseStockTakeConciliation
     End Sub
 
     Private Sub _NextLocation()
-        Dim current_locationID = LocationListCB.SelectedIndex
+        Dim position = LocationListCB.SelectedIndex
 
 
         Try
             ' Moving past the last item throws, and the Catch turns that into the end-of-list
             ' message.
-            LocationListCB.SelectedIndex = (current_locationID + 1)
+            LocationListCB.SelectedIndex = (position + 1)
         Catch ex As Exception
             MsgBox("No hay mas ubicaciones en la lista")
         End Try
     End Sub
 
     Private Sub _PreviusLocation()
-        Dim current_locationID = LocationListCB.SelectedIndex
+        Dim position = LocationListCB.SelectedIndex
         Try
-            If current_locationID > 0 Then
-                LocationListCB.SelectedIndex = (current_locationID - 1)
+            If position > 0 Then
+                LocationListCB.SelectedIndex = (position - 1)
             Else
                 MsgBox("No hay mas ubicaciones en la lista")
             End If
