@@ -174,7 +174,6 @@ Public Class WarehouseStockTakeConciliation
 
         Dim stocktake_reli As String
         Dim search_text = SearchTxt.Text
-        Dim other_search As String = search_text.Replace(",", "','")
         Dim sql_filter As String = ""
         Dim sql_filter2 As String = ""
 
@@ -393,7 +392,6 @@ Public Class WarehouseStockTakeConciliation
 
         stocktake_reli += stocktake_id.ToString
         Dim search_text = SearchTxt.Text
-        Dim other_search As String = search_text.Replace(",", "','")
         Dim sql_filter = ""
         Dim sql_filter2 = ""
 
