@@ -227,12 +227,12 @@ Public Class WarehouseStockTakeDetailByCounting
             ' 0; count_name and external_id get no column.
             DataGridView1.ColumnCount = 12
 
-            Dim imgCol As New DataGridViewCheckBoxColumn
-            imgCol.HeaderText = ""
-            imgCol.Width = 25
-            imgCol.Name = "chk"
+            Dim checkboxColumn As New DataGridViewCheckBoxColumn
+            checkboxColumn.HeaderText = ""
+            checkboxColumn.Width = 25
+            checkboxColumn.Name = "chk"
 
-            DataGridView1.Columns.Insert(0, imgCol)
+            DataGridView1.Columns.Insert(0, checkboxColumn)
 
             DataGridView1.Columns(1).Name = "stocktake_id"
             DataGridView1.Columns(1).HeaderText = "#IDConteo"
