@@ -29,7 +29,7 @@ Public Class WarehouseValidaEmpacado
     ''' </summary>
     Private Sub TrackingNumberTXT_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TrackingNumberTXT.KeyPress
         Dim sale_order_id_var As String
-        Dim is_partial As String
+        Dim tracking_key As String
         Dim is_final As String
         Dim qty_tot_items As Integer
         Dim carrier_name_var As String
@@ -72,7 +72,7 @@ Public Class WarehouseValidaEmpacado
                         ' goes to BigTicket whatever its length, with the full text as the key.
                         If TrackingNumberTXT.Text.ToString.Contains("BTMKZ") Then
                             carrier_name_var = "BigTicket"
-                            is_partial = TrackingNumberTXT.Text.ToString
+                            tracking_key = TrackingNumberTXT.Text.ToString
                         Else
                             Select Case len_TrackingNumberTXT
                                 ' For 34 characters and up, "orden" anywhere means iENVIOS and
@@ -82,18 +82,18 @@ Public Class WarehouseValidaEmpacado
                                 Case Is >= 34
                                     If TrackingNumberTXT.Text.IndexOf("orden", StringComparison.CurrentCultureIgnoreCase) >= 0 Then 'iENVIOS'
                                         carrier_name_var = "iENVIOS"
-                                        is_partial = IgnoraTextoiEnvios(TrackingNumberTXT.Text)
+                                        tracking_key = IgnoraTextoiEnvios(TrackingNumberTXT.Text)
                                     Else
                                         If len_TrackingNumberTXT = 36 Then 'MOOVA'
                                             ' The 36-character moova key has each apostrophe
                                             ' replaced by a hyphen.
-                                            is_partial = TrackingNumberTXT.Text.Replace("'", "-")
+                                            tracking_key = TrackingNumberTXT.Text.Replace("'", "-")
                                             carrier_name_var = "moova"
                                         Else
                                             ' This needs at least 34 characters, which the
                                             ' enclosing case guarantees. For 35 or 37 and more
                                             ' characters, whatever follows index 33 is ignored.
-                                            is_partial = TrackingNumberTXT.Text.Substring(22, 12)
+                                            tracking_key = TrackingNumberTXT.Text.Substring(22, 12)
                                             carrier_name_var = "Fedex"
                                         End If
                                     End If
@@ -103,57 +103,57 @@ Public Class WarehouseValidaEmpacado
                                     ' while the other branches accept "orden" anywhere. The
                                     ' trimmed digits are also written back to the textbox.
                                     If Not TrackingNumberTXT.Text.StartsWith("Orden", StringComparison.CurrentCultureIgnoreCase) Then
-                                        is_partial = TrackingNumberTXT.Text
+                                        tracking_key = TrackingNumberTXT.Text
                                         carrier_name_var = "99Min"
                                     Else
                                         carrier_name_var = "iENVIOS"
                                         TrackingNumberTXT.Text = IgnoraTextoiEnvios(TrackingNumberTXT.Text)
-                                        is_partial = TrackingNumberTXT.Text
+                                        tracking_key = TrackingNumberTXT.Text
                                     End If
 
                                 Case 11
                                     ' An 11-character scan containing "MXF" is Walmart; every
                                     ' other 11-character scan is MELI.
                                     If InStr(TrackingNumberTXT.Text, "MXF") > 0 Then
-                                        is_partial = TrackingNumberTXT.Text
+                                        tracking_key = TrackingNumberTXT.Text
                                         carrier_name_var = "Walmart"
                                     Else
-                                        is_partial = TrackingNumberTXT.Text
+                                        tracking_key = TrackingNumberTXT.Text
                                         carrier_name_var = "MELI"
                                     End If
                                 Case 22
-                                    is_partial = TrackingNumberTXT.Text
+                                    tracking_key = TrackingNumberTXT.Text
                                     carrier_name_var = "ESTAFETA"
                                 ' All three REDPACK lengths reduce to an 8-character key: 30
                                 ' characters skip the first one, 31 skip the first two, and 8 are
                                 ' taken whole.
                                 Case 30
-                                    is_partial = TrackingNumberTXT.Text.Substring(1, 8)
+                                    tracking_key = TrackingNumberTXT.Text.Substring(1, 8)
                                     carrier_name_var = "REDPACK"
                                 Case 31
-                                    is_partial = TrackingNumberTXT.Text.Substring(2, 8)
+                                    tracking_key = TrackingNumberTXT.Text.Substring(2, 8)
                                     carrier_name_var = "REDPACK"
                                 Case 8
-                                    is_partial = TrackingNumberTXT.Text.Substring(0, 8)
+                                    tracking_key = TrackingNumberTXT.Text.Substring(0, 8)
                                     carrier_name_var = "REDPACK"
 
                                 ' Only the 20-character form is cut, down to its first 14
                                 ' characters; 12 and 14 characters pass through unchanged.
                                 Case 12, 14, 20
-                                    is_partial = TrackingNumberTXT.Text
-                                    If is_partial.Length > 14 Then
-                                        is_partial = is_partial.Substring(0, 14)
+                                    tracking_key = TrackingNumberTXT.Text
+                                    If tracking_key.Length > 14 Then
+                                        tracking_key = tracking_key.Substring(0, 14)
                                     End If
                                     carrier_name_var = "PAQUETEXPRESS"
                                 Case 32
-                                    is_partial = TrackingNumberTXT.Text
+                                    tracking_key = TrackingNumberTXT.Text
 
                                     ' Turns 32 characters into the 8-4-4-4-12 hyphenated layout,
                                     ' 36 characters in all, the same shape the 36-character moova
                                     ' branch keeps. For example,
                                     ' "AAAAAAAABBBBCCCCDDDDEEEEEEEEEEEE" becomes
                                     ' "AAAAAAAA-BBBB-CCCC-DDDD-EEEEEEEEEEEE".
-                                    is_partial = is_partial.ToString.Substring(0, 8) & "-" & is_partial.ToString.Substring(8, 4) & "-" & is_partial.ToString.Substring(12, 4) & "-" & is_partial.ToString.Substring(16, 4) & "-" & is_partial.ToString.Substring(20, 12)
+                                    tracking_key = tracking_key.ToString.Substring(0, 8) & "-" & tracking_key.ToString.Substring(8, 4) & "-" & tracking_key.ToString.Substring(12, 4) & "-" & tracking_key.ToString.Substring(16, 4) & "-" & tracking_key.ToString.Substring(20, 12)
 
                                     carrier_name_var = "moova"
                                 Case Else
@@ -163,9 +163,9 @@ Public Class WarehouseValidaEmpacado
                                     If TrackingNumberTXT.Text.IndexOf("orden", StringComparison.CurrentCultureIgnoreCase) >= 0 Then 'iENVIOS'
                                         carrier_name_var = "iENVIOS"
                                         TrackingNumberTXT.Text = IgnoraTextoiEnvios(TrackingNumberTXT.Text)
-                                        is_partial = TrackingNumberTXT.Text
+                                        tracking_key = TrackingNumberTXT.Text
                                     Else
-                                        is_partial = TrackingNumberTXT.Text
+                                        tracking_key = TrackingNumberTXT.Text
                                         carrier_name_var = "Otro"
                                     End If
                             End Select
@@ -243,7 +243,7 @@ Public Class WarehouseValidaEmpacado
                         left join `customer` `f` on `e`.`customer_id` = `f`.`customer_id` 
                         join `user` `g` on `e`.`user_id` = `g`.`user_id` 
                         join `sale_order_type` `h` on `h`.`sale_order_type_id` = `e`.`sale_order_type_id` WHERE a.date_add>=DATE_SUB(CURDATE(), INTERVAL 30 DAY) and (e.tracking_number = @tracking_number OR e.shipping_id_number = @tracking_number)"
-                        dt = sale2.TraeDataTable(sqlCmd.CommandText, New MySqlParameter() {New MySqlParameter("@tracking_number", is_partial)}, CommandType.Text)
+                        dt = sale2.TraeDataTable(sqlCmd.CommandText, New MySqlParameter() {New MySqlParameter("@tracking_number", tracking_key)}, CommandType.Text)
                         Dim rowCountDT As Integer = dt.Rows.Count
 
 
@@ -256,7 +256,7 @@ Public Class WarehouseValidaEmpacado
                             ' created in the last 30 days, and the first match names the order.
                             sqlCmd.CommandText = "SELECT * FROM shipping_label_info WHERE tracking_number = @tracking_number and date_created>=DATE_SUB(CURDATE(), INTERVAL 30 DAY)  "
 
-                            Dim DT1 As DataTable = sale2.TraeDataTable(sqlCmd.CommandText, New MySqlParameter() {New MySqlParameter("@tracking_number", is_partial)}, CommandType.Text)
+                            Dim DT1 As DataTable = sale2.TraeDataTable(sqlCmd.CommandText, New MySqlParameter() {New MySqlParameter("@tracking_number", tracking_key)}, CommandType.Text)
                             Dim rowCountDT1 As Integer
 
                             If DT1 Is Nothing Then
@@ -377,7 +377,7 @@ Public Class WarehouseValidaEmpacado
                                 CustomerNameTxt.Text = customer_name_var
                                 ReferenceOrderNumberTxt.Text = reference_order_number_var
                                 SaleOrderIdTxt.Text = sale_order_id_var
-                                ValidTrackingNumberTxt.Text = is_partial
+                                ValidTrackingNumberTxt.Text = tracking_key
                                 TrackingNumberTXT.Text = ""
                                 TrackingNumberTXT.Focus()
                                 StatusMKPLbl.Text = shipping_status
@@ -396,7 +396,7 @@ Public Class WarehouseValidaEmpacado
                                     Dim dsKit As DataSet = ModelWarehouse._getKitItems(dt.Rows(0).Item("product_id"))
 
                                     For Each row1 As DataRow In dsKit.Tables(0).Rows
-                                        Dim row As String() = {row1.Item("P_kit_product_id"), row1.Item("seller_sku"), row1.Item("product_name"), row1.Item("P_quantity") * dt.Rows(0).Item("quantity"), row1.Item("codebar"), sale_order_id_var, is_partial, dt.Rows(0).Item("sale_order_detail_status_name"), shipping_status, carrier_shipping_status, carrier_date_tracking}
+                                        Dim row As String() = {row1.Item("P_kit_product_id"), row1.Item("seller_sku"), row1.Item("product_name"), row1.Item("P_quantity") * dt.Rows(0).Item("quantity"), row1.Item("codebar"), sale_order_id_var, tracking_key, dt.Rows(0).Item("sale_order_detail_status_name"), shipping_status, carrier_shipping_status, carrier_date_tracking}
                                         DataGridView1.Rows.Add(row)
 
                                         ' qty_tot_items counts grid rows while qty_int_items sums
@@ -408,7 +408,7 @@ Public Class WarehouseValidaEmpacado
                                     ' Every detail line is listed, but the Merch status column
                                     ' repeats the first line's status on all of them.
                                     For Each row As DataRow In dt.Rows
-                                        Dim row_kitfalse As String() = {row.Item("product_id"), row.Item("seller_sku"), row.Item("product_name"), row.Item("quantity"), row.Item("codebar"), sale_order_id_var, is_partial, dt.Rows(0).Item("sale_order_detail_status_name"), shipping_status, carrier_shipping_status, carrier_date_tracking}
+                                        Dim row_kitfalse As String() = {row.Item("product_id"), row.Item("seller_sku"), row.Item("product_name"), row.Item("quantity"), row.Item("codebar"), sale_order_id_var, tracking_key, dt.Rows(0).Item("sale_order_detail_status_name"), shipping_status, carrier_shipping_status, carrier_date_tracking}
                                         DataGridView1.Rows.Add(row_kitfalse)
 
                                         qty_tot_items = qty_tot_items + 1
@@ -423,7 +423,7 @@ Public Class WarehouseValidaEmpacado
                                 ' message shows on the first scan only. The alert grid is reloaded
                                 ' afterwards so the order drops out of the list.
                                 Dim strAlert As String
-                                strAlert = _searchAlert(sale_order_id_var, is_partial)
+                                strAlert = _searchAlert(sale_order_id_var, tracking_key)
                                 ' There is no Exit here, so the status checks below still run.
                                 ' When one of them fires, its message replaces this alert text.
                                 If strAlert <> "0" Then
@@ -502,7 +502,7 @@ Public Class WarehouseValidaEmpacado
                                 Dim dsKit As DataSet = ModelWarehouse._getKitItemsWoStock(dt.Rows(0).Item("product_id"))
 
                                 For Each row1 As DataRow In dsKit.Tables(0).Rows
-                                    Dim row As String() = {row1.Item("P_kit_product_id"), row1.Item("seller_sku"), row1.Item("product_name"), row1.Item("P_quantity") * dt.Rows(0).Item("quantity"), row1.Item("codebar"), sale_order_id_var, is_partial, dt.Rows(0).Item("sale_order_detail_status_name"), shipping_status, carrier_shipping_status, carrier_date_tracking}
+                                    Dim row As String() = {row1.Item("P_kit_product_id"), row1.Item("seller_sku"), row1.Item("product_name"), row1.Item("P_quantity") * dt.Rows(0).Item("quantity"), row1.Item("codebar"), sale_order_id_var, tracking_key, dt.Rows(0).Item("sale_order_detail_status_name"), shipping_status, carrier_shipping_status, carrier_date_tracking}
                                     DataGridView1.Rows.Add(row)
 
                                     qty_tot_items = qty_tot_items + 1
@@ -510,7 +510,7 @@ Public Class WarehouseValidaEmpacado
                                 Next
                             Else
                                 For Each row As DataRow In dt.Rows
-                                    Dim row_nokit As String() = {row.Item("product_id"), row.Item("seller_sku"), row.Item("product_name"), row.Item("quantity"), row.Item("codebar"), sale_order_id_var, is_partial, dt.Rows(0).Item("sale_order_detail_status_name"), shipping_status, carrier_shipping_status, carrier_date_tracking}
+                                    Dim row_nokit As String() = {row.Item("product_id"), row.Item("seller_sku"), row.Item("product_name"), row.Item("quantity"), row.Item("codebar"), sale_order_id_var, tracking_key, dt.Rows(0).Item("sale_order_detail_status_name"), shipping_status, carrier_shipping_status, carrier_date_tracking}
                                     DataGridView1.Rows.Add(row_nokit)
 
                                     qty_tot_items = qty_tot_items + 1
@@ -526,7 +526,7 @@ Public Class WarehouseValidaEmpacado
                             CustomerNameTxt.Text = customer_name_var
                             ReferenceOrderNumberTxt.Text = reference_order_number_var
                             SaleOrderIdTxt.Text = sale_order_id_var
-                            ValidTrackingNumberTxt.Text = is_partial
+                            ValidTrackingNumberTxt.Text = tracking_key
                             TrackingNumberTXT.Text = ""
                             TrackingNumberTXT.Focus()
                             StatusMKPLbl.Text = shipping_status
@@ -537,7 +537,7 @@ Public Class WarehouseValidaEmpacado
                             ModelWarehouse._loadSaleStatusTrack(sale_order_id_var)
 
                             Dim strAlert As String
-                            strAlert = _searchAlert(sale_order_id_var, is_partial)
+                            strAlert = _searchAlert(sale_order_id_var, tracking_key)
                             If strAlert <> "0" Then
                                 ErrorLbl.Text = strAlert
                                 TrackingNumberTXT.Text = ""
