@@ -70,9 +70,9 @@ Public Class WarehouseValidaEmpacado
                     If len_TrackingNumberTXT <> 0 Then
                         ' The "BTMKZ" test runs before the length cases, so any scan containing it
                         ' goes to BigTicket whatever its length, with the full text as the key.
-                        If TrackingNumberTXT.Text.ToString.Contains("BTMKZ") Then
+                        If TrackingNumberTXT.Text.Contains("BTMKZ") Then
                             carrier_name_var = "BigTicket"
-                            tracking_key = TrackingNumberTXT.Text.ToString
+                            tracking_key = TrackingNumberTXT.Text
                         Else
                             Select Case len_TrackingNumberTXT
                                 ' For 34 characters and up, "orden" anywhere means iENVIOS and
@@ -153,7 +153,7 @@ Public Class WarehouseValidaEmpacado
                                     ' branch keeps. For example,
                                     ' "AAAAAAAABBBBCCCCDDDDEEEEEEEEEEEE" becomes
                                     ' "AAAAAAAA-BBBB-CCCC-DDDD-EEEEEEEEEEEE".
-                                    tracking_key = tracking_key.ToString.Substring(0, 8) & "-" & tracking_key.ToString.Substring(8, 4) & "-" & tracking_key.ToString.Substring(12, 4) & "-" & tracking_key.ToString.Substring(16, 4) & "-" & tracking_key.ToString.Substring(20, 12)
+                                    tracking_key = tracking_key.Substring(0, 8) & "-" & tracking_key.Substring(8, 4) & "-" & tracking_key.Substring(12, 4) & "-" & tracking_key.Substring(16, 4) & "-" & tracking_key.Substring(20, 12)
 
                                     carrier_name_var = "moova"
                                 Case Else
