@@ -7,7 +7,6 @@ Imports MerchantBLLWPF
 Public Class WarehouseValidaEmpacado
     Private Sub WarehouseValidaEmpacado_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim sqlCmb As New MySqlCommand
-        Dim dt As DataTable = New DataTable
         Dim dt4 As DataTable = New DataTable
 
         sqlCmb.CommandText = "SELECT '--Todos--' AS 'carrier_name' UNION SELECT 'me2' as 'carrier_name' UNION SELECT carrier_name FROM carrier WHERE active = 1 ORDER BY 1;"
@@ -30,7 +29,6 @@ Public Class WarehouseValidaEmpacado
     Private Sub TrackingNumberTXT_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TrackingNumberTXT.KeyPress
         Dim sale_order_id_var As String
         Dim tracking_key As String
-        Dim is_final As String
         Dim qty_tot_items As Integer
         Dim carrier_name_var As String
         Dim reference_order_number_var As String
@@ -48,9 +46,6 @@ Public Class WarehouseValidaEmpacado
         Dim sale2 As New MerchantBLLWPF.Modelos.clsConexion
         Dim sqlCmd As New MySqlCommand
         Dim dt As DataTable
-        Dim dt2 As DataTable
-        Dim dt3 As DataTable
-        Dim dt4 As DataTable
 
         Try
             ' The lookup runs only when Enter arrives; other keystrokes just build the text.
@@ -170,8 +165,6 @@ Public Class WarehouseValidaEmpacado
                                     End If
                             End Select
                         End If
-
-                        Dim IsKit As Boolean = False
 
                         ' Matches the key against either the header tracking_number or
                         ' shipping_id_number, and only detail lines added in the last 30 days. The
@@ -945,9 +938,6 @@ Public Class WarehouseValidaEmpacado
         Dim i, colCont As Integer
         Dim var_txtoutput As String = ""
         Dim header As Boolean = True
-        Dim useFormat As Boolean = False
-        Dim useQuotes As Boolean = False
-        Dim wChar As Char = ControlChars.Quote
         Dim chkCol As Integer = DataGridView4.Columns.Count - 1
 
         If header Then
@@ -997,12 +987,8 @@ Public Class WarehouseValidaEmpacado
     ''' alert date and by carrier.
     ''' </summary>
     Sub _SearEmpacados()
-        Dim SOiD, EstatusMerch, Estatus, Sku, delivery_state, paymentdate, akc, Country, CarrierIDCountry As String
-        Dim ordersNum As String
-        Dim ArrayCancelacion As String()
-        Dim count_rows, cant, cant1, piezas, i, original_stock, original_onOrder As Integer
+        Dim SOiD, EstatusMerch, Estatus, Sku, delivery_state, Country, CarrierIDCountry As String
         Dim SkuEtiqueta, SkuEAN, SkuItem As String
-        Dim sql As String
 
         Dim dt As DataTable
         Dim sqlCmd As New MySqlCommand
