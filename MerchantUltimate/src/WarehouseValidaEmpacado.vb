@@ -987,8 +987,8 @@ Public Class WarehouseValidaEmpacado
     ''' alert date and by carrier.
     ''' </summary>
     Sub _SearEmpacados()
-        Dim SOiD, EstatusMerch, Estatus, Sku, delivery_state, Country, CarrierIDCountry As String
-        Dim SkuEtiqueta, SkuEAN, SkuItem As String
+        Dim SOiD, EstatusMerch, Estatus, Sku, customer_name, shipment_provider, alert_tracking_number As String
+        Dim SkuEtiqueta, quantity, SkuItem As String
 
         Dim dt As DataTable
         Dim sqlCmd As New MySqlCommand
@@ -1158,17 +1158,17 @@ Public Class WarehouseValidaEmpacado
                 Sku = row.Item("product_id")
                 SkuEtiqueta = row.Item("seller_sku")
                 SkuItem = row.Item("product_name")
-                SkuEAN = row.Item("quantity")
-                delivery_state = row.Item("customer_name")
-                Country = row.Item("shipment_provider")
-                CarrierIDCountry = row.Item("tracking_number_alert")
+                quantity = row.Item("quantity")
+                customer_name = row.Item("customer_name")
+                shipment_provider = row.Item("shipment_provider")
+                alert_tracking_number = row.Item("tracking_number_alert")
 
                 ' The array order must match DataGridView4's columns: SOiD, EstatusMerchant,
                 ' EstatusCanal, Sku, SellerSku, Item, Cant, Plataforma, Paqueteria,
                 ' TrackingNumber. So the quantity lands in Cant, the customer name in Plataforma,
                 ' shipment_provider in Paqueteria and the alert's tracking number in
                 ' TrackingNumber.
-                Dim row1 As String() = {SOiD, EstatusMerch, Estatus, Sku, SkuEtiqueta, SkuItem, SkuEAN, delivery_state, Country, CarrierIDCountry}
+                Dim row1 As String() = {SOiD, EstatusMerch, Estatus, Sku, SkuEtiqueta, SkuItem, quantity, customer_name, shipment_provider, alert_tracking_number}
                 DataGridView4.Rows.Add(row1)
 
             Next
