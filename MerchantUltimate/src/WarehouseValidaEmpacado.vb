@@ -938,13 +938,13 @@ Public Class WarehouseValidaEmpacado
         Dim i, colCont As Integer
         Dim var_txtoutput As String = ""
         Dim header As Boolean = True
-        Dim chkCol As Integer = DataGridView4.Columns.Count - 1
+        Dim lastCol As Integer = DataGridView4.Columns.Count - 1
 
         If header Then
-            For i = 0 To chkCol
+            For i = 0 To lastCol
                 ' The header uses each column's Name rather than its HeaderText, with semicolons
                 ' removed.
-                var_txtoutput += Replace(DataGridView4.Columns(i).Name, divider, "") & IIf(i < chkCol, divider, "")
+                var_txtoutput += Replace(DataGridView4.Columns(i).Name, divider, "") & IIf(i < lastCol, divider, "")
             Next
 
             objWriter.WriteLine(var_txtoutput)
@@ -954,17 +954,17 @@ Public Class WarehouseValidaEmpacado
             ' The first cell is read as a Boolean; rows where it is False or empty are skipped.
             If DataGridView4.Rows(rows).Cells(0).Value Then
                 var_txtoutput = ""
-                For colCont = 0 To chkCol
+                For colCont = 0 To lastCol
                     ' Null or missing values are written as NA.
                     If IsDBNull(DataGridView4.Rows(rows).Cells(colCont).Value) = True Or IsNothing(DataGridView4.Rows(rows).Cells(colCont).Value) Then
-                        var_txtoutput += Replace("NA", divider, "") & IIf(colCont < chkCol, divider, "")
+                        var_txtoutput += Replace("NA", divider, "") & IIf(colCont < lastCol, divider, "")
                     Else
                         cellValue = DataGridView4.Rows(rows).Cells(colCont).Value.ToString
                         cellValue = cellValue.Replace(vbCr, "") 'para quitar el caracter
                         cellValue = cellValue.Replace(vbLf, "") 'para quitar el salto de línea
                         ' Semicolons are removed so a value cannot split into two fields; CR and
                         ' LF were removed above so each record stays on one line.
-                        var_txtoutput += Replace(cellValue, divider, "") & IIf(colCont < chkCol, divider, "")
+                        var_txtoutput += Replace(cellValue, divider, "") & IIf(colCont < lastCol, divider, "")
                     End If
                 Next
 
