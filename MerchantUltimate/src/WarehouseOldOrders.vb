@@ -37,9 +37,9 @@ Public Class WarehouseOldOrders
 
                 ' This test comes before the length checks, so a code containing "BTMKZ" is always
                 ' BigTicket whatever its length. Contains is case-sensitive.
-                If TrackingNumberTXT.Text.ToString.Contains("BTMKZ") Then
+                If TrackingNumberTXT.Text.Contains("BTMKZ") Then
                     Carrier = "BigTicket"
-                    TrackingNumber = TrackingNumberTXT.Text.ToString
+                    TrackingNumber = TrackingNumberTXT.Text
                 Else
 
                     ' Lengths not listed here, including 33, fall to Case Else.
@@ -124,7 +124,7 @@ Public Class WarehouseOldOrders
                             ' A 32-character code is split 8-4-4-4-12 with hyphens (8+4+4+4+12 =
                             ' 32), giving a 36-character value with four hyphens. That is the same
                             ' length the 36-character moova branch produces.
-                            TrackingNumber = TrackingNumber.ToString().Substring(0, 8) & "-" & TrackingNumber.ToString().Substring(8, 4) & "-" & TrackingNumber.ToString().Substring(12, 4) & "-" & TrackingNumber.ToString().Substring(16, 4) & "-" & TrackingNumber.ToString().Substring(20, 12)
+                            TrackingNumber = TrackingNumber.Substring(0, 8) & "-" & TrackingNumber.Substring(8, 4) & "-" & TrackingNumber.Substring(12, 4) & "-" & TrackingNumber.Substring(16, 4) & "-" & TrackingNumber.Substring(20, 12)
                             Carrier = "moova"
 
                         Case Else
@@ -335,7 +335,7 @@ Public Class WarehouseOldOrders
                         ' Stored as the string "False" because the array is String. The export
                         ' test converts it back to Boolean.
                         array(0) = False
-                        array(1) = TrackingNumber.ToString
+                        array(1) = TrackingNumber
                         array(2) = result.Tables(0).Rows(0).Item("sale_order_id").ToString
                         array(3) = result.Tables(0).Rows(0).Item("hours_delayed").ToString
                         array(4) = Carrier
@@ -382,7 +382,7 @@ Public Class WarehouseOldOrders
                         Dim array(11) As String
 
                         array(0) = False
-                        array(1) = TrackingNumber.ToString
+                        array(1) = TrackingNumber
                         array(2) = res.Tables(0).Rows(0).Item("sale_order_id").ToString
                         array(3) = res.Tables(0).Rows(0).Item("hours_delayed").ToString
                         array(4) = Carrier
