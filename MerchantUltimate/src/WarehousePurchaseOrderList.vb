@@ -380,11 +380,10 @@ Public Class WarehousePurchaseOrderList
     ''' Filters are appended after this text, so it must end without a WHERE clause.
     ''' </summary>
     Function ObtieneQuery() As String
-        Dim sqlQuery As String = ""
         ' The pod derived table sums detail lines once per order instead of once per selected row.
         ' total_tax_exc divides the tax-inclusive sum by 1.16, so 116.00 gives 100.00. pod1 adds
         ' up only lines whose status is 2 or 3.
-        sqlQuery = "SELECT
+        Return "SELECT
                 `a`.`purchase_order_id` AS `purchase_order_id`,
                 `b`.`company_name` AS `company_name`,
                 `c`.`status_name` AS `status_name`,
@@ -517,8 +516,6 @@ LEFT JOIN (
                                `x1`.`purchase_order_status_id` IN ( 2, 3 )
                 GROUP BY `x1`.`purchase_order_id`
                 ) as pod1 on (pod1.purchase_order_id = a.purchase_order_id)"
-
-        Return sqlQuery
     End Function
 
 
