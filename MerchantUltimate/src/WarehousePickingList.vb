@@ -425,18 +425,6 @@ Public Class WarehousePickingList
                 auxBatch = CStr(DataGridView1.CurrentRow.Cells("adittional_batch").Value)
             End If
 
-            Dim rowIndexTmp As Integer
-
-            If warehouse_id = 34 Then
-                rowIndexTmp = 398
-            ElseIf warehouse_id = 11 Then
-                rowIndexTmp = 4
-            ElseIf warehouse_id = 51 Then
-                rowIndexTmp = 430
-            Else
-                rowIndexTmp = 398
-            End If
-
             ' Uses the form's default instance, so each double-click refills and re-shows the same
             ' window.
             WarehousePickingDetail.MerchBatchTxt.Text = merchBatch
