@@ -51,7 +51,6 @@ Public Class WarehousePickingList
         Dim warehouse_id As Integer = CInt(WarehouseIdCB.SelectedValue.ToString())
         Dim searchFor As String = SearchTxt.Text
         Dim cont As Integer
-        Dim txtPickingsCsv As String
 
 
         DataGridView1.Columns.Clear()
@@ -89,8 +88,6 @@ Public Class WarehousePickingList
 	                            INNER JOIN warehouse as w on (w.warehouse_id = pl.warehouse_id)
 	                            INNER JOIN `user` as u on (u.user_id = pl.user_id)
                             WHERE 1=1 "
-
-        txtPickingsCsv = searchFor.Replace(",", "','")
 
         ' Search text of 3 characters or fewer is ignored, and the list comes back unfiltered by
         ' text. The text is matched as a substring of either batch column.
