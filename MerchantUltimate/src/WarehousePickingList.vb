@@ -38,7 +38,7 @@ Public Class WarehousePickingList
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
-        Dim mycn As DataSet
+        Dim dsBatches As DataSet
         ' Both dates are formatted as yyyy-MM-dd. In that format, comparing the strings gives the
         ' same order as comparing the dates, which the check further down relies on.
         Dim fechaInicial = System.Convert.ToDateTime(Me.DateTimePicker1.Text)
@@ -135,8 +135,8 @@ Public Class WarehousePickingList
 
         MyCmd.CommandText = MyCmd.CommandText + " ORDER BY pl.date_created DESC"
 
-        mycn = _GetDataSet(MyCmd, "ds_orderlist")
-        cont = mycn.Tables(0).Rows.Count
+        dsBatches = _GetDataSet(MyCmd, "ds_orderlist")
+        cont = dsBatches.Tables(0).Rows.Count
 
         ' When nothing is found the grid stays empty, because the columns were cleared above.
         If cont <= 0 Then 'not found
@@ -276,7 +276,7 @@ Public Class WarehousePickingList
 
             ' With AutoGenerateColumns off, only the columns whose DataPropertyName is set above
             ' show data.
-            DataGridView1.DataSource = mycn.Tables(0)
+            DataGridView1.DataSource = dsBatches.Tables(0)
             MDIParent1.MDIMessage_lbl.Text = "..."
 
         End If
