@@ -368,8 +368,7 @@ Public Class WarehouseWeeklyDemandExctractionsReport
         End If
 
         Dim timestamp As String = DateTime.Now.ToString("ddMMyyyy_Hmmss")
-        Dim timestamp2 As String = timestamp
-        Dim fileName As String = "extracciones_" & timestamp2 & ".csv"
+        Dim fileName As String = "extracciones_" & timestamp & ".csv"
         Dim filePath As String = exportPath & "\" & fileName
 
         Dim csvContent As String = String.Empty
@@ -402,8 +401,7 @@ Public Class WarehouseWeeklyDemandExctractionsReport
         Dim csvContent As String = String.Empty
 
         Dim timestamp As String = DateTime.Now.ToString("ddMMyyyy_Hmmss")
-        Dim timestamp2 As String = timestamp
-        Dim fileName As String = "extracciones_" & timestamp2 & ".csv"
+        Dim fileName As String = "extracciones_" & timestamp & ".csv"
         Dim filePath As String = exportPath & "\" & fileName
 
         Using sw As New StreamWriter(filePath)
