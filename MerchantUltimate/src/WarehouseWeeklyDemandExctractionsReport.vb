@@ -369,7 +369,6 @@ Public Class WarehouseWeeklyDemandExctractionsReport
 
         Dim timestamp As String = DateTime.Now.ToString("ddMMyyyy_Hmmss")
         Dim fileName As String = "extracciones_" & timestamp & ".csv"
-        Dim filePath As String = exportPath & "\" & fileName
 
         Dim csvContent As String = String.Empty
 
