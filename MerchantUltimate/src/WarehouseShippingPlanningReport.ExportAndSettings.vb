@@ -23,7 +23,6 @@ Partial Public Class WarehouseShippingPlanningReport
         If Not Directory.Exists(CSVFolder) Then
             Directory.CreateDirectory(CSVFolder)
         End If
-        Dim Letter As String = String.Empty
         Dim TodaysDate As DateTime = DateTime.Now
         ' Day, the current culture's abbreviated month name, and the four-digit year.
         Dim today = TodaysDate.ToString("ddMMMyyyy")
