@@ -26,8 +26,7 @@ Partial Public Class WarehouseShippingPlanningReport
         Dim TodaysDate As DateTime = DateTime.Now
         ' Day, the current culture's abbreviated month name, and the four-digit year.
         Dim today = TodaysDate.ToString("ddMMMyyyy")
-        Dim stringInstance = today
-        Dim SKUCSVFileName As String = "planenvio_" & stringInstance & "_" & Fulfillment & ".csv"
+        Dim SKUCSVFileName As String = "planenvio_" & today & "_" & Fulfillment & ".csv"
         Dim SKUCSVFile As String = CSVFolder + "\" + SKUCSVFileName
 
         ' The name repeats for the same day and fulfillment, so a second export that day replaces
