@@ -100,11 +100,9 @@ Public Class WarehousePickingValidationDetail
         ' exports of one batch in the same second leave only the later one.
         _currntdate = _now.ToString("ddMMyyyyHHmmss")
 
-        Dim _rndnum As String = _currntdate
-
         ' The batch text becomes part of the file name, so it may only hold characters valid in a
         ' Windows file name.
-        Dim _NewFileNameTXT As String = "validacionpiking_" & _BatchMerch & "_" & _rndnum & ".csv"
+        Dim _NewFileNameTXT As String = "validacionpiking_" & _BatchMerch & "_" & _currntdate & ".csv"
 
         Dim _FinalPath As String = _Folder & "\" & _NewFileNameTXT
 
