@@ -91,7 +91,6 @@ Public Class WarehousePickingValidationDetail
         End If
 
         Dim _BatchMerch = BatchMerchTxt.Text
-        Dim _BatchCW = String.Empty
 
         Dim _now As DateTime
         _now = DateTime.Now
