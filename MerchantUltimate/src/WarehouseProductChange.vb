@@ -38,8 +38,7 @@ Public Class WarehouseProductChange
         cmd.CommandText = "SELECT ifnull(sum(quantity),0) AS stock FROM product_location WHERE product_id= @product_id AND location_id = @location_id;"
         cmd.Parameters.AddWithValue("@product_id", product_id)
         cmd.Parameters.AddWithValue("@location_id", location_id)
-        Dim stock As Integer = CInt(_execScalar(cmd))
-        Return stock
+        Return CInt(_execScalar(cmd))
     End Function
     Private Sub _LastAvgCPP(product_id As Object)
         Dim cmd As New MySqlCommand
