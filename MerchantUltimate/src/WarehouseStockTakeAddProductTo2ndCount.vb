@@ -80,8 +80,6 @@ Public Class WarehouseStockTakeAddProductTo2ndCount
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        Dim myCommand As New MySqlCommand
-        Dim _StockTake As String = StockTakeLbl.Text
         ' These cell names are the column names set in _Search, so they must stay in step with
         ' them.
         Dim _SKU As String = CStr(DataGridView1.CurrentRow.Cells("product_id").Value)
