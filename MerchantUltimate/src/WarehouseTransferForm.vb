@@ -807,17 +807,17 @@ Public Class WarehouseTransferForm
                 Dim hoja As Byte = excel.VerificaExcel(op.FileName)
                 If hoja > 1 Then hoja = InputBox("Este archivo tiene mas de una hoja. Seleccione la hoja que desea importar.", "Archivo con varias hojas", 1)
 
-                Dim dgv As New DataTable
-                dgv = excel.ExcelADatatableTransferencias(op.FileName, hoja)
+                Dim dtExcel As New DataTable
+                dtExcel = excel.ExcelADatatableTransferencias(op.FileName, hoja)
                 Dim li_cuenta_ As Integer = 0
                 Dim li_pgb_cuenta_ As Integer = 0
 
 
                 ' Nothing means the sheet could not be read as a transfer table.
-                If Not IsNothing(dgv) Then
-                    li_cuenta_ = dgv.Rows.Count
+                If Not IsNothing(dtExcel) Then
+                    li_cuenta_ = dtExcel.Rows.Count
 
-                    For Each r As DataRow In dgv.Rows
+                    For Each r As DataRow In dtExcel.Rows
                         pgbtransferencias.Maximum = li_cuenta_
                         pgbtransferencias.Visible = True
                         li_pgb_cuenta_ += 1
