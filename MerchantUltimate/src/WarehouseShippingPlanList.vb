@@ -85,7 +85,7 @@ Public Class WarehouseShippingPlanList
                             GROUP BY x.shipment_id
                             ) as items on items.shipment_id = sph.shipment_id WHERE 1=1 "
 
-        Dim search_ma As String = ""
+        Dim idPlaceholders As String = ""
 
         ' Only text longer than 3 characters filters; shorter or empty text lists every plan.
         ' Comma-separated IDs each get their own parameter; for example, "A,B" becomes
@@ -93,12 +93,12 @@ Public Class WarehouseShippingPlanList
         If Len(search) > 3 Then
             Dim searchParts() As String = search.Split(","c)
             For p = 0 To searchParts.Length - 1
-                If p > 0 Then search_ma &= ","
-                search_ma &= "@sid" & p
+                If p > 0 Then idPlaceholders &= ","
+                idPlaceholders &= "@sid" & p
                 cmd.Parameters.AddWithValue("@sid" & p, searchParts(p).Trim())
             Next
-            cmd.CommandText += " AND (sph.shipment_id IN (" & search_ma & ")) "
-            cmd.CommandText += " OR (sph.shipment_id IN (" & search_ma & ")) "
+            cmd.CommandText += " AND (sph.shipment_id IN (" & idPlaceholders & ")) "
+            cmd.CommandText += " OR (sph.shipment_id IN (" & idPlaceholders & ")) "
         End If
 
         ' The ordering must be appended after any filter, because ORDER BY has to close the
