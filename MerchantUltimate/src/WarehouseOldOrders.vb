@@ -450,7 +450,7 @@ Public Class WarehouseOldOrders
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim FechaRecepcion As Date = Date.Now
+        Dim FechaExportacion As Date = Date.Now
         Dim Ruta As String = "C:\MerchantExport"
 
         If Not Directory.Exists(Ruta) Then
@@ -458,7 +458,7 @@ Public Class WarehouseOldOrders
         End If
         ' The name is the date and time down to the second, padded, e.g. 3 May 2024 10:07:09 gives
         ' "delayed_20240503100709.txt". CreateText overwrites an existing file of that name.
-        Dim Archivo As StreamWriter = File.CreateText(Ruta & "\delayed_" & FechaRecepcion.ToString("yyyyMMddHHmmss") & ".txt")
+        Dim Archivo As StreamWriter = File.CreateText(Ruta & "\delayed_" & FechaExportacion.ToString("yyyyMMddHHmmss") & ".txt")
         Dim Column As Integer
 
         Dim Delimitador As String = ";"
