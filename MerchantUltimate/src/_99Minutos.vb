@@ -79,7 +79,6 @@ Public Class _99Minutos
     End Sub
 
 
-    'Hecho
     Private Sub Login()
         Try
             'Variables
@@ -107,7 +106,6 @@ Public Class _99Minutos
         End Try
     End Sub
 
-    'Hecho
     Public Function QuoteList() As List(Of String()) Implements IGeneralCarrier.QuoteList
         Dim quotes = New List(Of String())
 
@@ -151,7 +149,6 @@ Public Class _99Minutos
         End Try
     End Function
 
-    'Hecho
     Private Sub GenerateRequestRates()
         Try
 
@@ -177,7 +174,6 @@ Public Class _99Minutos
 
     End Sub
 
-    'Hecho
     Private Function SendRequestRates() As ResponseRates
         Dim jsonRsp = New JObject()
 
@@ -219,7 +215,6 @@ Public Class _99Minutos
         End Try
     End Function
 
-    'Hecho
     Public Function CreateLabel() As Boolean Implements IGeneralCarrier.CreateLabel
 
         Try
@@ -346,7 +341,6 @@ Public Class _99Minutos
 
     End Function
 
-    'Hecho
     Public Sub GenerateRequestShipment()
         Try
             ' Volumetric weight is length × width × height / 5000, then scaled by 1000 and rounded
@@ -420,7 +414,6 @@ Public Class _99Minutos
 
     End Sub
 
-    'Hecho
     Public Function SendRequestShipment() As ResponseShipment
         Try
 
@@ -453,7 +446,6 @@ Public Class _99Minutos
         End Try
     End Function
 
-    'Hecho
     Public Function SendRequestLabel(ByVal trackingNumber As String) As ResponseDownloadLabel
         Try
 
@@ -496,7 +488,6 @@ Public Class _99Minutos
         End Try
     End Function
 
-    'Hecho
     Public Sub GenerateRequestCartaPorte(ByVal trackingNumber As String)
         Try
             ' The weight is scaled by 1000, e.g. 2.5 becomes 2500, and matched against the same
@@ -606,7 +597,6 @@ Public Class _99Minutos
         End Try
     End Sub
 
-    'Hecho
     Public Function GenerateRatesRequest(quoteData As Dictionary(Of String, String)) As Quote99MinByZipRequest
         Try
 
@@ -734,7 +724,6 @@ Public Class _99Minutos
 
     End Function
 
-    'Hecho
     Function Status(status_description)
         Try
             ' Codes are matched as strings, so "4.05" and "4.1" are separate cases and any code
