@@ -11,9 +11,8 @@ Public Class WarehouseStockTakeMultiBoxSelector
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim BoxQuantitySelect As String = CStr(BoxQuantitySelectorCB.SelectedItem)
         ' The choice goes back through the default instance of the stock-count form.
-        My.Forms.WarehouseStockTake.BoxQuantitySelectedLbl.Text = BoxQuantitySelect
+        My.Forms.WarehouseStockTake.BoxQuantitySelectedLbl.Text = CStr(BoxQuantitySelectorCB.SelectedItem)
         Dispose()
     End Sub
 End Class
