@@ -15,10 +15,9 @@ Public Class WarehouseOperadorEnRuta
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If OperadorIdCB.SelectedValue Is Nothing Then Exit Sub
-        Dim str_operador_id As String = OperadorIdCB.SelectedValue.ToString()
         ' The choice must be stored on WarehousePurchaseOrderList before Dispose closes this
         ' dialog; CInt expects a numeric operador_id.
-        WarehousePurchaseOrderList.operator_id = CInt(str_operador_id)
+        WarehousePurchaseOrderList.operator_id = CInt(OperadorIdCB.SelectedValue.ToString())
         Me.Dispose()
 
     End Sub
