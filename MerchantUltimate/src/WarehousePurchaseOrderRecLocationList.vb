@@ -16,11 +16,9 @@ Public Class WarehousePurchaseOrderRecLocationList
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim location As String
         ' SelectedValue holds location_id because ValueMember is set on load.
         If WarehouseIdCB.SelectedValue Is Nothing Then Exit Sub
-        location = WarehouseIdCB.SelectedValue.ToString()
-        WarehousePurchaseOrderForm.location_id = CInt(location)
+        WarehousePurchaseOrderForm.location_id = CInt(WarehouseIdCB.SelectedValue.ToString())
         Me.Dispose()
 
 
