@@ -259,9 +259,6 @@ Public Class _99Minutos
                 ' stored.
                 Dim base64Label As String = jsonRspLabel.Pdf.Replace("b'", "")
                 base64Label = base64Label.Replace("'", "")
-                Dim trackId As String = jsonRspShip.Message(0).Reason.Trackingid
-                Dim clienId As String = jsonRspShip.Message(0).Reason.Clienid
-                Dim created As DateTimeOffset = jsonRspShip.Message(0).Reason.Created
 
                 ' Cost per guide is the quoted total split over every guide the order produces.
                 ' Example: AmountQuote 300 with Guides 3 gives 100; with 2 multipack items and
