@@ -37,8 +37,6 @@ Public Class _99Minutos
 
     Dim _addressFrom As String
     Dim _addressTo As String
-    Dim _numberOrigin As String
-    Dim _numberTo As String
 
     ''' <summary>
     ''' Volumetric weight in scaled units, set by GenerateRequestShipment and used only to pick the
