@@ -15,7 +15,6 @@ Public Class WarehouseListPalletsCancelled
 
     Dim check As Boolean
     Dim todos As Boolean
-    Dim cn As New clsConexion
     Dim fechaini As Date
     Dim fechafin As Date
     Dim id_almacen As Integer = 0
