@@ -333,11 +333,11 @@ Public Class WarehouseWeeklyDemandExctractionsReport
         Dim _Refresh As String = ModelZoho._RefreshZohoToken()
 
         Dim _Command As New MySqlCommand
-        Dim RowCount = DataGridView1.Rows.Count - 1
+        Dim LastRowIndex = DataGridView1.Rows.Count - 1
         Dim Container, Pedimento, Reference As String
         Dim Product_id, CantExt, UserID As Integer
 
-        For i As Integer = 0 To RowCount Step 1
+        For i As Integer = 0 To LastRowIndex Step 1
             If CBool(DataGridView1.Rows(i).Cells("chk").Value) Then
                 Container = Convert.ToString(DataGridView1.Rows(i).Cells("location_name").Value)
                 Pedimento = Convert.ToString(DataGridView1.Rows(i).Cells("pedimento").Value)
@@ -434,17 +434,17 @@ Public Class WarehouseWeeklyDemandExctractionsReport
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Dim RowCount = DataGridView1.Rows.Count - 1
+        Dim LastRowIndex = DataGridView1.Rows.Count - 1
 
-        For i As Integer = 0 To RowCount Step 1
+        For i As Integer = 0 To LastRowIndex Step 1
             DataGridView1.Rows(i).Cells("chk").Value = True
         Next
     End Sub
 
     Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        Dim RowCount = DataGridView1.Rows.Count - 1
+        Dim LastRowIndex = DataGridView1.Rows.Count - 1
 
-        For i As Integer = 0 To RowCount Step 1
+        For i As Integer = 0 To LastRowIndex Step 1
             DataGridView1.Rows(i).Cells("chk").Value = False
         Next
     End Sub
