@@ -191,14 +191,14 @@ Public Class WarehouseWeeklyDemandExctractionsReport
             Chk.Name = "chk"
             DataGridView1.Columns.Insert(0, Chk)
 
-            Dim _DataGridColumn12 As DataGridViewTextBoxColumn
-            _DataGridColumn12 = DataGridView1.Columns(1)
-            _DataGridColumn12.Name = "product_id"
-            _DataGridColumn12.HeaderText = "Sku"
-            _DataGridColumn12.DataPropertyName = "product_id"
-            _DataGridColumn12.AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
-            _DataGridColumn12.ReadOnly = True
-            _DataGridColumn12.Visible = True
+            Dim _DataGridColumn1 As DataGridViewTextBoxColumn
+            _DataGridColumn1 = DataGridView1.Columns(1)
+            _DataGridColumn1.Name = "product_id"
+            _DataGridColumn1.HeaderText = "Sku"
+            _DataGridColumn1.DataPropertyName = "product_id"
+            _DataGridColumn1.AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
+            _DataGridColumn1.ReadOnly = True
+            _DataGridColumn1.Visible = True
 
 
             Dim _DataGridColumn As DataGridViewTextBoxColumn
