@@ -1,4 +1,4 @@
-' The carrier clients of the first commit against the stand-in server, with CarrierTests'
+' AMPM, Sendex, T1Envios, Fedex and Estafeta against the stand-in server, with CarrierTests'
 ' helpers: AMPM, Sendex and T1Envios through their classes as ShippmentReturnList uses them (quote,
 ' then the chosen row's label) and the guide's status as the shipment monitor reads it
 ' (TemplatePaqueteras); ShippmentQuoteSKU's quote by zip code (ModelFedex, ModelSrEnvios, 99 Minutos,
