@@ -497,7 +497,7 @@ Partial Public Class SaleOrderDetailForm
     Private Sub ShipperZipCodeTxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ShipperZipCodeTxt.KeyPress
 
         ' The lookup runs only on Enter (character 13), not on every keystroke.
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = Convert.ToChar(Keys.Enter) Then
 
             Try
 

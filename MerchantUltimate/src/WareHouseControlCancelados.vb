@@ -673,7 +673,7 @@ Public Class WareHouseControlCancelados
         Dim val_cart As Integer = 0
         Dim val_multi As Integer = 0
         Try
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = Convert.ToChar(Keys.Enter) Then
                 ' Same label-word filter as the tracking box: the scan is dropped silently.
                 If ItemTxt.Text.IndexOf("Peso", StringComparison.CurrentCultureIgnoreCase) >= 0 OrElse
              ItemTxt.Text.IndexOf("Zona", StringComparison.CurrentCultureIgnoreCase) >= 0 OrElse

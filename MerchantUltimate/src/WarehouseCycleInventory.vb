@@ -70,7 +70,7 @@ Public Class WarehouseCycleInventory
     End Sub
     Private Sub SearchCodeBarTxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SearchCodeBarTxt.KeyPress
         Try
-            If e.KeyChar = Convert.ToChar(13) Then
+            If e.KeyChar = Convert.ToChar(Keys.Enter) Then
                 Dim SQLCommand2 As New MySqlCommand
                 Dim location_name As String = LocationTXT.Text
                 Dim input_sku As String = SearchCodeBarTxt.Text
@@ -345,7 +345,7 @@ Public Class WarehouseCycleInventory
     End Sub
     Private Sub LocationTXT_KeyPress(sender As Object, e As KeyPressEventArgs) Handles LocationTXT.KeyPress
         Try
-            If e.KeyChar = Convert.ToChar(13) Then
+            If e.KeyChar = Convert.ToChar(Keys.Enter) Then
                 Dim warehouse_id As Integer = LocationIdCB.SelectedValue.ToString
                 If warehouse_id = "0" Then
                     MsgBox("Antes de escanear, debe seleccionar el almacen")

@@ -143,7 +143,7 @@ Public Class WarehouseCycleInventoryDetail
 
             ' Character 13 is Enter. Clearing the box afterwards lets the next scan start from an
             ' empty field.
-            If (e.KeyChar = Convert.ToChar(13)) Then
+            If (e.KeyChar = Convert.ToChar(Keys.Enter)) Then
                 Call _SearchInGrid(Me.SearchCodeBarTxt.Text)
 
                 Me.SearchCodeBarTxt.Text = ""
