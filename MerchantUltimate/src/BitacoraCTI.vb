@@ -496,8 +496,8 @@ Public Class BitacoraCTI
                         ' CR and LF are stripped here and ';' on the next step, so each row stays
                         ' on one line with 28 fields. For example, "a;b" followed by CR LF and "c"
                         ' becomes "abc".
-                        tratamientotexto_1 = tratamientotexto_1.Replace(Chr(13), "")
-                        tratamientotexto_1 = tratamientotexto_1.Replace(Chr(10), "")
+                        tratamientotexto_1 = tratamientotexto_1.Replace(vbCr, "")
+                        tratamientotexto_1 = tratamientotexto_1.Replace(vbLf, "")
 
                         cadena_a_almacenar = cadena_a_almacenar + ((Replace(tratamientotexto_1, separador, "")) & IIf(columna < ultimo_indice, separador, ""))
 

@@ -603,8 +603,8 @@ Public Class BitacoraVentasBalance
                             line = line + Replace("NA", delimiter, "") + IIf((item_col < lastColumn), delimiter, "")
                         Else
                             val = DataGridView1.Rows(item).Cells(item_col).Value.ToString()
-                            val = val.Replace(Chr(13), "")
-                            val = val.Replace(Chr(10), "")
+                            val = val.Replace(vbCr, "")
+                            val = val.Replace(vbLf, "")
                             line = line + Replace(val, delimiter, "") + IIf((item_col < lastColumn), delimiter, "")
                         End If
                     End If
