@@ -433,7 +433,7 @@ Public Class WarehouseValidaEmpacado
                                     Throw New System.Exception("Pedido Cancelado Merch")
                                 End If
 
-                                If status_sod_id = 7 Then
+                                If status_sod_id = SaleOrderDetailStatus.Printed Then
                                     My.Computer.Audio.Play(My.Resources.SmokeAlarm, AudioPlayMode.Background)
                                     ErrorLbl.Text = "Pedido sin Empacar"
                                     TrackingNumberTXT.Text = ""
@@ -542,7 +542,7 @@ Public Class WarehouseValidaEmpacado
                                 Throw New System.Exception("Pedido Cancelado")
                             End If
 
-                            If status_sod_id = 7 Then
+                            If status_sod_id = SaleOrderDetailStatus.Printed Then
                                 My.Computer.Audio.Play(My.Resources.SmokeAlarm, AudioPlayMode.Background)
                                 ErrorLbl.Text = "Pedido sin Empacar"
                                 TrackingNumberTXT.Text = ""
