@@ -216,12 +216,11 @@ Public Class ProductStockUpdateCSVfrm
             Exit Sub
         End If
 
-        ' The result is compared with DialogResult values: 6 is Yes and 7 is No.
         _response = RadMessageBox.Show("¿Esta a punto de hacer un cambio masivo de Stock, desea continuar?", "Aviso", MessageBoxButtons.YesNo, RadMessageIcon.Question)
 
-        If _response = 7 Then Exit Sub
+        If _response = DialogResult.No Then Exit Sub
 
-        If _response = 6 Then
+        If _response = DialogResult.Yes Then
             Dim _item_product_id As Integer
             Dim _quantity As Integer
             Dim _queryf As New MySqlCommand
