@@ -117,8 +117,7 @@ namespace MerchantBLLWPF.Modelos
 
         /// <summary>
         /// Receiver and sender addresses use separate types. The receiver one also carries a name,
-        /// phone and delivery preference, and the two declare latitude and longitude with different
-        /// numeric types.
+        /// phone and delivery preference.
         /// </summary>
         [JsonProperty("receiver_address")]
         public ErAddress ReceiverAddress { get; set; }
@@ -274,12 +273,8 @@ namespace MerchantBLLWPF.Modelos
         [JsonProperty("geolocation_type")]
         public string GeolocationType { get; set; }
 
-        /// <summary>
-        /// Declared long, so the payload must give whole numbers here for deserialization to
-        /// succeed.
-        /// </summary>
         [JsonProperty("latitude")]
-        public long Latitude { get; set; }
+        public decimal Latitude { get; set; }
 
         [JsonProperty("municipality")]
         public City Municipality { get; set; }
@@ -318,7 +313,7 @@ namespace MerchantBLLWPF.Modelos
         public object GeolocationLastUpdated { get; set; }
 
         [JsonProperty("longitude")]
-        public long Longitude { get; set; }
+        public decimal Longitude { get; set; }
     }
 
     /// <summary>

@@ -120,4 +120,12 @@ Public Class MarketplaceClientsTests
         Assert.Equal("Base64 corrupto, error de API", Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows(0).Cells(2).Value)
     End Sub
 
+    ' A Mercado Libre shipment's sender address keeps its fractional coordinates.
+    <Fact>
+    Public Sub MercadoLibreShipmentKeepsTheSenderCoordinates()
+        Dim shipment = Newtonsoft.Json.JsonConvert.DeserializeObject(Of MerchantBLLWPF.Modelos.clsShipmentMercadoLibre)("{""sender_address"":{""latitude"":19.4326,""longitude"":-99.1332}}")
+        Assert.Equal(19.4326D, shipment.SenderAddress.Latitude)
+        Assert.Equal(-99.1332D, shipment.SenderAddress.Longitude)
+    End Sub
+
 End Class
