@@ -101,6 +101,7 @@ namespace MerchantBLLWPF.Modelos
         {
             clsConexion ocon = new clsConexion();
             int Count = get.fulfillment_orders.Count;
+            bool posted = false;
             try
             {
                 for (int i = 0; i < Count; i++)
@@ -153,14 +154,15 @@ namespace MerchantBLLWPF.Modelos
                         if (response.StatusCode.ToString() == "Created")
                         {
                             // Continues with the remaining line items.
+                            posted = true;
                         }
                         else
                         {
-                            return true;
+                            return false;
                         }
                     }
                 }
-                return false;
+                return posted;
             }
             catch (Exception)
             {

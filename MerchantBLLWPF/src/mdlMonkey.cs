@@ -135,6 +135,7 @@ namespace MerchantBLLWPF.Modelos
         {
             clsConexion con = new clsConexion();
             int count = get.fulfillment_orders.Count;
+            bool posted = false;
             try
             {
                 //For each to get the array childs
@@ -176,17 +177,18 @@ namespace MerchantBLLWPF.Modelos
                         if (response.StatusCode.ToString() == "Created")
                         {
                             // Continues with the remaining line items.
+                            posted = true;
 
                         }
                         else
                         {
-                            return true;
+                            return false;
                         }
                     }
 
                 }
-                // Also reached when every line item was posted.
-                return false;
+                // False when there are no fulfillment orders or no line items.
+                return posted;
             }
             catch (Exception ex)
             {

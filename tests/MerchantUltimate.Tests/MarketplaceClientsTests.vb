@@ -120,6 +120,23 @@ Public Class MarketplaceClientsTests
         Assert.Equal("Base64 corrupto, error de API", Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows(0).Cells(2).Value)
     End Sub
 
+    ' The Shopify stores' PostFull: every fulfillment order given is posted with the tracking
+    ' number (the store answers 201 Created) and that is success; a post the store refuses is not.
+    <Fact>
+    Public Sub ShopifyFulfillmentIsPostedForEachFulfillmentOrder()
+        Dim monkey As New MerchantBLLWPF.Modelos.mdlMonkey
+        Dim fo As MerchantBLLWPF.Modelos.GetOrdersFul = monkey.GetOrdersFul(CStr(n))
+        fo.fulfillment_orders.AddRange(monkey.GetOrdersFul(CStr(n + 1)).fulfillment_orders)
+        Assert.True(monkey.PostFull(fo, "T" & n, "1", ""))
+        Assert.False(monkey.PostFull(monkey.GetOrdersFul(CStr(n + 1)), "T" & n, "1", ""))
+
+        Dim dordevio As New MerchantBLLWPF.Modelos.mdlDordevio
+        fo = dordevio.GetOrdersFul(CStr(n))
+        fo.fulfillment_orders.AddRange(dordevio.GetOrdersFul(CStr(n + 1)).fulfillment_orders)
+        Assert.True(dordevio.PostFull(fo, "T" & n, "1", ""))
+        Assert.False(dordevio.PostFull(dordevio.GetOrdersFul(CStr(n + 1)), "T" & n, "1", ""))
+    End Sub
+
     ' A Mercado Libre shipment's sender address keeps its fractional coordinates.
     <Fact>
     Public Sub MercadoLibreShipmentKeepsTheSenderCoordinates()
