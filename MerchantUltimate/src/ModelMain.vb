@@ -288,11 +288,12 @@ Module ModelMain
                 End Using
 
                 If Not String.IsNullOrEmpty(base64) Then
-                    ' If no pattern matched, namefile holds the last, empty collection rather than
-                    ' Nothing, so namefile(0) throws and the whole call ends in the Catch. A
-                    ' tracking number that repeats within one input also throws here, because
-                    ' Dictionary.Add rejects duplicate keys.
-                    savedZpl.Add(If(namefile Is Nothing, "", namefile(0).Groups(1).Value), base64)
+                    ' A label that no pattern matched has no tracking number and is left out, and a
+                    ' tracking number that repeats within one input keeps its first label; the other
+                    ' labels are still returned.
+                    If namefile.Count > 0 AndAlso Not savedZpl.ContainsKey(namefile(0).Groups(1).Value) Then
+                        savedZpl.Add(namefile(0).Groups(1).Value, base64)
+                    End If
                 Else
                     ' A single empty render discards every label already converted and returns
                     ' Nothing.

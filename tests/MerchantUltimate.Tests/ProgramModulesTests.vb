@@ -257,4 +257,14 @@ Public Class ProgramModulesTests
         Assert.Equal(token, Sql("SELECT value FROM m_configuration WHERE name = 'TOKEN-REFRESH-ZOHO'"))
     End Sub
 
+    ' AMPM's ZPL labels, one PDF per tracking number: a piece without one and a tracking number sent
+    ' twice leave the other labels.
+    <Fact>
+    Public Sub ZplLabelsPastOneWithoutOrWithARepeatedTrackingNumberAreKept()
+        Dim zpl As String = "^XA^FO50,50^FD990000000011^FS^XZ ^XA^FO50,50^FDCaja 2^FS^XZ ^XA^FO50,50^FD990000000012^FS^XZ ^XA^FO50,50^FD990000000012^FS^XZ"
+        Using boxes As New Dialogs("OK")
+            Assert.Equal({"990000000011", "990000000012"}, ModelMain._SplitZplNConvertBase64(zpl).Keys.ToArray())
+        End Using
+    End Sub
+
 End Class
