@@ -536,9 +536,10 @@ Module ModelStock
         ElseIf move_type = 4 Then
             'ADJUST EXISTENCES
             queryDataset3.CommandText = "UPDATE product SET qty_onhand = @qty_onhand WHERE product_id = @product_id"
+            queryDataset3.Parameters.AddWithValue("@qty_onhand", quantity)
             source_location_id = 1
             destination_location_id = 1
-            queryDataset4.CommandText = "UPDATE product_location SET quantity =  " & quantity & " WHERE product_id = " & product_id & " AND location_id = " & queryDataset4.CommandText = "UPDATE product_location SET quantity = (quantity - " & quantity & ") WHERE product_id = " & product_id & " AND location_id = " & source_location_id
+            queryDataset4.CommandText = "UPDATE product_location SET quantity =  " & quantity & " WHERE product_id = " & product_id & " AND location_id = " & source_location_id
         ElseIf move_type = 5 Then
             'INSERT STOCK
             queryDataset3.CommandText = "UPDATE product SET qty_onhand = (qty_onhand + @quantity) WHERE product_id = @product_id"
