@@ -7,10 +7,10 @@ Imports System.Web
 Module ModelElektra
 
     ''' <summary>
-    ''' Reports nothing back: every error is caught here, so the caller cannot tell whether the
-    ''' marketplace accepted the call.
+    ''' Returns True when the marketplace accepted the call, and False on any error (a network
+    ''' error or an HTTP error status), which is caught here.
     ''' </summary>
-    Sub _EK_starthandling(ByVal reference_order_number As String, ByVal token As String)
+    Function _EK_starthandling(ByVal reference_order_number As String, ByVal token As String) As Boolean
 
         Dim myCmd As New MySqlCommand
         myCmd.CommandText = "SELECT value FROM m_configuration WHERE name = 'ENDPOINT_EK_ORDERS';"
@@ -36,13 +36,14 @@ Module ModelElektra
                     Dim data As String = stReader.ReadToEnd
                 End Using
             End Using
+            Return True
 
 
         Catch ex As Exception
-
+            Return False
         End Try
 
 
-    End Sub
+    End Function
 
 End Module

@@ -276,4 +276,12 @@ Public Class ProgramModulesTests
         Assert.Equal("7|7", Sql("SELECT CONCAT(p.qty_onhand, '|', l.quantity) FROM product p JOIN product_location l ON l.product_id = p.product_id AND l.location_id = 1 WHERE p.product_id = @p0", so))
     End Sub
 
+    ' Elektra's start-handling says whether the store took it: an order already in handling is refused.
+    <Fact>
+    Public Sub ElektraStartHandlingTellsWhetherTheStoreTookIt()
+        Dim token As String = New MerchantBLLWPF.Modelos.mdlElektra().Login()
+        Assert.True(ModelElektra._EK_starthandling("EK" & so, token))
+        Assert.False(ModelElektra._EK_starthandling("EK" & so, token))
+    End Sub
+
 End Class
