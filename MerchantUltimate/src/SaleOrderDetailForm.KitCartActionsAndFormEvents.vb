@@ -71,11 +71,12 @@ Partial Public Class SaleOrderDetailForm
             Dim stockmvttype As Integer = 1
             Dim employeIdInt As Integer = 31 'Id 31 equivale al GATEWAY de API
 
-            ' Every checked row makes the same call, using the form's ProductIdTXT and QuantityTxt
-            ' rather than values from that row. With 3 checked rows and quantity 2, three stock
-            ' movements of 2 units each are written for one product.
+            ' Every checked row moves its own component: the product and the quantity (per-kit
+            ' quantity times QuantityTxt) that _loadKitItems put in that row.
             For Row As Integer = 0 To DataGridViewKit.Rows.Count - 1
                 If CBool(DataGridViewKit.Rows(Row).Cells.Item("chk_kit").Value) Then
+                    ProductIdStr = DataGridViewKit.Rows(Row).Cells.Item("kit_product_id").Value
+                    QuantityInt = DataGridViewKit.Rows(Row).Cells.Item("kit_quantity").Value
                     ModelStock._ProductStockUpdate(ProductIdStr, QuantityInt, 6, SaleOrderId, "Kit OnHold:" & SaleOrderId, stockmvttype, employeIdInt)
                 End If
             Next
@@ -101,6 +102,8 @@ Partial Public Class SaleOrderDetailForm
 
             For Row As Integer = 0 To DataGridViewKit.Rows.Count - 1
                 If CBool(DataGridViewKit.Rows(Row).Cells.Item("chk_kit").Value) Then
+                    ProductIdStr = DataGridViewKit.Rows(Row).Cells.Item("kit_product_id").Value
+                    QuantityInt = DataGridViewKit.Rows(Row).Cells.Item("kit_quantity").Value
                     ModelStock._ProductStockUpdate(ProductIdStr, QuantityInt, 6, SaleOrderId, "Kit OnHold:" & SaleOrderId, stockmvttype, employeIdInt)
                 End If
             Next

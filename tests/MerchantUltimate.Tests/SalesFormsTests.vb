@@ -401,6 +401,32 @@ Public Class SalesFormsTests
         Assert.Equal("Calle 1 100 Centro, CP.80000|Poniente 140 No. 600, CP.02300|xs", Sql("SELECT CONCAT_WS('|', JSON_VALUE(request_str, '$.origin.address'), JSON_VALUE(request_str, '$.destination.address'), JSON_VALUE(request_str, '$.items[0].size')) FROM pcg_carta_porte WHERE sale_order_id = @p0", n))
     End Sub
 
+    ' SaleOrderDetailForm kit tab, OnHold with both components of kit 1005 checked (2 kits): each
+    ' component goes on hold, with its own quantity.
+    <Fact>
+    Public Sub KitOnHoldHoldsEachCheckedComponent()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id) VALUES (@p0, 27, 1)", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, quantity) VALUES (@p0, @p0, 1005, 2)", n)
+        LogIn()
+        Dim form As New Global.MerchantUltimate.SaleOrderDetailForm
+        form.SaleOrderIdTxt.Text = n
+        form.SaleOrderDetailIdLBL.Text = n
+        form.CustomerIdLBL.Text = 27
+        form.ProductIdTXT.Text = 1005
+        form.QuantityTxt.Text = "2"
+        form.isKitLBL.Text = 1
+        Using New Dialogs("Yes", "OK")
+            form.Show()
+            For Each row As DataGridViewRow In form.DataGridViewKit.Rows
+                row.Cells("chk_kit").Value = True
+            Next
+            form.ActionSaleDetailCB.SelectedIndex = form.ActionSaleDetailCB.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.Text = "OnHold")
+            Raise(form, "Button5_Click", form.BtnAsignarKit, EventArgs.Empty)
+            form.Close()
+        End Using
+        Assert.Equal("1001:2,1002:2", Sql("SELECT GROUP_CONCAT(CONCAT(product_id, ':', quantity) ORDER BY product_id) FROM stock_move WHERE source = @p0 AND quantity > 0", n))
+    End Sub
+
     ' Cotizar marks the cheapest quote of the warranty and the return label dialogs
     ' (_getCheaper): a quote that costs nothing, listed first, is the cheapest.
     <Fact>
