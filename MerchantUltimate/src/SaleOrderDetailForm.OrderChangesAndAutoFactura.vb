@@ -369,7 +369,7 @@ Partial Public Class SaleOrderDetailForm
                 	    `a`.`category_id` AS `category_id`,
                 	    a.sale_unit_price_tax_inc,
                     a.quantity,a.customer_id,
-                	    IFNULL((SELECT response_str from autofactura_request where sale_order_id=a.sale_order_id ORDER BY id DESC limit 1),'') as invoice_response_str, 0 AS shipping_amount,
+                	    IFNULL((SELECT response_str from autofactura_request where sale_order_id=a.sale_order_id ORDER BY id DESC limit 1),'') as invoice_response_str, (SELECT shipping_amount FROM sale_order_detail WHERE sale_order_detail_id=a.sale_order_detail_id) AS shipping_amount,
     a.sale_order_detail_status_id FROM `v_getSaleOrderDetailList2` `a` WHERE a.sale_order_detail_status_id IN (2, 6, 7, 10, 11, 12, 8)
                 		        AND a.sale_order_id = @sale_order_id"
             mycommand.Parameters.AddWithValue("@sale_order_id", SaleOrderIdTxt.Text)

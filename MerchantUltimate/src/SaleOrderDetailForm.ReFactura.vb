@@ -61,7 +61,7 @@ Partial Public Class SaleOrderDetailForm
                 	    a.sale_unit_price_tax_inc,
                     a.quantity,a.customer_id,
                 	    IFNULL((SELECT response_str from autofactura_request where sale_order_id=a.sale_order_id ORDER BY id DESC limit 1),'') as invoice_response_str,
-									    0 AS shipping_amount
+									    (SELECT shipping_amount FROM sale_order_detail WHERE sale_order_detail_id=a.sale_order_detail_id) AS shipping_amount
                     FROM
                 			    `v_getSaleOrderDetailList2` `a`
                     WHERE

@@ -427,6 +427,24 @@ Public Class SalesFormsTests
         Assert.Equal("1001:2,1002:2", Sql("SELECT GROUP_CONCAT(CONCAT(product_id, ':', quantity) ORDER BY product_id) FROM stock_move WHERE source = @p0 AND quantity > 0", n))
     End Sub
 
+    ' SaleOrderDetailForm "AutoFactura" and "ReFactura" of a customer 27 line with shipping, the user
+    ' answering Yes to include it: both tickets carry the shipping line.
+    <Fact>
+    Public Sub AutoFacturaAndReFacturaIncludeTheShipping()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, reference_order_number) VALUES (@p0, 27, CONCAT('AF', @p0))", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, shipping_amount, sale_order_status_id) VALUES (@p0, 1001, 1, 116, 58, 2)", n)
+        LogIn()
+        Dim form As New Global.MerchantUltimate.SaleOrderDetailForm
+        form.SaleOrderIdTxt.Text = n
+        form.ReferenceOrderTxt.Text = "AF" & n
+        Using New Dialogs("Yes", "OK")
+            Raise(form, "Button11_Click", form.BtnAutofactura, EventArgs.Empty)
+            Raise(form, "Button1_Click_3", form.BtnReFactura, EventArgs.Empty)
+        End Using
+        form.Dispose()
+        Assert.Equal("2", Sql("SELECT COUNT(*) FROM autofactura_request WHERE sale_order_id = @p0 AND request_str LIKE '%items[1][stock_id]=78102205&items[1][description]=envio%'", n))
+    End Sub
+
     ' Cotizar marks the cheapest quote of the warranty and the return label dialogs
     ' (_getCheaper): a quote that costs nothing, listed first, is the cheapest.
     <Fact>
