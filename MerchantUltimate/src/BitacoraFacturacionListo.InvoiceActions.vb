@@ -267,16 +267,17 @@ Partial Public Class BitacoraFacturacionListo
 
                     Else
                         RadMessageBox.Show("No se pudo obtener la Firma.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
+                        Exit Sub
                     End If
 
                 Else
                     RadMessageBox.Show("No se pudo generar el XML.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
+                    Exit Sub
                 End If
                 'Actualizar estatus del folio
                 Dim SaveModify As New MySqlConnector.MySqlCommand
-                ' Marks the folio as used so the first query no longer picks it. This runs even
-                ' when the XML or the signature could not be obtained, because those branches only
-                ' show a message.
+                ' Marks the folio as used so the first query no longer picks it. Reached only after
+                ' certification, since a missing XML or signature leaves the folio free as above.
                 SaveModify.CommandText = "UPDATE sale_order_folio_listo SET estatus = 0 WHERE serie=@serie and folio = @folio;"
                 SaveModify.Parameters.AddWithValue("@serie", If(fol, ""))
                 SaveModify.Parameters.AddWithValue("@folio", If(folio, ""))
@@ -284,8 +285,7 @@ Partial Public Class BitacoraFacturacionListo
 
                 Dim command As New MySqlConnector.MySqlCommand
                 Dim json_resp_listo As String = Newtonsoft.Json.JsonConvert.SerializeObject(responseJo)
-                ' The PDF file name without ".pdf" is stored as UUID. This fails if certification
-                ' did not run, because listo_pdf_filename is then Nothing.
+                ' The PDF file name without ".pdf" is stored as UUID.
                 Dim serie_listo As String = listo_pdf_filename.Replace(".pdf", "")
                 ' Writes one listo_request row per checked order. All rows share the same request,
                 ' response, series and folio, since the orders went out as one invoice.

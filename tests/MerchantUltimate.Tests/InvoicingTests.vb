@@ -56,6 +56,33 @@ Public Class InvoicingTests
         Assert.Equal("0", Sql("SELECT COUNT(*) FROM listo_request WHERE sale_order_id = @p0", n))
     End Sub
 
+    ' Bitacora Facturacion Listo credit note whose XML Listo refuses (here its token setting is
+    ' empty): the error is shown and no folio is marked used.
+    <Fact>
+    Public Sub CreditNoteWithoutXmlUsesNoFolio()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id, reference_order_number, shipping_id_number, mediation_status) VALUES (@p0, 20, 1, 1, CONCAT('REF-', @p0), '', '')", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_detail_id, sale_order_id, product_id, sale_order_status_id, quantity, unit_price_tax_inc, date_add) VALUES (@p0, @p0, 1001, 7, 1, 116, NOW())", n)
+        Dim used As String = Sql("SELECT COUNT(*) FROM sale_order_folio_listo WHERE id_customer = 20 AND invoice_type_id = 7 AND estatus = 0")
+        Dim token As String = Sql("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_LISTO_TOKEN_PROD'")
+        Dim form As New Global.MerchantUltimate.BitacoraFacturacionListo
+        Using d As New Dialogs("OK")
+            form.Show()
+            form.CustomerIdLB.SelectedIndex = 0
+            form.SearchTxt.Text = n.ToString()
+            form.Button3.PerformClick()
+            form.DataGridView1.Rows(0).Cells("chk").Value = True
+            Sql("UPDATE m_configuration SET value = '' WHERE name = 'ENDPOINT_LISTO_TOKEN_PROD'")
+            Try
+                Raise(form, "FacCupon", 116.0, 0.0, Nothing)
+            Finally
+                Sql("UPDATE m_configuration SET value = @p0 WHERE name = 'ENDPOINT_LISTO_TOKEN_PROD'", token)
+            End Try
+            Assert.Contains("No se pudo generar el XML.", d.Shown)
+        End Using
+        form.Close()
+        Assert.Equal(used, Sql("SELECT COUNT(*) FROM sale_order_folio_listo WHERE id_customer = 20 AND invoice_type_id = 7 AND estatus = 0"))
+    End Sub
+
     ' SaleOrderDetailForm "AutoFactura": the ticket is registered (OK); sent again by a user who may
     ' re-invoice, the portal refuses the same reference and the error is logged.
     <Fact>
