@@ -262,7 +262,7 @@ Partial Public Class BitacoraVentas
             If DataGridView1.Columns("mediation_status") Is Nothing Then
 
             Else
-                status = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+                status = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
 
                 If status = "claim_opened" Or status = "dispute_opened" Then
                     DataGridView1.Rows(e.RowIndex).Cells("sale_order_id").Style.BackColor = Color.IndianRed

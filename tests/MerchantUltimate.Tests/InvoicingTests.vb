@@ -83,6 +83,25 @@ Public Class InvoicingTests
         Assert.Equal(used, Sql("SELECT COUNT(*) FROM sale_order_folio_listo WHERE id_customer = 20 AND invoice_type_id = 7 AND estatus = 0"))
     End Sub
 
+    ' BitacoraVentas: a line whose mediation_status comes back NULL is formatted as one without a
+    ' mediation, its order cell white.
+    <Fact>
+    Public Sub SalesLogFormatsALineWithNullMediationStatus()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id) VALUES (@p0, 27, 1, 1)", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, sale_order_status_id, quantity, date_add) VALUES (@p0, 1001, 1, 1, NOW())", n)
+        Dim form As New Global.MerchantUltimate.BitacoraVentas
+        Using New Dialogs()
+            form.Show()
+            form.SearchTxt.Text = n.ToString()
+            form.Button3.PerformClick()
+        End Using
+        Dim row As DataGridViewRow = form.DataGridView1.Rows(0)
+        DirectCast(row.DataBoundItem, DataRowView)("mediation_status") = DBNull.Value
+        Assert.Equal(n.ToString(), row.Cells("sale_order_id").FormattedValue)
+        Assert.Equal(System.Drawing.Color.White, row.Cells("sale_order_id").Style.BackColor)
+        form.Close()
+    End Sub
+
     ' SaleOrderDetailForm "AutoFactura": the ticket is registered (OK); sent again by a user who may
     ' re-invoice, the portal refuses the same reference and the error is logged.
     <Fact>
