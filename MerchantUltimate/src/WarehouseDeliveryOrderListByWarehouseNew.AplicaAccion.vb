@@ -1970,9 +1970,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 StrLinkShipping = pdfE.Manipulate_PDF_Add_Page_Info_Kit(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number, habilita_impresion_detalle_kit)
                                             End If
 
-                                        End If
-
-                                        If String.Compare(carrier_name, "J&T Estandar", StringComparison.CurrentCultureIgnoreCase) = 0 Then
+                                        ElseIf String.Compare(carrier_name, "J&T Estandar", StringComparison.CurrentCultureIgnoreCase) = 0 Then
 
                                             If c = 127 Then
 

@@ -184,6 +184,27 @@ Public Class WarehouseTests
         f.Close()
     End Sub
 
+    ' ImprimirGuia on a Shein (127) order sent by J&T Estandar: its label is stamped once.
+    <Fact>
+    Public Sub DeliveryOrdersByWarehouseNewStampsASheinJAndTLabelOnce()
+        Sql("INSERT IGNORE INTO customer (customer_id, customer_name, enable) VALUES (127, 'Shein', 1)")
+        NewOrder(127, "")
+        Sql("UPDATE sale_order_header SET shipment_provider = 'J&T Estandar' WHERE sale_order_id = @p0", so)
+        Sql("INSERT INTO sale_order_tracking_number (sale_order_id, tracking_number, tracking_base64, label_type) VALUES (@p0, @p1, @p2, 1)", so, "TRK" & so, PdfLabel("GUIA " & so))
+        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
+        f.Show()
+        f.SearchTxt.Text = CStr(so)
+        Answering(Sub() f.Button3.PerformClick())
+        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
+        f.ActionMerchantCB.SelectedValue = "ImprimirGuia"
+
+        Answering(Sub() f.Button2.PerformClick())
+
+        Dim text As String = PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1)
+        Assert.Equal(1, Split(text, "SELLER_SKU:").Length - 1)
+        f.Close()
+    End Sub
+
     ' "Guia" on a ticked Claro Shop (80) line: the label is asked for with the line's carrier
     ' and kept in guias.
     <Fact>
