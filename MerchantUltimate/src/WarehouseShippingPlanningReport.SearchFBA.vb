@@ -79,7 +79,7 @@ Partial Class WarehouseShippingPlanningReport
 								ROUND((CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ",0) as 'StockIdeal',
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura,0) as 'StockIdeal',
 	
 								(d.InvSydarex+d.InvSydarex2+d.InvCTI) as 'InvTotal',
 	
@@ -102,7 +102,7 @@ Partial Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ",0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -115,7 +115,7 @@ Partial Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ") 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura) 
 									ELSE (ROUND(CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_amazon,0)<15) THEN 
@@ -131,7 +131,7 @@ Partial Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ",0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -144,7 +144,7 @@ Partial Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ") 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura) 
 									ELSE (ROUND(CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_amazon,0)<15) THEN 
@@ -164,7 +164,7 @@ Partial Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ",0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -177,7 +177,7 @@ Partial Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ") 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura) 
 									ELSE (ROUND(CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_amazon,0)<15) THEN 
@@ -194,7 +194,7 @@ Partial Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ",0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -207,7 +207,7 @@ Partial Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ") 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura) 
 									ELSE (ROUND(CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_amazon,0)<15) THEN 
@@ -227,7 +227,7 @@ Partial Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0) / IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0) / IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END)<=" & vReorden & " 
+									ELSE IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0) / IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END)<=@vReorden 
 								) THEN (
 								CASE WHEN 
 								/*SI RestaAcotadoFBA>0 = RestaAcotadoFBA SINO 0*/
@@ -237,7 +237,7 @@ Partial Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ",0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -250,7 +250,7 @@ Partial Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ") 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura) 
 									ELSE (ROUND(CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_amazon,0)<15) THEN 
@@ -267,7 +267,7 @@ Partial Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ",0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -280,7 +280,7 @@ Partial Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & vCobertura & ") 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @vCobertura) 
 									ELSE (ROUND(CASE WHEN (IFNULL(c.percent_amazon,0)>50) THEN 
 									IFNULL(((d.InvSydarex+d.InvSydarex2+d.InvCTI+IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_amazon,0)<15) THEN 
@@ -303,7 +303,7 @@ Partial Class WarehouseShippingPlanningReport
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ((SELECT IFNULL(fbah.Fulfillable,0) FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1)<=0) 
 									THEN IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0) / IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
 									ELSE IFNULL((SELECT fbah.Fulfillable FROM fba_inventory_handler as fbah WHERE fbah.ASIN = az.ASIN ORDER BY fbah.date_created DESC LIMIT 1),0) / IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END
-								)>" & vCobertura & " THEN 'SobreStock'
+								)>@vCobertura THEN 'SobreStock'
 								WHEN 
 								(
 								CASE 
@@ -500,6 +500,8 @@ Partial Class WarehouseShippingPlanningReport
 
 							WHERE az.`status` IN ('Active','Inactive') AND p.supplier_id = 86"
 
+        _ModelCommand.Parameters.AddWithValue("@vCobertura", vCobertura)
+        _ModelCommand.Parameters.AddWithValue("@vReorden", vReorden)
         ' Only the first table of the returned set is read below.
         _Dataset = ModelMain._GetDataSet(_ModelCommand, "ds_resultlist")
         _RowCount = _Dataset.Tables(0).Rows.Count

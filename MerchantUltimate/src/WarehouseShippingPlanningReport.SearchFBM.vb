@@ -67,7 +67,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									ROUND((CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ",0) as 'StockIdeal',
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks,0) as 'StockIdeal',
 		
 									IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0) as 'InvTotal',
 	
@@ -87,7 +87,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									(CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ",0
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks,0
 									)<ROUND((
 									CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 										IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -100,7 +100,7 @@ Partial Public Class WarehouseShippingPlanningReport
 										CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ") 
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks) 
 										ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 											IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 									WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -115,7 +115,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									(CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ",0
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks,0
 									)<ROUND((
 									CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 										IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -128,7 +128,7 @@ Partial Public Class WarehouseShippingPlanningReport
 										CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ") 
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks) 
 										ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 											IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 									WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -147,7 +147,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									(CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ",0
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks,0
 									)<ROUND((
 									CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 										IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -160,7 +160,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ") 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks) 
 									ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 										IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 									WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -177,7 +177,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									(CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ",0
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks,0
 									)<ROUND((
 									CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 										IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -190,7 +190,7 @@ Partial Public Class WarehouseShippingPlanningReport
 										CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ") 
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks) 
 										ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 											IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 									WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -211,7 +211,7 @@ Partial Public Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 									THEN IFNULL(m.available_quantity,0) / IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IFNULL(m.available_quantity,0) / IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END)<=" & ReorderWeeks & "
+									ELSE IFNULL(m.available_quantity,0) / IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END)<=@ReorderWeeks
 								) THEN (
 								CASE WHEN 
 								/*SI RestaAcotadoFBA>0 = RestaAcotadoFBA SINO 0*/
@@ -221,7 +221,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									(CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ",0
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks,0
 									)<ROUND((
 									CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 										IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -234,7 +234,7 @@ Partial Public Class WarehouseShippingPlanningReport
 										CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ") 
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks) 
 										ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 											IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 									WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -251,7 +251,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									(CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ",0
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks,0
 									)<ROUND((
 									CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 										IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -264,7 +264,7 @@ Partial Public Class WarehouseShippingPlanningReport
 										CASE 
 										WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 										THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * " & MultWeeks & ") 
+										ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @MultWeeks) 
 										ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 											IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+IFNULL(m.available_quantity,0)-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 									WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -286,7 +286,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND (IFNULL(m.available_quantity,0)<=0) 
 									THEN IFNULL(m.available_quantity,0) / IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
 									ELSE IFNULL(m.available_quantity,0) / IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END
-								)>" & MultWeeks & " THEN 'SobreStock'
+								)>@MultWeeks THEN 'SobreStock'
 								WHEN 
 								(
 								CASE 
@@ -452,6 +452,8 @@ Partial Public Class WarehouseShippingPlanningReport
 
 							WHERE m.shipping_logistic_type = 'fulfillment';"
 
+        cmd.Parameters.AddWithValue("@MultWeeks", MultWeeks)
+        cmd.Parameters.AddWithValue("@ReorderWeeks", ReorderWeeks)
         ' ds.Tables(0) expects the returned DataSet to hold at least one table.
         Dim ds As DataSet = ModelMain._GetDataSet(cmd, "ds_resultlist")
         Dim cont As Integer = ds.Tables(0).Rows.Count

@@ -10,8 +10,7 @@ Partial Public Class WarehouseShippingPlanningReport
         DataGridView1.Columns.Clear()
         DataGridView1.DataSource = Nothing
         ' CDec throws on text that is not a number and parses with the current culture. The value
-        ' is then interpolated into the SQL as text, which MySQL reads as one number only when
-        ' that text uses a period as the decimal separator.
+        ' then goes into the SQL as a parameter.
         Dim meliCoberturaMax As Decimal = CDec(MeliCoberturaMaxTxt.Text)
         ' meliReorden is the Weeks threshold for Envio. With Weeks always 0, any value of 0 or
         ' more passes Envio_1 through on every row, and a negative value sets Envio to 0
@@ -70,7 +69,7 @@ Partial Public Class WarehouseShippingPlanningReport
 								ROUND((CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax},0) as 'StockIdeal',
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax,0) as 'StockIdeal',
 		
 								IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0) as 'InvTotal',
 	
@@ -90,7 +89,7 @@ Partial Public Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax},0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -103,7 +102,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax}) 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax) 
 									ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 										IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -118,7 +117,7 @@ Partial Public Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax},0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -131,7 +130,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax}) 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax) 
 								ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -150,7 +149,7 @@ Partial Public Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax},0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -163,7 +162,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 								THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax}) 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax) 
 								ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -180,7 +179,7 @@ Partial Public Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax},0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -193,7 +192,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax}) 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax) 
 								ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -214,7 +213,7 @@ Partial Public Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN {meliInvFBM} / IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE {meliInvFBM} / IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END)<={meliReorden}
+									ELSE {meliInvFBM} / IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END)<=@meliReorden
 								) THEN (
 								CASE WHEN 
 								/*SI RestaAcotadoFBA>0 = RestaAcotadoFBA SINO 0*/
@@ -224,7 +223,7 @@ Partial Public Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax},0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -237,7 +236,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax}) 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax) 
 								ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -254,7 +253,7 @@ Partial Public Class WarehouseShippingPlanningReport
 								(CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax},0
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax,0
 								)<ROUND((
 								CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
@@ -267,7 +266,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									CASE 
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
-									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * {meliCoberturaMax}) 
+									ELSE IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END) * @meliCoberturaMax) 
 								ELSE (ROUND(CASE WHEN (IFNULL(c.percent_meli,0)>50) THEN 
 									IFNULL(((IFNULL(d.InvSydarex,0)+IFNULL(d.InvSydarex2,0)+IFNULL(d.InvCTI,0)+{meliInvFBM}-IFNULL(sumpending.quantity_pending,0)) *.5),0)
 								WHEN (IFNULL(c.percent_meli,0)<15) THEN 
@@ -289,7 +288,7 @@ Partial Public Class WarehouseShippingPlanningReport
 									WHEN IFNULL(c.average_last_two_weeks,0)<=IFNULL(c.average_last_four_weeks,0) AND ({meliInvFBM}<=0) 
 									THEN {meliInvFBM} / IF(c.average_last_four_weeks IS NULL,1,IF(c.average_last_four_weeks<=0,1,c.average_last_four_weeks))
 									ELSE {meliInvFBM} / IF(c.average_last_two_weeks IS NULL,1,IF(c.average_last_two_weeks<=0,1,c.average_last_two_weeks)) END
-								)>{meliCoberturaMax} THEN 'SobreStock'
+								)>@meliCoberturaMax THEN 'SobreStock'
 								WHEN 
 								(
 								CASE 
@@ -469,6 +468,8 @@ Partial Public Class WarehouseShippingPlanningReport
 								GROUP BY p.product_id
 							) as isfba on isfba.product_id = p.product_id
 							WHERE m.shipping_logistic_type <> 'fulfillment' AND m.last_updated>='2024-01-01' AND isfba.shipping_logistic_type IS NULL;"
+        cmd.Parameters.AddWithValue("@meliCoberturaMax", meliCoberturaMax)
+        cmd.Parameters.AddWithValue("@meliReorden", meliReorden)
         Dim result As DataSet = ModelMain._GetDataSet(cmd, "ds_resultlist")
         Dim totalRows As Integer = result.Tables(0).Rows.Count
         ' With no rows the method returns here, leaving the grid with no columns and no data.

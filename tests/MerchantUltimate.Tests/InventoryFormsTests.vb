@@ -387,6 +387,26 @@ Public Class InventoryFormsTests
         Assert.Equal("0", Sql("SELECT COUNT(*) FROM shipping_plan_header WHERE shipment_id = @p0", "FBA" & id))
     End Sub
 
+    ' Reporte Planeación, FBA, on a machine that writes decimals with a comma: a coverage of 2,5
+    ' weeks of OLL-006 (no sales, so a weekly demand of 1) is an ideal stock of 3.
+    <Fact>
+    Public Sub PlanningReportTakesAFractionalCoverageWrittenWithAComma()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            Dim f = Open(New Global.MerchantUltimate.WarehouseShippingPlanningReport)
+            f.AZCoberturaMaxTxt.Text = "2,5"
+            f.FulfillmentSelect.SelectedItem = "FBA"
+            Using New Dialogs
+                f.Button1.PerformClick()
+            End Using
+            Dim row = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("seller_sku").Value) = "OLL-006")
+            Assert.Equal("3", Convert.ToString(row.Cells("StockIdeal").Value))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     ' WarehouseShippingPlanList opens the plan; the new date is what it flags as 'Changed'.
     <Fact>
     Public Sub ShippingPlanDetailSavesTheNewAppointmentDate()
