@@ -19,6 +19,18 @@ Public Class WarehouseStockTakeCountedLocationList
 								FROM
 									stocktake_header
 								WHERE stocktake_status_id IN ( 1, 2,4 ) and count = 1 ;"
+        Else
+            ' The same list, of the user's own warehouse only.
+            _cmd.CommandText = "SELECT
+									'0' AS 'stocktake_id',
+									'---' AS 'stocktake_name' UNION
+								SELECT
+									stocktake_id,
+									CONCAT(`name`, ' (',`count`, ')' ) AS 'stocktake_name'
+								FROM
+									stocktake_header
+								WHERE stocktake_status_id IN ( 1, 2,4 ) and count = 1 and warehouse_id = @warehouse_id;"
+            _cmd.Parameters.AddWithValue("@warehouse_id", ModelUser.ds_userinfo.Tables(0).Rows(0).Item("warehouse_id"))
         End If
 
         _dt = ModelMain._GetDataSet(_cmd, "ds_warehouse_list")

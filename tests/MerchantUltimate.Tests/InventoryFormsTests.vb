@@ -253,6 +253,18 @@ Public Class InventoryFormsTests
         End Using
     End Sub
 
+    ' A user of Sydarex 2 (51) only: the list offers that warehouse's counts, not CTI's.
+    <Fact>
+    Public Sub CountedLocationListOfAWarehouseUserOffersItsOwnCounts()
+        Dim own As String = Sql("INSERT INTO stocktake_header (name, warehouse_id, stocktake_status_id, count, stocktake_type_id, comments, rel_id, user_id, date_created) VALUES (@p0, 51, 2, 1, 1, '', 0, 1, NOW()); SELECT LAST_INSERT_ID()", sku)
+        Dim other As String = Sql("INSERT INTO stocktake_header (name, warehouse_id, stocktake_status_id, count, stocktake_type_id, comments, rel_id, user_id, date_created) VALUES (@p0, 34, 2, 1, 1, '', 0, 1, NOW()); SELECT LAST_INSERT_ID()", sku)
+        ModelUser.ds_userinfo.Tables(0).Rows(0)("warehouse_id") = 51
+        Dim f = Open(New Global.MerchantUltimate.WarehouseStockTakeCountedLocationList)
+        Dim ids = CType(f.StockTakeIDCB.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("stocktake_id"))).ToList()
+        Assert.Contains(own, ids)
+        Assert.DoesNotContain(other, ids)
+    End Sub
+
     ' What InventoryList reads back for the folio.
     <Fact>
     Public Sub NewCaptureIsSavedUnderItsFolio()
