@@ -343,7 +343,7 @@ Public Class WarehouseWeeklyDemandExctractionsReport
                 Pedimento = Convert.ToString(DataGridView1.Rows(i).Cells("pedimento").Value)
                 Reference = Convert.ToString(DataGridView1.Rows(i).Cells("reference").Value)
                 Product_id = DataGridView1.Rows(i).Cells("product_id").Value
-                CantExt = DataGridView1.Rows(i).Cells("CantExt").Value
+                CantExt = DataGridView1.Rows(i).Cells("InvNecesario").Value
                 UserID = My.Forms.MDIParent1.UserID_lbl.Text
 
                 _Command.Parameters.Clear()

@@ -265,6 +265,20 @@ Public Class InventoryFormsTests
         Assert.DoesNotContain(other, ids)
     End Sub
 
+    ' Extracciones: a weekly demand of 10 and no national stock need 25 (2.5 weeks); the ticked
+    ' line's new extraction takes those 25 out of its container's 50.
+    <Fact>
+    Public Sub ExtractionTakesTheNeededQuantityOfTheTickedLineOutOfItsContainer()
+        Sql("INSERT INTO merchantdao.product (product_id, product_name, seller_sku) VALUES (@p0, 'Producto prueba', @p1)", id, sku)
+        Sql("INSERT INTO merchantdao.product_location (product_id, location_id, quantity, date_creation) VALUES (@p0, 1, 50, NOW())", id)
+        Sql("INSERT INTO weekly_demand (product_id, quantity) VALUES (@p0, 10)", id)
+        Dim f = Open(New Global.MerchantUltimate.WarehouseWeeklyDemandExctractionsReport)
+        f.Button1.PerformClick()
+        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("product_id").Value) = CStr(id)).Cells("chk").Value = True
+        f._NewG1()
+        Assert.Equal("25|25", Sql("SELECT CONCAT(e.quantity, '|', pl.quantity) FROM merchantdao.extraction AS e, merchantdao.product_location AS pl WHERE e.product_id = @p0 AND pl.product_id = @p0", id))
+    End Sub
+
     ' What InventoryList reads back for the folio.
     <Fact>
     Public Sub NewCaptureIsSavedUnderItsFolio()
