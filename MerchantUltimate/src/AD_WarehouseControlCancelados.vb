@@ -93,10 +93,12 @@ Public Class AD_WarehouseControlCancelados
 
     Public Sub ExportPDF(batch As String, dgw As DataGridView, namerecibe As String, tipopallet As String)
 
-        ' Removes the column from the caller's grid itself, not a copy. Remove throws if the grid
-        ' has no such column, so a second export of the same grid fails here. It must run before
+        ' Removes the column from the caller's grid itself, not a copy, and only while the grid
+        ' still has it, so a second export of the same grid does not fail here. It must run before
         ' the table is sized below.
-        dgw.Columns.Remove("Entrega_FENVEVIA")
+        If dgw.Columns.Contains("Entrega_FENVEVIA") Then
+            dgw.Columns.Remove("Entrega_FENVEVIA")
+        End If
         Dim bfTimes As BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont(
             "Helvetica",
             "Cp1250",
