@@ -168,7 +168,8 @@ Public Class WarehouseWeeklyDemandExctractionsReport
 
         If Not String.IsNullOrEmpty(SemDisponiblesTxt.Text) AndAlso IsNumeric(SemDisponiblesTxt.Text) AndAlso CompareCB.SelectedItem IsNot Nothing Then
             If Not String.IsNullOrEmpty(CompareCB.SelectedItem.ToString()) Then
-                _Command.CommandText += " AND (ROUND(((IFNULL(nacional.InvSydarex,0)+IFNULL(nacional.InvSydarex2,0)+IFNULL(nacional.InvCTI,0)) - IFNULL(sumpending.quantity_pending,0))/(IFNULL(wd.quantity,0)),2))" + Comparador + CStr(SemanaDisponible)
+                _Command.CommandText += " AND (ROUND(((IFNULL(nacional.InvSydarex,0)+IFNULL(nacional.InvSydarex2,0)+IFNULL(nacional.InvCTI,0)) - IFNULL(sumpending.quantity_pending,0))/(IFNULL(wd.quantity,0)),2))" + Comparador + "@SemanaDisponible"
+                _Command.Parameters.AddWithValue("@SemanaDisponible", SemanaDisponible)
             End If
         Else
             _Command.CommandText += ""

@@ -279,6 +279,26 @@ Public Class InventoryFormsTests
         Assert.Equal("25|25", Sql("SELECT CONCAT(e.quantity, '|', pl.quantity) FROM merchantdao.extraction AS e, merchantdao.product_location AS pl WHERE e.product_id = @p0 AND pl.product_id = @p0", id))
     End Sub
 
+    ' Extracciones filtered to less than 0,5 weeks available on a machine that writes decimals with
+    ' a comma: the line with no national stock (0 weeks) is listed.
+    <Fact>
+    Public Sub ExtractionReportFiltersByAFractionOfWeeksWrittenWithAComma()
+        Sql("INSERT INTO merchantdao.product (product_id, product_name, seller_sku) VALUES (@p0, 'Producto prueba', @p1)", id, sku)
+        Sql("INSERT INTO merchantdao.product_location (product_id, location_id, quantity, date_creation) VALUES (@p0, 1, 50, NOW())", id)
+        Sql("INSERT INTO weekly_demand (product_id, quantity) VALUES (@p0, 10)", id)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            Dim f = Open(New Global.MerchantUltimate.WarehouseWeeklyDemandExctractionsReport)
+            f.SemDisponiblesTxt.Text = "0,5"
+            f.CompareCB.SelectedItem = "<"
+            f.Button1.PerformClick()
+            Assert.Contains(f.DataGridView1.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells("product_id").Value) = CStr(id))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     ' What InventoryList reads back for the folio.
     <Fact>
     Public Sub NewCaptureIsSavedUnderItsFolio()
