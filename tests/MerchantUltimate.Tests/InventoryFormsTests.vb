@@ -23,6 +23,17 @@ Public Class InventoryFormsTests
         Return f
     End Function
 
+    ' Runs a step on a machine that writes decimals with a comma (es-ES), then puts the culture back.
+    Private Shared Sub WithCommaDecimals(run As Action)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            run()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     Private Shared Function Cell(grid As DataGridView, row As Integer, column As String) As String
         Return Convert.ToString(grid.Rows(row).Cells(column).Value)
     End Function
@@ -286,17 +297,13 @@ Public Class InventoryFormsTests
         Sql("INSERT INTO merchantdao.product (product_id, product_name, seller_sku) VALUES (@p0, 'Producto prueba', @p1)", id, sku)
         Sql("INSERT INTO merchantdao.product_location (product_id, location_id, quantity, date_creation) VALUES (@p0, 1, 50, NOW())", id)
         Sql("INSERT INTO weekly_demand (product_id, quantity) VALUES (@p0, 10)", id)
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
-        Try
-            Dim f = Open(New Global.MerchantUltimate.WarehouseWeeklyDemandExctractionsReport)
-            f.SemDisponiblesTxt.Text = "0,5"
-            f.CompareCB.SelectedItem = "<"
-            f.Button1.PerformClick()
-            Assert.Contains(f.DataGridView1.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells("product_id").Value) = CStr(id))
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        WithCommaDecimals(Sub()
+                              Dim f = Open(New Global.MerchantUltimate.WarehouseWeeklyDemandExctractionsReport)
+                              f.SemDisponiblesTxt.Text = "0,5"
+                              f.CompareCB.SelectedItem = "<"
+                              f.Button1.PerformClick()
+                              Assert.Contains(f.DataGridView1.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells("product_id").Value) = CStr(id))
+                          End Sub)
     End Sub
 
     ' What InventoryList reads back for the folio.
@@ -437,20 +444,16 @@ Public Class InventoryFormsTests
     ' weeks of OLL-006 (no sales, so a weekly demand of 1) is an ideal stock of 3.
     <Fact>
     Public Sub PlanningReportTakesAFractionalCoverageWrittenWithAComma()
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
-        Try
-            Dim f = Open(New Global.MerchantUltimate.WarehouseShippingPlanningReport)
-            f.AZCoberturaMaxTxt.Text = "2,5"
-            f.FulfillmentSelect.SelectedItem = "FBA"
-            Using New Dialogs
-                f.Button1.PerformClick()
-            End Using
-            Dim row = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("seller_sku").Value) = "OLL-006")
-            Assert.Equal("3", Convert.ToString(row.Cells("StockIdeal").Value))
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        WithCommaDecimals(Sub()
+                              Dim f = Open(New Global.MerchantUltimate.WarehouseShippingPlanningReport)
+                              f.AZCoberturaMaxTxt.Text = "2,5"
+                              f.FulfillmentSelect.SelectedItem = "FBA"
+                              Using New Dialogs
+                                  f.Button1.PerformClick()
+                              End Using
+                              Dim row = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("seller_sku").Value) = "OLL-006")
+                              Assert.Equal("3", Convert.ToString(row.Cells("StockIdeal").Value))
+                          End Sub)
     End Sub
 
     ' WarehouseShippingPlanList opens the plan; the new date is what it flags as 'Changed'.

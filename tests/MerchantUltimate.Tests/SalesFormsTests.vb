@@ -332,6 +332,17 @@ Public Class SalesFormsTests
         Loop
     End Sub
 
+    ' SaleOrderDetailForm (Guia Retorno) of an order to ship: its return label dialog, quoted.
+    Private Function QuotedReturnLabels() As Global.MerchantUltimate.ShippmentReturnList
+        NewOrderToShip()
+        LogIn()
+        Forms.SaleOrderDetailForm.SaleOrderIdTxt.Text = n
+        Forms.SaleOrderDetailForm.ProductIdTXT.Text = n
+        Forms.ShippmentReturnList.SaleOrderIdLbl.Text = n
+        Cotiza(Forms.ShippmentReturnList, Forms.ShippmentReturnList.Button1)
+        Return Forms.ShippmentReturnList
+    End Function
+
     ' SaleOrderDetailForm (Info.Envio): forward label quoted and created with the 99Minutos rate
     ' (stand-in server); then the delivery-order list's "EstatusPaqueteria" asks the carrier for its
     ' status.
@@ -364,15 +375,8 @@ Public Class SalesFormsTests
     ' the label is created with the AMPM rate (stand-in server).
     <Fact>
     Public Sub ReturnLabelIsQuotedAndCreatedWithAQuotedCarrier()
-        NewOrderToShip()
-        LogIn()
-        Forms.SaleOrderDetailForm.SaleOrderIdTxt.Text = n
-        Forms.SaleOrderDetailForm.ProductIdTXT.Text = n
-
         Using boxes As New Dialogs
-            Forms.ShippmentReturnList.SaleOrderIdLbl.Text = n
-            Dim form = Forms.ShippmentReturnList
-            Cotiza(form, form.Button1)
+            Dim form = QuotedReturnLabels()
             Dim prices = form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).Select(Function(r) Double.Parse(CStr(r.Cells("total_pricing").Value))).ToList()
             Assert.Equal(prices.OrderBy(Function(p) p), prices)
             form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_rate").Value) = "47").Cells("chk").Value = True
@@ -386,15 +390,8 @@ Public Class SalesFormsTests
     ' customer's address to the warehouse's (34), its package sized by the 2 kg weight.
     <Fact>
     Public Sub ReturnLabelWith99MinutosFilesItsCartaPorte()
-        NewOrderToShip()
-        LogIn()
-        Forms.SaleOrderDetailForm.SaleOrderIdTxt.Text = n
-        Forms.SaleOrderDetailForm.ProductIdTXT.Text = n
-
         Using boxes As New Dialogs
-            Forms.ShippmentReturnList.SaleOrderIdLbl.Text = n
-            Dim form = Forms.ShippmentReturnList
-            Cotiza(form, form.Button1)
+            Dim form = QuotedReturnLabels()
             form.DataGridViewSrEnvios.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_rate").Value) = "19").Cells("chk").Value = True
             form.btnCreateLabel.PerformClick()
         End Using

@@ -61,6 +61,18 @@ Public Class WarehouseTests
         End Try
     End Sub
 
+    ' Salidas x Almacén (New): the order searched and ticked, and its label printed (ImprimirGuia).
+    Private Function PrintLabelByWarehouseNew() As WarehouseDeliveryOrderListByWarehouseNew
+        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
+        f.Show()
+        f.SearchTxt.Text = CStr(so)
+        Answering(Sub() f.Button3.PerformClick())
+        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
+        f.ActionMerchantCB.SelectedValue = "ImprimirGuia"
+        Answering(Sub() f.Button2.PerformClick())
+        Return f
+    End Function
+
     <Fact>
     Public Sub MercadoLibreLabelIsStampedWrittenAndReadBackAsBase64()
         NewOrder(27, CStr(10000000 + Rnd.Next(89999999)))
@@ -170,14 +182,7 @@ Public Class WarehouseTests
     Public Sub DeliveryOrdersByWarehouseNewPrintsTheLabelOfAnOrderWithoutShippingType()
         NewOrder(20, "")
         Sql("INSERT INTO sale_order_tracking_number (sale_order_id, tracking_number, tracking_base64, label_type) VALUES (@p0, @p1, @p2, 1)", so, "TRK" & so, PdfLabel("GUIA " & so))
-        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
-        f.Show()
-        f.SearchTxt.Text = CStr(so)
-        Answering(Sub() f.Button3.PerformClick())
-        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
-        f.ActionMerchantCB.SelectedValue = "ImprimirGuia"
-
-        Answering(Sub() f.Button2.PerformClick())
+        Dim f = PrintLabelByWarehouseNew()
 
         Assert.Contains("GUIA " & so, PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1))
         Assert.Equal("7", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
@@ -191,14 +196,7 @@ Public Class WarehouseTests
         NewOrder(127, "")
         Sql("UPDATE sale_order_header SET shipment_provider = 'J&T Estandar' WHERE sale_order_id = @p0", so)
         Sql("INSERT INTO sale_order_tracking_number (sale_order_id, tracking_number, tracking_base64, label_type) VALUES (@p0, @p1, @p2, 1)", so, "TRK" & so, PdfLabel("GUIA " & so))
-        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
-        f.Show()
-        f.SearchTxt.Text = CStr(so)
-        Answering(Sub() f.Button3.PerformClick())
-        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
-        f.ActionMerchantCB.SelectedValue = "ImprimirGuia"
-
-        Answering(Sub() f.Button2.PerformClick())
+        Dim f = PrintLabelByWarehouseNew()
 
         Dim text As String = PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1)
         Assert.Equal(1, Split(text, "SELLER_SKU:").Length - 1)
