@@ -3,8 +3,8 @@ Imports MySqlConnector
 Module ModelReturns
 
     ''' <summary>
-    ''' Creates the return row and its first track entry, then writes header, detail and tracking
-    ''' rows in one transaction. Returns the id of the `return` row, not the header id.
+    ''' Writes the return row, its first track entry and the header, detail and tracking rows in
+    ''' one transaction. Returns the id of the `return` row, not the header id.
     ''' </summary>
     Public Function _addReturn(ByVal product_id As Integer, ByVal seller_sku As String, ByVal reference_order_number As String, ByVal channel_id As Integer,
                                ByVal tracking_number As String, ByVal carrier_id As Integer, ByVal current_status As String,
@@ -20,17 +20,26 @@ Module ModelReturns
         oSQLCmd.Parameters.AddWithValue("@user_id", MDIParent1.UserID_lbl.Text)
         oSQLCmd.Parameters.AddWithValue("@comments", If(comments, ""))
 
-        ' The command ends with SELECT LAST_INSERT_ID(), so the scalar is the new `return` row's
-        ' id.
-        Dim id_return As Integer = CInt(_execScalar(oSQLCmd))
-
-        ' This track row is written before the transaction starts, so cancelling the transaction
-        ' does not remove it.
-        Call _addReturnTrack(id_return, current_status, MDIParent1.UserID_lbl.Text, "")
+        Dim id_return As Integer
         Dim cn As New MerchantBLLWPF.Modelos.clsConexionTransaccion
 
         Try
             cn.Inicia()
+            ' The command ends with SELECT LAST_INSERT_ID(), so the scalar is the new `return` row's
+            ' id.
+            id_return = CInt(cn.TraeDataTable(oSQLCmd.CommandText, oSQLCmd.Parameters.ToArray, CommandType.Text).Rows(0)(0))
+
+            ' This track row is written inside the transaction, so cancelling the transaction
+            ' removes it with the return row.
+            cn.EjecutaConsulta("INSERT INTO `return_track` (`return_id`, `status_id`, `date_created`, `user_id`, `query_text`) VALUES (@return_id, @status_id, NOW(), @user_id, @query_text);",
+                New MySqlParameter() {
+                    New MySqlParameter("@return_id", id_return),
+                    New MySqlParameter("@status_id", current_status),
+                    New MySqlParameter("@user_id", MDIParent1.UserID_lbl.Text),
+                    New MySqlParameter("@query_text", "")
+                },
+                CommandType.Text
+            )
             cn.EjecutaConsulta("INSERT INTO return_header (sale_order_id, date_created, date_return, status_id, user_id, return_reason_id) VALUES (@sale_order_id, Now(), NOW(), @current_status, @user_id, " & reason_id & ")",
                 New MySqlParameter() {
                     New MySqlParameter("@sale_order_id", sale_order_id),

@@ -72,10 +72,11 @@ Public Class DataAccessTests
         Assert.Equal("D" & n & "|1", Sql("SELECT CONCAT(r.tracking_number, '|', COUNT(t.id)) FROM `return` r JOIN return_track t ON t.return_id = r.id_return WHERE r.id_return = @p0", id))
         Assert.Equal("1|F" & n & "|AMPM|D" & n & "|2|2", Sql("SELECT CONCAT(h.status_id, '|', d.trackingNumber_forward, '|', d.carrierName_return, '|', d.trackingNumber_return, '|', d.quantity, '|', t.status_id) FROM return_header h JOIN return_detail d ON d.id_return = h.id_return JOIN return_tracking t ON t.id_return = h.id_return WHERE h.sale_order_id = @p0", n))
 
-        ' An unknown carrier fails after the header was inserted: the header is rolled back and
-        ' the error reaches the caller.
+        ' An unknown carrier fails after the header was inserted: the return, its track row and the
+        ' header are rolled back and the error reaches the caller.
         Assert.Throws(Of IndexOutOfRangeException)(Function() ModelReturns._addReturn(1001, "SKU-1001", "R-" & (n + 1), 1, "D" & (n + 1), 999999, "1", 1, 1, 1, "", (n + 1).ToString()))
-        Assert.Equal("1", Sql("SELECT COUNT(*) FROM `return` WHERE tracking_number = @p0", "D" & (n + 1)))
+        Assert.Equal("0", Sql("SELECT COUNT(*) FROM `return` WHERE tracking_number = @p0", "D" & (n + 1)))
+        Assert.Equal("0", Sql("SELECT COUNT(*) FROM return_track WHERE return_id > @p0 AND return_id NOT IN (SELECT id_return FROM `return`)", id))
         Assert.Equal("0", Sql("SELECT COUNT(*) FROM return_header WHERE sale_order_id = @p0", n + 1))
         Assert.Equal("0", Sql("SELECT COUNT(*) FROM return_detail WHERE trackingNumber_return = @p0", "D" & (n + 1)))
     End Sub
