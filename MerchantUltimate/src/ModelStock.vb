@@ -545,7 +545,7 @@ Module ModelStock
             queryDataset3.CommandText = "UPDATE product SET qty_onhand = (qty_onhand + @quantity) WHERE product_id = @product_id"
             source_location_id = 1
             destination_location_id = 1
-            queryDataset4.CommandText = "UPDATE product_location SET quantity =  " & quantity & " WHERE product_id = " & product_id & " AND location_id = " & queryDataset4.CommandText = "UPDATE product_location SET quantity = (quantity - " & quantity & ") WHERE product_id = " & product_id & " AND location_id = " & source_location_id
+            queryDataset4.CommandText = "UPDATE product_location SET quantity =  " & quantity & " WHERE product_id = " & product_id & " AND location_id = " & source_location_id
         End If
 
         queryDataset3.Parameters.AddWithValue("@quantity", quantity)

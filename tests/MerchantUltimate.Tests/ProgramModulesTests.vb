@@ -267,13 +267,16 @@ Public Class ProgramModulesTests
         End Using
     End Sub
 
-    ' A stock adjustment (move type 4) sets the product's stock and that of its location 1.
+    ' A stock adjustment (move type 4) sets the product's stock and that of its location 1; a stock
+    ' entry (move type 5) adds to the product's stock and sets that of its location 1.
     <Fact>
     Public Sub StockAdjustmentSetsTheProductAndItsLocation()
         Sql("INSERT INTO product (product_id, supplier_id, product_name, seller_sku, qty_onhand) VALUES (@p0, 1, 'Batidora', CONCAT('AJ-', @p0), 3)", so)
         Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 1, 3)", so)
         ModelStock._NewProductStockUpdate(so, 7, 4, so, "ajuste", 1)
         Assert.Equal("7|7", Sql("SELECT CONCAT(p.qty_onhand, '|', l.quantity) FROM product p JOIN product_location l ON l.product_id = p.product_id AND l.location_id = 1 WHERE p.product_id = @p0", so))
+        ModelStock._NewProductStockUpdate(so, 2, 5, so, "entrada", 1)
+        Assert.Equal("9|2", Sql("SELECT CONCAT(p.qty_onhand, '|', l.quantity) FROM product p JOIN product_location l ON l.product_id = p.product_id AND l.location_id = 1 WHERE p.product_id = @p0", so))
     End Sub
 
     ' Elektra's start-handling says whether the store took it: an order already in handling is refused.
