@@ -79,6 +79,9 @@ Partial Module ModelWarehouse
             Dim response As String = Guia_Shopee.GetLabel(reference_order_number, tracking_number, sale_order_id)
             Dim readPDF As New clsPDF
             response = readPDF.Base64Converter(response, sale_order_id, product_id, seller_sku, quantity, carrier_name, customer_id, reference_order_number)
+            If Not Directory.Exists(_Folder) Then
+                Directory.CreateDirectory(_Folder)
+            End If
             File.WriteAllBytes(Path.Combine(_Folder, fileName), Convert.FromBase64String(response))
             Threading.Thread.Sleep(250)
             Dim Base64CodeString As String
