@@ -88,6 +88,8 @@ Public Class WarehouseProductChange
         Else
             'Funcion para agregar al stock al nuevo sku
             If _ProductStockUpdate(product_idNew, _getStockbyLocation(product_idNew, location_id, qty_requested) + qty_requested, 9, "0", comments, location_id, location_id) = False Then
+                ' The original code gets back the stock it had, so no units are lost.
+                _ProductStockUpdate(product_idORG, _stock_actual, 9, "0", comments, location_id, location_id)
                 MsgBox("UPS! algo salio mal... pero no te preocupes, un ejercito de simios voladores ya fue alertado y pronto lo resolveran.", MsgBoxStyle.Critical, "Error")
                 Exit Sub
             Else
