@@ -7,6 +7,10 @@ Imports Telerik.WinControls
 ''' creates a new one, or opens the sale order detail.
 ''' </summary>
 Public Class ReturnSearchbyTrackingNumber
+    ' The carrier told by the length of the last searched number; a return created from its
+    ' results gets it.
+    Dim carrier As String
+
     Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TrackingNumberTxt.KeyPress
         ' Enter in the text box runs the same search as the Buscar button.
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then
@@ -25,7 +29,6 @@ Public Class ReturnSearchbyTrackingNumber
         Dim continue_ As Boolean = False
         continue_ = False
         Dim trackingNumber As String = TrackingNumberTxt.Text
-        Dim carrier As String
 
         ' A scanned barcode of 34 or more characters is cut to the 12 characters starting at index
         ' 22. For a 34-character scan that keeps characters 23 to 34; anything after the 34th is
@@ -304,7 +307,7 @@ Public Class ReturnSearchbyTrackingNumber
                 Dim seller_sku As String = DataGridView1.CurrentRow.Cells("seller_sku").Value
                 Dim reference_order_number As String = DataGridView1.CurrentRow.Cells("reference_order_number").Value
                 Dim _tracking_number As String = DataGridView1.CurrentRow.Cells("tracking_number").Value
-                Dim _carrier_name As String = DataGridView1.CurrentRow.Cells("return_shipment_provider").Value
+                Dim _carrier_name As String = carrier
                 Dim _quantity As Integer = DataGridView1.CurrentRow.Cells("quantity").Value
                 Dim _observation As String
                 Dim _channel_id As Integer = 1
@@ -313,8 +316,8 @@ Public Class ReturnSearchbyTrackingNumber
                 Dim _reason_id As Integer
                 Dim _merchandise_state_id As Integer
 
-                ' The match is case-sensitive (Binary). "FedEx Ground" gives 1, "DHL Express"
-                ' gives 5, "UPS" gives 8, and anything else, including an empty name, gives 4.
+                ' The match is case-sensitive (Binary). "Fedex" gives 1, "DHL" gives 5, "UPS"
+                ' gives 8, and anything else, "Estafeta" and "Otro" included, gives 4.
                 If InStr(1, _carrier_name, "Fedex", CompareMethod.Binary) > 0 Or InStr(1, _carrier_name, "FedEx", CompareMethod.Binary) > 0 Then
                     _carrier_id = 1
                 ElseIf InStr(1, _carrier_name, "DHL", CompareMethod.Binary) > 0 Or InStr(1, _carrier_name, "Express", CompareMethod.Binary) > 0 Then

@@ -311,6 +311,26 @@ Public Class PalletsAndReturnsTests
         list.Close()
     End Sub
 
+    ' Busqueda de devoluciones: a scanned FedEx barcode (34 characters, the tracking number from
+    ' the 23rd) finds the order; a double-click on its empty #DevID creates the return with FedEx
+    ' as its carrier.
+    <Fact>
+    Public Sub ReturnFromAFedexScanGetsFedexAsCarrier()
+        Dim guia As String = "81" & n & "0"
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, reference_order_number, tracking_number) VALUES (@p0, 27, 1, CONCAT('D-', @p0), @p1)", n, guia)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity) VALUES (@p0, 1001, 1)", n)
+        Dim search As New Global.MerchantUltimate.ReturnSearchbyTrackingNumber
+        search.Show()
+        search.TrackingNumberTxt.Text = New String("0"c, 22) & guia
+        search.Button1.PerformClick()
+        Using New Dialogs("Yes", "OK")
+            Raise(search, "DataGridView1_CellDoubleClick", search.DataGridView1, New DataGridViewCellEventArgs(7, 0))
+        End Using
+        Assert.Equal("1|FEDEX", Sql("SELECT CONCAT(r.carrier_id, '|', d.carrierName_return) FROM `return` r JOIN return_header h ON h.sale_order_id = @p0 JOIN return_detail d ON d.id_return = h.id_return WHERE r.reference_order_number = CONCAT('D-', @p0)", n))
+        Forms.ReturnsForm.Close()
+        search.Close()
+    End Sub
+
     ' A warranty label uploaded on the order's Garantia tab (BtnGuiasGarantia: the PDF, its tracking
     ' number, the carrier) is stored as the PDF file is, byte for byte.
     <Fact>
