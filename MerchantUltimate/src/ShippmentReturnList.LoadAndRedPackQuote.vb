@@ -159,15 +159,15 @@ Partial Public Class ShippmentReturnList
             End If
 
 
-            ' The billable weight is the greater of actual and volumetric weight. Storing it back
-            ' in the Integer Peso rounds it, so 1.43 against an actual 1 is sent as 1.
+            ' The billable weight is the greater of actual and volumetric weight, rounded up to
+            ' whole kilos like the actual weight, so 1.43 against an actual 1 is sent as 2.
             If volumetrico > Me.Peso Then
                 kilos = volumetrico
             End If
             If Me.Peso >= volumetrico Then
                 kilos = Me.Peso
             End If
-            Me.Peso = kilos
+            Me.Peso = Math.Ceiling(kilos)
             Dim _redpack_client As New RedpackWS
             guia = New Guia() With {.moneda = s_red_cliente, .numeroDeGuia = folioredpack, .referencia = sale_order_id, .flag = 0, .flagSpecified = True}
             guia.tipoEntrega = New IdDesc() With {.id = 2, .descripcion = "", .idSpecified = True}

@@ -93,7 +93,7 @@ Partial Public Class ShippmentReturnList
                 kilos = CType(Peso, Single)
             End If
 
-            Peso = CType(kilos, Integer)
+            Peso = CType(Math.Ceiling(kilos), Integer)
 
             Dim RedPack_ As New wsRedPack.RedpackWS
             guia2 = New wsRedPack.Guia
