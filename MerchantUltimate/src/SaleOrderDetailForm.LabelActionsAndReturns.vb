@@ -481,9 +481,16 @@ Partial Public Class SaleOrderDetailForm
 
                 wdt_Tabla_Consulta = ModelMain._GetDataTable(MySqlCommand4)
 
+                ' The deleted row's place among the listed labels of its tracking number, both
+                ' lists newest first.
+                Dim position As Integer = 0
+                For r As Integer = 0 To e.Row.Index - 1
+                    If ForwardLabelsGridView.Rows(r).Cells("tracking_number").Value = TrackingNumber Then position = position + 1
+                Next
+
                 Dim trackingKey As Object = Nothing
                 For i As Integer = 0 To wdt_Tabla_Consulta.Rows.Count - 1
-                    If ForwardLabelsGridView.CurrentRow.Index = i Then
+                    If position = i Then
                         trackingKey = wdt_Tabla_Consulta.Rows(i)("key")
                         Exit For
                     End If

@@ -424,6 +424,29 @@ Public Class SalesFormsTests
         Assert.Equal("1001:2,1002:2", Sql("SELECT GROUP_CONCAT(CONCAT(product_id, ':', quantity) ORDER BY product_id) FROM stock_move WHERE source = @p0 AND quantity > 0", n))
     End Sub
 
+    ' SaleOrderDetailForm (Info.Envio) of an order with two forward labels: deleting the older one,
+    ' listed second, deletes its label and its label file and keeps the newer one's.
+    <Fact>
+    Public Sub DeletedForwardLabelTakesItsOwnLabelFile()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id) VALUES (@p0, 27, 1)", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity) VALUES (@p0, 1001, 1)", n)
+        Sql("INSERT INTO shipping_label_info (sale_order_id, tracking_number, shipment_type, user_id) VALUES (@p0, 'A', 1, 1), (@p0, 'B', 1, 1)", n)
+        Sql("INSERT INTO sale_order_tracking_number (sale_order_id, tracking_number) VALUES (@p0, 'A'), (@p0, 'B')", n)
+        LogIn()
+        Dim form As New Global.MerchantUltimate.SaleOrderDetailForm
+        form.SaleOrderIdTxt.Text = n
+        form.ProductIdTXT.Text = 1001
+        Using New Dialogs("Yes", "OK")
+            form.Show()
+            form.MainTab.SelectedTab = form.TabPage6
+            Dim grid = form.ForwardLabelsGridView
+            grid.CurrentCell = grid.Rows(1).Cells(0)
+            Raise(form, "ForwardLabelsGridView_UserDeletingRow", grid, New DataGridViewRowCancelEventArgs(grid.Rows(1)))
+            form.Close()
+        End Using
+        Assert.Equal("B|B", Sql("SELECT CONCAT((SELECT GROUP_CONCAT(tracking_number) FROM shipping_label_info WHERE sale_order_id = @p0), '|', (SELECT GROUP_CONCAT(tracking_number) FROM sale_order_tracking_number WHERE sale_order_id = @p0))", n))
+    End Sub
+
     ' SaleOrderDetailForm "AutoFactura" and "ReFactura" of a customer 27 line with shipping, the user
     ' answering Yes to include it: both tickets carry the shipping line.
     <Fact>
