@@ -107,6 +107,10 @@ Partial Public Class SaleOrderDetailForm
             trackingnumber = TrackingNumberTxt.Text
         End If
 
+        If String.IsNullOrEmpty(trackingnumber) Then
+            Exit Sub
+        End If
+
 
         Dim mycommand As New MySqlCommand
         mycommand.CommandText = "UPDATE sale_order_header SET tracking_number = @tracking_number WHERE sale_order_id = @sale_order_id"

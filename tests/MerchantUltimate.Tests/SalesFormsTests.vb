@@ -447,6 +447,24 @@ Public Class SalesFormsTests
         Assert.Equal("B|B", Sql("SELECT CONCAT((SELECT GROUP_CONCAT(tracking_number) FROM shipping_label_info WHERE sale_order_id = @p0), '|', (SELECT GROUP_CONCAT(tracking_number) FROM sale_order_tracking_number WHERE sale_order_id = @p0))", n))
     End Sub
 
+    ' SaleOrderDetailForm "PDF" of an order with no tracking number, the tracking number prompt
+    ' cancelled: nothing is saved.
+    <Fact>
+    Public Sub CancelledTrackingNumberSavesNoLabel()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id) VALUES (@p0, 27, 1)", n)
+        Dim pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "L" & n & ".pdf")
+        IO.File.WriteAllText(pdf, "%PDF-1.4 guia")
+        LogIn()
+        Dim form As New Global.MerchantUltimate.SaleOrderDetailForm
+        form.SaleOrderIdTxt.Text = n
+        Using New Dialogs("OK") With {.FileName = pdf, .Answer = ""}
+            form.Show()
+            Raise(form, "Button6_Click", form.AddPdfLblBtn, EventArgs.Empty)
+            form.Close()
+        End Using
+        Assert.Equal("0", Sql("SELECT COUNT(*) FROM shipping_label_info WHERE sale_order_id = @p0", n))
+    End Sub
+
     ' SaleOrderDetailForm "AutoFactura" and "ReFactura" of a customer 27 line with shipping, the user
     ' answering Yes to include it: both tickets carry the shipping line.
     <Fact>
