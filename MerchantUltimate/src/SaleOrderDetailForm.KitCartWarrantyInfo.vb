@@ -234,7 +234,7 @@ WHERE 1=1 AND e.shipping_id_number = @shipping_id;
 
                 DataGridViewCart.Columns(4).Name = "ml_shipping_status"
                 DataGridViewCart.Columns(4).HeaderText = "EstatusCanal"
-                DataGridViewCart.Columns(4).DataPropertyName = "ml_shipping_status"
+                DataGridViewCart.Columns(4).DataPropertyName = "shipping_status"
                 DataGridViewCart.Columns(4).ReadOnly = True
                 DataGridViewCart.Columns(4).Width = 50
 

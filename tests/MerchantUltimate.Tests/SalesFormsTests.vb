@@ -424,6 +424,21 @@ Public Class SalesFormsTests
         Assert.Equal("1001:2,1002:2", Sql("SELECT GROUP_CONCAT(CONCAT(product_id, ':', quantity) ORDER BY product_id) FROM stock_move WHERE source = @p0 AND quantity > 0", n))
     End Sub
 
+    ' SaleOrderDetailForm of a cart (Carrito): its lines show their Merchant and channel status.
+    <Fact>
+    Public Sub CartLinesShowTheirStatuses()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, shipping_id_number, shipping_status, count_items) VALUES (@p0, 27, 1, CONCAT('C', @p0), 'ready_to_ship', 2)", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, sale_order_status_id) VALUES (@p0, 1001, 1, 1), (@p0, 1002, 1, 1)", n)
+        Dim form As New Global.MerchantUltimate.SaleOrderDetailForm
+        form.SaleOrderIdTxt.Text = n
+        form.ShippingIdNumberTxt.Text = "C" & n
+        form.isCartLBL.Text = 1
+        form.Show()
+        Dim statuses = form.DataGridViewCart.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("status_name").FormattedValue & "|" & r.Cells("ml_shipping_status").FormattedValue)
+        Assert.Equal({"Pendiente|ready_to_ship", "Pendiente|ready_to_ship"}, statuses.ToArray())
+        form.Close()
+    End Sub
+
     ' SaleOrderDetailForm (Info.Envio) of an order with two forward labels: deleting the older one,
     ' listed second, deletes its label and its label file and keeps the newer one's.
     <Fact>
