@@ -102,7 +102,7 @@ Public Class WareHouseControlCancelados
             Dim batchrand As Integer = 0
             Dim random As New Random()
             batchrand = random.Next(10000, 99999)
-            txtbatchControl.Text = batchrand + DateTime.Now.ToString("yyyyMMdd")
+            txtbatchControl.Text = batchrand & DateTime.Now.ToString("yyyyMMdd")
             TrackingNumberTXT.Focus()
             ' Both take the same text. batch is what the header stores and what GuardarHeader
             ' checks for duplicates.
@@ -583,7 +583,8 @@ Public Class WareHouseControlCancelados
         Dim batchrand As Integer = 0
         Dim random As New Random()
         batchrand = random.Next(10000, 99999)
-        txtbatchControl.Text = batchrand + DateTime.Now.ToString("yyyyMMdd")
+        txtbatchControl.Text = batchrand & DateTime.Now.ToString("yyyyMMdd")
+        batch = txtbatchControl.Text
     End Sub
 
     'Corta el numero de guia hasta que encuentre un caracter no entero

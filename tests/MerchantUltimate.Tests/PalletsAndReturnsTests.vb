@@ -189,6 +189,19 @@ Public Class PalletsAndReturnsTests
         Assert.Equal(code & "|" & n & "|S-" & n & "|1|2|Batidora;" & code2 & "|" & (n + 1) & "|S-" & (n + 1) & "|2|1|Batidora", Sql("SELECT GROUP_CONCAT(CONCAT_WS('|', codebar, sku, seller_sku, supplier_id, cantidad, product_name) ORDER BY id SEPARATOR ';') FROM pallet_detail WHERE id_pallet_header = @p0", id))
         Dim pdf As String = iTextSharp.text.pdf.parser.PdfTextExtractor.GetTextFromPage(New iTextSharp.text.pdf.PdfReader("C:\MerchantExport\CANCELADOS_" & form.batch & ".pdf"), 1, New iTextSharp.text.pdf.parser.SimpleTextExtractionStrategy())
         Assert.Contains(code2, pdf)
+        ' The batch is a random five-digit number followed by the date; Limpiar starts a new one,
+        ' under which the next order is saved.
+        Assert.Matches("^\d{5}" & Today.ToString("yyyyMMdd") & "$", form.batch)
+        Using boxes As New Dialogs
+            Raise(form, "lnkLimpiar_Click", form, EventArgs.Empty)
+            form.TrackingNumberTXT.Text = "CX" & n
+            Raise(form, "TrackingNumberTXT_KeyPress", form, New KeyPressEventArgs(ChrW(Keys.Return)))
+            form.WarehouseIdCB.SelectedValue = 34
+            form.cmbUsers.SelectedValue = 187
+            Raise(form, "BtnGuardarPallet_Click", form, EventArgs.Empty)
+            Assert.Contains(boxes.Shown, Function(t) t.Contains("La información se guardo correctammente."))
+        End Using
+        Assert.NotEqual(id, Sql("SELECT id FROM pallet_header WHERE batch = @p0", form.batch))
         form.Close()
     End Sub
 
