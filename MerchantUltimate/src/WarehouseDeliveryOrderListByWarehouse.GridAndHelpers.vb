@@ -80,7 +80,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
                 ' Only these three customer ids get multi-item counts highlighted. For all
                 ' other customers the count cell stays white.
                 If (DataGridView1.Rows.Item(e.RowIndex).Cells("customer_id").Value = "27" Or DataGridView1.Rows.Item(e.RowIndex).Cells("customer_id").Value = "87" Or DataGridView1.Rows.Item(e.RowIndex).Cells("customer_id").Value = "86") Then
-                    If DataGridView1.Rows.Item(e.RowIndex).Cells("count_items").Value > 1 Then
+                    If Not IsDBNull(DataGridView1.Rows.Item(e.RowIndex).Cells("count_items").Value) AndAlso DataGridView1.Rows.Item(e.RowIndex).Cells("count_items").Value > 1 Then
                         DataGridView1.Rows.Item(e.RowIndex).Cells("count_items").Style.BackColor = Color.OrangeRed
                     Else
                         DataGridView1.Rows.Item(e.RowIndex).Cells("count_items").Style.BackColor = Color.White

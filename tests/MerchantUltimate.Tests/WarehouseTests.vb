@@ -176,6 +176,22 @@ Public Class WarehouseTests
         f.Close()
     End Sub
 
+    ' Its grid colours the count of an 86/87 order whose count_items is null as any single item.
+    <Fact>
+    Public Sub DeliveryOrdersByWarehouseNewShowsANullItemCount()
+        NewOrder(87, "")
+        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
+        f.Show()
+        f.SearchTxt.Text = CStr(so)
+        Answering(Sub() f.Button3.PerformClick())
+        Dim row As DataGridViewRow = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so))
+        row.Cells("count_items").Value = DBNull.Value
+
+        Assert.Equal("", CStr(row.Cells("count_items").FormattedValue))
+        Assert.Equal(Drawing.Color.White, row.Cells("count_items").Style.BackColor)
+        f.Close()
+    End Sub
+
     ' Its ImprimirGuia on an order as Ventas > Nueva saves it (no shipping_type) with its label
     ' stored: the label is printed and the line marked printed (7).
     <Fact>
