@@ -2671,11 +2671,11 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                 cmdMeli.Parameters.AddWithValue("@meli_oid", reference)
                                 Dim ds As DataTable = ModelMain._GetDataTable(cmdMeli)
                                 cmdMeli.CommandText = "SELECT a.new_qty FROM mu_v_meliitemsmerchantstock AS a WHERE a_id = @item_id"
-                                cmdMeli.Parameters.AddWithValue("@item_id", ds.Rows(0)("item_id"))
+                                cmdMeli.Parameters.AddWithValue("@item_id", If(ds Is Nothing, DBNull.Value, ds.Rows(0)("item_id")))
                                 Dim actualStock As String = ModelMain._execScalar(cmdMeli)
                                 ModelMeli._Meli_feedback(reference, cancel_reason)
                                 System.Threading.Thread.Sleep(250)
-                                Dim num As Integer = ds.Rows.Count
+                                Dim num As Integer = If(ds Is Nothing, 0, ds.Rows.Count)
 
                                 If cancel_reason = "Falta de Stock" Then
                                     actualStock = 0

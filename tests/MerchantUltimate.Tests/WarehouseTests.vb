@@ -45,12 +45,19 @@ Public Class WarehouseTests
         Return IO.Directory.GetFiles(dir, "*_" & name).OrderBy(Function(f) IO.File.GetLastWriteTime(f)).Last()
     End Function
 
-    ' Runs a form action answering Yes/OK to the message boxes it shows.
+    ' Runs a form action answering Yes/OK to the message boxes it shows, and the first reason to
+    ' the cancel-reason list.
     Private Shared Sub Answering(action As Action)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If f.Modal Then f.DialogResult = DialogResult.Yes
+                                   Dim reasons = TryCast(f, WarehouseCancelationList)
+                                   If reasons IsNot Nothing AndAlso reasons.Modal Then
+                                       reasons.ListBox1.SelectedIndex = 0
+                                       reasons.Button1.PerformClick()
+                                   ElseIf f.Modal Then
+                                       f.DialogResult = DialogResult.Yes
+                                   End If
                                Next
                            End Sub
         t.Start()
@@ -173,6 +180,23 @@ Public Class WarehouseTests
         Answering(Sub() f.Button2.PerformClick())
 
         Assert.Equal("11", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
+        f.Close()
+    End Sub
+
+    ' A Mercado Libre line whose order has no m_meliorderitem row is cancelled all the same.
+    <Fact>
+    Public Sub DeliveryOrdersByWarehouseNewCancelsAMercadoLibreOrderWithoutItems()
+        NewOrder(27, "")
+        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
+        f.Show()
+        f.SearchTxt.Text = CStr(so)
+        Answering(Sub() f.Button3.PerformClick())
+        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
+        f.ActionMerchantCB.SelectedValue = "Cancelar"
+
+        Answering(Sub() f.Button2.PerformClick())
+
+        Assert.Equal("5", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
         f.Close()
     End Sub
 
