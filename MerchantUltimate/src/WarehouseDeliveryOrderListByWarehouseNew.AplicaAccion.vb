@@ -1310,8 +1310,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 Dim seller_skuTwo As String = ""
                                                 Dim backorderTwo As String = ""
                                                 For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                    seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                    backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                    seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                    backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
                                                 Next
                                                 StrLinkShipping = ModelWarehouse._base64converter(StrLinkShipping, sale_order_id, product_id, seller_skuTwo, backorderTwo, carrier_name, c, reference_order_number)
                                             Else
@@ -1366,8 +1366,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                             Dim seller_skuTwo As String = ""
                                                             Dim backorderTwo As String = ""
                                                             For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                                seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                                backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                                seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                                backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
                                                             Next
                                                             StrLinkShipping = ModelWarehouse._base64converterZPL(StrLinkShipping, sale_order_id, product_id, seller_skuTwo, backorderTwo, carrier_name, c, reference_order_number)
                                                         Else
@@ -1567,8 +1567,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             Dim seller_skuTwo As String = ""
                                             Dim backorderTwo As String = ""
                                             For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                             Next
 
@@ -1720,8 +1720,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             Dim seller_skuaux As String = ""
                                             Dim backorderaux As String = ""
                                             For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                seller_skuaux = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                backorderaux = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                seller_skuaux += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                backorderaux += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                             Next
                                             StrLinkShipping = ModelWarehouse._base64converter(StrLinkShipping, sale_order_id, product_id, seller_skuaux, backorderaux, carrier_name, c, reference_order_number)
@@ -1767,8 +1767,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             Dim seller_skuaux As String = ""
                                             Dim backorderaux As String = ""
                                             For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                seller_skuaux = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                backorderaux = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                seller_skuaux += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                backorderaux += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                             Next
                                             StrLinkShipping = ModelWarehouse._base64converter(StrLinkShipping, sale_order_id, product_id, seller_skuaux, backorderaux, carrier_name, c, reference_order_number)
@@ -1815,8 +1815,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             Dim seller_skuaux As String = ""
                                             Dim backorderaux As String = ""
                                             For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                seller_skuaux = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                backorderaux = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                seller_skuaux += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                backorderaux += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                             Next
                                             StrLinkShipping = ModelWarehouse._base64converter(StrLinkShipping, sale_order_id, product_id, seller_skuaux, backorderaux, carrier_name, c, reference_order_number)
@@ -1890,8 +1890,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                     Dim seller_skuTwo As String = ""
                                                     Dim backorderTwo As String = ""
                                                     For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                        seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                        backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                        seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                        backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                                     Next
 
@@ -1921,8 +1921,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                     Dim seller_skuTwo As String = ""
                                                     Dim backorderTwo As String = ""
                                                     For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                        seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                        backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                        seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                        backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                                     Next
 
@@ -1952,8 +1952,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                     Dim seller_skuTwo As String = ""
                                                     Dim backorderTwo As String = ""
                                                     For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                        seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                        backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                        seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                        backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                                     Next
 
@@ -1980,8 +1980,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                     Dim seller_skuTwo As String = ""
                                                     Dim backorderTwo As String = ""
                                                     For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                        seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                        backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                        seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                        backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                                     Next
 
@@ -2010,8 +2010,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                     Dim seller_skuTwo As String = ""
                                                     Dim backorderTwo As String = ""
                                                     For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                        seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                        backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                        seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                        backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                                     Next
 
@@ -2041,8 +2041,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                     Dim seller_skuTwo As String = ""
                                                     Dim backorderTwo As String = ""
                                                     For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                        seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                        backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                        seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                        backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                                     Next
 
@@ -2070,8 +2070,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                     Dim seller_skuTwo As String = ""
                                                     Dim backorderTwo As String = ""
                                                     For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                        seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                        backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                        seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                        backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                                     Next
 
@@ -2141,8 +2141,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             Dim seller_skuTwo As String = ""
                                             Dim backorderTwo As String = ""
                                             For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                             Next
 
@@ -2277,8 +2277,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                             Dim seller_skuTwo As String = ""
                                             Dim backorderTwo As String = ""
                                             For i = 0 To ds.Tables(0).Rows.Count - 1
-                                                seller_skuTwo = ds.Tables(0).Rows(i)("seller_sku") & "+"
-                                                backorderTwo = ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
+                                                seller_skuTwo += ds.Tables(0).Rows(i)("seller_sku") & "+"
+                                                backorderTwo += ds.Tables(0).Rows(i)("p_quantity") * quantity & "+"
 
                                             Next
 

@@ -227,6 +227,13 @@ Public Class WarehouseTests
         Assert.Contains("GUIA " & so, PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1))
         Assert.Equal("7", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
         f.Close()
+
+        ' A kit's label names each of its components, with its quantity.
+        Sql("UPDATE sale_order_detail SET product_id = 1005, sale_order_status_id = 6 WHERE sale_order_id = @p0", so)
+        PrintLabelByWarehouseNew().Close()
+        Dim text As String = PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1)
+        Assert.Contains("SELLER_SKU: LIC-001+" & Sql("SELECT seller_sku FROM product WHERE product_id = 1002") & "+", text)
+        Assert.Contains("QTY: 2+2+", text)
     End Sub
 
     ' ImprimirGuia on a Shein (127) order sent by J&T Estandar: its label is stamped once.
