@@ -60,12 +60,16 @@ INSERT INTO channel (channel_id, channel_name) VALUES
 INSERT INTO merchant_filter_customer_id (customer_id) VALUES (20), (23), (27), (53), (80), (81), (96), (100);
 INSERT INTO balances_customers (customer_id, active) VALUES (27, 1), (86, 1), (87, 1);
 
--- Carriers (T1Envios registers each guide under the "<carrier> T1" it quoted; EXPRESS T1 is 52).
+-- Carriers (T1Envios registers each guide under the "<carrier> T1" it quoted; EXPRESS T1 is 52;
+-- a return made from Búsqueda gets 1, 5 (DHL Express), 8 (UPS) or else 4).
 INSERT INTO carrier (carrier_id, carrier_name, tracking_url, active) VALUES
  (1, 'FEDEX', 'https://www.fedex.com/fedextrack/?trknbr=#tracking', 1),
  (2, 'ESTAFETA', 'https://rastreositecorecms.azurewebsites.net/Tracking/searchByGet/?wayBill=#tracking', 1),
  (3, 'DHL', 'https://www.dhl.com/mx-es/home/rastreo.html?tracking-id=#tracking', 1),
+ (4, 'OTRO', NULL, 1),
+ (5, 'DHL EXPRESS', 'https://www.dhl.com/mx-es/home/rastreo.html?tracking-id=#tracking', 1),
  (6, 'REDPACK', 'https://www.redpack.com.mx/es/rastreo/?guias=#tracking', 1),
+ (8, 'UPS', 'https://www.ups.com/track?tracknum=#tracking', 1),
  (10, 'SENDEX', 'https://sendex.mx/rastreo/#tracking', 1),
  (13, 'ESTAFETA SR', 'https://www.skydropx.com/rastreo/#tracking', 1),
  (19, '99MINUTOS', 'https://tracking.99minutos.com/search/#tracking', 1),

@@ -81,12 +81,13 @@ Public Class MarketplaceClientsTests
         Assert.Equal("0", Sql("SELECT COUNT(*) FROM sale_order_tracking_number WHERE sale_order_id = @p0", n + 1))
     End Sub
 
-    ' ModelWarehouse._downloadB64_shopee: the shipping document is created and its PDF stored; an
-    ' order Shopee refuses is logged as an API error on the order and on screen.
+    ' ModelWarehouse._downloadB64_shopee: the shipping document is created and its PDF stored, in
+    ' a labels folder it makes when missing; an order Shopee refuses is logged as an API error on
+    ' the order and on screen.
     <Fact>
     Public Sub ShopeeDocumentIsCreatedAndStored()
         Orders(120, "SP" & n, 120, "")
-        IO.Directory.CreateDirectory("C:\MerchantExport\guias")
+        If IO.Directory.Exists("C:\MerchantExport\guias") Then IO.Directory.Delete("C:\MerchantExport\guias", True)
         Dim label As String = ModelWarehouse._downloadB64_shopee("SP" & n, "SPX" & n, n, "SPX", 1, "S-1", 1, 120)
         Assert.StartsWith("%PDF", Text.Encoding.ASCII.GetString(Convert.FromBase64String(label)))
         Assert.Equal("SPX" & n & "|Asignado", Sql("SELECT CONCAT(t.tracking_number, '|', c.comments) FROM sale_order_tracking_number t JOIN sale_order_comments c ON c.sale_order_id = t.sale_order_id WHERE t.sale_order_id = @p0", n))
