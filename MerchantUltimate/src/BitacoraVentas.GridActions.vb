@@ -356,7 +356,7 @@ Partial Public Class BitacoraVentas
                 If DataGridView1.Rows(i).Cells("chk").Value Then
 
                     saleOrderId = DataGridView1.Rows(i).Cells("sale_order_id").Value
-                    referenceNumber = DataGridView1.Rows(i).Cells("reference_order_number").Value
+                    referenceNumber = Convert.ToString(DataGridView1.Rows(i).Cells("reference_order_number").Value)
                     customerId = DataGridView1.Rows(i).Cells("customer_id").Value
 
                     ' A null tracking number or carrier is sent on as the text "0".

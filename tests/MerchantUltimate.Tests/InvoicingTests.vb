@@ -102,6 +102,26 @@ Public Class InvoicingTests
         form.Close()
     End Sub
 
+    ' BitacoraVentas "EstatusPaqueteria": a ticked line whose reference order number comes back NULL
+    ' is asked for like any other (here an unknown Estafeta guide, marked NA).
+    <Fact>
+    Public Sub SalesLogCarrierStatusTakesALineWithNullReference()
+        Sql("INSERT INTO sale_order_header (sale_order_id, customer_id, user_id, carrier_id, shipment_provider, carrier_shipping_status, tracking_number) VALUES (@p0, 27, 1, 1, 'Estafeta', 'EN TRANSITO', '0000000000000000000001')", n)
+        Sql("INSERT INTO sale_order_detail (sale_order_id, product_id, sale_order_status_id, quantity, date_add) VALUES (@p0, 1001, 1, 1, NOW())", n)
+        Dim form As New Global.MerchantUltimate.BitacoraVentas
+        Using New Dialogs("Yes", "OK")
+            form.Show()
+            form.SearchTxt.Text = n.ToString()
+            form.Button3.PerformClick()
+            DirectCast(form.DataGridView1.Rows(0).DataBoundItem, DataRowView)("reference_order_number") = DBNull.Value
+            form.DataGridView1.Rows(0).Cells("chk").Value = True
+            form.ActionMerchantCB.SelectedIndex = 0
+            form.Button2.PerformClick()
+        End Using
+        form.Close()
+        Assert.Equal("NA", Sql("SELECT carrier_shipping_status FROM sale_order_header WHERE sale_order_id = @p0", n))
+    End Sub
+
     ' SaleOrderDetailForm "AutoFactura": the ticket is registered (OK); sent again by a user who may
     ' re-invoice, the portal refuses the same reference and the error is logged.
     <Fact>
