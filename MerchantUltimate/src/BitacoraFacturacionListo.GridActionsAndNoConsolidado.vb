@@ -3,6 +3,7 @@ Imports BinaryKits.Zpl.Viewer
 Imports BinaryKits.Zpl.Label
 Imports System.Drawing.Printing
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports MySqlConnector
 Imports Telerik.WinControls
 
@@ -426,9 +427,9 @@ Partial Public Class BitacoraFacturacionListo
                     Dim resp As MerchantBLLWPF.Modelos.RespuestaAutoFactura
 
                     resp = AF.Enviar(iniciotxt)
-                    ' Success means the response message contains "OK" in any case. Every other
-                    ' message is logged as ERROR.
-                    If Not resp.msg.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
+                    ' Success means the response message holds "OK", in any case, as a word of its
+                    ' own (not inside one, as in "token"). Every other message is logged as ERROR.
+                    If Not Regex.IsMatch(resp.msg, "\bOK\b", RegexOptions.IgnoreCase) Then
                         rowadd = {sequence_id, "ERROR", resp.msg}
                         WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(rowadd)
 

@@ -9,6 +9,7 @@ Imports System.ComponentModel
 Imports RestSharp
 Imports System.Net.Http
 Imports System.Net.Http.Headers
+Imports System.Text.RegularExpressions
 
 Partial Public Class BitacoraVentasCS
     Inherits Telerik.WinControls.UI.RadForm
@@ -193,9 +194,9 @@ Partial Public Class BitacoraVentasCS
                         Dim clase As New clsAutoFactura
                         Dim respuesta2 = clase.Enviar(Lista_entidades)
 
-                        ' Success means "OK" appears anywhere in the message, case-insensitively.
-                        ' Any message that merely contains those two letters counts as success.
-                        If respuesta2.msg.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) < 0 Then 'No es OK
+                        ' Success means "OK", in any case, stands in the message as a word of its
+                        ' own; two letters inside a word (as in "token") do not count.
+                        If Not Regex.IsMatch(respuesta2.msg, "\bOK\b", RegexOptions.IgnoreCase) Then 'No es OK
                             'X insertar en la tabla de autofactura
                             For Each row As DataGridViewRow In DataGridView1.Rows
                                 If CBool(row.Cells("chk").Value) Then
@@ -346,8 +347,8 @@ Partial Public Class BitacoraVentasCS
                 qty_ = "items[0][qty]=" & quantity
 
                 Dim costo_shop As String
-                ' If a row's earlier invoice response contains "OK", that row counts as already
-                ' invoiced.
+                ' If a row's earlier invoice response holds the word "OK", that row counts as
+                ' already invoiced.
                 costo_shop = row.Cells("invoice_response_str").Value.ToString
 
                 Dim ship_costo As Single
@@ -357,7 +358,7 @@ Partial Public Class BitacoraVentasCS
                     ship_costo = Single.Parse(row.Cells("shipping_amount").Value)
                 End If
 
-                If costo_shop.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
+                If Regex.IsMatch(costo_shop, "\bOK\b", RegexOptions.IgnoreCase) Then
                     ' Already-invoiced rows are skipped only for users without reinvoicing. Users
                     ' with sales_reinvoicing = 1 can send the same order again.
                     If dr_user("sales_reinvoicing") = 0 Then
@@ -397,7 +398,7 @@ Partial Public Class BitacoraVentasCS
                     Dim clase As New clsAutoFactura
                     Dim respuesta2 = clase.Enviar(Lista_entidades)
                     'OK son las cosas que trae el af_url(state y message)
-                    If respuesta2.msg.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) < 0 Then
+                    If Not Regex.IsMatch(respuesta2.msg, "\bOK\b", RegexOptions.IgnoreCase) Then
                         respuesta = New String() {sale_order_id, "ERROR", respuesta2.msg}
                         WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(respuesta)
                         'Después de enviar el POST al WP, insertar el registro en autofactura_request
@@ -530,9 +531,9 @@ Partial Public Class BitacoraVentasCS
                     ship_costo = Single.Parse(row.Cells("shipping_amount").Value)
                 End If
 
-                ' Rows whose earlier response contains "OK" are skipped here too, unless the user
-                ' has reinvoicing.
-                If costo_shop.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
+                ' Rows whose earlier response holds the word "OK" are skipped here too, unless the
+                ' user has reinvoicing.
+                If Regex.IsMatch(costo_shop, "\bOK\b", RegexOptions.IgnoreCase) Then
                     If dr_user("sales_reinvoicing") = 0 Then
                         respuesta = New String() {sale_order_id, "ERROR", "Pedido enviado anteriormente a Listo"}
                         WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(respuesta)
