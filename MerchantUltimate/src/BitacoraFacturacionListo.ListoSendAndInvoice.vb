@@ -1,6 +1,7 @@
 Imports MerchantBLLWPF
 Imports MerchantBLLWPF.Modelos
 Imports Newtonsoft.Json
+Imports System.Text.RegularExpressions
 Imports MySqlConnector
 Imports System.IO
 Imports System.Drawing.Imaging
@@ -89,9 +90,9 @@ Partial Public Class BitacoraFacturacionListo
                 Else
                     Costo_Envio = Single.Parse(row.Cells("shipping_amount").Value)
                 End If
-                ' A response containing "OK" anywhere, in any case, marks the row as already sent.
+                ' A response holding the word "OK", in any case, marks the row as already sent.
                 ' Only users without reinvoicing are blocked from resending it.
-                If valor_autofactura.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
+                If Regex.IsMatch(valor_autofactura, "\bOK\b", RegexOptions.IgnoreCase) Then
                     If (data_user.Item("sales_reinvoicing") = 0) Then
                         message_to_log = New String() {sale_order_id, "ERROR", "Pedido enviado anteriormente a Listo"}
                         WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(message_to_log)

@@ -1,6 +1,7 @@
 Imports MerchantBLLWPF
 Imports MerchantBLLWPF.Modelos
 
+Imports System.Text.RegularExpressions
 Imports MySqlConnector
 Imports System.IO
 Imports System.IO.Ports
@@ -418,9 +419,9 @@ Partial Public Class SaleOrderDetailForm
             Else
                 EnvioCosto = Single.Parse(myOrderList_row("shipping_amount").ToString)
             End If
-            ' Any earlier response containing "OK" anywhere, in any case, counts as already sent.
+            ' Any earlier response holding the word "OK", in any case, counts as already sent.
             ' Only users with sales_reinvoicing = 1 may send the order again.
-            If strResponse.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
+            If Regex.IsMatch(strResponse, "\bOK\b", RegexOptions.IgnoreCase) Then
                 If rw("sales_reinvoicing") = 0 Then
                     Throw New Exception($"Pedido enviado anteriormente a AutoFactura.")
                 End If
@@ -454,9 +455,10 @@ Partial Public Class SaleOrderDetailForm
             Dim Result As RespuestaAutoFactura = AutoFactura.Enviar(Request1)
 
 
-            ' Success means Result.msg contains "OK" anywhere. Both outcomes log the full request:
-            ' response_id '0' with an "ERROR: " prefix, or '1' with an "OK: " prefix.
-            If Result.msg.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) < 0 Then
+            ' Success means Result.msg holds the word "OK" (not two letters inside a word, as in
+            ' "token"). Both outcomes log the full request: response_id '0' with an "ERROR: "
+            ' prefix, or '1' with an "OK: " prefix.
+            If Not Regex.IsMatch(Result.msg, "\bOK\b", RegexOptions.IgnoreCase) Then
                 mycommand.Parameters.Clear()
                 mycommand.CommandText = "INSERT INTO autofactura_request (sale_order_id,reference_order_number,source,response_id,request_str,response_str,date_created) 
                                                         VALUES (@sale_order_id,@reference_order_number,'OT','0',@request_str,@response_str, NOW())"

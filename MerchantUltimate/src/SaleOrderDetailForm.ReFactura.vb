@@ -1,3 +1,4 @@
+Imports System.Text.RegularExpressions
 Imports MySqlConnector
 Imports System.Security.Cryptography
 Imports System.IO.Ports
@@ -117,9 +118,9 @@ Partial Public Class SaleOrderDetailForm
             End If
 
 
-            ' Any earlier response containing "OK" in any case counts as sent. Failed attempts are
-            ' logged as "ERROR: " plus a message without "OK", so they never block a retry.
-            If invoiceResponseStr.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
+            ' Any earlier response holding the word "OK" in any case counts as sent. Failed attempts
+            ' are logged as "ERROR: " plus a message without that word, so they never block a retry.
+            If Regex.IsMatch(invoiceResponseStr, "\bOK\b", RegexOptions.IgnoreCase) Then
                 If row("sales_reinvoicing") = 0 Then
                     RadMessageBox.Show("Pedido enviado anteriormente a AutoFactura", "Pedido enviado anteriormente", MessageBoxButtons.OK, RadMessageIcon.Error)
                     Return
@@ -164,9 +165,10 @@ Partial Public Class SaleOrderDetailForm
 
             Dim respuesta As MerchantBLLWPF.Modelos.RespuestaAutoFactura = autoFactura.Enviar(str_form_data)
 
-            ' Success is judged only by "OK" in the reply. Both outcomes are logged, with
-            ' response_id 0 for failure and 1 for success.
-            If respuesta.msg.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) < 0 Then
+            ' Success is judged only by the word "OK" in the reply (not two letters inside a word,
+            ' as in "token"). Both outcomes are logged, with response_id 0 for failure and 1 for
+            ' success.
+            If Not Regex.IsMatch(respuesta.msg, "\bOK\b", RegexOptions.IgnoreCase) Then
 
                 cmd.CommandText = "INSERT INTO autofactura_request (sale_order_id,reference_order_number,source,response_id,request_str,response_str,date_created) 
                                                         VALUES (@sale_order_id,@reference_order_number,'OT','0',@request_str,@response_str, NOW())"

@@ -7,6 +7,7 @@ using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Text;
+using System.Text.RegularExpressions;
 
 namespace MerchantBLLWPF.Modelos
 {
@@ -104,7 +105,7 @@ namespace MerchantBLLWPF.Modelos
                 try
                 {
                     string msg = af.Enviar(datos.ToString()).msg;
-                    ok = msg.IndexOf("OK", StringComparison.CurrentCultureIgnoreCase) >= 0;
+                    ok = Regex.IsMatch(msg, @"\bOK\b", RegexOptions.IgnoreCase);
                     respuesta = (ok ? "OK: " : "ERROR: ") + msg;
                 }
                 catch (Exception ex)

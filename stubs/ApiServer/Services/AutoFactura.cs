@@ -8,7 +8,7 @@
 // POST form: ref=<ref>&items[i][stock_id]=..&items[i][description]=..&items[i][price]=..&items[i][discount]=..&items[i][qty]=..
 // Answer {"state": "success"|"error", "msg": ...}: a registered ticket's msg starts with "OK"; a
 // rejected one (no ref, no items, a bad item, a ref already registered) has a msg without "ok"
-// in it, since the clients take any "ok" in msg as success. GET /autofactura/tickets/<ref> reads one back.
+// in it, since the clients take the word "ok" in msg as success. GET /autofactura/tickets/<ref> reads one back.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
