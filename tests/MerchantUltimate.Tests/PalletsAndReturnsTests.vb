@@ -175,13 +175,17 @@ Public Class PalletsAndReturnsTests
         form.UserId = "1"
         form.UserName = "admin@merchant.mx"
         form.ds_userinfo = UserInfo
+        ' The guide scanned, warehouse 34 and user 187 chosen, and Guardar.
+        Dim scanAndSave = Sub()
+                              form.TrackingNumberTXT.Text = "CX" & n
+                              Raise(form, "TrackingNumberTXT_KeyPress", form, New KeyPressEventArgs(ChrW(Keys.Return)))
+                              form.WarehouseIdCB.SelectedValue = 34
+                              form.cmbUsers.SelectedValue = 187
+                              Raise(form, "BtnGuardarPallet_Click", form, EventArgs.Empty)
+                          End Sub
         Using boxes As New Dialogs
             form.Show()
-            form.TrackingNumberTXT.Text = "CX" & n
-            Raise(form, "TrackingNumberTXT_KeyPress", form, New KeyPressEventArgs(ChrW(Keys.Return)))
-            form.WarehouseIdCB.SelectedValue = 34
-            form.cmbUsers.SelectedValue = 187
-            Raise(form, "BtnGuardarPallet_Click", form, EventArgs.Empty)
+            scanAndSave()
             Assert.Contains(boxes.Shown, Function(t) t.Contains("La información se guardo correctammente."))
         End Using
         Dim id As String = Sql("SELECT id FROM pallet_header WHERE batch = @p0", form.batch)
@@ -194,11 +198,7 @@ Public Class PalletsAndReturnsTests
         Assert.Matches("^\d{5}" & Today.ToString("yyyyMMdd") & "$", form.batch)
         Using boxes As New Dialogs
             Raise(form, "lnkLimpiar_Click", form, EventArgs.Empty)
-            form.TrackingNumberTXT.Text = "CX" & n
-            Raise(form, "TrackingNumberTXT_KeyPress", form, New KeyPressEventArgs(ChrW(Keys.Return)))
-            form.WarehouseIdCB.SelectedValue = 34
-            form.cmbUsers.SelectedValue = 187
-            Raise(form, "BtnGuardarPallet_Click", form, EventArgs.Empty)
+            scanAndSave()
             Assert.Contains(boxes.Shown, Function(t) t.Contains("La información se guardo correctammente."))
         End Using
         Assert.NotEqual(id, Sql("SELECT id FROM pallet_header WHERE batch = @p0", form.batch))

@@ -68,14 +68,15 @@ Public Class WarehouseTests
         End Try
     End Sub
 
-    ' Salidas x Almacén (New): the order searched and ticked, and its label printed (ImprimirGuia).
-    Private Function PrintLabelByWarehouseNew() As WarehouseDeliveryOrderListByWarehouseNew
+    ' Salidas x Almacén (New): the order searched and ticked, and the action applied to it (its
+    ' label printed with ImprimirGuia).
+    Private Function ApplyByWarehouseNew(Optional action As String = "ImprimirGuia") As WarehouseDeliveryOrderListByWarehouseNew
         Dim f As New WarehouseDeliveryOrderListByWarehouseNew
         f.Show()
         f.SearchTxt.Text = CStr(so)
         Answering(Sub() f.Button3.PerformClick())
         f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
-        f.ActionMerchantCB.SelectedValue = "ImprimirGuia"
+        f.ActionMerchantCB.SelectedValue = action
         Answering(Sub() f.Button2.PerformClick())
         Return f
     End Function
@@ -187,14 +188,7 @@ Public Class WarehouseTests
     <Fact>
     Public Sub DeliveryOrdersByWarehouseNewCancelsAMercadoLibreOrderWithoutItems()
         NewOrder(27, "")
-        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
-        f.Show()
-        f.SearchTxt.Text = CStr(so)
-        Answering(Sub() f.Button3.PerformClick())
-        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
-        f.ActionMerchantCB.SelectedValue = "Cancelar"
-
-        Answering(Sub() f.Button2.PerformClick())
+        Dim f = ApplyByWarehouseNew("Cancelar")
 
         Assert.Equal("5", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
         f.Close()
@@ -222,7 +216,7 @@ Public Class WarehouseTests
     Public Sub DeliveryOrdersByWarehouseNewPrintsTheLabelOfAnOrderWithoutShippingType()
         NewOrder(20, "")
         Sql("INSERT INTO sale_order_tracking_number (sale_order_id, tracking_number, tracking_base64, label_type) VALUES (@p0, @p1, @p2, 1)", so, "TRK" & so, PdfLabel("GUIA " & so))
-        Dim f = PrintLabelByWarehouseNew()
+        Dim f = ApplyByWarehouseNew()
 
         Assert.Contains("GUIA " & so, PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1))
         Assert.Equal("7", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
@@ -230,7 +224,7 @@ Public Class WarehouseTests
 
         ' A kit's label names each of its components, with its quantity.
         Sql("UPDATE sale_order_detail SET product_id = 1005, sale_order_status_id = 6 WHERE sale_order_id = @p0", so)
-        PrintLabelByWarehouseNew().Close()
+        ApplyByWarehouseNew().Close()
         Dim text As String = PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1)
         Assert.Contains("SELLER_SKU: LIC-001+" & Sql("SELECT seller_sku FROM product WHERE product_id = 1002") & "+", text)
         Assert.Contains("QTY: 2+2+", text)
@@ -243,7 +237,7 @@ Public Class WarehouseTests
         NewOrder(127, "")
         Sql("UPDATE sale_order_header SET shipment_provider = 'J&T Estandar' WHERE sale_order_id = @p0", so)
         Sql("INSERT INTO sale_order_tracking_number (sale_order_id, tracking_number, tracking_base64, label_type) VALUES (@p0, @p1, @p2, 1)", so, "TRK" & so, PdfLabel("GUIA " & so))
-        Dim f = PrintLabelByWarehouseNew()
+        Dim f = ApplyByWarehouseNew()
 
         Dim text As String = PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1)
         Assert.Equal(1, Split(text, "SELLER_SKU:").Length - 1)
