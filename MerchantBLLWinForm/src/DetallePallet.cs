@@ -315,9 +315,9 @@ namespace MerchantBLLWinForm
                 pdfPrint.PrinterName = printer;
                 pdfPrint.Copies = 1;
                 pdfPrint.IsLandscape = true;
-                // range is only assigned at its declaration, so this test always holds and only
-                // page 1 is sent to the printer.
-                if (range != "x-x") pdfPrint.Pages = 1.ToString();
+                // range is only assigned at its declaration (empty), so Pages stays unset and every
+                // page of the detail is sent to the printer.
+                if (range != "") pdfPrint.Pages = range;
                 pdfPrint.Scale = PdfPrint.ScaleTypes.Normal;
                 pdfPrint.IsContentCentered = false;
 
