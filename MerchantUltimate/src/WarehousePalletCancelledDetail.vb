@@ -191,8 +191,8 @@ Public Class WarehousePalletCancelledDetail
         printer.PrinterName = printerName
         printer.Copies = 1
         printer.IsLandscape = True
-        If range <> "x-x" Then
-            printer.Pages = 1.ToString()
+        If range <> "" Then
+            printer.Pages = range
 
         End If
 
