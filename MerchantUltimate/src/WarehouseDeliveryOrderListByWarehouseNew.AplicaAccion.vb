@@ -1149,7 +1149,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                         If StrLinkShipping = "0" Then
                                             datos = {sale_order_id, "ERROR", "No se pudo unir multiguia, revise que todas las guias esten correctas"}
                                             My.Forms.WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(datos)
-                                            Return
+                                            Continue For
                                         End If
                                     End If
 

@@ -228,6 +228,14 @@ Public Class WarehouseTests
         Dim text As String = PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1)
         Assert.Contains("SELLER_SKU: LIC-001+" & Sql("SELECT seller_sku FROM product WHERE product_id = 1002") & "+", text)
         Assert.Contains("QTY: 2+2+", text)
+
+        ' A Claro Shop (80) multiguia whose labels don't merge is logged and the batch still ends.
+        Sql("UPDATE sale_order_header SET customer_id = 80 WHERE sale_order_id = @p0", so)
+        Sql("UPDATE sale_order_detail SET product_id = 1001, sale_order_status_id = 6 WHERE sale_order_id = @p0", so)
+        Sql("INSERT INTO sale_order_tracking_number (sale_order_id, tracking_number, tracking_base64, label_type) VALUES (@p0, 'B', 'QUJD', 1)", so)
+        f = ApplyByWarehouseNew()
+        Assert.False(f.pgbImpresionGuias.Visible)
+        f.Close()
     End Sub
 
     ' ImprimirGuia on a Shein (127) order sent by J&T Estandar: its label is stamped once.
