@@ -1589,11 +1589,9 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                                                 If carrier_name = "ESTAFETA" Then
 
                                                     StrLinkShipping = clsLn.ManipulatePdfFedexCoppel(StrLinkShipping, sale_order_id)
-                                                    StrLinkShipping = ModelWarehouse._base64converter(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number)
 
                                                 ElseIf carrier_name = "ESTAFETA LTL" Then
 
-                                                    StrLinkShipping = ModelWarehouse._base64converter(StrLinkShipping, sale_order_id, product_id, seller_sku, quantity, carrier_name, c, reference_order_number)
                                                     StrLinkShipping = clsLn.ManipulatePdfEstafetaSizeNew(StrLinkShipping, sale_order_id)
 
                                                 ElseIf carrier_name = "COPPEL EXPRESS" Then

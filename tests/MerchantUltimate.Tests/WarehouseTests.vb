@@ -23,9 +23,9 @@ Public Class WarehouseTests
         Sql("INSERT INTO sale_order_tracking (sale_order_id, sale_order_detail_id, sale_order_status_id, user_id) VALUES (@p0, @p0, 6, 1)", so)
     End Sub
 
-    Private Shared Function PdfLabel(text As String) As String
+    Private Shared Function PdfLabel(text As String, Optional letter As Boolean = False) As String
         Using ms As New IO.MemoryStream
-            Dim doc As New iTextSharp.text.Document(New iTextSharp.text.Rectangle(288, 432))
+            Dim doc As New iTextSharp.text.Document(If(letter, iTextSharp.text.PageSize.LETTER, New iTextSharp.text.Rectangle(288, 432)))
             iTextSharp.text.pdf.PdfWriter.GetInstance(doc, ms)
             doc.Open()
             doc.Add(New iTextSharp.text.Paragraph(text))
@@ -250,6 +250,15 @@ Public Class WarehouseTests
         Dim text As String = PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1)
         Assert.Equal(1, Split(text, "SELLER_SKU:").Length - 1)
         f.Close()
+
+        ' And a Liverpool Marketplace (102) letter-size one sent by ESTAFETA or ESTAFETA LTL.
+        For Each carrier As String In {"ESTAFETA", "ESTAFETA LTL"}
+            Sql("UPDATE sale_order_header SET customer_id = 102, shipment_provider = @p1 WHERE sale_order_id = @p0", so, carrier)
+            Sql("UPDATE sale_order_detail SET sale_order_status_id = 6 WHERE sale_order_id = @p0", so)
+            Sql("UPDATE sale_order_tracking_number SET tracking_base64 = @p1 WHERE sale_order_id = @p0", so, PdfLabel("GUIA " & so, True))
+            ApplyByWarehouseNew().Close()
+            Assert.Equal(1, Split(PdfText(IO.File.ReadAllBytes(Printed(so & ".pdf")), 1), "SELLER_SKU:").Length - 1)
+        Next
     End Sub
 
     ' "Guia" on a ticked Claro Shop (80) line: the label is asked for with the line's carrier
