@@ -91,7 +91,8 @@ Module ModelStock
 
             ' Hacemos la modificacion de existencias
             _InsertUpdateData(queryDataset2)
-            _InsertUpdateData(queryDataset4)
+            ' An existing row (or types 4 and 5 outside location 1) sets no product update: skip it.
+            If queryDataset4.CommandText <> "" Then _InsertUpdateData(queryDataset4)
 
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine &
@@ -102,8 +103,10 @@ Module ModelStock
         ' Actualizamos existencias totales del producto en su ficha
         Try
             ' OBTENEMOS CANTIDAD DE INCREMENTO O DECREMENTO DE STOCK A MOSTRAR EN TRAZABILIDAD
+            ' Ajustar Stock (4) sets the location to qty_onhand, so the move is the new balance less
+            ' the old one; an entry (5) adds qty_onhand, which is the move itself.
             Dim movedQuantity As Integer
-            movedQuantity = CInt(qty_onhand - previousQuantity)
+            movedQuantity = CInt(qty_onhand - If(move_type_id = 5, 0, previousQuantity))
 
             queryDataset3.CommandText = "UPDATE `product` SET `qty_onhand` = (SELECT SUM(`quantity`) as quantity FROM `mu_v_product_to_location` WHERE `product_id` = @product_id AND location_type_id = 1) WHERE `product_id` = @product_id;"
             queryDataset3.Parameters.AddWithValue("@product_id", product_id)

@@ -277,6 +277,13 @@ Public Class ProgramModulesTests
         Assert.Equal("7|7", Sql("SELECT CONCAT(p.qty_onhand, '|', l.quantity) FROM product p JOIN product_location l ON l.product_id = p.product_id AND l.location_id = 1 WHERE p.product_id = @p0", so))
         ModelStock._NewProductStockUpdate(so, 2, 5, so, "entrada", 1)
         Assert.Equal("9|2", Sql("SELECT CONCAT(p.qty_onhand, '|', l.quantity) FROM product p JOIN product_location l ON l.product_id = p.product_id AND l.location_id = 1 WHERE p.product_id = @p0", so))
+        ' An entry (5) of 4 through _ProductStockAdjust on location 7 holding 5 adds them, sums the
+        ' product's stock again and traces the 4 added.
+        Sql("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 7, 5)", so)
+        Using d As New Dialogs("OK")
+            Assert.True(ModelStock._ProductStockAdjust(so, 6, 7, 5, 4, so, "entrada"))
+        End Using
+        Assert.Equal("9|9|4", Sql("SELECT CONCAT(p.qty_onhand, '|', l.quantity, '|', m.quantity) FROM product p JOIN product_location l ON l.product_id = p.product_id AND l.location_id = 7 JOIN stock_move m ON m.product_id = p.product_id AND m.destination_location_id = 7 WHERE p.product_id = @p0", so))
     End Sub
 
     ' Elektra's start-handling says whether the store took it: an order already in handling is refused.
