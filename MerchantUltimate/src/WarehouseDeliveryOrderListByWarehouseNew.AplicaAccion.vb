@@ -2662,7 +2662,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
 
                             End If
 
-                            If customer = 27 Or customer = 87 Or customer = 86 Then
+                            If (customer = 27 Or customer = 87 Or customer = 86) AndAlso ModelWarehouse._loadSaleStatusTrack(sale_order_id) Then
 
                                 Dim cmdMeli As New MySqlCommand
                                 cmdMeli.CommandText = "SELECT * FROM m_meliorderitem WHERE meli_oid = @meli_oid;"

@@ -184,13 +184,24 @@ Public Class WarehouseTests
         f.Close()
     End Sub
 
-    ' A Mercado Libre line whose order has no m_meliorderitem row is cancelled all the same.
+    ' A Mercado Libre line whose order has no m_meliorderitem row is cancelled all the same; a kit
+    ' with no kit location in a stock warehouse is not cancelled, and Mercado Libre is not told.
     <Fact>
     Public Sub DeliveryOrdersByWarehouseNewCancelsAMercadoLibreOrderWithoutItems()
+        Dim feedbacks As String = "SELECT COUNT(*) FROM pcg_request WHERE request_str LIKE CONCAT('%/orders/REF', @p0, '/feedback%')"
         NewOrder(27, "")
+        Sql("UPDATE sale_order_detail SET product_id = 1005 WHERE sale_order_id = @p0", so)
+        Sql("UPDATE sale_order_header SET warehouse_id = 398 WHERE sale_order_id = @p0", so)
+        ApplyByWarehouseNew("Cancelar").Close()
+        Assert.Equal("6", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
+        Assert.Equal("0", Sql(feedbacks, so))
+
+        Sql("UPDATE sale_order_detail SET product_id = 1001 WHERE sale_order_id = @p0", so)
+        Sql("UPDATE sale_order_header SET warehouse_id = NULL WHERE sale_order_id = @p0", so)
         Dim f = ApplyByWarehouseNew("Cancelar")
 
         Assert.Equal("5", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
+        Assert.Equal("1", Sql(feedbacks, so))
         f.Close()
     End Sub
 
