@@ -2764,8 +2764,8 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouseNew
                         pgbImpresionGuias.Refresh()
                         pgbImpresionGuias.Show()
                         sale_order_id = CInt(DataGridView1.Rows(w).Cells("sale_order_id").Value)
-                        trackingNumber = CStr(DataGridView1.Rows(w).Cells("tracking_number").Value)
-                        carrier_name = CStr(DataGridView1.Rows(w).Cells("carrier_name").Value)
+                        trackingNumber = Convert.ToString(DataGridView1.Rows(w).Cells("tracking_number").Value)
+                        carrier_name = Convert.ToString(DataGridView1.Rows(w).Cells("carrier_name").Value)
 
                         Dim intGuiaMultiple As Integer = ModelWarehouse._isMultiguia(sale_order_id, 1)
                         If intGuiaMultiple < 1 Then

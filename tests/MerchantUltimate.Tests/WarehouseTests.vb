@@ -182,6 +182,11 @@ Public Class WarehouseTests
 
         Assert.Equal("11", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
         f.Close()
+
+        ' Agregar Alerta on a line with no tracking number or carrier yet records the alert.
+        Sql("UPDATE sale_order_header SET tracking_number = NULL, shipment_provider = NULL WHERE sale_order_id = @p0", so)
+        ApplyByWarehouseNew("Agregar Alerta").Close()
+        Assert.Equal("1", Sql("SELECT COUNT(*) FROM sale_order_alert WHERE sale_order_id = @p0 AND tracking_number = ''", so))
     End Sub
 
     ' A Mercado Libre line whose order has no m_meliorderitem row is cancelled all the same; a kit
