@@ -68,14 +68,19 @@ Public Class WarehouseTests
         End Try
     End Sub
 
+    ' Salidas x Almacén (New) shown with the order searched: the order's row.
+    Private Function SearchByWarehouseNew(f As WarehouseDeliveryOrderListByWarehouseNew) As DataGridViewRow
+        f.Show()
+        f.SearchTxt.Text = CStr(so)
+        Answering(Sub() f.Button3.PerformClick())
+        Return f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so))
+    End Function
+
     ' Salidas x Almacén (New): the order searched and ticked, and the action applied to it (its
     ' label printed with ImprimirGuia).
     Private Function ApplyByWarehouseNew(Optional action As String = "ImprimirGuia") As WarehouseDeliveryOrderListByWarehouseNew
         Dim f As New WarehouseDeliveryOrderListByWarehouseNew
-        f.Show()
-        f.SearchTxt.Text = CStr(so)
-        Answering(Sub() f.Button3.PerformClick())
-        f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so)).Cells("chk").Value = True
+        SearchByWarehouseNew(f).Cells("chk").Value = True
         f.ActionMerchantCB.SelectedValue = action
         Answering(Sub() f.Button2.PerformClick())
         Return f
@@ -169,17 +174,9 @@ Public Class WarehouseTests
     <Fact>
     Public Sub DeliveryOrdersByWarehouseNewSearchesAndShipsTheTickedLine()
         NewOrder(23, "")
-        Dim f As New WarehouseDeliveryOrderListByWarehouseNew
-        f.Show()
+        Dim f = ApplyByWarehouseNew("Embarcado")
+
         Assert.Equal("--Todos--", f.CustomerIdLB.Text)
-        f.SearchTxt.Text = CStr(so)
-        Answering(Sub() f.Button3.PerformClick())
-        Dim row As DataGridViewRow = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so))
-        row.Cells("chk").Value = True
-        f.ActionMerchantCB.SelectedValue = "Embarcado"
-
-        Answering(Sub() f.Button2.PerformClick())
-
         Assert.Equal("11", Sql("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_id = @p0", so))
         f.Close()
 
@@ -215,10 +212,7 @@ Public Class WarehouseTests
     Public Sub DeliveryOrdersByWarehouseNewShowsANullItemCount()
         NewOrder(87, "")
         Dim f As New WarehouseDeliveryOrderListByWarehouseNew
-        f.Show()
-        f.SearchTxt.Text = CStr(so)
-        Answering(Sub() f.Button3.PerformClick())
-        Dim row As DataGridViewRow = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("sale_order_id").Value) = CStr(so))
+        Dim row As DataGridViewRow = SearchByWarehouseNew(f)
         row.Cells("count_items").Value = DBNull.Value
 
         Assert.Equal("", CStr(row.Cells("count_items").FormattedValue))
